@@ -1,0 +1,10 @@
+namespace ScanToolsPlusLink
+{
+	public enum ClipCoordinateSpace
+	{
+		csOmr,
+		csWorld,
+		csPixel,
+		csHybrid
+	}
+}

@@ -1,0 +1,403 @@
+Imports System.IO
+
+Partial Public Class ClassManagementForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Returns the list of duplicate lines, or "" when there are none or no file path is set.
+    ''' </summary>
+    Private Function ValidateDuplicate() As String
+        Dim cb As ExcelHelper
+        Dim st As StreamReader
+
+        Dim result As New Microsoft.VisualBasic.Collection
+        Dim line1 As String = ""
+        Dim details As String = ""
+        Dim summary As String = ""
+        Dim itemvalue(6) As String
+        Dim KeyFound(3) As String
+        Dim inputline As String
+        Dim datayear As String = ""
+        Dim sLevel As String = ""
+        Dim sClass As String = ""
+        Dim sRegno As String = ""
+        Dim sNRIC As String = ""
+        Dim sStudentName As String = ""
+
+        If Settings.FilePath.Trim = "" Then Return ""
+
+        If Settings.FileExtension = ".xls" Or Settings.FileExtension = ".xlsx" Then
+            Try
+                PendingState = CreateObject("Excel.Application")
+                cb = New ExcelHelper
+                cb.ExcelOpenWorkBook(Settings.FilePath)
+
+                ' Year is the last four characters of A1, so "Class List 2024" gives "2024".
+                datayear = Microsoft.VisualBasic.Right(cb.ReadCell("A1").ToString.Trim, 4)
+                ' Level is the text after the first ":" in A5, so "Level: 3a" gives "3A". With no
+                ' colon this throws and the Catch reports an Excel error.
+                sLevel = cb.ReadCell("A5").ToString.Split(":"c)(1).Trim.ToUpper
+
+
+                ' Each key is "year|level|class". result is cleared per key, so duplicates are
+                ' found only within one class.
+                For i As Integer = 1 To Settings.ExistingKeys.Count
+
+                    result.Clear()
+                    KeyFound = Split(Settings.ExistingKeys(i), "|", -1, CompareMethod.Text)
+                    ' The scan stops at row 16000 or at the first empty register number, whichever
+                    ' comes first.
+                    For row As Integer = MainModule.Settings.StartRow To 16000
+                        If Not UseCellReferences Then
+                            sRegno = RegisterNoCells(row)
+                            sStudentName = StudentNameCells(row)
+                            sClass = ClassCells(row)
+                            If MainModule.Settings.NricColumn.Trim <> "" Then
+                                sNRIC = NricCells(row)
+                            End If
+                        Else
+
+                            ' The text after the first "|" in the setting is used as a column
+                            ' letter, so a value ending "|C" read at row 12 becomes C12.
+                            sRegno = cb.ReadCell(MainModule.Settings.RegNo.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+
+
+                            sStudentName = cb.ReadCell(MainModule.Settings.StudentName.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                            sClass = cb.ReadCell(MainModule.Settings.Class.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                            If MainModule.Settings.NricColumn.Trim <> "" Then
+                                sNRIC = cb.ReadCell(MainModule.Settings.NricColumn.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                            End If
+                        End If
+                        ' "4-Blue" becomes "Blue"; a class with no dash or more than one dash is
+                        ' kept whole.
+                        If sClass.Split("-"c).Count = 2 Then sClass = sClass.Split("-"c)(1).Trim
+
+
+                        If sRegno.Trim = "" Then Exit For
+
+                        If KeyFound(0) = datayear And KeyFound(1) = sLevel And KeyFound(2) = sClass Then
+
+                            line1 = FoundDuplicate(result, sRegno, sNRIC, sStudentName)
+
+                            ' Shortening happens after FoundDuplicate, so the lookup sees the full
+                            ' value and result stores the last four characters.
+                            If MainModule.Settings.RemoveVerticalBaret Then
+                                sNRIC = Microsoft.VisualBasic.Right(sNRIC, 4).Trim
+                            End If
+
+                            ' FoundDuplicate returns three flag characters for register number,
+                            ' NRIC and name; "000" means no clash, and only then is the row added
+                            ' to result.
+                            If line1 <> "000" Then
+                                If Microsoft.VisualBasic.Left(line1, 1) = "1" Then
+                                    details = details & "- Level " & sLevel & " Class " & sClass & " Register No. : " & sRegno & vbNewLine
+                                End If
+                                ' The Excel branch reports only the register and name flags. The
+                                ' text branch also reports the middle NRIC flag.
+                                If Microsoft.VisualBasic.Right(line1, 1) = "1" Then
+                                    details = details & "- Level " & sLevel & " Class " & sClass & " Student Name : " & sStudentName & vbNewLine
+                                End If
+
+                            Else
+                                result.Add(sRegno & "|" & sNRIC & "|" & sStudentName)
+                            End If
+                        End If
+                    Next
+
+                Next
+
+                cb.ExcelCloseWorkBook(Settings.FilePath)
+                ' Quit alone can leave Excel running while .NET still holds references. Releasing
+                ' the object and collecting let the process end.
+                PendingState.Workbooks.Close()
+                PendingState.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                WriteDebugLog("+ CM:ValidateDuplicate: bef_GC.Collect")
+                GC.Collect()
+                WriteDebugLog("+ CM:ValidateDuplicate: aft_GC.Collect")
+
+                cb = Nothing
+                PendingState = Nothing
+
+            Catch ex As Exception
+                details = "Error In Excel File, Please check your excel file or report this error."
+                WriteSupportLog("-@- CM:  ValidateDupFile Error   " & ex.Message & ".." & ex.StackTrace.ToString)
+                LogMessage("-@- CM:ValidateDupFile:   ", ex, True)
+                ' Cleanup repeats here so Excel is closed when reading fails partway through.
+                cb.ExcelCloseWorkBook(Settings.FilePath)
+                PendingState.Workbooks.Close()
+                PendingState.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                WriteDebugLog("+ CM:ValidateDuplicate:2 bef_GC.Collect")
+                GC.Collect()
+                WriteDebugLog("+ CM:ValidateDuplicate:2 aft_GC.Collect")
+
+                cb = Nothing
+                PendingState = Nothing
+
+            End Try
+        Else
+            st = File.OpenText(Settings.FilePath)
+            ' For each key the file is read again from the start. Only lines matching that key are
+            ' checked.
+            For c As Integer = 1 To Settings.ExistingKeys.Count
+                KeyFound = Split(Settings.ExistingKeys(c), "|", -1, CompareMethod.Text)
+                result.Clear()
+                st = File.OpenText(Settings.FilePath)
+                While st.Peek <> -1
+                    datayear = ""
+                    sLevel = ""
+                    sClass = ""
+                    sRegno = ""
+                    sNRIC = ""
+                    sStudentName = ""
+                    inputline = st.ReadLine
+                    If inputline <> "" Then
+                        With Settings
+                            If .FileType = "T" Then
+                                ' Split returns a new array, so a non-empty line with fewer than
+                                ' six fields throws here. The text branch has no Catch.
+                                itemvalue = Microsoft.VisualBasic.Split(inputline, vbTab, -1, CompareMethod.Text)
+                            ElseIf .FileType = "D" Then
+                                itemvalue = Microsoft.VisualBasic.Split(inputline, .Delimeted, -1, CompareMethod.Text)
+                            ElseIf .FileType = "F" Then
+                                ' Each fixed-width setting is read as "start-length" and must
+                                ' contain a "-"; "11-8" takes 8 characters starting at column 11.
+                                ' In this layout field 0 becomes the NRIC and field 5 the register
+                                ' number.
+                                itemvalue(0) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileRegNum, InStr(.FileRegNum, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileRegNum, Len(.FileRegNum) - InStr(.FileRegNum, "-", CompareMethod.Text))))
+                                itemvalue(1) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSName, InStr(.FileSName, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSName, Len(.FileSName) - InStr(.FileSName, "-", CompareMethod.Text))))
+                                itemvalue(2) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSYr, InStr(.FileSYr, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSYr, Len(.FileSYr) - InStr(.FileSYr, "-", CompareMethod.Text))))
+                                itemvalue(3) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSLevel, InStr(.FileSLevel, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSLevel, Len(.FileSLevel) - InStr(.FileSLevel, "-", CompareMethod.Text))))
+                                itemvalue(4) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSClass, InStr(.FileSClass, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSClass, Len(.FileSClass) - InStr(.FileSClass, "-", CompareMethod.Text))))
+                                itemvalue(5) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSIndexNo, InStr(.FileSIndexNo, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSIndexNo, Len(.FileSIndexNo) - InStr(.FileSIndexNo, "-", CompareMethod.Text))))
+                            End If
+                        End With
+                        ' Field order: 0 NRIC, 1 name, 2 year, 3 level, 4 class, 5 register
+                        ' number.
+                        sStudentName = itemvalue(1).Trim
+                        datayear = itemvalue(2).Trim
+                        sLevel = itemvalue(3).Trim.ToUpper
+                        sClass = itemvalue(4).Trim.ToUpper
+                        sRegno = itemvalue(5).Trim
+                        sNRIC = itemvalue(0).Trim
+                        If KeyFound(0) = datayear And KeyFound(1) = sLevel And KeyFound(2) = sClass Then
+
+                            line1 = FoundDuplicate(result, sRegno, sNRIC, sStudentName)
+
+                            If MainModule.Settings.RemoveVerticalBaret Then
+                                sNRIC = Microsoft.VisualBasic.Right(sNRIC, 4).Trim
+                            End If
+
+                            If line1 <> "000" Then
+                                If Microsoft.VisualBasic.Left(line1, 1) = "1" Then
+                                    details = details & "- Level " & sLevel & " Class " & sClass & " Register No. : " & sRegno & vbNewLine
+                                End If
+                                If Microsoft.VisualBasic.Mid(line1, 2, 1) = "1" Then
+                                    details = details & "- Level " & sLevel & " Class " & sClass & " NRIC No. : " & sNRIC & vbNewLine
+                                End If
+                                If Microsoft.VisualBasic.Right(line1, 1) = "1" Then
+                                    details = details & "- Level " & sLevel & " Class " & sClass & " Student Name : " & sStudentName & vbNewLine
+                                End If
+
+                            Else
+                                result.Add(sRegno & "|" & sNRIC & "|" & sStudentName)
+                            End If
+
+                        End If
+                    End If
+                End While
+                st.Close()
+            Next
+
+        End If
+
+        st = Nothing
+        If details <> "" Then
+            summary = details
+        End If
+
+        Return summary
+    End Function
+
+    ''' <summary>
+    ''' Rows are inserted one statement at a time. Rows added before an exception stay in place, and
+    ''' ImportSucceeded ends up False.
+    ''' </summary>
+    Private Sub ImportClassList(ByVal pYEAR As String, ByVal pLEVEL As String, ByVal pCLASS As String)
+        Dim TableName() As String = {"STUDLIST", "STUDCLASS"}
+        Dim DataFromFile As StreamReader
+        Dim InputLine As String
+        Dim ItemValue(6) As String
+        Dim datayear As String = ""
+        Dim datastudiv As String = ""
+        Dim datacla As String = ""
+        Dim dataregNo As String = ""
+        Dim dataNRIC As String = ""
+        Dim dataIndexNo As String = ""
+        Dim datastudentName As String = ""
+        Dim pClassType As String = "C"
+        ImportSucceeded = True
+
+        Cursor.Current = Cursors.WaitCursor
+        Try
+            Dim cb As ExcelHelper
+            For i As Int16 = 0 To TableName.GetUpperBound(0)
+                ' Old STUDLIST and STUDCLASS rows for this year, level, class and type "C" are
+                ' deleted before the file is read. The class row is recreated even if no student
+                ' matches.
+                MainDb.Execute("DELETE FROM " & TableName(i) & " WHERE Yr = " & Val(pYEAR) & " AND StudLevel = '" & Replace(pLEVEL, "'", "''") & "' AND StudClass = '" & Replace(pCLASS, "'", "''") & "' AND ClassType = '" & pClassType & "'")
+            Next
+            MainDb.Execute("INSERT INTO STUDCLASS (Yr,StudLevel,StudClass,ClassType) VALUES (" & Val(pYEAR) & ",'" & Replace(pLEVEL, "'", "''") & "','" & Replace(pCLASS, "'", "''") & "','" & pClassType & "')")
+
+            If Settings.FileExtension = ".xls" Or Settings.FileExtension = ".xlsx" Then
+
+                PendingState = CreateObject("Excel.Application")
+                cb = New ExcelHelper
+                cb.ExcelOpenWorkBook(Settings.FilePath)
+                datayear = Microsoft.VisualBasic.Right(cb.ReadCell("A1").ToString.Trim, 4)
+                datastudiv = cb.ReadCell("A5").Split(":")(1).ToString.Trim.ToUpper
+
+
+                For row As Int32 = MainModule.Settings.StartRow To 16000
+
+
+                    If Not UseCellReferences Then
+                        dataregNo = RegisterNoCells(row)
+                        datastudentName = StudentNameCells(row)
+                        datacla = ClassCells(row)
+                        If MainModule.Settings.NricColumn.Trim <> "" Then
+                            dataNRIC = NricCells(row)
+                        End If
+
+                    Else
+
+                        dataregNo = cb.ReadCell(MainModule.Settings.RegNo.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+
+                        datastudentName = cb.ReadCell(MainModule.Settings.StudentName.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                        datacla = cb.ReadCell(MainModule.Settings.Class.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                        If MainModule.Settings.NricColumn.Trim <> "" Then
+                            dataNRIC = cb.ReadCell(MainModule.Settings.NricColumn.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                        End If
+                    End If
+                    If datacla.Split("-"c).Count > 1 Then
+                        If datacla.Split("-"c).Count = 2 Then datacla = datacla.Split("-"c)(1).Trim
+                    End If
+                    ' Shortening happens before the stop check and insert, so only the last four
+                    ' characters are stored.
+                    If MainModule.Settings.RemoveVerticalBaret Then dataNRIC = Microsoft.VisualBasic.Right(dataNRIC, 4).Trim
+                    ' This stops at the first row missing register number, name or class.
+                    ' ValidateDuplicate stops only on an empty register number.
+                    If Not (dataregNo.Trim <> "" And datastudentName.Trim <> "" And datacla.Trim <> "") Then Exit For
+                    ' Year and level come from A1 and A5 for the whole workbook, so a mismatch
+                    ' fails on the first data row. It stops the import and clears ImportSucceeded;
+                    ' a class mismatch only skips the row.
+                    If datayear = pYEAR And String.Compare(datastudiv, pLEVEL, True) = 0 Then
+                        If String.Compare(datacla, pCLASS, True) = 0 Then
+
+                            ' Index number is always empty here, and Org receives ReportDate. Text
+                            ' values have quotes doubled, and the year goes in through Val.
+                            MainDb.Execute("INSERT INTO STUDLIST (Yr,StudLevel,StudClass,StudNRIC,StudRegNo,StudIndexNo,StudName,ClassType,Org) VALUES (" & Val(datayear) & ",'" & Replace(datastudiv, "'", "''") & "','" & Replace(datacla, "'", "''") & "','" & Replace(dataNRIC, "'", "''") & "','" & Replace(dataregNo, "'", "''") & "','" & Replace(dataIndexNo, "'", "''") & "','" & datastudentName.Replace("'", "''") & "','" & pClassType & "','" & ReportDate & "')")
+
+                        End If
+                    Else
+                        ImportSucceeded = False
+                        LogMessage("-@- CM:ImportClassList:  mismatch =" & datayear & "=" & pYEAR & "=" & datastudiv & "=" & pLEVEL & "=" & datacla & "=" & pCLASS)
+                        Exit For
+                    End If
+                Next
+
+                cb.ExcelCloseWorkBook(Settings.FilePath)
+                PendingState.Workbooks.Close()
+                PendingState.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                WriteDebugLog("+ CM:ImportClassList:  bef GC.Collect")
+                GC.Collect()
+                WriteDebugLog("+ CM:ImportClassList:  aft GC.Collect")
+
+                cb = Nothing
+                PendingState = Nothing
+
+            Else
+                DataFromFile = File.OpenText(Settings.FilePath)
+
+                While DataFromFile.Peek <> -1
+                    datayear = ""
+                    datastudiv = ""
+                    datacla = ""
+                    dataregNo = ""
+                    dataNRIC = ""
+                    dataIndexNo = ""
+                    datastudentName = ""
+                    InputLine = DataFromFile.ReadLine
+                    If InputLine <> "" Then
+
+                        With Settings
+                            If .FileType = "T" Then
+                                ItemValue = Microsoft.VisualBasic.Split(InputLine, vbTab, -1, CompareMethod.Text)
+                            ElseIf .FileType = "D" Then
+                                ItemValue = Microsoft.VisualBasic.Split(InputLine, .Delimeted, -1, CompareMethod.Text)
+                            ElseIf .FileType = "F" Then
+                                ItemValue(0) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileRegNum, InStr(.FileRegNum, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileRegNum, Len(.FileRegNum) - InStr(.FileRegNum, "-", CompareMethod.Text))))
+                                ItemValue(1) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSName, InStr(.FileSName, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSName, Len(.FileSName) - InStr(.FileSName, "-", CompareMethod.Text))))
+                                ItemValue(2) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSYr, InStr(.FileSYr, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSYr, Len(.FileSYr) - InStr(.FileSYr, "-", CompareMethod.Text))))
+                                ItemValue(3) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSLevel, InStr(.FileSLevel, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSLevel, Len(.FileSLevel) - InStr(.FileSLevel, "-", CompareMethod.Text))))
+                                ItemValue(4) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSClass, InStr(.FileSClass, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSClass, Len(.FileSClass) - InStr(.FileSClass, "-", CompareMethod.Text))))
+                                ItemValue(5) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSIndexNo, InStr(.FileSIndexNo, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSIndexNo, Len(.FileSIndexNo) - InStr(.FileSIndexNo, "-", CompareMethod.Text))))
+                            End If
+                        End With
+                        datayear = ItemValue(2).Trim
+                        datastudiv = ItemValue(3).Trim.ToUpper
+                        datacla = ItemValue(4).Trim.ToUpper
+                        dataregNo = ItemValue(5).Trim
+                        dataNRIC = ItemValue(0).Trim
+                        dataIndexNo = ""
+                        datastudentName = ItemValue(1).Trim
+                        ' As in the Excel branch, the NRIC is shortened before the insert.
+                        If MainModule.Settings.RemoveVerticalBaret Then
+                            dataNRIC = Microsoft.VisualBasic.Right(dataNRIC, 4).Trim
+                        End If
+
+
+                        ' The text branch reads every line without exiting early. Lines for other
+                        ' classes are skipped without affecting ImportSucceeded.
+                        If datayear = pYEAR And String.Compare(datastudiv, pLEVEL, True) = 0 And String.Compare(datacla, pCLASS, True) = 0 Then
+                            MainDb.Execute("INSERT INTO STUDLIST (Yr,StudLevel,StudClass,StudNRIC,StudRegNo,StudIndexNo,StudName,ClassType,Org) VALUES (" & Val(datayear) & ",'" & Replace(datastudiv, "'", "''") & "','" & Replace(datacla, "'", "''") & "','" & Replace(dataNRIC, "'", "''") & "','" & Replace(dataregNo, "'", "''") & "','" & Replace(dataIndexNo, "'", "''") & "','" & datastudentName.Replace("'", "''") & "','" & pClassType & "','" & ReportDate & "')")
+                        End If
+                    End If
+
+                End While
+                DataFromFile.Close()
+                DataFromFile = Nothing
+            End If
+
+        Catch ex As Exception
+            WriteSupportLog("Import class list exception:" & ex.Message)
+            LogMessage("-@- MB:CM:", ex, True)
+            ' The message is shown and ImportSucceeded is cleared; the exception goes no further.
+            MessageBox.Show(ex.Message)
+            ImportSucceeded = False
+        End Try
+
+        ' This runs after the Try because the Catch does not rethrow, so the cursor is reset on
+        ' the error path too.
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Linear search for an exact "year|level|class" match on trimmed parts. An empty collection
+    ''' gives False. The Int16 index limits the search to 32767 items.
+    ''' </summary>
+    Private Function FoundKey(ByVal pKEY As Collection, ByVal pYEAR As String, ByVal pLEVEL As String, ByVal pCLASS As String) As Boolean
+
+        FoundKey = False
+        For i As Int16 = 1 To pKEY.Count
+            If pKEY(i) = pYEAR.Trim & "|" & pLEVEL.Trim & "|" & pCLASS.Trim Then
+                FoundKey = True
+                Exit For
+            End If
+        Next
+    End Function
+
+
+End Class

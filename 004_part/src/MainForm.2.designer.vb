@@ -1,0 +1,65 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents HeaderLabel As System.Windows.Forms.Label
+    Friend WithEvents FooterLabel As System.Windows.Forms.Label
+    Friend WithEvents ColumnComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents RowComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents CancelActionButton As System.Windows.Forms.Button
+    Friend WithEvents OkButton As System.Windows.Forms.Button
+    Friend WithEvents GridContextMenu As System.Windows.Forms.ContextMenu
+    Friend WithEvents CopyMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents PasteMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents CellMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents DeleteMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents MarkAllMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents GridMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents DataExportMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents ShowImageMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents SsImportButton As System.Windows.Forms.Button
+    Friend WithEvents AnswerKeyPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents RowHeightPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents RowHeightLabel As System.Windows.Forms.Label
+    Friend WithEvents MergeButton As System.Windows.Forms.Button
+    Friend WithEvents CollapseButton As System.Windows.Forms.Button
+    Friend WithEvents ExpandButton As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuAlt As System.Windows.Forms.ContextMenu
+    Friend WithEvents HelpMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents NotesTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents StripContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FirstSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SecondSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsPanel As System.Windows.Forms.Panel
+    Friend WithEvents LogoPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents ModeLabel As System.Windows.Forms.Label
+    Friend WithEvents HideShowRadio As System.Windows.Forms.RadioButton
+    Friend WithEvents HelpShowRadio As System.Windows.Forms.RadioButton
+    Friend WithEvents HelpShowCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents HelpPanel As System.Windows.Forms.Panel
+    Friend WithEvents ShowStudentNameCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents PreviewPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents CountLabel As System.Windows.Forms.Label
+    Friend WithEvents ModeRadioOne As System.Windows.Forms.RadioButton
+    Friend WithEvents ModeRadioTwo As System.Windows.Forms.RadioButton
+    Friend WithEvents ModePanel As System.Windows.Forms.Panel
+    Friend WithEvents RoundOneRadio As System.Windows.Forms.RadioButton
+    Friend WithEvents RoundTwoRadio As System.Windows.Forms.RadioButton
+    Friend WithEvents RoundPanel As System.Windows.Forms.Panel
+    Friend WithEvents StatusPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents StatusLabel As System.Windows.Forms.Label
+    Friend WithEvents NumericRadio As System.Windows.Forms.RadioButton
+    Friend WithEvents AlphaRadio As System.Windows.Forms.RadioButton
+    Friend WithEvents InfoLabel As System.Windows.Forms.Label
+
+    Friend WithEvents AppEventLog As System.Diagnostics.EventLog
+End Class

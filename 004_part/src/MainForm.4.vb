@@ -1,0 +1,606 @@
+Imports TalmeLin
+Imports System.IO
+Imports System.ComponentModel.ByteConverter
+Imports System.Media
+Imports ADODB
+Imports System.Runtime.InteropServices.Marshal
+
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+#Region "   METHODS-users defined"
+
+    Private Sub SetStartupColor()
+        Try
+            Dim arr_theme() As String
+            ' The scheme is four colour names joined by "|", read in the same order that
+            ' SaveColorScheme writes them. If fewer than four parts come back, indexing throws and
+            ' the Catch below restores defaults.
+            arr_theme = Split(ReadIni("MAIN", "ColorScheme"), "|", -1, CompareMethod.Text)
+
+            SetColor(pnlTree, arr_theme(0))
+            SetColor(dgrpnl1, arr_theme(1))
+            SetColor(pnl2, arr_theme(2))
+            SetColor(pnlQns, arr_theme(3))
+
+            SetColorView()
+
+        Catch ex As Exception
+            ' Defaults are written straight back so the next start reads a complete four-part
+            ' scheme instead of failing again.
+            Call LOGERROR("SetStartupColor", ex, True)
+            Call ColorReset()
+            Call SaveColorScheme()
+        End Try
+    End Sub
+
+#End Region
+
+#Region "   METHODS-Form defined"
+
+#Region "      Show Color Picker"
+
+    Private Sub ShowColorPicker(ByVal pOBJECT As Object)
+        Dim FRM As New ColorPickerForm
+
+        ' The picker opens on the current colour, and the control changes only on OK with a
+        ' non-blank result.
+        FRM.pickColor.bgw = pOBJECT.BackColor
+
+        Call FRM.ShowDialog()
+
+        If FRM.DLG_OK Then
+            If FRM.pickColor.bgw.ToString.Trim <> "" Then
+                pOBJECT.BackColor = FRM.pickColor.bgw
+                Call SetColorView()
+            End If
+        End If
+
+        FRM = Nothing
+        Call Me.Focus()
+    End Sub
+
+
+#End Region
+
+#Region "      Color Preset Setting"
+
+    Public Sub SetColorView()
+        Dim arrColor() As String
+        ' A tree background named in this list gets black text. Any other colour, including one
+        ' whose name is not in the list, gets white text. The match is exact and case-sensitive
+        ' against GetColorName output.
+        arrColor = "DarkGray,Silver,LightGray,Gainsboro,WhiteSmoke,White,Snow,MistyRose,SeaShell,BlanchedAlmond,PapayaWhip,Wheat,OldLace,FloralWhite,Cornsilk,Gold,Yellow,Beige,LightYellow,Ivory,Honeydew,MintCream,LightCyan,Azure,AliceBlue,LightSteelBlue,Lavender,LavenderBlush,GhostWhite,LavenderBlush,Thistle,Pink,LightPink".Split(",")
+
+        Dim NotDefined As Boolean = False
+
+        ' The form follows pnlTree and the tree follows dgrpnl1, so the panel colours must already
+        ' be set before this runs.
+        Me.BackColor = pnlTree.BackColor
+        tvw.BackColor = dgrpnl1.BackColor
+
+        Dim i As Integer
+        Dim k As Short
+        Dim listViewLVI As System.Windows.Forms.ListView.ListViewItemCollection
+        listViewLVI = lvw.Items
+
+        For i = 0 To listViewLVI.Count - 1
+            ' Rows take pnl2's colour when ParityMask is non-zero and pnlQns's colour otherwise,
+            ' so those two panels only act as colour holders for the list rows.
+            If ParityMask(i) <> 0 Then
+                listViewLVI.Item(i).BackColor = pnl2.BackColor
+            Else
+                listViewLVI.Item(i).BackColor = pnlQns.BackColor
+            End If
+        Next
+
+        listViewLVI = Nothing
+
+        For k = 0 To arrColor.GetUpperBound(0)
+            If GetColorName(tvw.BackColor.ToString) = arrColor(k) Then
+                NotDefined = True
+                Exit For
+            End If
+        Next
+
+        If NotDefined = True Then
+            Dim col As Color = Color.FromName("Black")
+            tvw.ForeColor = col
+        Else
+            Dim col As Color = Color.FromName("White")
+            tvw.ForeColor = col
+        End If
+
+    End Sub
+
+    Private Function GetColorName(ByVal pCOLOR As String) As String
+        Dim str As String
+
+        str = Replace(pCOLOR, "Color [", "", 1, -1, CompareMethod.Text)
+
+        ' Color.ToString gives "Color [WhiteSmoke]". Removing "Color [" and the last character
+        ' leaves "WhiteSmoke", which Color.FromName can read back.
+        Return Strings.Left(str, Len(str) - 1)
+    End Function
+
+    Private Sub SetColor(ByVal pOBJECT As Object, ByVal pCOLOR As String)
+        Dim color1 As Color = Color.FromName(pCOLOR)
+        pOBJECT.BackColor = color1
+        color1 = New Color
+    End Sub
+
+    Private Sub ColorReset()
+        Me.BackColor = Color.WhiteSmoke
+        pnlTree.BackColor = Color.WhiteSmoke
+        dgrpnl1.BackColor = Color.White
+
+        pnl2.BackColor = Color.WhiteSmoke
+        pnlQns.BackColor = Color.WhiteSmoke
+
+        Call SetColorView()
+    End Sub
+
+    Private Sub SaveColorScheme()
+        ' The order must match the indexes in SetStartupColor, e.g.
+        ' "WhiteSmoke|White|WhiteSmoke|WhiteSmoke|" before the trailing "|" is dropped.
+        Dim str As String = GetColorName(pnlTree.BackColor.ToString) & "|" & GetColorName(dgrpnl1.BackColor.ToString) & "|" & GetColorName(pnl2.BackColor.ToString) & "|" & GetColorName(pnlQns.BackColor.ToString) & "|"
+        Call WriteIni("MAIN", "ColorScheme", Strings.Left(str, Len(str) - 1))
+    End Sub
+
+#End Region
+
+    Private Sub btnCollapse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCollapse.Click
+        Call CollapseNodes()
+    End Sub
+
+    Private Sub btnExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExpand.Click
+        Call ExpandNode()
+    End Sub
+
+    Public Sub CollapseNodes()
+        ' Only the top two levels are touched, and deeper nodes keep their state. Int16 counters
+        ' overflow past 32767 nodes on a level.
+        Dim i, L As Int16
+
+        For L = 0 To tvw.Nodes.Count - 1
+            tvw.Nodes(L).Collapse()
+
+            For i = 0 To tvw.Nodes(L).Nodes.Count - 1
+                tvw.Nodes(L).Nodes(i).Collapse()
+            Next
+        Next
+
+        Call ScanControl.SetNode(tvw)
+    End Sub
+
+    Public Sub ExpandNode()
+        Dim i, L As Int16
+
+        For L = 0 To tvw.Nodes.Count - 1
+            tvw.Nodes(L).Expand()
+
+            For i = 0 To tvw.Nodes(L).Nodes.Count - 1
+                tvw.Nodes(L).Nodes(i).Expand()
+            Next
+        Next
+
+        Call ScanControl.SetNode(tvw)
+    End Sub
+
+    Private Sub mnuHELP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHELP.Click
+    End Sub
+
+    Private Sub mnuExRawData_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim FRM As New DataExportForm
+        Dim ok As Boolean = False
+
+        Try
+            With ClassInfo
+                ' Flag 8 needs class type "C" and a student list. In VB, And binds tighter than
+                ' Or, so flags 2, 3, 7 and 9 pass on (Size>0 And Seq>0) or on either key or list
+                ' existing. And/Or do not short-circuit, so StudentListExist is always called. Any
+                ' other flag never shows the dialog.
+                Select Case .Flag
+                    Case 8
+                        If ClassInfo.ClassType = "C" Then
+                            If ScanControl.StudentListExist(.Size, .SubjectCode, .LevelCode, .StdSuffix, .ClassType) Then
+                                ok = True
+                            End If
+                        End If
+                    Case 2, 3, 7, 9
+                        If .Size > 0 And .Seq > 0 Or (ScanControl.AnsKeyExist Or ScanControl.StudentListExist(.Size, .SubjectCode, .LevelCode, .StdSuffix, .ClassType)) Then
+                            ok = True
+                        End If
+                End Select
+
+                If ok Then
+                    Call FRM.ShowDialog()
+                End If
+
+            End With
+
+            FRM = Nothing
+        Catch ex As Exception
+            Call WriteSupportLog("frmMain mnuExRawData_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
+            Call LOGERROR("frmMain mnuExRawData_Click, ", ex, True)
+        End Try
+    End Sub
+
+    Private Sub mnuExDataSurvey_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim FRM As New SessionExporter
+
+        Try
+            If ClassInfo.Size > 0 And lvw.Items.Count > 0 Then
+
+                ' Scheme "11" uses the SCAF survey export and every other scheme uses the standard
+                ' one.
+                If Settings.SchemeId.Trim = "11" Then
+                    Call FRM.ExportDataSurveySCAF()
+                Else
+                    Call FRM.ExportDataSurvey()
+                End If
+
+            End If
+
+            FRM = Nothing
+        Catch ex As Exception
+            Call WriteSupportLog("frmMain mnuExDataSurvey_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
+            Call LOGERROR("frmMain mnuExDataSurvey_Click, ", ex, True)
+        End Try
+    End Sub
+
+
+    Private Sub mnuExportSession_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim FRM As New SessionExporter
+
+        Try
+            If ClassInfo.Size > 0 Then
+                Call FRM.dBExport(lvw)
+            End If
+
+            FRM = Nothing
+        Catch ex As Exception
+            Call WriteSupportLog("frmMain mnuExportSession_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
+            Call LOGERROR("frmMain mnuExportSession_Click, ", ex, True)
+        End Try
+    End Sub
+
+    Private Sub mnuImportSession_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim FRM As New SessionExporter
+
+        Try
+            ' A fresh sorter drops the previous column sort before the year list and tree are
+            ' reloaded from the imported data.
+            If FRM.dBImport Then
+                Call lvw.Items.Clear()
+
+                columnSorter = New ListViewColumnSorter()
+                Me.lvw.ListViewItemSorter = columnSorter
+
+                Call ScanControl.LoadYearList(dgrYear)
+                Call LoadTVWContent()
+
+                ' This is the same owner value that InitialiseDB sets after a reset.
+                ClassInfo.Owner = "1|0|-|-"
+
+                ScanControl.SetNode(tvw)
+            End If
+
+            FRM = Nothing
+
+            If ClassInfo.Owner <> "" Then
+                ScanControl.SetNode(tvw)
+            End If
+
+            ' The tree collapses whether or not the import succeeded.
+            Call CollapseNodes()
+        Catch ex As Exception
+            Call WriteSupportLog("frmMain mnuImportSession_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
+            Call LOGERROR("frmMain mnuImportSession_Click, ", ex, True)
+        End Try
+    End Sub
+
+#End Region
+
+#Region "EditWeightage"
+
+    Private Sub mnuEDITWEIGHTAGE_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim mnu As MenuItem = CType(sender, MenuItem)
+
+        Try
+            If mnu IsNot Nothing Then
+
+                ' An empty first status panel means no session has been chosen. The panel is
+                ' filled below once a key is loaded.
+                If statusMain.Panels(0).Text <> "" Then
+
+                    ' The answer key is chosen by the clicked menu item's Name.
+                    AnswerKeyManager.LoadAnswerKey(mnu.Name)
+
+                    ScanControl.AssignSessionProperties()
+                    ScanControl.dBAssignAnsKey()
+
+                    ' Each ContainsKey check skips the enable step, rather than throwing, when the
+                    ' button or menu entry is absent.
+                    If Toolbar1.Buttons.ContainsKey("SessionAnsKeys") AndAlso _
+                        Toolbar1.Buttons("SessionAnsKeys").DropDownMenu IsNot Nothing AndAlso _
+                        Toolbar1.Buttons("SessionAnsKeys").DropDownMenu.MenuItems.ContainsKey(AnswerKeyManager.pObject_Name) Then
+                        If Questions.maxQn = 0 Then
+                            Toolbar1.Buttons("SessionAnsKeys").DropDownMenu.MenuItems(AnswerKeyManager.pObject_Name).Enabled = False
+                        Else
+                            Toolbar1.Buttons("SessionAnsKeys").DropDownMenu.MenuItems(AnswerKeyManager.pObject_Name).Enabled = True
+                        End If
+                    End If
+
+
+                    ' With 40 questions, a score of 80 and PageCount 100, this reads "Max Qns : 40
+                    ' | Max Score : 80 | Base Percentage : 100%".
+                    statusMain.Panels(0).Text = "Max Qns : " & Questions.maxQn & " | Max Score : " & _
+                                                Questions.maxScore & " | Base Percentage : " & ClassInfo.PageCount & "%"
+
+                    Call LoadLVData()
+                Else
+                    MessageBox.Show("Please select a session at the left pane.", "Answer Key", MessageBoxButtons.OK)
+                    LOGERROR("MB:- mnuEDITWEIGHTAGE: Please select a session at the left pane.")
+                End If
+
+            End If
+        Catch ex As Exception
+            WriteSupportLog("frmMain mnuEDITWEIGHTAGE_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
+            LOGERROR("frmMain mnuEDITWEIGHTAGE_Click, ", ex, True)
+        End Try
+    End Sub
+
+#End Region
+
+#Region "InitialiseDB"
+
+    Public Sub InitialiseDB()
+        Try
+            ' Session fields and the views are cleared only when the database reset reports
+            ' success.
+            If ScanControl.dBInit Then
+                With ClassInfo
+                    .ClassName = ""
+                    .SubjectCode = ""
+                    .Size = 0
+                    .ClassSuffix = ""
+                    .StdSuffix = ""
+                    .LevelCode = ""
+                    .KeyOne = ""
+                    .KeyTwo = ""
+                    .Year = ""
+                    .Stream = ""
+                    .ClassType = ""
+                    .Seq = 0
+                    .Batch = ""
+                    .Owner = "1|0|-|-"
+                    .Flag = 0
+                    .Section = ""
+
+                    .Entries.Clear()
+                    .Room = ""
+                    ' 100 is what the status bar shows as the base percentage after a reset.
+                    .PageCount = 100
+                    .Pages = 1
+                    .Venue = 0
+                    .Invigilator = ""
+                    .Remarks = ""
+                    .Label = ""
+                    .Priority = 0
+                    .Tag = ""
+                End With
+
+                tvw.Nodes.Clear()
+                lvw.Items.Clear()
+
+                columnSorter = New ListViewColumnSorter()
+                Me.lvw.ListViewItemSorter = columnSorter
+
+                dgrYear.Items.Clear()
+                Call LoadTVWContent()
+                Call RefreshDisplay()
+            End If
+        Catch ex As Exception
+            WriteSupportLog("frmMain InitialiseDB, " & ex.Message & ".." & ex.StackTrace.ToString)
+            LOGERROR("frmMain InitialiseDB, ", ex, True)
+        End Try
+    End Sub
+
+    Public Sub InitialiseDBNEASEI()
+
+        If ReportEngineInstance.dBInit Then
+            lvw.Items.Clear()
+
+            Call LoadTVWContent()
+            LoadLVHeaderNEASEI()
+            Call RefreshDisplayNEASEI()
+        End If
+    End Sub
+
+    Public Sub InitialiseDBSCAF()
+
+        If ExportEngineInstance.dBInit Then
+            tvw.Nodes.Clear()
+            lvw.Items.Clear()
+
+            Call RefreshDisplaySCAF()
+        End If
+    End Sub
+#End Region
+
+#Region "ShowColumns"
+    Private Sub rbtHideShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtHideShow.CheckedChanged
+        Call RefreshDisplay()
+    End Sub
+
+    Private Sub rbtHelpShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtHelpShow.CheckedChanged
+        Call RefreshDisplay()
+    End Sub
+
+    Private Sub chkHelpShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkHelpShow.CheckedChanged
+        Call RefreshDisplay()
+    End Sub
+#End Region
+
+    Private Sub radANSKEYSHOW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        pnlAnsKey.Top = statusMain.Top - 115
+        ' 35 + 112 = 147 px is kept clear below the list. The Single 35.0F makes the sum
+        ' floating-point before it is stored back as a whole height. Example: form 768, status 22,
+        ' list top 100 gives 768 - 22 - 100 - 147 = 499.
+        lvw.Height = (Me.Height - statusMain.Height - lvw.Top - 35.0F - 112)
+
+        ' The tab panel is repositioned only at exactly 1024x768.
+        If My.Computer.Screen.Bounds.Width = 1024 And My.Computer.Screen.Bounds.Height = 768 Then
+            tabPANELS.Left = 602
+            tabPANELS.Width = 89
+            dgrViews.Visible = True
+        End If
+    End Sub
+
+    Private Sub radANSKEYHIDE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        lvw.Height = (statusMain.Top - 124)
+
+        If My.Computer.Screen.Bounds.Width = 1024 And My.Computer.Screen.Bounds.Height = 768 Then
+            tabPANELS.Left = 602
+            tabPANELS.Width = 89
+            dgrViews.Visible = True
+        End If
+    End Sub
+
+    Private Sub chkShowStudName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowStudentNameCheck.CheckedChanged
+        With ClassInfo
+            If Settings.StudListExportLayoutNo.Trim = "Class" Then
+                ' Flags 0 and 8 leave the name column unchanged. Width 250 shows names and 0 hides
+                ' them.
+                If .Flag <> 0 And Not (.Flag = 8) Then
+                    If ShowStudentNameCheck.Checked Then
+                        lvw.Columns(0).Width = 250
+                    Else
+                        lvw.Columns(0).Width = 0
+                    End If
+                End If
+            ElseIf Settings.ExReportLayoutNo = 1 Then
+                'Student Detail Configuration--------------------
+                If lvw.Columns.Count > 0 Then
+                    If ShowStudentNameCheck.Checked Then
+                        lvw.Columns(2).Width = 250
+                    Else
+                        lvw.Columns(2).Width = 0
+                    End If
+                End If
+
+            Else
+                ' With a non-zero Priority, the name column moves from index 1 to 2.
+                Dim indxAdj As Integer = 0
+                If ClassInfo.Priority > 0 Then
+                    indxAdj = 1
+                End If
+                If ShowStudentNameCheck.Checked = True Then
+                    lvw.Columns(1 + indxAdj).Width = 250
+                Else
+                    lvw.Columns(1 + indxAdj).Width = 0
+                End If
+            End If
+
+        End With
+    End Sub
+
+    Private Sub menuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim mnu As MenuItem = CType(sender, MenuItem)
+        Call WriteDebugLog("+  frmMain: menuItem_Click:***********************" & mnu.Name)
+
+        ' Dispatch is by the menu item's Name with no Case Else, so a renamed item silently does
+        ' nothing. mnuSESSANSKEY and mnuEDITWEIGHTAGE both go to the same handler.
+        Select Case mnu.Name
+            Case "mnuCODEMAINT"
+                mnuCODEMAINT_Click(sender, e)
+            Case "mnuExRawDataStrip"
+                mnuExRawData_Click(sender, e)
+            Case "mnuExportSessionStrip"
+                mnuExportSession_Click(sender, e)
+            Case "mnuImportSessionStrip"
+                mnuImportSession_Click(sender, e)
+            Case "mnuDELRECORDStrip"
+                mnuDELRECORD_Click(sender, e)
+            Case "mnuINITDB"
+                mnuDBINIT_Click(sender, e)
+            Case "mnuSETTINGSurvey"
+                mnuSETTINGSurvey_Click(sender, e)
+            Case "mnuARCHSETTING"
+                mnuARCHSETTING_Click(sender, e)
+            Case "mnuSETTING"
+                mnuSETTING_Click(sender, e)
+            Case "mnuSETTINGNEASEI"
+                mnuSETTINGNEASEI_Click(sender, e)
+            Case "mnuSETTINGSCAF"
+                mnuSETTINGSCAF_Click(sender, e)
+            Case "mnuSETTINGSTA"
+                Call WriteDebugLog("+frmMain: menuItem_Click:mnuSETTINGSTA:**********************: ")
+                mnuSETTINGSTA_Click(sender, e)
+            Case "mnuFormReg"
+                mnuFormReg_Click(sender, e)
+            Case "mnuCLASSLISTCONV"
+                mnuCLASSLISTCONV_Click(sender, e)
+            Case "mnuScannerEngineCfg"
+                mnuScannerEngine_Click(sender, e)
+            Case "mnuSCANNERCFG"
+                mnuSCANNERCFG_Click(sender, e)
+            Case "mnuSCANNERDIAG"
+                mnuSCANNERDIAG_Click(sender, e)
+
+
+            Case "mnuSESSANSKEY"
+                mnuEDITWEIGHTAGE_Click(sender, e)
+            Case "mnuEDITWEIGHTAGE"
+                mnuEDITWEIGHTAGE_Click(sender, e)
+
+            Case "mnuSchemeSectPaper2"
+                mnuSchemeSectPp2_Click(sender, e)
+            Case "mnuSchemeSectP4Paper2"
+                mnuSchemeSectP4Pp2_Click(sender, e)
+            Case "mnuAnswerKeysScheme"
+                mnuAnsKeyScheme_Click(sender, e)
+
+            Case "mnuVIEWINDVRPT"
+                ' Report codes run 10, 11, 12, 14, 15, 16, 17, with 16 passed as a literal.
+                Call GenerateRpt(ScrollMargin)
+            Case "mnuVIEWCLSRPT"
+                Call GenerateRpt(ExitButtonImageIndex)
+
+            Case "mnuVIEWIARPT"
+                Call GenerateRpt(viewItemAnalysisReportCode)
+
+            Case "mnuEXPORTINDVRPT"
+                Call GenerateRpt(exportIndividualReportCode)
+
+            Case "mnuEXPORTCLSRPT"
+                Call GenerateRpt(ListRightInset)
+
+            Case "mnuEXPORTANLSRPT"
+                Call GenerateRpt(16)
+
+            Case "mnuEXPORTRAWDATAFL"
+                Call GenerateRpt(exportRawDataCode)
+
+            Case "mnuEXPORTDataSurvey"
+                Call mnuExDataSurvey_Click(sender, e)
+
+            Case "mnuChangePwd"
+                mnuCHANGEPWD_Click(sender, e)
+        End Select
+    End Sub
+
+    Private Sub tvwMAIN_NodeMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
+        Dim thisNode As System.Windows.Forms.TreeNode = tvw.HitTest(e.X, e.Y).Node
+
+        ' Clearing and then re-setting the selection makes it change twice, so selection handlers
+        ' run again even when the clicked node was already selected.
+        If thisNode Is e.Node Then
+            tvw.SelectedNode = Nothing
+            tvw.SelectedNode = thisNode
+        End If
+    End Sub
+
+
+End Class
