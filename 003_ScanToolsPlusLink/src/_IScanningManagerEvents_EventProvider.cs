@@ -2163,10 +2163,8 @@ namespace ScanToolsPlusLink
 
         public void Dispose()
         {
-            // Runs the finalizer's cleanup now, on the calling thread.
-            this.Finalize();
-            // The cleanup has already run, so the garbage collector is told not to call the
-            // finalizer for this object again.
+            // The class has no finalizer of its own, so there is no cleanup to run here; the
+            // garbage collector is told not to call a finalizer for this object.
             System.GC.SuppressFinalize(this);
         }
     }

@@ -4,7 +4,7 @@ Imports ADODB
 Imports System.IO
 Imports System.Windows.Forms
 Partial Public Class TORRERO8RptLIB
-    Implements TORRERO8RptLIB._TORRERO8RptLIB, IDisposable
+    Implements IDisposable
 
     Private Function GetTotSection(ByVal pSSID As Short, ByVal pYEAR As Short, ByVal pSTUDLEVEL As String, ByVal pSTUDCLASS As String, ByVal pSUBJECT As Short, ByVal pTEST As Short, ByVal pCLASSTYPE As String) As Integer
         Dim oSTUDDATA As ADODB.Recordset = New ADODB.Recordset         ' TSESSION
@@ -429,11 +429,11 @@ Partial Public Class TORRERO8RptLIB
     End Sub
     ' Do not change or add Overridable to these methods.
     ' Put cleanup code in Dispose(ByVal disposing As Boolean).
-    Public Overloads Sub Dispose() Implements IDisposable.Dispose, _TORRERO8RptLIB.Dispose
+    Public Overloads Sub Dispose() Implements IDisposable.Dispose
         Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub
-    Public Function setColIdxOffSet(ByVal iOrigIndex As Integer) As Integer Implements _TORRERO8RptLIB.setColIdxOffSet
+    Public Function setColIdxOffSet(ByVal iOrigIndex As Integer) As Integer
         Dim retIterator As Integer = iOrigIndex
         Try
             PlusLog("+TORRERO8:D: TORRERO8RptLIb: setColIdxOffSet~")

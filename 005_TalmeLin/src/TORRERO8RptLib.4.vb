@@ -274,7 +274,7 @@ Partial Public Class TORRERO8RptLIB
                              _udtPARAMS.oListView.Items(i).SubItems(6).Text
                 Else
                     strPrtHDR = _udtPARAMS.oListView.Items(i).SubItems(3).Text & vbTab & _
-                     get_StudentName(_udtPARAMS.oListView.Items(i).SubItems(3).Text, _udtPARAMS.oListView.Items(i).SubItems(iColIdx130).Text, PrtStudClass) & vbTab & _
+                     StudentName(_udtPARAMS.oListView.Items(i).SubItems(3).Text, _udtPARAMS.oListView.Items(i).SubItems(iColIdx130).Text, PrtStudClass) & vbTab & _
                      PrtStudLvl & vbTab & _
                      PrtStudClass & vbTab & _
                      PrtStudBand & vbTab & _
