@@ -2,33 +2,33 @@ Public Class AboutForm
 
     Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        TitleLabel.Text = MainModule.Settings.Text & vbLf & MainModule.Settings.Description
+        TitleLabel.Text = MainModule.Settings.ModuleName & vbLf & MainModule.Settings.ModuleTitle
 
         VersionLabel.Text = "Version : " & Application.ProductVersion
 
         Dim schhhhhh As String
 
-        If MainModule.Settings.TypeOfServer.Trim <> "" Then
+        If MainModule.Settings.InstitutionName.Trim <> "" Then
 
             ' With more than one CR-separated line only the second is shown, trimmed: "X" & vbCr &
             ' " Y" shows "Y".
-            If MainModule.Settings.TypeOfServer.Split(vbCr).Length > 1 Then
-                schhhhhh = MainModule.Settings.TypeOfServer.Split(vbCr).GetValue(1).ToString.Trim
+            If MainModule.Settings.InstitutionName.Split(vbCr).Length > 1 Then
+                schhhhhh = MainModule.Settings.InstitutionName.Split(vbCr).GetValue(1).ToString.Trim
                 SchoolLabel.Text = schhhhhh
             Else
-                SchoolLabel.Text = MainModule.Settings.TypeOfServer
+                SchoolLabel.Text = MainModule.Settings.InstitutionName
             End If
 
         Else
-            SchoolLabel.Text = MainModule.Settings.AssemblyTitle
+            SchoolLabel.Text = My.Application.Info.Title
 
         End If
 
 
-        ' Runs after the block above, so types "1" and "8" always show AssemblyTitle, whatever
-        ' TypeOfServer holds.
-        If MainModule.Settings.TypeOfTORRERO8 = "1" Or MainModule.Settings.TypeOfTORRERO8 = "8" Then
-            SchoolLabel.Text = MainModule.Settings.AssemblyTitle
+        ' Runs after the block above, so types "1" and "8" always show the assembly title, whatever
+        ' InstitutionName holds.
+        If MainModule.Settings.ModuleCode = "1" Or MainModule.Settings.ModuleCode = "8" Then
+            SchoolLabel.Text = My.Application.Info.Title
         End If
 
 

@@ -61,7 +61,7 @@ Partial Class AnswerKeyForm
     Friend WithEvents ViewScanButton As System.Windows.Forms.Button
     Friend WithEvents ScanTextBox As System.Windows.Forms.TextBox
 
-    Private scanController2 As ScanToolsPlusLink.ScanningManager
+    Private WithEvents scanController2 As ScanToolsPlusLink.ScanningManager
     Private WithEvents Session As OmrProcessor
 
     Private ReadOnly Property ScanManager As ScanToolsPlusLink.ScanningManager

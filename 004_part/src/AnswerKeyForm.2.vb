@@ -11,15 +11,15 @@ Partial Public Class AnswerKeyForm
 
             ' A new manager is created and licensed each time the form loads. It is released on
             ' close.
-            ScanManager = New ScanningManagerClass
-            ScanManager.License = Settings.ScanLicense
+            scanController2 = New ScanningManagerClass
+            ScanManager.License = Settings.ProductKey
 
-            LogMessage("A~ " & ClassInfo.ClassType & "_" & ClassInfo.AcademicYear & "_L" & ClassInfo.Level & "_" & ClassInfo.ClassName & "_" & ClassInfo.Title)
+            LogMessage("A~ " & ClassInfo.ClassType & "_" & ClassInfo.SubjectCode & "_L" & ClassInfo.LevelCode & "_" & ClassInfo.StdSuffix & "_" & ClassInfo.Title)
 
             SecondComboBox.DropDownStyle = ComboBoxStyle.DropDownList
             FirstComboBox.DropDownStyle = ComboBoxStyle.DropDownList
 
-            fontTier = Settings.ScreenScale
+            fontTier = Settings.Retries
 
             ' Font sizes fall as the scale rises: 101 to 139, then 140 to 154, then 155 and up.
             ' Any scale below 101 uses the largest fonts. InstructionLabel, ScoreLabel, CheckLabel
@@ -107,15 +107,15 @@ Partial Public Class AnswerKeyForm
             End If
 
             ' The timestamp is added to the window title only when it is not empty.
-            If Questions.Timestamp <> "" Then Text = Text & "   ( " & _
-                "Timestamp : " & Questions.Timestamp & " )"
+            If Questions.Title <> "" Then Text = Text & "   ( " & _
+                "Timestamp : " & Questions.Title & " )"
 
             ThirdLabel.Text = ClassInfo.Title
 
             ' A virtual class shows the section list, so the answer list moves to its right.
             ' Columns 1 to 5 are narrowed to 76 each, and column 0 keeps its width.
-            If ClassInfo.SourceMode = SourceType.VirtualClass Then
-                ThirdLabel.Text = Settings.LevelPrefix & " " & ClassInfo.Level
+            If ClassInfo.Flag = SourceType.VirtualClass Then
+                ThirdLabel.Text = Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode
 
                 With AnswerListView
                     .Left = SectionCheckedList.Width + 10
@@ -147,14 +147,14 @@ Partial Public Class AnswerKeyForm
             ' This is set only after both lists have been loaded.
             IsFirstRun = False
 
-            If Settings.AllowKeyEdit = True Then NameTextBox.Enabled = True : SetAnswerButton.Enabled = True _
+            If Settings.AnsKeyEditFlag = True Then NameTextBox.Enabled = True : SetAnswerButton.Enabled = True _
                 Else If AnswerListView.Items.Count > 0 Then NameTextBox.Enabled = True : SetAnswerButton.Enabled = True Else NameTextBox.Enabled = True : SetAnswerButton.Enabled = True
 
-            If Settings.ShowScanText = True Then ScanTextBox.Visible = True Else ScanTextBox.Visible = False
+            If Settings.BatchDebug = True Then ScanTextBox.Visible = True Else ScanTextBox.Visible = False
 
             ' This compares the trimmed source with exact, case-sensitive text. Any other value
             ' hides and disables the button.
-            If Settings.ScanSource.Trim = "Document - Scan" Or Settings.ScanSource.Trim = "Document - Import" Then
+            If Settings.ScannerModel.Trim = "Document - Scan" Or Settings.ScannerModel.Trim = "Document - Import" Then
                 ViewScanButton.Visible = True
                 ViewScanButton.Enabled = True
                 If EnablePdf = "True" Then ViewScanButton.Text = "View Scan" Else ViewScanButton.Text = "View Scan"
@@ -176,7 +176,7 @@ Partial Public Class AnswerKeyForm
     ''' </summary>
     Private Sub frmAnsKey_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ScanManager.Quit()
-        ScanManager = Nothing
+        scanController2 = Nothing
         scanController = Nothing
         answerKeyWriter = Nothing
         MyBase.Dispose()
@@ -229,10 +229,10 @@ Partial Public Class AnswerKeyForm
 
             ' Only class type "C" is checked in the database and virtual class modes. Any other
             ' type reaches ScanNow with bScan still True.
-            If ClassInfo.SourceMode = SourceType.Database Then
+            If ClassInfo.Flag = SourceType.Database Then
                 If ClassInfo.ClassType = "C" Then
                     If SubjectComboBox.Text.Trim <> "" And TestComboBox.Text.Trim <> "" Then
-                        If SSessionExist(Val(ClassInfo.AcademicYear), ClassInfo.Level, ClassInfo.ClassName, Val(Mid(SubjectComboBox.Text, 1, 3)), Val(Mid(TestComboBox.Text, 1, 3))) = False Then
+                        If SSessionExist(Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(Mid(SubjectComboBox.Text, 1, 3)), Val(Mid(TestComboBox.Text, 1, 3))) = False Then
                             ' The title shows the SSID the scan will take. For example, a last
                             ' used SSID of 41 shows as "042-Subject-Test".
                             ThirdLabel.Text = Format(ScanControl.LastUsedSSID + 1, "000") & "-" & _
@@ -241,13 +241,13 @@ Partial Public Class AnswerKeyForm
                             ' cannot change before the scan.
                             SubjectComboBox.Enabled = False : TestComboBox.Enabled = False
                         Else
-                            MessageBox.Show("SSID : " & Format(ScanControl.GetSSID(nYear, nClass, ClassInfo.ClassName), "000") & _
-                                            vbCrLf & "Level : " & Settings.LevelPrefix & " " & ClassInfo.Level & _
+                            MessageBox.Show("SSID : " & Format(ScanControl.GetSSID(nYear, nClass, ClassInfo.StdSuffix), "000") & _
+                                            vbCrLf & "Level : " & Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode & _
                                             vbCrLf & "Subject :" & SubjectComboBox.Text & _
                                             vbCrLf & "Test : " & TestComboBox.Text & vbCrLf & vbCrLf & "Test Title Have Already Exist !!!")
 
-                            LogMessage(IIf(ClassInfo.Level = "V", " VC :", "SC :") & "SSID: " & Format(ScanControl.GetSSID(nYear, nClass, ClassInfo.ClassName), "000") & _
-                                    ". L: " & Settings.LevelPrefix & " " & ClassInfo.Level & ". Subj :" & SubjectComboBox.Text & _
+                            LogMessage(IIf(ClassInfo.LevelCode = "V", " VC :", "SC :") & "SSID: " & Format(ScanControl.GetSSID(nYear, nClass, ClassInfo.StdSuffix), "000") & _
+                                    ". L: " & Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode & ". Subj :" & SubjectComboBox.Text & _
                                     ". T: " & TestComboBox.Text & ". Test Title Have Already Exist !!!")
 
                             bScan = False
@@ -255,12 +255,12 @@ Partial Public Class AnswerKeyForm
                     Else
                         MessageBox.Show("Subject and Test Not Choosen !!!", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
-                        LogMessage(IIf(ClassInfo.Level = "V", "VC", "SC ") & "Subject and Test Not Choosen !!!")
+                        LogMessage(IIf(ClassInfo.LevelCode = "V", "VC", "SC ") & "Subject and Test Not Choosen !!!")
 
                         bScan = False
                     End If
                 End If
-            ElseIf ClassInfo.SourceMode = SourceType.VirtualClass Then
+            ElseIf ClassInfo.Flag = SourceType.VirtualClass Then
                 If ClassInfo.ClassType = "C" Then
                     If SubjectComboBox.Text.Trim <> "" And TestComboBox.Text.Trim <> "" Then
                         ' Virtual class mode leaves both choices enabled, unlike database mode,
@@ -286,12 +286,12 @@ Partial Public Class AnswerKeyForm
                         ' even when both choices are made.
                         If nChksAnsKey > 0 Then
                             If bExist = True Then
-                                If MsgBox("Level : " & Settings.LevelPrefix & " " & ClassInfo.Level & vbCrLf & _
+                                If MsgBox("Level : " & Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode & vbCrLf & _
                                         "Subject :" & SubjectComboBox.Text & vbCrLf & _
                                         "Test : " & TestComboBox.Text & vbCrLf & vbCrLf & _
                                         "Answer Key Have Already Exist In The Following Classes" & vbCrLf & "( " & sExistClass & " )" & vbCrLf & vbCrLf & "Proceed To Replace Them?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.No Then
-                                    LogMessage(IIf(ClassInfo.Level = "V", "VC", "SC ") & _
-                                            " L" & Settings.LevelPrefix & " " & ClassInfo.Level & ". Subj:" & SubjectComboBox.Text & _
+                                    LogMessage(IIf(ClassInfo.LevelCode = "V", "VC", "SC ") & _
+                                            " L" & Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode & ". Subj:" & SubjectComboBox.Text & _
                                             ". T:" & TestComboBox.Text & ". A have Already Exist In The Following Classes")
                                     bScan = False
                                 End If
@@ -299,14 +299,14 @@ Partial Public Class AnswerKeyForm
                         Else
                             MessageBox.Show("One or More Class Must Be Checked !!!", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
-                            LogMessage(IIf(ClassInfo.Level = "V", "VC", "SC") & "One or More Class Must Be Checked !!!")
+                            LogMessage(IIf(ClassInfo.LevelCode = "V", "VC", "SC") & "One or More Class Must Be Checked !!!")
 
                             bScan = False
                         End If
                     Else
                         MessageBox.Show("Subj and Test Not Choosen !!!", "ANSWERKEY Setup", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
-                        LogMessage(IIf(ClassInfo.Level = "V", "VirtualClass", "std_CLass ") & " Subject and Test Not Choosen !!!")
+                        LogMessage(IIf(ClassInfo.LevelCode = "V", "VirtualClass", "std_CLass ") & " Subject and Test Not Choosen !!!")
 
                         bScan = False
                     End If
@@ -315,7 +315,7 @@ Partial Public Class AnswerKeyForm
                 ' In all other source modes, the only check is whether a key already exists.
                 ' Answering No cancels the scan.
                 If ScanControl.AnsKeyExist = True Then
-                    LogMessage(Format(Now, "dd_MM_yyyy hh:mm:ss") & "  MB:-" & IIf(ClassInfo.Level = "V", "VC", "SC") & " A Exist In Database. Do You Want To Overwrite ?", False)
+                    LogMessage(Format(Now, "dd_MM_yyyy hh:mm:ss") & "  MB:-" & IIf(ClassInfo.LevelCode = "V", "VC", "SC") & " A Exist In Database. Do You Want To Overwrite ?", False)
 
                     If MessageBox.Show("Answer Key Exist In Database." & vbCrLf & vbCrLf & "Do You Want To Overwrite ?", "Answer Key Setup", MessageBoxButtons.YesNo, _
                                             MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, 0, False) = Windows.Forms.DialogResult.No Then
@@ -353,7 +353,7 @@ Partial Public Class AnswerKeyForm
         Try
             ' nYear and nClass come from the first three characters of each box, the same way as
             ' in the scan handler, so both handlers look up the same SSIDs.
-            If ClassInfo.SourceMode = SourceType.VirtualClass Then
+            If ClassInfo.Flag = SourceType.VirtualClass Then
                 For index As Short = 0 To SectionCheckedList.Items.Count - 1
                     If SectionCheckedList.GetItemChecked(index) = True Then
                         AnsKey = Mid(SectionCheckedList.Items(index), 7).Trim
@@ -370,8 +370,8 @@ Partial Public Class AnswerKeyForm
                             ' in the same order as the ? marks in the statement above.
                             DeleteCmd.Parameters.Append(DeleteCmd.CreateParameter("SSID", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 0, nLastcntr))
                             ' A non-numeric academic year makes Val return 0.
-                            DeleteCmd.Parameters.Append(DeleteCmd.CreateParameter("Yr", DataTypeEnum.adDouble, ParameterDirectionEnum.adParamInput, 0, Val(ClassInfo.AcademicYear)))
-                            DeleteCmd.Parameters.Append(DeleteCmd.CreateParameter("StudLevel", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, ClassInfo.Level))
+                            DeleteCmd.Parameters.Append(DeleteCmd.CreateParameter("Yr", DataTypeEnum.adDouble, ParameterDirectionEnum.adParamInput, 0, Val(ClassInfo.SubjectCode)))
+                            DeleteCmd.Parameters.Append(DeleteCmd.CreateParameter("StudLevel", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, ClassInfo.LevelCode))
                             DeleteCmd.Parameters.Append(DeleteCmd.CreateParameter("StudClass", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, AnsKey))
                             DeleteCmd.Execute()
                             WriteAnsKey(AnswerListView, nLastcntr, AnsKey, False)
@@ -383,7 +383,7 @@ Partial Public Class AnswerKeyForm
 
                             WriteAnsKey(AnswerListView, nLastcntr, AnsKey, False)
 
-                            SaveSSEntry(ClassInfo.AcademicYear, nLastcntr, ClassInfo.Level, AnsKey, nYear, nClass)
+                            SaveSSEntry(ClassInfo.SubjectCode, nLastcntr, ClassInfo.LevelCode, AnsKey, nYear, nClass)
                         End If
                     End If
                 Next
@@ -395,7 +395,7 @@ Partial Public Class AnswerKeyForm
 
             MessageBox.Show(" Answer Key Saved.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
-            LogMessage(IIf(ClassInfo.Level = "V", "VC", "SC") & " A Saved.")
+            LogMessage(IIf(ClassInfo.LevelCode = "V", "VC", "SC") & " A Saved.")
         Catch ex As Exception
             LogMessage("-@- frmAnsKey: btnSAVE_Click: EXERROR: ")
             LogMessage("", ex, True)

@@ -9,8 +9,8 @@ Partial Public Class AnswerKeyForm
 
         vSecClass = ""
         vSSID = 0
-        mSUBJ = Val(Left(SubjectComboBox.Text, 3))
-        mTEST = Val(Left(TestComboBox.Text, 3))
+        mSUBJ = Val(Strings.Left(SubjectComboBox.Text, 3))
+        mTEST = Val(Strings.Left(TestComboBox.Text, 3))
         Try
             vSEC_ID = ""
             vSECNAME = ""
@@ -50,8 +50,8 @@ Partial Public Class AnswerKeyForm
                                     ' its own nested If; this way Trim never runs on Nothing. Crop
                                     ' images are removed only when the DELETE reported at least
                                     ' one row gone in c.
-                                    If Questions.ImageGradingOperate IsNot Nothing And c > 0 Then
-                                        If Questions.ImageGradingOperate.Trim = "" Then
+                                    If Questions.Subject IsNot Nothing And c > 0 Then
+                                        If Questions.Subject.Trim = "" Then
                                             'delete crop image file for the Answer Key and Answer Sheet
                                             Dim vImageProcessClass As New OmrFormProcessor
                                             Call vImageProcessClass.DeleteAnsKeyImage(vSSID, "C", ClassInfo.LevelCode, vSecClass)
@@ -84,8 +84,8 @@ Partial Public Class AnswerKeyForm
                         If vSSID > 0 Then
                             c = 0
                             MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & vSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'V'", c)
-                            If Questions.ImageGradingOperate IsNot Nothing And c > 0 Then
-                                If Questions.ImageGradingOperate.Trim = "" Then
+                            If Questions.Subject IsNot Nothing And c > 0 Then
+                                If Questions.Subject.Trim = "" Then
                                     'delete crop image file for the Answer Key and Answer Sheet
                                     Dim vImageProcessClass As New OmrFormProcessor
                                     Call vImageProcessClass.DeleteAnsKeyImage(vSSID, "V", ClassInfo.LevelCode, vSecClass)
@@ -103,10 +103,10 @@ Partial Public Class AnswerKeyForm
                     If AnswerListView.Items.Count > 0 Then
                         ' The SSID is the first three characters of ThirdLabel, e.g. "012 - ..."
                         ' gives 12. Only class type "C" gets a session entry and a section update.
-                        Call answerKeyWriter.SaveAnsKey(AnswerListView, Val(Left(ThirdLabel.Text, 3)), False)
+                        Call answerKeyWriter.SaveAnsKey(AnswerListView, Val(Strings.Left(ThirdLabel.Text, 3)), False)
                         If ClassInfo.ClassType = "C" Then
-                            Call SaveSSEntry(ClassInfo.SubjectCode, Val(Left(ThirdLabel.Text, 3)), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(Left(SubjectComboBox.Text, 3)), Val(Left(TestComboBox.Text, 3)))
-                            MainDb.Execute("UPDATE TSESSION Set SECID = '" & Replace(vSEC_ID, "'", "''") & "', SECName = '" & Replace(vSECNAME, "'", "''") & "' WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'C' AND SSID = " & Val(Left(ThirdLabel.Text, 3)) & " AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(ClassInfo.StdSuffix, "'", "''") & "' AND Subject = '" & mSUBJ & "' AND Test = '" & mTEST & "'")
+                            Call SaveSSEntry(ClassInfo.SubjectCode, Val(Strings.Left(ThirdLabel.Text, 3)), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(Strings.Left(SubjectComboBox.Text, 3)), Val(Strings.Left(TestComboBox.Text, 3)))
+                            MainDb.Execute("UPDATE TSESSION Set SECID = '" & Replace(vSEC_ID, "'", "''") & "', SECName = '" & Replace(vSECNAME, "'", "''") & "' WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'C' AND SSID = " & Val(Strings.Left(ThirdLabel.Text, 3)) & " AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(ClassInfo.StdSuffix, "'", "''") & "' AND Subject = '" & mSUBJ & "' AND Test = '" & mTEST & "'")
                         End If
                     Else
                         IsFirstRun = False
@@ -195,7 +195,7 @@ Partial Public Class AnswerKeyForm
         End With
     End Sub
 
-    Private Sub btnSETC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetCButton.Click
+    Private Sub btnSETC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetCorrectButton.Click
         Dim vI As Short, vMAXSCORE As Single
 
         LogMessage("btnSETC~")
@@ -337,8 +337,8 @@ Partial Public Class AnswerKeyForm
         ScanControl.dBAssignAnsKey()
 
         'for refresh purpose
-        If Questions.kCount > 0 Then
-            ' LoadlvwAnswerKey selects row 0, so it is called only when kCount is above zero.
+        If Questions.Pages > 0 Then
+            ' LoadlvwAnswerKey selects row 0, so it is called only when Pages is above zero.
             Call LoadlvwAnswerKey()
             SecondComboBox.Text = CStr(1)
             FirstComboBox.Text = CStr(1)
@@ -350,15 +350,15 @@ Partial Public Class AnswerKeyForm
                 BTextBox.Text = .SubItems(7).Text
             End With
 
-            CheckLabel.Text = "Maximum Score : " & Questions.TotalMaxScore
-            OptionCheck.Checked = Questions.MultiSecAccepted
+            CheckLabel.Text = "Maximum Score : " & Questions.Average
+            OptionCheck.Checked = Questions.IsActive
             If AnswerListView.Items.Count > 0 Then
                 SectionGroup.Visible = True
                 ' With sections the form grows to fit the section group. Without them it returns
                 ' to a fixed 646 and the section columns 0 and 1 are hidden with width 0.
                 Me.Height = SectionGroup.Bottom + SectionGroup.Height + 20
                 Dim vTotSec As Integer = 0
-                vTotSec = ScanControl.GetTotSection(Val(Left(ThirdLabel.Text, 3)), Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(Mid(SubjectComboBox.Text, 1, 3)), Val(Mid(TestComboBox.Text, 1, 3)), ClassInfo.ClassType)
+                vTotSec = ScanControl.GetTotSection(Val(Strings.Left(ThirdLabel.Text, 3)), Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(Mid(SubjectComboBox.Text, 1, 3)), Val(Mid(TestComboBox.Text, 1, 3)), ClassInfo.ClassType)
                 ScoreLabel.Text = "Total Section : " & vTotSec
                 If vTotSec > 0 Then
                     ' Column 0 gets baseLeft and column 1 gets baseTop, the widths saved for the
@@ -392,18 +392,18 @@ Partial Public Class AnswerKeyForm
             'Clear ListView
             objListView.Clear()
             ' Questions arrays are 1-based and list rows 0-based, so question vI fills row vI-1.
-            For vI = 1 To Questions.kCount
+            For vI = 1 To Questions.Pages
 
-                objListView.Add(Questions.Kn(vI))
+                objListView.Add(Questions.Keys(vI))
                 With objListView.Item(vI - 1).SubItems
-                    .Add(Questions.PAns(vI))
-                    .Add(Questions.SecNo(vI))
-                    .Add(Questions.CAns(vI))
+                    .Add(Questions.Notes(vI))
+                    .Add(Questions.Ids(vI))
+                    .Add(Questions.LabelList(vI))
                     'Show AnsKey Weightage
-                    .Add(Format(Questions.CWghtA(vI), "0.00"))
-                    .Add(Format(Questions.MWghtA(vI), "0.00"))
-                    .Add(Format(Questions.WWghtA(vI), "0.00"))
-                    .Add(Format(Questions.BWghtA(vI), "0.00"))
+                    .Add(Format(Questions.ScoreA(vI), "0.00"))
+                    .Add(Format(Questions.ScoreB(vI), "0.00"))
+                    .Add(Format(Questions.ScoreC(vI), "0.00"))
+                    .Add(Format(Questions.ScoreD(vI), "0.00"))
                     SecondComboBox.Items.Add(vI)
                     FirstComboBox.Items.Add(vI)
                 End With

@@ -19,7 +19,7 @@ Partial Public Class AnswerKeyForm
         Try
             ' Quotes in text values are doubled so the value stays inside its SQL string literal;
             ' numeric values are put in as they are.
-            strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND SSID = " & pSSID & " AND StudLevel = '" & Replace(MainModule.ClassInfo.StudLevel, "'", "''") & "' AND StudClass = '" & Replace(pClass, "'", "''") & "' ORDER BY QuestionNo"
+            strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND SSID = " & pSSID & " AND StudLevel = '" & Replace(MainModule.ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(pClass, "'", "''") & "' ORDER BY QuestionNo"
 
             ' Every slot up to MaxQuestionsPerForm is reset first, so a key with fewer questions
             ' than the last one loaded does not keep old answers or scores.
@@ -160,7 +160,7 @@ Partial Public Class AnswerKeyForm
                     Dim pNoOfSections As Integer = 0
                     ' Each combo and label text starts with its number. Val of the first three
                     ' characters reads it, so "7 - x" gives 7.
-                    pNoOfSections = MainModule.ScanControl.GetTotSection(Val(Microsoft.VisualBasic.Left(ThirdLabel.Text, 3)), Val(MainModule.ClassInfo.Year), MainModule.ClassInfo.StudLevel, MainModule.ClassInfo.StudClass, Val(Microsoft.VisualBasic.Mid(SubjectComboBox.Text, 1, 3)), Val(Microsoft.VisualBasic.Mid(TestComboBox.Text, 1, 3)), MainModule.ClassInfo.ClassType)
+                    pNoOfSections = MainModule.ScanControl.GetTotSection(Val(Microsoft.VisualBasic.Left(ThirdLabel.Text, 3)), Val(MainModule.ClassInfo.Year), MainModule.ClassInfo.LevelCode, MainModule.ClassInfo.StdSuffix, Val(Microsoft.VisualBasic.Mid(SubjectComboBox.Text, 1, 3)), Val(Microsoft.VisualBasic.Mid(TestComboBox.Text, 1, 3)), MainModule.ClassInfo.ClassType)
                     ScoreLabel.Text = "Total Section : " & pNoOfSections
 
                     ' baseLeft and baseTop hold the widths to restore for the section id and name
@@ -218,9 +218,9 @@ Partial Public Class AnswerKeyForm
                 ' Class type "C" filters by class, subject and test. "S" filters by level only,
                 ' and any other type by session only.
                 If MainModule.ClassInfo.ClassType = "C" Then
-                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND StudLevel = '" & Replace(MainModule.ClassInfo.StudLevel, "'", "''") & "' AND SSID = " & pSSID & " AND StudClass = '" & Replace(MainModule.ClassInfo.StudClass, "'", "''") & "' AND Subject = '" & pSubject & "' AND Test = '" & pTest & "' "
+                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND StudLevel = '" & Replace(MainModule.ClassInfo.LevelCode, "'", "''") & "' AND SSID = " & pSSID & " AND StudClass = '" & Replace(MainModule.ClassInfo.StdSuffix, "'", "''") & "' AND Subject = '" & pSubject & "' AND Test = '" & pTest & "' "
                 ElseIf MainModule.ClassInfo.ClassType = "S" Then
-                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND StudLevel = '" & Replace(MainModule.ClassInfo.StudLevel, "'", "''") & "' AND SSID = " & pSSID
+                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND StudLevel = '" & Replace(MainModule.ClassInfo.LevelCode, "'", "''") & "' AND SSID = " & pSSID
                 Else
                     strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND SSID = " & pSSID
                 End If
@@ -326,7 +326,7 @@ Partial Public Class AnswerKeyForm
     ' ****************************************************************************
     Private Sub lvwANSKEY_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles AnswerListView.MouseDoubleClick
         Dim pTempOMRFolderPath As String = MainModule.Settings.ImageFolder
-        Dim pTempFolderPath As String = MainModule.ClassInfo.TempFolder
+        Dim pTempFolderPath As String = MainModule.ClassInfo.Year
         Dim fInfo As FileInfo
 
         Try
@@ -334,15 +334,15 @@ Partial Public Class AnswerKeyForm
             If MainModule.Questions.Remark.Trim() <> "" Then
                 fInfo = New FileInfo(MainModule.Questions.Remark.Trim())
                 If Not fInfo Is Nothing Then
-                    ' ImageFolder, TempFolder and FileNames are shared settings. They are pointed
+                    ' ImageFolder, TempFolder and ExtraKeys are shared settings. They are pointed
                     ' at the key image only while the viewer is open, and the Finally block puts
                     ' them back.
                     MainModule.Settings.ImageFolder = MainModule.EnsureTrailingSlash(fInfo.DirectoryName)
-                    MainModule.ClassInfo.TempFolder = ""
-                    MainModule.ClassInfo.FileNames(0) = fInfo.Name
-                    MainModule.ClassInfo.FileNames(1) = ""
+                    MainModule.ClassInfo.Year = ""
+                    MainModule.ClassInfo.ExtraKeys(0) = fInfo.Name
+                    MainModule.ClassInfo.ExtraKeys(1) = ""
 
-                    AppForms.Forms.ImageViewer.ShowDialog(Me)
+                    My.Forms.PageViewerForm.ShowDialog(Me)
                 End If
             Else
                 Call MessageBox.Show("Image file path is blank.")
@@ -354,13 +354,13 @@ Partial Public Class AnswerKeyForm
         Finally
             ' The viewer is disposed and cleared even when no image was shown or an error
             ' occurred.
-            AppForms.Forms.ImageViewer.Dispose()
-            AppForms.Forms.ImageViewer = Nothing
+            My.Forms.PageViewerForm.Dispose()
+            My.Forms.PageViewerForm = Nothing
 
             MainModule.Settings.ImageFolder = pTempOMRFolderPath
-            MainModule.ClassInfo.TempFolder = pTempFolderPath
-            MainModule.ClassInfo.FileNames(0) = ""
-            MainModule.ClassInfo.FileNames(1) = ""
+            MainModule.ClassInfo.Year = pTempFolderPath
+            MainModule.ClassInfo.ExtraKeys(0) = ""
+            MainModule.ClassInfo.ExtraKeys(1) = ""
         End Try
 
     End Sub
@@ -392,6 +392,277 @@ Partial Public Class AnswerKeyForm
             Call MainModule.LogMessage("-@- btnViewScan~ ", ex, True)
         End Try
 
+    End Sub
+
+    ' ****************************************************************************
+    ' * Sub Name: NewCommand()
+    ' * Purpose: A command on MainDb with the values bound to its "?" marks, in order
+    ' *
+    ' ****************************************************************************
+    Private Function NewCommand(ByVal pSQL As String, ByVal ParamArray pValues() As Object) As ADODB.Command
+        NewCommand = New ADODB.Command
+        NewCommand.ActiveConnection = MainModule.MainDb
+        NewCommand.CommandText = pSQL
+        For Each v As Object In pValues
+            NewCommand.Parameters.Append(NewCommand.CreateParameter("", If(TypeOf v Is String, ADODB.DataTypeEnum.adVarWChar, If(TypeOf v Is Date, ADODB.DataTypeEnum.adDate, ADODB.DataTypeEnum.adDouble)), ADODB.ParameterDirectionEnum.adParamInput, 255, v))
+        Next
+    End Function
+
+    ' ****************************************************************************
+    ' * Sub Name: PopulateClasses()
+    ' * Purpose: List the classes of the level as "CLASS <name>"; callers read the
+    ' *          class name from the seventh character
+    ' *
+    ' ****************************************************************************
+    Private Sub PopulateClasses()
+        Dim rs As New ADODB.Recordset
+        SectionCheckedList.Items.Clear()
+        rs.Open(NewCommand("SELECT DISTINCT StudClass FROM STUDCLASS WHERE Yr = ? AND StudLevel = ? AND ClassType = 'C' ORDER BY StudClass", Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode))
+        Do Until rs.EOF
+            SectionCheckedList.Items.Add("CLASS " & rs.Fields(0).Value)
+            rs.MoveNext()
+        Loop
+        rs.Close()
+    End Sub
+
+    ' ****************************************************************************
+    ' * Sub Name: AnsKeyFound()
+    ' * Purpose: Whether the class's session of this subject and test has a key
+    ' *
+    ' ****************************************************************************
+    Private Function AnsKeyFound(ByVal pSUBJECT As Short, ByVal pTEST As Short, ByVal pCLASS As String) As Boolean
+        Dim rs As New ADODB.Recordset
+        rs.Open(NewCommand("SELECT SSID FROM ANSWERKEY WHERE Yr = ? AND StudLevel = ? AND StudClass = ? AND ClassType = 'C' AND SSID = ?", Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, pCLASS, MainModule.ScanControl.GetSSID(pSUBJECT, pTEST, pCLASS)))
+        AnsKeyFound = Not rs.EOF
+        rs.Close()
+    End Function
+
+    ' ****************************************************************************
+    ' * Sub Name: MaxUsedSSID()
+    ' * Purpose: The highest SSID of the class's sessions, 0 when it has none
+    ' *
+    ' ****************************************************************************
+    Private Function MaxUsedSSID(ByVal pCLASS As String) As Long
+        Dim rs As New ADODB.Recordset
+        rs.Open(NewCommand("SELECT MAX(SSID) FROM TSESSION WHERE Yr = ? AND StudLevel = ? AND StudClass = ? AND ClassType = 'C'", Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, pCLASS))
+        If Not IsDBNull(rs.Fields(0).Value) Then MaxUsedSSID = rs.Fields(0).Value
+        rs.Close()
+    End Function
+
+    ' ****************************************************************************
+    ' * Sub Name: SaveSSEntry()
+    ' * Purpose: Add the class session of this subject and test unless it exists
+    ' *
+    ' ****************************************************************************
+    Private Sub SaveSSEntry(ByVal pYEAR As String, ByVal pSSID As Integer, ByVal pLEVEL As String, ByVal pCLASS As String, ByVal pSUBJECT As Short, ByVal pTEST As Short)
+        Dim rs As New ADODB.Recordset
+        rs.Open(NewCommand("SELECT SSID FROM TSESSION WHERE Yr = ? AND ClassType = 'C' AND SSID = ? AND StudLevel = ? AND StudClass = ? AND Subject = ? AND Test = ?", Val(pYEAR), pSSID, pLEVEL, pCLASS, CStr(pSUBJECT), CStr(pTEST)))
+        If rs.EOF Then NewCommand("INSERT INTO TSESSION (SSID,Yr,StudLevel,StudClass,Subject,Test,ClassType) VALUES (?,?,?,?,?,?,'C')", pSSID, Val(pYEAR), pLEVEL, pCLASS, pSUBJECT, pTEST).Execute()
+        rs.Close()
+    End Sub
+
+    ' ****************************************************************************
+    ' * Sub Name: WriteAnsKey()
+    ' * Purpose: Insert the listed key as the class's key of session pSSID; the
+    ' *          callers delete the old rows first
+    ' *
+    ' ****************************************************************************
+    Private Sub WriteAnsKey(ByVal pLVW As ListView, ByVal pSSID As Integer, ByVal pCLASS As String, ByVal pPrompt As Boolean)
+        Dim dtDateScanned As Date = Now
+        For Each item As ListViewItem In pLVW.Items
+            ' Columns: section id, section name, question, answer, then the four scores.
+            NewCommand("INSERT INTO ANSWERKEY (SECID,SECName,SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,DateScanned,FormPg1) VALUES (?,?,?,'C',?,?,?,?,?,?,?,?,?,?,?)", _
+                CStr(Val(item.Text)), item.SubItems(1).Text, pSSID, Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, pCLASS, Val(item.SubItems(2).Text), item.SubItems(3).Text, _
+                Val(item.SubItems(4).Text), Val(item.SubItems(5).Text), Val(item.SubItems(6).Text), Val(item.SubItems(7).Text), dtDateScanned, MainModule.Questions.Remark & "").Execute()
+        Next
+        If pPrompt Then MessageBox.Show(" Answer Key Saved.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ' ****************************************************************************
+    ' * Sub Name: ClearTSecData()
+    ' * Purpose: Clear the section setting of the checked classes' sessions of this
+    ' *          subject and test before it is written again
+    ' *
+    ' ****************************************************************************
+    Private Sub ClearTSecData()
+        For p As Short = 0 To SectionCheckedList.Items.Count - 1
+            If SectionCheckedList.GetItemChecked(p) Then
+                NewCommand("UPDATE TSESSION Set SECID = '', SECName = '' WHERE Yr = ? AND StudLevel = ? AND StudClass = ? AND Subject = ? AND Test = ? AND ClassType = 'C'", _
+                    Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, Mid(SectionCheckedList.Items(p), 7).Trim, CStr(Val(Strings.Left(SubjectComboBox.Text, 3))), CStr(Val(Strings.Left(TestComboBox.Text, 3)))).Execute()
+            End If
+        Next
+    End Sub
+
+    ' ****************************************************************************
+    ' * Sub Name: ScanNow()
+    ' * Purpose: Read the answer key sheet: from the OMR tool's CSV for the models
+    ' *          "Document - Import" / "Document - Scan", else from the scanner,
+    ' *          whose events fill the list
+    ' *
+    ' ****************************************************************************
+    Private Sub ScanNow()
+        Dim sLOCALPATH() As String = {".dat", ".ndx", ".tif"}
+        Dim bImport As Boolean = MainModule.Settings.ScannerModel.Trim = "Document - Import"
+        Dim sOutPath As String = If(bImport, MainModule.Settings.OutputPath, MainModule.Settings.ScanOutputPath)
+        Dim sCSV As String
+        Try
+            If bImport Or MainModule.Settings.ScannerModel.Trim = "Document - Scan" Then
+                If If(bImport, MainModule.Settings.ImportPath, sOutPath).Trim = "" Then
+                    MessageBox.Show("The form " & If(bImport, "import", "output") & " path is blank. Please set it at Scanner Configuration.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+                SetButton(False)
+                Cursor.Current = Cursors.WaitCursor
+                ' Files of the last run are deleted before the scan.
+                If Not MainModule.Settings.BatchDebug And Directory.Exists(MainModule.EnsureTrailingSlash(sOutPath)) Then
+                    For Each f As String In Directory.GetFiles(MainModule.EnsureTrailingSlash(sOutPath))
+                        File.Delete(f)
+                    Next
+                End If
+                Session = New OmrProcessor
+                If If(bImport, Session.ImportFormData(MainModule.Settings.ImportPath), Session.ScanFormData(sOutPath)) Then
+                    sCSV = sOutPath & "\" & If(bImport, MainModule.Settings.ReportLanguage, MainModule.Settings.BackupPath)
+                    Dim rsok As String = Session.fileValidation(sCSV)
+                    If rsok.Trim = "" Then ScanTextBox.Text = Session.readCSVFile(sCSV)
+                    If rsok.Trim = "" And ScanTextBox.Text.Trim <> "" Then
+                        MainModule.Questions.Remark = ""
+                        MainModule.ClassInfo.ExtraKeys(0) = ""
+                        MainModule.ClassInfo.ExtraKeys(1) = ""
+                        Dim xANSWERS As Integer = Session.getStartPositionByHeader(Session.csvHeaderLine, "answers", ";")
+                        Dim xBARCODE As Integer = Session.getStartPositionByHeader(Session.csvHeaderLine, "Barcode", ";")
+                        answerKeyWriter.InitAnswerKey()
+                        answerKeyWriter.AssignOMRAnsKey(ScanTextBox.Text.Trim, xANSWERS, xBARCODE, ";")
+                        rsok = Session.fileDataValidation(ScanTextBox.Text.Trim, xANSWERS, xBARCODE, ";"c)
+                        If rsok <> "" And rsok <> "001" Then MainModule.Questions.Subject &= "Answer key is " & rsok.ToLower & " " & vbNewLine
+                        If MainModule.Questions.Subject = "" Then MainModule.Questions.Subject = answerKeyWriter.ValidateAnsKey(Me)
+
+                        ' The key's page image is moved into the image folder's AnswerKey folder
+                        ' under a new name.
+                        Dim fi As New FileInfo(ScanTextBox.Text.Trim.Split(";"c)(0).Trim)
+                        If Not bImport Then fi = New FileInfo(MainModule.EnsureTrailingSlash(New FileInfo(MainModule.Settings.ScanFilePath).DirectoryName) & MainModule.Settings.FormName.Trim & "_files\" & fi.Name)
+                        Directory.CreateDirectory(MainModule.EnsureTrailingSlash(MainModule.Settings.ImageFolder) & "AnswerKey\")
+                        Dim sName As String = answerKeyWriter.RenameImageFName(fi.Name.Replace(fi.Extension, ""), fi.Extension) & fi.Extension
+                        MainModule.Settings.ImagePath = MainModule.EnsureTrailingSlash(fi.DirectoryName)
+                        MainModule.Questions.Remark = MainModule.EnsureTrailingSlash(MainModule.Settings.ImageFolder) & "AnswerKey\" & sName
+                        File.Copy(MainModule.Settings.ImagePath & sName, MainModule.Questions.Remark, True)
+                        File.Delete(MainModule.Settings.ImagePath & sName)
+                        MainModule.ClassInfo.ExtraKeys(0) = sName
+                        scanController2_OnDocComplete(Nothing)
+                    Else
+                        MessageBox.Show("Form " & If(bImport, "import", "scan") & " completed with no " & If(rsok.Trim = "001", "file output.", "form captured."), "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End If
+                Else
+                    MessageBox.Show("Form " & If(bImport, "import", "scan") & " processed with error.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End If
+                SetButton(True)
+            Else
+                MainModule.CurrentSession = New ScanToolsPlusLink.SessionInfoClass
+                ScanManager.SetClientWindowHandle(CInt(Me.Handle))
+                SetButton(False)
+                ScanManager.SetKernelErrorMode(0)
+                With MainModule.Settings
+                    .AppNumber = MainModule.ReadIni("STPLink83", "STPAppNum")
+                    scanController.ScanInitialise(ScanManager, MainModule.CurrentSession)
+                    For ix As Short = 0 To 2
+                        If File.Exists(.DataFilesPath & .AppNumber & sLOCALPATH(ix)) Then File.Delete(.DataFilesPath & .AppNumber & sLOCALPATH(ix))
+                    Next
+                    If Directory.Exists(.ImagePath) Then
+                        For Each f As String In Directory.GetFiles(.ImagePath)
+                            File.Delete(f)
+                        Next
+                    End If
+                End With
+                ' Scan blocks until the session ends; 1 means it failed.
+                If scanController.Scan(ScanManager) = 1 Then SetButton(True)
+            End If
+        Catch ex As Exception
+            MessageBox.Show("Scan Error" & vbNewLine & ex.Message, "Scan Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MainModule.LogMessage("-@- frmAnsKey: ScanNow: ", ex, True)
+            SetButton(True)
+        Finally
+            Cursor.Current = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub scanController2_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles scanController2.XPrint
+        answerKeyWriter.AssignOMRAnsKey(ScanEventArgs.Document.DataRecordInNCSFormat, 70)
+        MainModule.Questions.Subject = answerKeyWriter.ValidateAnsKey(Me)
+        ScanEventArgs.Sheet.PrintString = ""
+    End Sub
+
+    ' ****************************************************************************
+    ' * Sub Name: scanController2_OnDocComplete()
+    ' * Purpose: Show the scanned key in the list, or its errors
+    ' *
+    ' ****************************************************************************
+    Private Sub scanController2_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput) Handles scanController2.OnDocComplete
+        Dim sngMaxScore As Single = 0
+        If MainModule.Questions.Subject.Trim <> "" Then
+            Using frmMessage As New ScanErrorForm2
+                frmMessage.MessageBox.Text = vbNewLine & "Scanned Answer Key Has The Following Errors :- " & vbNewLine & vbNewLine & MainModule.Questions.Subject & vbNewLine & "Form Rejected !!!"
+                frmMessage.ShowDialog()
+            End Using
+            IsFirstRun = False
+            Exit Sub
+        End If
+        SecondComboBox.Items.Clear()
+        FirstComboBox.Items.Clear()
+        With AnswerListView.Items
+            .Clear()
+            For s As Short = 1 To MainModule.Questions.Rows
+                .Add("")
+                With .Item(.Count - 1).SubItems
+                    .Add("")
+                    .Add(CStr(MainModule.Questions.Ids(s)))
+                    .Add(MainModule.Questions.LabelList(s))
+                    .Add(Format(MainModule.Questions.ScoreA(s), "0.00"))
+                    .Add(Format(MainModule.Questions.ScoreB(s), "0.00"))
+                    .Add(Format(MainModule.Questions.ScoreC(s), "0.00"))
+                    .Add(Format(MainModule.Questions.ScoreD(s), "0.00"))
+                End With
+                sngMaxScore += MainModule.Questions.ScoreA(s)
+                SecondComboBox.Items.Add(MainModule.Questions.Ids(s))
+                FirstComboBox.Items.Add(MainModule.Questions.Ids(s))
+            Next
+            If .Count > 0 Then .Item(0).Selected = True : .Item(0).Focused = True
+            SectionGroup.Visible = .Count > 0
+        End With
+        CheckLabel.Text = "Maximum Score : " & sngMaxScore
+        AnswerListView.Columns(0).Width = 0
+        AnswerListView.Columns(1).Width = 0
+        SectionScoreCheck.Checked = False
+        ScanListView.Items.Clear()
+        ResultListView.Items.Clear()
+        RefreshInputBox()
+        IsFirstRun = True
+    End Sub
+
+    Private Sub scanController2_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles scanController2.SessionComplete
+        SetButton(True)
+        MainModule.CurrentSession = Nothing
+    End Sub
+
+    Private Sub chkSectionScore_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SectionScoreCheck.CheckedChanged
+        SectionScoreButton.Visible = SectionScoreCheck.Checked And AnswerListView.Items.Count > 0
+        ScoreLabel.Visible = SectionScoreButton.Visible
+    End Sub
+
+    ' ****************************************************************************
+    ' * Sub Name: btnSectionScore_Click()
+    ' * Purpose: Open the section setting, which reads and writes this form's lists
+    ' *
+    ' ****************************************************************************
+    Private Sub btnSectionScore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SectionScoreButton.Click
+        If AnswerListView.Items.Count > 0 Then
+            With My.Forms.AnswerKeySectionForm
+                .CallerNameLabel.Text = "frmAnsKey"
+                .SessionLabel.Text = ThirdLabel.Text
+                .TotalSectionLabel.Text = "Total Section : 0"
+                .SectionNoTextBox.Text = ""
+                .SectionNameTextBox.Text = ""
+                .ShowDialog()
+            End With
+        End If
     End Sub
 
 End Class

@@ -43,8 +43,8 @@ Public Class AnswerKeyForm2
         mySCMGR.License = Settings.ProductKey
         ' The session number is padded to three digits, so session 7 "Physics" shows
         ' "007-Physics".
-        Me.SessionLabel.Text = Format(ClassInfo.lngSessionNumber, "000") & "-" & ClassInfo.strSessionName
-        Me.PassMarkTextBox.Text = Questions.curPassMark
+        Me.SessionLabel.Text = Format(ClassInfo.Size, "000") & "-" & ClassInfo.ClassSuffix
+        Me.PassMarkTextBox.Text = Questions.Maximum
         LoadLVAnsKey()
         IsFirstRun = False
         If Settings.BatchDebug = True Then
@@ -307,7 +307,7 @@ Public Class AnswerKeyForm2
     ''' value back does not clear it.
     ''' </summary>
     Private Sub txtPASSMARK_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PassMarkTextBox.TextChanged
-        If Val(Me.PassMarkTextBox.Text) <> Questions.curPassMark Then
+        If Val(Me.PassMarkTextBox.Text) <> Questions.Maximum Then
             mvarMODIFIED = True
         End If
     End Sub
@@ -318,7 +318,7 @@ Public Class AnswerKeyForm2
 
     ''' <summary>
     ''' Reloads the key from the database into the Questions arrays (1-based) and rebuilds the list
-    ''' and both range combos. When Questions.strOfilenames is zero, the list, combos and input
+    ''' and both range combos. When Questions.Pages is zero, the list, combos and input
     ''' boxes keep their previous contents.
     ''' </summary>
     Private Sub LoadLVAnsKey()
@@ -326,21 +326,21 @@ Public Class AnswerKeyForm2
 
         ReportEngineInstance.dBAssignAnsKey()
 
-        If Questions.strOfilenames > 0 Then
+        If Questions.Pages > 0 Then
             Dim lvASH As ListView.ListViewItemCollection = Me.AnswerKeyList.Items
 
             lvASH.Clear()
             Me.FromQuestionComboBox.Items.Clear()
             Me.ToQuestionComboBox.Items.Clear()
 
-            For i = 1 To Questions.strOfilenames
-                lvASH.Add(Questions.iQNNO(i))
+            For i = 1 To Questions.Pages
+                lvASH.Add(Questions.Ids(i))
                 With lvASH(i - 1).SubItems
-                    .Add(Questions.strANSWER(i))
-                    .Add(Format(Questions.strCORRECT(i), "0.00"))
-                    .Add(Format(Questions.strWRONG(i), "0.00"))
-                    .Add(Format(Questions.strBLANK(i), "0.00"))
-                    .Add(Format(Questions.strMultiple(i), "0.00"))
+                    .Add(Questions.LabelList(i))
+                    .Add(Format(Questions.ScoreA(i), "0.00"))
+                    .Add(Format(Questions.ScoreB(i), "0.00"))
+                    .Add(Format(Questions.ScoreD(i), "0.00"))
+                    .Add(Format(Questions.ScoreC(i), "0.00"))
                 End With
                 Me.FromQuestionComboBox.Items.Add(i)
                 Me.ToQuestionComboBox.Items.Add(i)
@@ -363,7 +363,7 @@ Public Class AnswerKeyForm2
             Me.BlankTextBox.Text = lvITEM.SubItems.Item(5).Text
             lvITEM = Nothing
 
-            Me.MaxScoreLabel.Text = Questions.strMaxScore
+            Me.MaxScoreLabel.Text = Questions.Minimum
 
         End If
 
@@ -517,9 +517,9 @@ Public Class AnswerKeyForm2
                             Me.CsvLineTextBox.Text = mySMgr.readCSVFile(Settings.OutputPath & "\" & Settings.ReportLanguage)
                             ' Cleared so that a failed capture does not leave the previous image
                             ' linked to the key.
-                            Questions.strIFName = ""
-                            ClassInfo.strImageName(0) = ""
-                            ClassInfo.strImageName(1) = ""
+                            Questions.Remark = ""
+                            ClassInfo.ExtraKeys(0) = ""
+                            ClassInfo.ExtraKeys(1) = ""
                             If Me.CsvLineTextBox.Text.Trim <> "" Then
                                 MessageBox.Show("Form import processed successfully.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Dim strFName As String = ""
@@ -531,14 +531,14 @@ Public Class AnswerKeyForm2
                                 CND.AssignOMRAnsKeyTORRILIX(Me.CsvLineTextBox.Text.Trim, intAnsKeyStartPos, intBarcodeStartPos, ";")
                                 strError = mySMgr.fileDataValidation(Me.CsvLineTextBox.Text.Trim, intAnsKeyStartPos, intBarcodeStartPos, ";"c)
                                 ' "001" is not treated as a key error here. Other codes are
-                                ' appended to Questions.strError in lower case.
+                                ' appended to Questions.Subject in lower case.
                                 If strError <> "" And strError <> "001" Then
-                                    Questions.strError &= "Answer key " & strFName & " is " & strError.ToLower & " " & vbCrLf
+                                    Questions.Subject &= "Answer key " & strFName & " is " & strError.ToLower & " " & vbCrLf
                                 End If
                                 ' The processor's own validation runs only when no earlier error
                                 ' is recorded.
-                                If Questions.strError = "" Then
-                                    Questions.strError = CND.ValidateAnsKeyTORRILIX()
+                                If Questions.Subject = "" Then
+                                    Questions.Subject = CND.ValidateAnsKeyTORRILIX()
                                 End If
 
 
@@ -555,11 +555,11 @@ Public Class AnswerKeyForm2
                                     Settings.ImagePath = EnsureTrailingSlash(fi.DirectoryName)
                                     'Copy to AnswerKey folder and change the file name
                                     strFName = CND.RenameImageFName(strFName.Replace(fi.Extension, ""), fi.Extension)
-                                    Questions.strIFName = EnsureTrailingSlash(Settings.ImageFolder) & "AnswerKey\" & strFName & fi.Extension
+                                    Questions.Remark = EnsureTrailingSlash(Settings.ImageFolder) & "AnswerKey\" & strFName & fi.Extension
                                     fi = New IO.FileInfo(EnsureTrailingSlash(Settings.ImagePath) & strFName & fi.Extension)
-                                    fi.CopyTo(Questions.strIFName, True)
+                                    fi.CopyTo(Questions.Remark, True)
                                     IO.File.Delete(EnsureTrailingSlash(Settings.ImagePath) & strFName & fi.Extension)
-                                    ClassInfo.strImageName(0) = strFName & fi.Extension
+                                    ClassInfo.ExtraKeys(0) = strFName & fi.Extension
                                     fi = Nothing
                                 End If
                                 ' Runs the same validate, confirm-overwrite and save step as a
@@ -615,9 +615,9 @@ Public Class AnswerKeyForm2
                         strError = mySMgr.fileValidation(Settings.ScanOutputPath & "\" & Settings.BackupPath)
                         If strError.Trim = "" Then
                             Me.CsvLineTextBox.Text = mySMgr.readCSVFile(Settings.ScanOutputPath & "\" & Settings.BackupPath)
-                            Questions.strIFName = ""
-                            ClassInfo.strImageName(0) = ""
-                            ClassInfo.strImageName(1) = ""
+                            Questions.Remark = ""
+                            ClassInfo.ExtraKeys(0) = ""
+                            ClassInfo.ExtraKeys(1) = ""
                             If Me.CsvLineTextBox.Text.Trim <> "" Then
                                 MessageBox.Show("Form scan processed successfully.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Dim strFName As String = ""
@@ -628,10 +628,10 @@ Public Class AnswerKeyForm2
                                 strError = mySMgr.fileDataValidation(Me.CsvLineTextBox.Text.Trim, intAnsKeyStartPos, intBarcodeStartPos, ";"c)
                                 Dim strFullImagePath As String
                                 If strError <> "" And strError <> "001" Then
-                                    Questions.strError &= "Answer key " & strFName & " is " & strError.ToLower & " " & vbCrLf
+                                    Questions.Subject &= "Answer key " & strFName & " is " & strError.ToLower & " " & vbCrLf
                                 End If
-                                If Questions.strError = "" Then
-                                    Questions.strError = CND.ValidateAnsKeyTORRILIX()
+                                If Questions.Subject = "" Then
+                                    Questions.Subject = CND.ValidateAnsKeyTORRILIX()
                                 End If
                                 If CsvLineTextBox.Text.Trim.Split(";").Length > 0 Then
                                     'Copy to image folder and change the file name
@@ -648,11 +648,11 @@ Public Class AnswerKeyForm2
                                     Settings.ImagePath = EnsureTrailingSlash(newfile.DirectoryName)
                                     'Copy to AnswerKey folder and change the file name
                                     strFName = CND.RenameImageFName(strFName.Replace(newfile.Extension, ""), newfile.Extension)
-                                    Questions.strIFName = EnsureTrailingSlash(Settings.ImageFolder) & "AnswerKey\" & strFName & newfile.Extension
+                                    Questions.Remark = EnsureTrailingSlash(Settings.ImageFolder) & "AnswerKey\" & strFName & newfile.Extension
                                     newfile = New IO.FileInfo(EnsureTrailingSlash(Settings.ImagePath) & strFName & newfile.Extension)
-                                    newfile.CopyTo(Questions.strIFName, True)
+                                    newfile.CopyTo(Questions.Remark, True)
                                     IO.File.Delete(EnsureTrailingSlash(Settings.ImagePath) & strFName & newfile.Extension)
-                                    ClassInfo.strImageName(0) = strFName & newfile.Extension
+                                    ClassInfo.ExtraKeys(0) = strFName & newfile.Extension
                                     strFName = newfile.Name
                                     newfile = Nothing
                                 End If
@@ -693,8 +693,8 @@ Public Class AnswerKeyForm2
                 MySAM.ScanInitialise(mySCMGR, CurrentSession)
                 ' Silent mode stops the scanner kernel from raising its own error dialogs over
                 ' this form.
-                mySCMGR.SetKernelErrorMode(STPErrorCode.STPERR_KERNEL_SILENTMODE)
-                If MySAM.Scan(mySCMGR) = STPErr.SAMERR_OK Then
+                mySCMGR.SetKernelErrorMode(0)
+                If MySAM.Scan(mySCMGR) = 0 Then
                     SetButton(True)
                 End If
 
@@ -743,12 +743,12 @@ Public Class AnswerKeyForm2
         Dim i As Short
         Dim blnAssign As Boolean
 
-        Questions.strError = mySEI.ValidateAnsKeyTORRILIX()
+        Questions.Subject = mySEI.ValidateAnsKeyTORRILIX()
 
-        If Questions.strError <> "" Then
+        If Questions.Subject <> "" Then
             Dim frmAnsKeyError As New ScanErrorForm2
             frmAnsKeyError.MessageBox.Text = vbCrLf & "Answer Key Form Has The Following Errors :- " & vbCrLf & vbCrLf & _
-                            Questions.strError & vbCrLf & _
+                            Questions.Subject & vbCrLf & _
                             "Form Rejected !!!"
             frmAnsKeyError.ShowDialog()
         Else
@@ -758,7 +758,7 @@ Public Class AnswerKeyForm2
             '------------------------------------------------------------------------------
             blnAssign = False
             Dim lvASH As ListView.ListViewItemCollection = Me.AnswerKeyList.Items
-            If ReportEngineInstance.AnsKeyExist(ClassInfo.lngSessionNumber) = True Then
+            If ReportEngineInstance.AnsKeyExist(ClassInfo.Size) = True Then
                 If MessageBox.Show("Answer Key Exist In Database." & vbCrLf & vbCrLf & _
                     "Do You Want To Overwrite ?", _
                     "Answer Key Setup", _
@@ -777,14 +777,14 @@ Public Class AnswerKeyForm2
                 'OUTPUT ANSWER KEY DIRECTLY TO LISTVIEW
                 '------------------------------------------------------------------------------
                 lvASH.Clear()
-                For i = 1 To Questions.intCount
-                    lvASH.Add(Questions.iQNNO(i))
+                For i = 1 To Questions.Pages
+                    lvASH.Add(Questions.Ids(i))
                     With lvASH(lvASH.Count - 1).SubItems
-                        .Add(Questions.strANSWER(i))
-                        .Add(Questions.strCORRECT(i))
-                        .Add(Questions.strWRONG(i))
-                        .Add(Questions.strBLANK(i))
-                        .Add(Questions.strMultiple(i))
+                        .Add(Questions.LabelList(i))
+                        .Add(Questions.ScoreA(i))
+                        .Add(Questions.ScoreB(i))
+                        .Add(Questions.ScoreD(i))
+                        .Add(Questions.ScoreC(i))
                     End With
                 Next i
 
@@ -854,17 +854,17 @@ Public Class AnswerKeyForm2
     ''' </summary>
     Private Sub lvwANSKEY_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles AnswerKeyList.MouseDoubleClick
         Dim strImageOutputPath As String = Settings.ImageFolder
-        Dim strCurrentDatabase As String = ClassInfo.strDatabase
+        Dim strCurrentDatabase As String = ClassInfo.Year
         Try
-            If Questions.strIFName.Trim <> "" Then
+            If Questions.Remark.Trim <> "" Then
 
-                Dim fi As New IO.FileInfo(Questions.strIFName.Trim)
+                Dim fi As New IO.FileInfo(Questions.Remark.Trim)
                 If fi IsNot Nothing Then
                     Settings.ImageFolder = EnsureTrailingSlash(fi.DirectoryName)
-                    ClassInfo.strPassPrefix = ""
-                    ClassInfo.strImageName(0) = fi.Name
-                    ClassInfo.strImageName(1) = ""
-                    frmViewDatabase.ShowDialog(Me)
+                    ClassInfo.Year = ""
+                    ClassInfo.ExtraKeys(0) = fi.Name
+                    ClassInfo.ExtraKeys(1) = ""
+                    My.Forms.PageViewerForm.ShowDialog(Me)
                 End If
             Else
                 MessageBox.Show("Image file path is blank.")
@@ -873,12 +873,12 @@ Public Class AnswerKeyForm2
             MessageBox.Show(ex.Message)
         Finally
             ' The viewer is disposed and released after every attempt, including failed ones.
-            frmViewDatabase.Dispose()
-            frmViewDatabase = Nothing
+            My.Forms.PageViewerForm.Dispose()
+            My.Forms.PageViewerForm = Nothing
             Settings.ImageFolder = strImageOutputPath
-            ClassInfo.strDatabase = strCurrentDatabase
-            ClassInfo.strImageName(0) = ""
-            ClassInfo.strImageName(1) = ""
+            ClassInfo.Year = strCurrentDatabase
+            ClassInfo.ExtraKeys(0) = ""
+            ClassInfo.ExtraKeys(1) = ""
         End Try
     End Sub
 

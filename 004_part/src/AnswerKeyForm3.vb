@@ -16,11 +16,11 @@ Public Class AnswerKeyForm3
 
         mySCMgr = New ScanToolsPlusLink.ScanningManager
         mySCMgr.License = MainModule.Settings.ProductKey
-        SessionLabel.Text = MainModule.ClassInfo.SessionName
+        SessionLabel.Text = MainModule.ClassInfo.Title
         ' A paper number outside 1 to 3 gives an empty combo, and Scan then refuses to start.
-        PaperCombo.Text = PaperNoText(MainModule.ClassInfo.PaperNo)
+        PaperCombo.Text = PaperNoText(MainModule.ClassInfo.Code)
         ' When a paper number is already set, the combo is locked so the key stays on that paper.
-        If MainModule.ClassInfo.PaperNo > 0 Then PaperCombo.Enabled = False
+        If MainModule.ClassInfo.Code > 0 Then PaperCombo.Enabled = False
         LoadLVAnsKey()
         MainModule.IsFirstRun = False
 
@@ -45,13 +45,13 @@ Public Class AnswerKeyForm3
     Private Sub btnSAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         With MainModule.ClassInfo
             If PaperCombo.Text.Trim = "" Then
-                .PaperNo = CStr(0)
+                .Code = CStr(0)
             ElseIf Microsoft.VisualBasic.Left(PaperCombo.Text, 5) = "Paper" Then
                 ' Right(..., 1) takes the last character, so "Paper 2" gives 2. "Others" falls to
                 ' 3 and an empty selection to 0. PaperNoText below maps these numbers back.
-                .PaperNo = CStr(Val(Microsoft.VisualBasic.Right(PaperCombo.Text, 1)))
+                .Code = CStr(Val(Microsoft.VisualBasic.Right(PaperCombo.Text, 1)))
             Else
-                .PaperNo = CStr(3)
+                .Code = CStr(3)
             End If
         End With
         ' The Save button passes True. The close prompt and the scan path pass False.
@@ -73,11 +73,11 @@ Public Class AnswerKeyForm3
 
                 With MainModule.ClassInfo
                     If PaperCombo.Text.Trim = "" Then
-                        .PaperNo = CStr(0)
+                        .Code = CStr(0)
                     ElseIf Microsoft.VisualBasic.Left(PaperCombo.Text, 5) = "Paper" Then
-                        .PaperNo = CStr(Val(Microsoft.VisualBasic.Right(PaperCombo.Text, 1)))
+                        .Code = CStr(Val(Microsoft.VisualBasic.Right(PaperCombo.Text, 1)))
                     Else
-                        .PaperNo = CStr(3)
+                        .Code = CStr(3)
                     End If
                 End With
                 oANSKEY.SaveAnsKeySTA(Me, FALSE_Renamed)
@@ -145,20 +145,20 @@ Public Class AnswerKeyForm3
     Private Sub LoadLVAnsKey()
         Dim ScoreTally As Short = 0
         MainModule.PrintEngineInstance.dBAssignAnsKey()
-        If MainModule.Questions.Count > 0 Then
+        If MainModule.Questions.Pages > 0 Then
             With AnswerList.Items
 
                 .Clear()
                 FromQuestionCombo.Items.Clear()
                 ToQuestionCombo.Items.Clear()
-                For ILOOP As Short = 1 To MainModule.Questions.Count
-                    .Add(CStr(MainModule.Questions.MCQNo(ILOOP)))
+                For ILOOP As Short = 1 To MainModule.Questions.Pages
+                    .Add(CStr(MainModule.Questions.Ids(ILOOP)))
                     With .Item(ILOOP - 1).SubItems
-                        .Add(MainModule.Questions.MCQAnswer(ILOOP))
-                        .Add(CStr(MainModule.Questions.MCQCorrect(ILOOP)))
-                        .Add(CStr(MainModule.Questions.MCQWrong(ILOOP)))
-                        .Add(CStr(MainModule.Questions.MCQMultiple(ILOOP)))
-                        .Add(CStr(MainModule.Questions.MCQBlank(ILOOP)))
+                        .Add(MainModule.Questions.LabelList(ILOOP))
+                        .Add(CStr(MainModule.Questions.ScoreA(ILOOP)))
+                        .Add(CStr(MainModule.Questions.ScoreB(ILOOP)))
+                        .Add(CStr(MainModule.Questions.ScoreC(ILOOP)))
+                        .Add(CStr(MainModule.Questions.ScoreD(ILOOP)))
                         FromQuestionCombo.Items.Add(ILOOP)
                         ToQuestionCombo.Items.Add(ILOOP)
                     End With
@@ -262,7 +262,7 @@ Public Class AnswerKeyForm3
             ' Scan, Save and Close stay disabled while a scan runs. SessionComplete re-enables
             ' them.
             SetButtonState(False)
-            mySCMgr.SetKernelErrorMode(KERNEL_ERROR_MODE_S.KEM_NOTHING)
+            mySCMgr.SetKernelErrorMode(0)
             With MainModule.Settings
                 ' AppNumber must be read before the deletes below, because the data file names are
                 ' built from it.
@@ -306,18 +306,18 @@ Public Class AnswerKeyForm3
     Private Sub mySCMgr_DocComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mySCMgr.DocComplete
         ' An empty message means the scanned sheet passed validation. Any other text rejects the
         ' sheet and leaves the list unchanged.
-        MainModule.Questions.MCQErrMsg = oANSKEY.ValidateAnsKeySTA(Me)
-        If MainModule.Questions.MCQErrMsg <> "" Then
+        MainModule.Questions.Subject = oANSKEY.ValidateAnsKeySTA(Me)
+        If MainModule.Questions.Subject <> "" Then
             With New ScanErrorForm2
-                .MessageBox.Text = vbCrLf + "Answer Key Form Has The Following Errors :- " + vbCrLf + vbCrLf + MainModule.Questions.MCQErrMsg + vbCrLf + "Form Rejected !!!"
+                .MessageBox.Text = vbCrLf + "Answer Key Form Has The Following Errors :- " + vbCrLf + vbCrLf + MainModule.Questions.Subject + vbCrLf + "Form Rejected !!!"
                 .ShowDialog()
             End With
         Else
             Dim DataCommitted As Boolean = False
             With AnswerList.Items
-                ' The overwrite prompt appears only when a key already exists for PaperId.
+                ' The overwrite prompt appears only when a key already exists for Total.
                 ' Answering No leaves the list and the database untouched.
-                If MainModule.PrintEngineInstance.AnsKeyExist(MainModule.ClassInfo.PaperId) Then
+                If MainModule.PrintEngineInstance.AnsKeyExist(MainModule.ClassInfo.Total) Then
                     If MessageBox.Show("Answer Key Exist In Database." + vbCrLf + vbCrLf + _
                                        "Do You Want To Overwrite ?", _
                                        "Answer Key Setup", _
@@ -334,22 +334,22 @@ Public Class AnswerKeyForm3
 
                 If DataCommitted Then
                     .Clear()
-                    ' This loop is bounded by NoOfQuestion, while LoadLVAnsKey uses
-                    ' Questions.Count.
-                    For ILoop As Short = 1 To MainModule.Questions.NoOfQuestion
-                        .Add(CStr(MainModule.Questions.MCQNo(ILoop)))
+                    ' This loop is bounded by Pages, while LoadLVAnsKey uses
+                    ' Questions.Pages.
+                    For ILoop As Short = 1 To MainModule.Questions.Pages
+                        .Add(CStr(MainModule.Questions.Ids(ILoop)))
                         With .Item(.Count - 1).SubItems
-                            .Add(MainModule.Questions.MCQAnswer(ILoop))
-                            .Add(CStr(MainModule.Questions.MCQCorrect(ILoop)))
-                            .Add(CStr(MainModule.Questions.MCQWrong(ILoop)))
-                            .Add(CStr(MainModule.Questions.MCQMultiple(ILoop)))
-                            .Add(CStr(MainModule.Questions.MCQBlank(ILoop)))
+                            .Add(MainModule.Questions.LabelList(ILoop))
+                            .Add(CStr(MainModule.Questions.ScoreA(ILoop)))
+                            .Add(CStr(MainModule.Questions.ScoreB(ILoop)))
+                            .Add(CStr(MainModule.Questions.ScoreC(ILoop)))
+                            .Add(CStr(MainModule.Questions.ScoreD(ILoop)))
                         End With
                     Next ILoop
                     .Item(0).Selected = True
                     .Item(0).Focused = True
                     oANSKEY.SaveAnsKeySTA(Me, FALSE_Renamed)
-                    ' LoadLVAnsKey clears and rebuilds the list again when Questions.Count is
+                    ' LoadLVAnsKey clears and rebuilds the list again when Questions.Pages is
                     ' above zero, so the rows added above are replaced after the save.
                     LoadLVAnsKey()
                     MainModule.IsFirstRun = True

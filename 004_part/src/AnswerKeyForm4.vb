@@ -35,7 +35,7 @@ Public Class AnswerKeyForm4
         ' Set application licensee name and key
         myScanningManager.License = Settings.ProductKey
 
-        LogMessage("EA~ >>Year:" & ClassInfo.strSCHOOLYEAR & " L:" & ClassInfo.strSTUDLEVEL & " " & ClassInfo.strTESTNAME)
+        LogMessage("EA~ >>Year:" & ClassInfo.SubjectCode & " L:" & ClassInfo.LevelCode & " " & ClassInfo.ClassSuffix)
         FromQuestionComboBox.DropDownStyle = ComboBoxStyle.DropDownList
         ToQuestionComboBox.DropDownStyle = ComboBoxStyle.DropDownList
 
@@ -43,11 +43,11 @@ Public Class AnswerKeyForm4
 
         If Questions.Title <> "" Then Me.Text = Me.Text & "   ( Timestamp : " & Questions.Title & " )"
 
-        SessionLabel.Text = ClassInfo.strTESTNAME
+        SessionLabel.Text = ClassInfo.ClassSuffix
 
         strFIELDS = SessionLabel.Text.Trim.Split("_"c)
         strSTATE = strFIELDS(0).Split("-"c)
-        strSESSIONLEVEL = ClassInfo.strSTUDLEVEL
+        strSESSIONLEVEL = ClassInfo.LevelCode
         SectionScoreCheckBox.Checked = False
         SectionScoreButton.Visible = False
         SectionLabel.Visible = False
@@ -110,7 +110,7 @@ Public Class AnswerKeyForm4
         Dim rs As New ADODB.Recordset
         Dim strSQL As String
 
-        strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND ClassType = 'S'" & " AND SSID = " & ClassInfo.intSSID & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "' "
+        strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S'" & " AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & ClassInfo.LevelCode & "' "
         If RunQuery(rs, strSQL) Then
             While rs.EOF = False
 
@@ -201,7 +201,7 @@ Public Class AnswerKeyForm4
                 SectionGroup.Visible = True
                 Me.Height = SectionGroup.Bottom + SectionGroup.Height + 20
                 Dim tot As Integer = 0
-                tot = ScanControl.GetTotSection(CShort(Val(Strings.Left(SessionLabel.Text, 3))), CShort(Val(ClassInfo.strSCHOOLYEAR)), ClassInfo.strSTUDLEVEL, ClassInfo.strSTUDCLASS, CShort(Val(Mid(SubjectComboBox.Text, 1, 3))), CShort(Val(Mid(TestComboBox.Text, 1, 3))), ClassInfo.strCLASSTYPE)
+                tot = ScanControl.GetTotSection(CShort(Val(Strings.Left(SessionLabel.Text, 3))), CShort(Val(ClassInfo.SubjectCode)), ClassInfo.LevelCode, ClassInfo.StdSuffix, CShort(Val(Mid(SubjectComboBox.Text, 1, 3))), CShort(Val(Mid(TestComboBox.Text, 1, 3))), ClassInfo.ClassType)
                 SectionLabel.Text = "Total Section : " & tot
                 If tot > 0 Then
                     AnswerKeyListView.Columns(0).Width = myMaxWidth
@@ -240,7 +240,7 @@ Public Class AnswerKeyForm4
         Dim xIn As Short
         Dim strSQL As String
 
-        strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND ClassType = 'S'" & " AND SSID = " & ClassInfo.intSSID & " AND StudLevel = '" & strSESSIONLEVEL & "' ORDER BY QuestionNo"
+        strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S'" & " AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & strSESSIONLEVEL & "' ORDER BY QuestionNo"
 
         With Questions
             For xIn = 1 To Settings.MaxQuestionsPerForm
@@ -314,11 +314,11 @@ Public Class AnswerKeyForm4
         Dim rs As New ADODB.Recordset
         Dim strSQL As String
 
-        strSQL = "SELECT DISTINCT StudClass FROM STUDLIST WHERE Yr = " & ClassInfo.strSCHOOLYEAR & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "' AND ClassType ='S'" _
-        & " AND SSID = " & ClassInfo.intSSID
+        strSQL = "SELECT DISTINCT StudClass FROM STUDLIST WHERE Yr = " & ClassInfo.SubjectCode & " AND StudLevel = '" & ClassInfo.LevelCode & "' AND ClassType ='S'" _
+        & " AND SSID = " & ClassInfo.Size
 
         If RunQuery(rs, strSQL) Then
-            LogMessage("+ frmSAnskey: PopulateClasses1: Year: " & ClassInfo.strSCHOOLYEAR & "  Level:  " & ClassInfo.strSTUDLEVEL & " SSID: " & ClassInfo.intSSID)
+            LogMessage("+ frmSAnskey: PopulateClasses1: Year: " & ClassInfo.SubjectCode & "  Level:  " & ClassInfo.LevelCode & " SSID: " & ClassInfo.Size)
             Dim rowIndex As Integer
             While Not rs.EOF
                 rowIndex = ClassDataGrid.Rows.Add
@@ -366,7 +366,7 @@ Public Class AnswerKeyForm4
         AnsKeyFound = False
 
         Dim indexClass As Integer = CInt(strSTATE(0))
-        strSQL = "SELECT SSID FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "'" _
+        strSQL = "SELECT SSID FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & ClassInfo.LevelCode & "'" _
         & " AND ClassType = 'S' AND SSID = " & CStr(indexClass)
         If RunQuery(rs, strSQL) Then AnsKeyFound = True
 
@@ -381,8 +381,8 @@ Public Class AnswerKeyForm4
 
         AnsKeyExist = False
 
-        strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "'" _
-        & " AND ClassType = 'S' AND SSID = " & ClassInfo.intSSID
+        strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & ClassInfo.LevelCode & "'" _
+        & " AND ClassType = 'S' AND SSID = " & ClassInfo.Size
         If RunQuery(rs, strSQL) Then AnsKeyExist = True
 
         rs.Close()
@@ -719,7 +719,7 @@ Public Class AnswerKeyForm4
 
         ' CHECK ANSWER KEY FILL OUT IN EACH CLASS
         ' EVEN ARE SAME SUBJECT AND TEST
-        If ClassInfo.intYEAR = 9 AndAlso ClassInfo.strCLASSTYPE = "S" _
+        If ClassInfo.SubjectCode = 9 AndAlso ClassInfo.ClassType = "S" _
         AndAlso SessionLabel.Text.Trim <> "" Then
             For iRow As Short = 0 To ClassDataGrid.Rows.Count - 1
                 If AnsKeyFound(Mid(ClassDataGrid.Item(0, iRow).Value, 7).Trim) Then
@@ -735,11 +735,11 @@ Public Class AnswerKeyForm4
                 strCLASSLIST = Strings.Left(strCLASSLIST.Trim, Len(strCLASSLIST) - 1)
             End If
             If blASEXIST = True Then
-                LogMessage("MB:-L: " & Settings.SchoolLevelPrefix & " " & ClassInfo.strSTUDLEVEL _
+                LogMessage("MB:-L: " & Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode _
                 & ".   S" & SubjectComboBox.Text & ".  T" & TestComboBox.Text & _
                 ". A Have Already Exist In The Following Classes " & strCLASSLIST & ".    " _
                 & "Proceed To Replace Them?")
-                If MsgBox("Level : " & Settings.SchoolLevelPrefix & " " & ClassInfo.strSTUDLEVEL & vbCrLf & "Subject :" & SubjectComboBox.Text _
+                If MsgBox("Level : " & Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode & vbCrLf & "Subject :" & SubjectComboBox.Text _
                 & vbCrLf & "Test : " & TestComboBox.Text & vbCrLf & vbCrLf _
                 & "Answer Key Have Already Exist In The Following Classes" & vbCrLf _
                 & "( " & strCLASSLIST & " )" & vbCrLf & vbCrLf & "Proceed To Replace Them?", _
@@ -790,8 +790,8 @@ Public Class AnswerKeyForm4
                             Me.CsvLineTextBox.Text = strdioIMPORT.readCSVFile(Settings.OutputPath & "\" & Settings.ReportLanguage)
                             'If passes validation on step 1, reset the image path value
                             Questions.Remark = ""
-                            ClassInfo.strFORMFILENAME(0) = ""
-                            ClassInfo.strFORMFILENAME(1) = ""
+                            ClassInfo.ExtraKeys(0) = ""
+                            ClassInfo.ExtraKeys(1) = ""
                             If Me.CsvLineTextBox.Text.Trim <> "" Then
 
                                 MessageBox.Show("Form import processed successfully.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -830,7 +830,7 @@ Public Class AnswerKeyForm4
                                     fi = New System.IO.FileInfo(EnsureTrailingSlash(Settings.ImagePath) & strvar & fi.Extension)
                                     fi.CopyTo(Questions.Remark, True)
                                     File.Delete(EnsureTrailingSlash(Settings.ImagePath) & strvar & fi.Extension)
-                                    ClassInfo.strFORMFILENAME(0) = strvar & fi.Extension
+                                    ClassInfo.ExtraKeys(0) = strvar & fi.Extension
                                     fi = Nothing
                                 End If
                                 mySCMgr_OnDocComplete(Nothing)
@@ -887,8 +887,8 @@ Public Class AnswerKeyForm4
 
                             'If passes validation on step 1, reset the image path value
                             Questions.Remark = ""
-                            ClassInfo.strFORMFILENAME(0) = ""
-                            ClassInfo.strFORMFILENAME(1) = ""
+                            ClassInfo.ExtraKeys(0) = ""
+                            ClassInfo.ExtraKeys(1) = ""
                             If Me.CsvLineTextBox.Text.Trim <> "" Then
                                 MessageBox.Show("Form scan processed successfully.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 LogMessage("MB:- Form scan processed successfully.")
@@ -928,7 +928,7 @@ Public Class AnswerKeyForm4
                                     fi = New FileInfo(EnsureTrailingSlash(Settings.ImagePath) & strvar & fi.Extension)
                                     fi.CopyTo(Questions.Remark, True)
                                     File.Delete(EnsureTrailingSlash(Settings.ImagePath) & strvar & fi.Extension)
-                                    ClassInfo.strFORMFILENAME(0) = strvar & fi.Extension
+                                    ClassInfo.ExtraKeys(0) = strvar & fi.Extension
                                     strvar = fi.Name
 
                                     fi = Nothing
@@ -1045,7 +1045,7 @@ Public Class AnswerKeyForm4
                     End If
                 Next
             End If
-            If ClassInfo.intYEAR = 9 AndAlso IsFirstRun Then
+            If ClassInfo.SubjectCode = 9 AndAlso IsFirstRun Then
                 If AnswerKeyListView.Items.Count > 0 Then
                     intSSID = CInt(Val(strSTATE(0)))
                     If intSSID > 0 Then
@@ -1054,15 +1054,15 @@ Public Class AnswerKeyForm4
                             SaveClassBandMapping()
                             If Questions.Subject.Trim = "" Then
                                 Dim dIMAGE As New OmrFormProcessor
-                                dIMAGE.DeleteAnsKeyImage(intSSID, "S", ClassInfo.strSTUDLEVEL, "")
+                                dIMAGE.DeleteAnsKeyImage(intSSID, "S", ClassInfo.LevelCode, "")
                             End If
                             ' overwritten the current SSID in answerkey
-                            MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & intSSID & " AND Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "' AND ClassType = 'S'")
+                            MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & intSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & ClassInfo.LevelCode & "' AND ClassType = 'S'")
 
                             WriteAnsKey(AnswerKeyListView, intSSID, False)
 
                             MainDb.Execute("UPDATE TSESSION Set SECID = '" & Replace(strSECTIONID, "'", "''") & "', SECName = '" & Replace(strSECTIONNAME, "'", "''") _
-                            & "' WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND ClassType = 'S'" & " AND SSID = " & intSSID & " AND STUDLEVEL = '" & ClassInfo.strSTUDLEVEL & "'")
+                            & "' WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S'" & " AND SSID = " & intSSID & " AND STUDLEVEL = '" & ClassInfo.LevelCode & "'")
 
                         Else
                             MessageBox.Show(strERROR, "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -1075,8 +1075,8 @@ Public Class AnswerKeyForm4
                 End If
             End If
 
-            LogMessage("EA Closed>>" & ClassInfo.strSCHOOLYEAR & " " & ClassInfo.strSTUDLEVEL _
-                    & " " & ClassInfo.strTESTNAME & ". Any Changes>>" & If(IsFirstRun, "Yes", "No"))
+            LogMessage("EA Closed>>" & ClassInfo.SubjectCode & " " & ClassInfo.LevelCode _
+                    & " " & ClassInfo.ClassSuffix & ". Any Changes>>" & If(IsFirstRun, "Yes", "No"))
             Me.Close()
         Catch ex As Exception
             LogMessage("-@- frmSAnsKey closed", ex, True)
@@ -1131,8 +1131,8 @@ Public Class AnswerKeyForm4
         End If
         LogMessage("+ frmSAnskey: SaveClassBandMapping: set subject: " & inSUBJ & "   Test:  " & inTEST)
         MainDb.Execute("UPDATE TSESSION Set Subject = '" & inSUBJ & "' , Test = '" & inTEST _
-        & "' WHERE ClassType = '" & ClassInfo.strCLASSTYPE & "' AND SSID = " & strSTATE(0) _
-        & " AND STUDLEVEL = '" & ClassInfo.strSTUDLEVEL & "'")
+        & "' WHERE ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & strSTATE(0) _
+        & " AND STUDLEVEL = '" & ClassInfo.LevelCode & "'")
 
         Dim BN, BM As String
         BN = "" : BM = ""
@@ -1140,12 +1140,12 @@ Public Class AnswerKeyForm4
         For i As Short = 1 To 20
             If i < 9 Then
                 MainDb.Execute("UPDATE TSESSION Set B" & CStr(i) & " = '" & BN & "', C" & CStr(i) _
-                & " = '" & BM & "' WHERE ClassType = '" & ClassInfo.strCLASSTYPE & "' AND SSID = " & strSTATE(0) _
-                & " AND STUDLEVEL = '" & ClassInfo.strSTUDLEVEL & "'")
+                & " = '" & BM & "' WHERE ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & strSTATE(0) _
+                & " AND STUDLEVEL = '" & ClassInfo.LevelCode & "'")
             Else
                 MainDb.Execute("UPDATE TSESSION Set C" & CStr(i) _
-                        & " = '" & BM & "' WHERE ClassType = '" & ClassInfo.strCLASSTYPE & "' AND SSID = " & strSTATE(0) _
-                        & " AND STUDLEVEL = '" & ClassInfo.strSTUDLEVEL & "'")
+                        & " = '" & BM & "' WHERE ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & strSTATE(0) _
+                        & " AND STUDLEVEL = '" & ClassInfo.LevelCode & "'")
             End If
         Next
 
@@ -1153,7 +1153,7 @@ Public Class AnswerKeyForm4
             bindname = BandDataGrid.Item(0, n).Value
             ClassMap = BandDataGrid.Item(1, n).Value
             If strSTATE(0) > 0 Then
-                If bindname <> "" Then MainDb.Execute("UPDATE TSESSION Set B" & ClassMap & " = '" & Replace(bindname, "'", "''") & "' WHERE ClassType = '" & ClassInfo.strCLASSTYPE & "' AND SSID = " & strSTATE(0) & " AND STUDLEVEL = '" & ClassInfo.strSTUDLEVEL & "'")
+                If bindname <> "" Then MainDb.Execute("UPDATE TSESSION Set B" & ClassMap & " = '" & Replace(bindname, "'", "''") & "' WHERE ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & strSTATE(0) & " AND STUDLEVEL = '" & ClassInfo.LevelCode & "'")
 
             End If
         Next
@@ -1167,7 +1167,7 @@ Public Class AnswerKeyForm4
                 BandMap = ClassDataGrid.Item(1, i).Value.ToString
             End If
             If strSTATE(0) > 0 Then
-                MainDb.Execute("UPDATE TSESSION Set C" & BandMap & " = '" & Replace(classname, "'", "''") & "' WHERE ClassType = '" & ClassInfo.strCLASSTYPE & "' AND SSID = " & strSTATE(0) & " AND STUDLEVEL = '" & ClassInfo.strSTUDLEVEL & "'")
+                MainDb.Execute("UPDATE TSESSION Set C" & BandMap & " = '" & Replace(classname, "'", "''") & "' WHERE ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & strSTATE(0) & " AND STUDLEVEL = '" & ClassInfo.LevelCode & "'")
 
             End If
         Next
@@ -1187,7 +1187,7 @@ Public Class AnswerKeyForm4
         Dim sname As String
         Dim strForm1 As String = ""
 
-        If ClassInfo.strFORMFILENAME.Length > 0 Then strForm1 = Questions.Remark
+        If ClassInfo.ExtraKeys.Length > 0 Then strForm1 = Questions.Remark
 
         With pLVW.Items
             For i As Short = 0 To .Count - 1
@@ -1204,9 +1204,9 @@ Public Class AnswerKeyForm4
                     & " VALUES ('" & secNo _
                     & "','" & Replace(sname, "'", "''") _
                     & "'," & pSSID _
-                    & ",'" & ClassInfo.strCLASSTYPE _
-                    & "'," & Val(ClassInfo.strSCHOOLYEAR) _
-                    & ",'" & ClassInfo.strSTUDLEVEL _
+                    & ",'" & ClassInfo.ClassType _
+                    & "'," & Val(ClassInfo.SubjectCode) _
+                    & ",'" & ClassInfo.LevelCode _
                     & "'," & inNO _
                     & ",'" & Replace(ans, "'", "''") _
                     & "'," & Cor _
@@ -1227,7 +1227,7 @@ Public Class AnswerKeyForm4
 
         MaxUsedSSID = 0
 
-        RunQuery(rs, "SELECT MAX(SSID) FROM TSESSION WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL _
+        RunQuery(rs, "SELECT MAX(SSID) FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & ClassInfo.LevelCode _
         & "' AND StudClass = '" & pCLASS & "' AND ClassType = 'S'")
         If Not IsDBNull(rs.Fields(0).Value) Then
             MaxUsedSSID = rs.Fields(0).Value
@@ -1421,7 +1421,7 @@ Public Class AnswerKeyForm4
             End If
         Else
             Dim chk As String = ""
-            Call ScanControl.GetTotSection(CShort(Val(Strings.Left(SessionLabel.Text, 3))), CShort(Val(ClassInfo.strSCHOOLYEAR)), ClassInfo.strSTUDLEVEL, ClassInfo.strSTUDCLASS, CShort(Val(Mid(SubjectComboBox.Text, 1, 3))), CShort(Val(Mid(TestComboBox.Text, 1, 3))), ClassInfo.strCLASSTYPE)
+            Call ScanControl.GetTotSection(CShort(Val(Strings.Left(SessionLabel.Text, 3))), CShort(Val(ClassInfo.SubjectCode)), ClassInfo.LevelCode, ClassInfo.StdSuffix, CShort(Val(Mid(SubjectComboBox.Text, 1, 3))), CShort(Val(Mid(TestComboBox.Text, 1, 3))), ClassInfo.ClassType)
             For i As Short = 0 To AnswerKeyListView.Items.Count - 1
                 If AnswerKeyListView.Items(i).SubItems(1).Text <> "" Then
                     chk = "Y"
@@ -1461,15 +1461,15 @@ Public Class AnswerKeyForm4
         Dim secNo As String
         Dim SSID As Integer = CInt(Val(Strings.Left(SessionLabel.Text, 3)))
 
-        If ClassInfo.strCLASSTYPE = "S" Then
+        If ClassInfo.ClassType = "S" Then
             MainDb.Execute("UPDATE TSESSION Set SECID = '" & strSECTIONID & "', SECName = '" & strSECTIONNAME _
-            & "' WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL & _
-            "' AND ClassType = '" & ClassInfo.strCLASSTYPE & "' AND SSID = " & SSID & " AND STUDLEVEL = '" & ClassInfo.strSTUDLEVEL & "'")
+            & "' WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & ClassInfo.LevelCode & _
+            "' AND ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & SSID & " AND STUDLEVEL = '" & ClassInfo.LevelCode & "'")
             With AnswerKeyListView.Items
                 For i As Short = 0 To .Count - 1
                     secNo = .Item(i).SubItems(2).Text
                     MainDb.Execute("UPDATE ANSWERKEY Set SECID = '" & strSECTIONID & "', SECName = '" & strSECTIONNAME _
-                    & "' WHERE ClassType = '" & ClassInfo.strCLASSTYPE & "' AND SSID = " & SSID & " AND Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "' AND QuestionNo = " & secNo)
+                    & "' WHERE ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & SSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & ClassInfo.LevelCode & "' AND QuestionNo = " & secNo)
                 Next
             End With
         End If
@@ -1498,12 +1498,12 @@ Public Class AnswerKeyForm4
 
     Private Sub SaveScannedAnswerKey()
         Dim intSSID As Integer = 0
-        If ClassInfo.intYEAR = 9 AndAlso IsFirstRun Then
+        If ClassInfo.SubjectCode = 9 AndAlso IsFirstRun Then
             If AnswerKeyListView.Items.Count > 0 Then
                 intSSID = CInt(Val(strSTATE(0)))
                 If intSSID > 0 Then
                     SaveClassBandMapping()
-                    MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & intSSID & " AND Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "' AND ClassType = 'S'")
+                    MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & intSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & ClassInfo.LevelCode & "' AND ClassType = 'S'")
                     WriteAnsKey(AnswerKeyListView, intSSID, False)
                 End If
             Else
@@ -1543,12 +1543,12 @@ Public Class AnswerKeyForm4
             ' Lvw Sort Subitem
             itemComparer = New ListViewColumnSorter
             SectionListView.ListViewItemSorter = itemComparer
-            If ClassInfo.strCLASSTYPE = "C" Then
-                strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND ClassType = '" & ClassInfo.strCLASSTYPE & "' AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "' AND SSID = " & intSSID & " AND StudClass = '" & ClassInfo.strSTUDCLASS & "' AND Subject = '" & intSUBJECT & "'  AND Test = '" & intTEST & "' "
-            ElseIf ClassInfo.strCLASSTYPE = "S" Then
-                strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND ClassType = '" & ClassInfo.strCLASSTYPE & "' AND StudLevel = '" & ClassInfo.strSTUDLEVEL & "' AND SSID = " & intSSID
+            If ClassInfo.ClassType = "C" Then
+                strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND StudLevel = '" & ClassInfo.LevelCode & "' AND SSID = " & intSSID & " AND StudClass = '" & ClassInfo.StdSuffix & "' AND Subject = '" & intSUBJECT & "'  AND Test = '" & intTEST & "' "
+            ElseIf ClassInfo.ClassType = "S" Then
+                strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND StudLevel = '" & ClassInfo.LevelCode & "' AND SSID = " & intSSID
             Else
-                strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.strSCHOOLYEAR) & " AND ClassType = '" & ClassInfo.strCLASSTYPE & "' AND SSID = " & intSSID
+                strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & intSSID
             End If
 
             If RunQuery(rs, strSQL) Then
@@ -1599,16 +1599,16 @@ Public Class AnswerKeyForm4
 
     Private Sub lvwANSKEY_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles AnswerKeyListView.MouseDoubleClick
         Dim tmpPagebarcodePath As String = Settings.ImageFolder
-        Dim tmpClassHEADERS As String = ClassInfo.sngCurrentDocRelPagePercent
+        Dim tmpClassHEADERS As String = ClassInfo.Year
         Try
             If Questions.Remark.Trim <> "" Then
                 Dim fi As FileInfo = New FileInfo(Questions.Remark.Trim)
                 If Not fi Is Nothing Then
                     Settings.ImageFolder = EnsureTrailingSlash(fi.DirectoryName)
-                    ClassInfo.sngCurrentDocRelPagePercent = ""
-                    ClassInfo.strFORMFILENAME(0) = fi.Name
-                    ClassInfo.strFORMFILENAME(1) = ""
-                    My.Forms.PageBarcodeForm.ShowDialog(Me)
+                    ClassInfo.Year = ""
+                    ClassInfo.ExtraKeys(0) = fi.Name
+                    ClassInfo.ExtraKeys(1) = ""
+                    My.Forms.PageViewerForm.ShowDialog(Me)
                 End If
             Else
                 MessageBox.Show("Image file path is blank.")
@@ -1618,12 +1618,12 @@ Public Class AnswerKeyForm4
             LogMessage("MB:- and ex:-Error in lvwANSKEY_MouseDoubleClick()  :  ", ex, True)
             MessageBox.Show(ex.Message)
         Finally
-            My.Forms.PageBarcodeForm.Dispose()
-            My.Forms.PageBarcodeForm = Nothing
+            My.Forms.PageViewerForm.Dispose()
+            My.Forms.PageViewerForm = Nothing
             Settings.ImageFolder = tmpPagebarcodePath
-            ClassInfo.sngCurrentDocRelPagePercent = tmpClassHEADERS
-            ClassInfo.strFORMFILENAME(0) = ""
-            ClassInfo.strFORMFILENAME(1) = ""
+            ClassInfo.Year = tmpClassHEADERS
+            ClassInfo.ExtraKeys(0) = ""
+            ClassInfo.ExtraKeys(1) = ""
         End Try
 
     End Sub

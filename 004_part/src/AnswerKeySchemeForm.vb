@@ -33,9 +33,9 @@ Public Class AnswerKeySchemeForm
         mclsMarksMgr = New ScannerConfigMapper
         mclsOMRAnsKeySchemeDS = New OmrFormProcessor
 
-        mScanManager.License = MainModule.Settings.Code
-        If MainModule.ClassInfo.ExamNum <> 0 Then
-            SessionInfoLabel.Text = Format(MainModule.ClassInfo.Session, "000") & "-" & _
+        mScanManager.License = MainModule.Settings.ProductKey
+        If MainModule.ClassInfo.Size <> 0 Then
+            SessionInfoLabel.Text = Format(MainModule.ClassInfo.Size, "000") & "-" & _
                 MainModule.ClassInfo.ExamCode & "-" & _
                 MainModule.ClassInfo.PaperCode & _
                 " (" & _
@@ -44,12 +44,12 @@ Public Class AnswerKeySchemeForm
         End If
         AnsKeyChanged = False
 
-        ' PaperNo "A" maps to scheme 2 and grade "A", and "B" maps to scheme 3 and grade "B". Any
+        ' Code "A" maps to scheme 2 and grade "A", and "B" maps to scheme 3 and grade "B". Any
         ' other value leaves the grade empty, and ActivateScanAnsKey refuses to scan until a paper
         ' radio button sets it.
-        If MainModule.ClassInfo.PaperNo = "A" Then
+        If MainModule.ClassInfo.Code = "A" Then
             SchemeTextBox.Text = "2"
-        ElseIf MainModule.ClassInfo.PaperNo = "B" Then
+        ElseIf MainModule.ClassInfo.Code = "B" Then
             SchemeTextBox.Text = "3"
         Else
             SchemeTextBox.Text = ""
@@ -91,10 +91,10 @@ Public Class AnswerKeySchemeForm
         End If
 
         ' A quota of 0 falls back to a base of 100.
-        If MainModule.ClassInfo.Quota = 0 Then
+        If MainModule.ClassInfo.PageCount = 0 Then
             BasePercentTextBox.Text = "100"
         Else
-            BasePercentTextBox.Text = CStr(MainModule.ClassInfo.Quota)
+            BasePercentTextBox.Text = CStr(MainModule.ClassInfo.PageCount)
         End If
         LoadAnswerKey(True)
 
@@ -232,7 +232,7 @@ Public Class AnswerKeySchemeForm
             Me.Dispose()
         End If
         ' The export options screen opens after this form closes, whichever branch ran.
-        My.Forms.ExportOptions.Show()
+        My.Forms.MainForm.Show()
     End Sub
 
     Private Sub txtBasePercent_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles BasePercentTextBox.KeyUp
@@ -663,9 +663,9 @@ Public Class AnswerKeySchemeForm
         Dim j As Integer, QNShaded As Integer
         With MainModule.Questions
             ' The search runs from the last configured question downward. It returns the highest
-            ' question whose label is not blank, or 0 if all are blank. Example: with QNCount 50
+            ' question whose label is not blank, or 0 if all are blank. Example: with MaxQuestionsPerForm 50
             ' and labels present only up to 40, the result is 40.
-            For j = MainModule.Settings.QNCount To 1 Step -1
+            For j = MainModule.Settings.MaxQuestionsPerForm To 1 Step -1
                 If ((.LabelList(j).Trim <> "")) Then
                     QNShaded = j
                     Exit For

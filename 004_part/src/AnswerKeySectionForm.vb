@@ -48,14 +48,14 @@ Public Class AnswerKeySectionForm
             ' The hidden CallerNameLabel text selects the caller; any other text leaves the list
             ' empty.
             If CallerNameLabel.Text = "frmAnsKey" Then
-                For counter As Int16 = 0 To ClassSelectionForm.lvwSection.Items.Count - 1
-                    .Add(ClassSelectionForm.lvwSection.Items(counter).Text)
-                    .Item(counter).SubItems.Add(ClassSelectionForm.lvwSection.Items(counter).SubItems(1).Text)
+                For counter As Int16 = 0 To AnswerKeyForm.ScanListView.Items.Count - 1
+                    .Add(AnswerKeyForm.ScanListView.Items(counter).Text)
+                    .Item(counter).SubItems.Add(AnswerKeyForm.ScanListView.Items(counter).SubItems(1).Text)
                 Next counter
             ElseIf CallerNameLabel.Text = "frmSAnsKey" Then
-                For counter As Int16 = 0 To frmSAnsKey.lvwSection.Items.Count - 1
-                    .Add(frmSAnsKey.lvwSection.Items(counter).Text)
-                    .Item(counter).SubItems.Add(frmSAnsKey.lvwSection.Items(counter).SubItems(1).Text)
+                For counter As Int16 = 0 To AnswerKeyForm4.SectionListView.Items.Count - 1
+                    .Add(AnswerKeyForm4.SectionListView.Items(counter).Text)
+                    .Item(counter).SubItems.Add(AnswerKeyForm4.SectionListView.Items(counter).SubItems(1).Text)
                 Next counter
             End If
             TotalSectionLabel.Text = "Total Section : " & .Count
@@ -93,7 +93,7 @@ Public Class AnswerKeySectionForm
         FromQuestionCombo.Items.Clear() : ToQuestionCombo.Items.Clear()
         SectionGrid.Rows.Clear()
         If ClassInfo.ClassType = "C" Or ClassInfo.ClassType = "V" Then
-            With ClassSelectionForm.lvwANSKEY.Items
+            With AnswerKeyForm.AnswerListView.Items
                 Dim j As Int16
                 For counter As Int16 = 0 To .Count - 1
                     ' Val turns non-numeric text into 0; a number above 32767 overflows Int16 and
@@ -105,7 +105,7 @@ Public Class AnswerKeySectionForm
                 Next counter
             End With
         ElseIf ClassInfo.ClassType = "S" Then
-            With frmSAnsKey.lvwANSKEY.Items
+            With AnswerKeyForm4.AnswerKeyListView.Items
                 Dim j As Int16
                 For counter As Int16 = 0 To .Count - 1
                     j = Val(.Item(counter).SubItems(2).Text)
@@ -123,16 +123,16 @@ Public Class AnswerKeySectionForm
     Private Sub LoadAssignedSections()
         If CallerNameLabel.Text = "frmAnsKey" Then
             For counter As Int16 = 0 To SectionGrid.Rows.Count - 1
-                For itemCounter As Int16 = 0 To ClassSelectionForm.lvwSectionKey.Items.Count - 1
-                    SectionGrid.Item(0, counter).Value = ClassSelectionForm.lvwSectionKey.Items.Item(counter).Text
-                    SectionGrid.Item(1, counter).Value = ClassSelectionForm.lvwSectionKey.Items.Item(counter).SubItems(1).Text
+                For itemCounter As Int16 = 0 To AnswerKeyForm.ResultListView.Items.Count - 1
+                    SectionGrid.Item(0, counter).Value = AnswerKeyForm.ResultListView.Items.Item(counter).Text
+                    SectionGrid.Item(1, counter).Value = AnswerKeyForm.ResultListView.Items.Item(counter).SubItems(1).Text
                 Next
             Next
         ElseIf CallerNameLabel.Text = "frmSAnsKey" Then
             For counter As Int16 = 0 To SectionGrid.Rows.Count - 1
-                For itemCounter As Int16 = 0 To frmSAnsKey.lvwSectionKey.Items.Count - 1
-                    SectionGrid.Item(0, counter).Value = frmSAnsKey.lvwSectionKey.Items.Item(counter).Text
-                    SectionGrid.Item(1, counter).Value = frmSAnsKey.lvwSectionKey.Items.Item(counter).SubItems(1).Text
+                For itemCounter As Int16 = 0 To AnswerKeyForm4.QuestionSectionListView.Items.Count - 1
+                    SectionGrid.Item(0, counter).Value = AnswerKeyForm4.QuestionSectionListView.Items.Item(counter).Text
+                    SectionGrid.Item(1, counter).Value = AnswerKeyForm4.QuestionSectionListView.Items.Item(counter).SubItems(1).Text
                 Next
             Next
         End If
@@ -336,9 +336,9 @@ Public Class AnswerKeySectionForm
                                 MainDb.Execute("UPDATE ANSWERKEY Set SECID = '" & STR_SSNO & "', SECName = '" & STR_SSNAME & "' " & _
                                     "WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                                     "AND SSID = " & iSSID & _
-                                    " AND Yr = " & Val(ClassInfo.iYear) & _
-                                    " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' " & _
-                                    "AND StudClass = '" & SqlText(ClassInfo.StudClass) & "' " & _
+                                    " AND Yr = " & Val(ClassInfo.SubjectCode) & _
+                                    " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " & _
+                                    "AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
                                     "AND QuestionNo = " & Val(SQuestion))
                             Next counter
                         End If
@@ -385,7 +385,7 @@ Public Class AnswerKeySectionForm
         Dim Satr As String = ""
         Dim sSatr As String = ""
         If ClassInfo.ClassType = "C" Or ClassInfo.ClassType = "V" Then
-            With ClassSelectionForm.lvwANSKEY.Items
+            With AnswerKeyForm.AnswerListView.Items
                 For counter As Int16 = 0 To SectionGrid.Rows.Count - 1
                     Satr = SectionGrid.Item(0, counter).Value
                     sSatr = SectionGrid.Item(1, counter).Value
@@ -402,13 +402,13 @@ Public Class AnswerKeySectionForm
                     .Item(counter).Text = sSatr
                     .Item(counter).SubItems(1).Text = SElem
                 Next counter
-                ClassSelectionForm.lvwANSKEY.Columns(0).Width = 65
-                ClassSelectionForm.lvwANSKEY.Columns(1).Width = 120
+                AnswerKeyForm.AnswerListView.Columns(0).Width = 65
+                AnswerKeyForm.AnswerListView.Columns(1).Width = 120
             End With
-            ClassSelectionForm.ckSECSEL.Checked = True
-            ClassSelectionForm.lblSCore.Text = TotalSectionLabel.Text
+            AnswerKeyForm.SectionScoreCheck.Checked = True
+            AnswerKeyForm.ScoreLabel.Text = TotalSectionLabel.Text
         ElseIf ClassInfo.ClassType = "S" Then
-            With frmSAnsKey.lvwANSKEY.Items
+            With AnswerKeyForm4.AnswerKeyListView.Items
                 For counter As Int16 = 0 To SectionGrid.Rows.Count - 1
                     Satr = SectionGrid.Item(0, counter).Value
                     sSatr = SectionGrid.Item(1, counter).Value
@@ -425,11 +425,11 @@ Public Class AnswerKeySectionForm
                     .Item(counter).Text = sSatr
                     .Item(counter).SubItems(1).Text = SElem
                 Next counter
-                frmSAnsKey.lvwANSKEY.Columns(0).Width = 65
-                frmSAnsKey.lvwANSKEY.Columns(1).Width = 120
+                AnswerKeyForm4.AnswerKeyListView.Columns(0).Width = 65
+                AnswerKeyForm4.AnswerKeyListView.Columns(1).Width = 120
             End With
-            frmSAnsKey.ckSECSEL.Checked = True
-            frmSAnsKey.lblSCore.Text = TotalSectionLabel.Text
+            AnswerKeyForm4.SectionScoreCheckBox.Checked = True
+            AnswerKeyForm4.SectionLabel.Text = TotalSectionLabel.Text
         End If
     End Sub
     ''' <summary>
@@ -449,21 +449,21 @@ Public Class AnswerKeySectionForm
         Dim k As Int16
         ' With a zero aggregate score only class type "C" is written, once for each checked class
         ' in the caller's class list.
-        If ClassInfo.AggregateScore = 0 Then
+        If ClassInfo.Flag = 0 Then
             If ClassInfo.ClassType = "C" Then
-                For j = 0 To ClassSelectionForm.lvwCLASS.Items.Count - 1
-                    If ClassSelectionForm.lvwCLASS.GetItemChecked(j) = True Then
+                For j = 0 To AnswerKeyForm.SectionCheckedList.Items.Count - 1
+                    If AnswerKeyForm.SectionCheckedList.GetItemChecked(j) = True Then
                         'Question-based section setup
                         STR_SECID = "" : STR_SECNAME = ""
                         ' Mid is 1-based, so the first six characters of the checked class entry
                         ' are dropped.
-                        STR_SSNO = Mid(CType(ClassSelectionForm.lvwCLASS.Items(j), String), 7).Trim
+                        STR_SSNO = Mid(CType(AnswerKeyForm.SectionCheckedList.Items(j), String), 7).Trim
                         iClassNo = ScanControl.GetSSID(SubjectID, TestID, STR_SSNO)
                         ' The fields are blanked first and then overwritten below; if the second
                         ' update fails they stay empty.
-                        MainDb.Execute("UPDATE TSESSION Set SECID = '" & SqlText(STR_SECID) & "', SECName = '" & SqlText(STR_SECNAME) & "' WHERE Yr = " & Val(ClassInfo.iYear) & _
+                        MainDb.Execute("UPDATE TSESSION Set SECID = '" & SqlText(STR_SECID) & "', SECName = '" & SqlText(STR_SECNAME) & "' WHERE Yr = " & Val(ClassInfo.SubjectCode) & _
                                  " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & iClassNo & _
-                                 " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' AND StudClass = '" & SqlText(STR_SSNO) & "' AND Subject = '" & SubjectID & "' AND Test = '" & TestID & "'")
+                                 " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(STR_SSNO) & "' AND Subject = '" & SubjectID & "' AND Test = '" & TestID & "'")
                         For k = 0 To SectionListView.Items.Count - 1
                             If SectionListView.Items(k).Text.Trim <> "" Then
                                 ' Numbers and names are joined with a trailing bar. Sections 1
@@ -473,9 +473,9 @@ Public Class AnswerKeySectionForm
                                 If SectionListView.Items(k).SubItems(1).Text.Trim <> "" Then STR_SECNAME = STR_SECNAME & SectionListView.Items(k).SubItems(1).Text & "|"
                             End If
                         Next
-                        MainDb.Execute("UPDATE TSESSION Set SECID = '" & SqlText(STR_SECID) & "', SECName = '" & SqlText(STR_SECNAME) & "' WHERE Yr = " & Val(ClassInfo.iYear) & _
+                        MainDb.Execute("UPDATE TSESSION Set SECID = '" & SqlText(STR_SECID) & "', SECName = '" & SqlText(STR_SECNAME) & "' WHERE Yr = " & Val(ClassInfo.SubjectCode) & _
                                  " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & iClassNo & _
-                                 " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' AND StudClass = '" & SqlText(STR_SSNO) & "' AND Subject = '" & SubjectID & "' AND Test = '" & TestID & "'")
+                                 " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(STR_SSNO) & "' AND Subject = '" & SubjectID & "' AND Test = '" & TestID & "'")
 
                         Dim SQuestion As String = "" : Dim SSatr As String = ""
                         For QuesCounter As Int16 = 0 To SectionGrid.Rows.Count - 1
@@ -493,14 +493,14 @@ Public Class AnswerKeySectionForm
                             MainDb.Execute("UPDATE ANSWERKEY Set SECID = '" & SqlText(SSatr) & "', SECName = '" & SqlText(SElem) & "' " & _
                                 "WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                                 "AND SSID = " & iClassNo & _
-                                " AND Yr = " & Val(ClassInfo.iYear) & _
-                                " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' " & _
+                                " AND Yr = " & Val(ClassInfo.SubjectCode) & _
+                                " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " & _
                                 "AND StudClass = '" & SqlText(STR_SSNO) & "' " & _
                                 "AND QuestionNo = " & SQuestion)
                         Next QuesCounter
                     End If
                 Next j
-                ClassSelectionForm.lblSCore.Text = TotalSectionLabel.Text
+                AnswerKeyForm.ScoreLabel.Text = TotalSectionLabel.Text
             End If
         Else
             STR_SSNO = "" : STR_SECNAME = ""
@@ -508,15 +508,15 @@ Public Class AnswerKeySectionForm
             ' by year, type and session.
             If ClassInfo.ClassType = "C" Then
                 MainDb.Execute("UPDATE TSESSION Set SECID = '" & SqlText(STR_SSNO) & "', SECName = '" & SqlText(STR_SECNAME) & "' " & _
-                            "WHERE Yr = " & Val(ClassInfo.iYear) & _
+                            "WHERE Yr = " & Val(ClassInfo.SubjectCode) & _
                             " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                             "AND SSID = " & iSSID & _
-                            " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' " & _
-                            "AND StudClass = '" & SqlText(ClassInfo.StudClass) & "' " & _
+                            " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " & _
+                            "AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
                             "AND Subject = '" & SubjectID & "' AND Test = '" & TestID & "'")
             Else
                 MainDb.Execute("UPDATE TSESSION Set SECID = '" & SqlText(STR_SSNO) & "', SECName = '" & SqlText(STR_SECNAME) & "' " & _
-                            "WHERE Yr = " & Val(ClassInfo.iYear) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & iSSID)
+                            "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & iSSID)
 
             End If
             For j = 0 To SectionListView.Items.Count - 1
@@ -527,15 +527,15 @@ Public Class AnswerKeySectionForm
             Next
             If ClassInfo.ClassType = "C" Then
                 MainDb.Execute("UPDATE TSESSION Set SECID = '" & SqlText(STR_SSNO) & "', SECName = '" & SqlText(STR_SECNAME) & "' " & _
-                            "WHERE Yr = " & Val(ClassInfo.iYear) & _
+                            "WHERE Yr = " & Val(ClassInfo.SubjectCode) & _
                             " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                             "AND SSID = " & iSSID & _
-                            " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' " & _
-                            "AND StudClass = '" & SqlText(ClassInfo.StudClass) & "' " & _
+                            " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " & _
+                            "AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
                             "AND Subject = '" & SubjectID & "' AND Test = '" & TestID & "'")
             Else
                 MainDb.Execute("UPDATE TSESSION Set SECID = '" & SqlText(STR_SSNO) & "', SECName = '" & SqlText(STR_SECNAME) & "' " & _
-                            "WHERE Yr = " & Val(ClassInfo.iYear) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & iSSID)
+                            "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & iSSID)
             End If
 
             Dim SQuestion As String = "" : Dim STR_SECELE As String = ""
@@ -556,30 +556,30 @@ Public Class AnswerKeySectionForm
                     MainDb.Execute("UPDATE ANSWERKEY Set SECID = '" & SqlText(STR_SECELE) & "', SECName = '" & SqlText(SElem) & "' " & _
                         "WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                         "AND SSID = " & iSSID & _
-                        " AND Yr = " & Val(ClassInfo.iYear) & _
-                        " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' " & _
-                        "AND StudClass = '" & SqlText(ClassInfo.StudClass) & "' " & _
+                        " AND Yr = " & Val(ClassInfo.SubjectCode) & _
+                        " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " & _
+                        "AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
                         "AND QuestionNo = " & SQuestion)
-                    ClassSelectionForm.lblSCore.Text = TotalSectionLabel.Text
+                    AnswerKeyForm.ScoreLabel.Text = TotalSectionLabel.Text
                 ElseIf ClassInfo.ClassType = "S" Then
                     ' ANSWERKEY rows for type "S", and for the other non-"C" types below, are
                     ' matched without the class.
                     MainDb.Execute("UPDATE ANSWERKEY Set SECID = '" & SqlText(STR_SECELE) & "', SECName = '" & SqlText(SElem) & "' " & _
                         "WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                         "AND SSID = " & iSSID & _
-                        " AND Yr = " & Val(ClassInfo.iYear) & _
-                        " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' " & _
+                        " AND Yr = " & Val(ClassInfo.SubjectCode) & _
+                        " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " & _
                         "AND QuestionNo = " & SQuestion)
-                    frmSAnsKey.lblSCore.Text = TotalSectionLabel.Text
+                    AnswerKeyForm4.SectionLabel.Text = TotalSectionLabel.Text
 
                 Else
                     MainDb.Execute("UPDATE ANSWERKEY Set SECID = '" & SqlText(STR_SECELE) & "', SECName = '" & SqlText(SElem) & "' " & _
                         "WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                         "AND SSID = " & iSSID & _
-                        " AND Yr = " & Val(ClassInfo.iYear) & _
-                        " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' " & _
+                        " AND Yr = " & Val(ClassInfo.SubjectCode) & _
+                        " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " & _
                         " AND QuestionNo = " & SQuestion)
-                    ClassSelectionForm.lblSCore.Text = TotalSectionLabel.Text
+                    AnswerKeyForm.ScoreLabel.Text = TotalSectionLabel.Text
                 End If
             Next counter
         End If
@@ -647,27 +647,27 @@ Public Class AnswerKeySectionForm
         LogMessage("FAKS: SectionScore Cancelled")
         Dim STR_CHECK As String = ""
         If CallerNameLabel.Text = "frmAnsKey" Then
-            For counter As Int16 = 0 To ClassSelectionForm.lvwANSKEY.Items.Count - 1
-                If ClassSelectionForm.lvwANSKEY.Items(counter).SubItems(1).Text <> "" Then
+            For counter As Int16 = 0 To AnswerKeyForm.AnswerListView.Items.Count - 1
+                If AnswerKeyForm.AnswerListView.Items(counter).SubItems(1).Text <> "" Then
                     STR_CHECK = "Y" : Exit For
                 End If
             Next
             If STR_CHECK = "" Then
-                ClassSelectionForm.ckSECSEL.Checked = False : ClassSelectionForm.lblSCO.Visible = False : ClassSelectionForm.lblSCore.Visible = False
-                ClassSelectionForm.lvwSection.Items.Clear()
-                ClassSelectionForm.lvwSectionKey.Items.Clear()
+                AnswerKeyForm.SectionScoreCheck.Checked = False : AnswerKeyForm.SectionScoreButton.Visible = False : AnswerKeyForm.ScoreLabel.Visible = False
+                AnswerKeyForm.ScanListView.Items.Clear()
+                AnswerKeyForm.ResultListView.Items.Clear()
             End If
 
         ElseIf CallerNameLabel.Text = "frmSAnsKey" Then
-            For counter As Int16 = 0 To frmSAnsKey.lvwANSKEY.Items.Count - 1
-                If frmSAnsKey.lvwANSKEY.Items(counter).SubItems(1).Text <> "" Then
+            For counter As Int16 = 0 To AnswerKeyForm4.AnswerKeyListView.Items.Count - 1
+                If AnswerKeyForm4.AnswerKeyListView.Items(counter).SubItems(1).Text <> "" Then
                     STR_CHECK = "Y" : Exit For
                 End If
             Next
             If STR_CHECK = "" Then
-                frmSAnsKey.ckSECSEL.Checked = False : frmSAnsKey.lblSCO.Visible = False : frmSAnsKey.lblSCore.Visible = False
-                frmSAnsKey.lvwSection.Items.Clear()
-                frmSAnsKey.lvwSectionKey.Items.Clear()
+                AnswerKeyForm4.SectionScoreCheckBox.Checked = False : AnswerKeyForm4.SectionScoreButton.Visible = False : AnswerKeyForm4.SectionLabel.Visible = False
+                AnswerKeyForm4.SectionListView.Items.Clear()
+                AnswerKeyForm4.QuestionSectionListView.Items.Clear()
             End If
         End If
         Me.Close()
@@ -695,30 +695,30 @@ Public Class AnswerKeySectionForm
     ''' </summary>
     Private Sub CopyAKeySectionData()
         If CallerNameLabel.Text = "frmAnsKey" Then
-            ClassSelectionForm.lvwSection.Items.Clear()
+            AnswerKeyForm.ScanListView.Items.Clear()
             For counter As Int16 = 0 To SectionListView.Items.Count - 1
                 If SectionListView.Items(counter).Text.Trim <> "" Then
-                    ClassSelectionForm.lvwSection.Items.Add(SectionListView.Items(counter).Text)
-                    ClassSelectionForm.lvwSection.Items(counter).SubItems.Add(SectionListView.Items(counter).SubItems(1).Text)
+                    AnswerKeyForm.ScanListView.Items.Add(SectionListView.Items(counter).Text)
+                    AnswerKeyForm.ScanListView.Items(counter).SubItems.Add(SectionListView.Items(counter).SubItems(1).Text)
                 End If
             Next counter
-            ClassSelectionForm.lvwSectionKey.Items.Clear()
+            AnswerKeyForm.ResultListView.Items.Clear()
             For counter As Int16 = 0 To SectionGrid.Rows.Count - 1
-                ClassSelectionForm.lvwSectionKey.Items.Add(SectionGrid.Item(0, counter).Value)
-                ClassSelectionForm.lvwSectionKey.Items(counter).SubItems.Add(SectionGrid.Item(1, counter).Value)
+                AnswerKeyForm.ResultListView.Items.Add(SectionGrid.Item(0, counter).Value)
+                AnswerKeyForm.ResultListView.Items(counter).SubItems.Add(SectionGrid.Item(1, counter).Value)
             Next counter
         ElseIf CallerNameLabel.Text = "frmSAnsKey" Then
-            frmSAnsKey.lvwSection.Items.Clear()
+            AnswerKeyForm4.SectionListView.Items.Clear()
             For counter As Int16 = 0 To SectionListView.Items.Count - 1
                 If SectionListView.Items(counter).Text.Trim <> "" Then
-                    frmSAnsKey.lvwSection.Items.Add(SectionListView.Items(counter).Text)
-                    frmSAnsKey.lvwSection.Items(counter).SubItems.Add(SectionListView.Items(counter).SubItems(1).Text)
+                    AnswerKeyForm4.SectionListView.Items.Add(SectionListView.Items(counter).Text)
+                    AnswerKeyForm4.SectionListView.Items(counter).SubItems.Add(SectionListView.Items(counter).SubItems(1).Text)
                 End If
             Next counter
-            frmSAnsKey.lvwSectionKey.Items.Clear()
+            AnswerKeyForm4.QuestionSectionListView.Items.Clear()
             For counter As Int16 = 0 To SectionGrid.Rows.Count - 1
-                frmSAnsKey.lvwSectionKey.Items.Add(SectionGrid.Item(0, counter).Value)
-                frmSAnsKey.lvwSectionKey.Items(counter).SubItems.Add(SectionGrid.Item(1, counter).Value)
+                AnswerKeyForm4.QuestionSectionListView.Items.Add(SectionGrid.Item(0, counter).Value)
+                AnswerKeyForm4.QuestionSectionListView.Items(counter).SubItems.Add(SectionGrid.Item(1, counter).Value)
             Next counter
         End If
     End Sub

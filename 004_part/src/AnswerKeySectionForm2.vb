@@ -102,15 +102,15 @@ Public Class AnswerKeySectionForm2
         ' added.
         If CallerLabel.Text = "frmAnsKey" Then
 
-            For J = 0 To AppForms.Forms.ClassSelectionForm.SectionListView.Items.Count - 1
-                li.Add(AppForms.Forms.ClassSelectionForm.SectionListView.Items(J).Text)
-                li.Item(J).SubItems.Add(AppForms.Forms.ClassSelectionForm.SectionListView.Items(J).SubItems(1).Text)
+            For J = 0 To My.Forms.AnswerKeyForm.ScanListView.Items.Count - 1
+                li.Add(My.Forms.AnswerKeyForm.ScanListView.Items(J).Text)
+                li.Item(J).SubItems.Add(My.Forms.AnswerKeyForm.ScanListView.Items(J).SubItems(1).Text)
             Next
         ElseIf CallerLabel.Text = "frmSAnsKey" Then
 
-            For J = 0 To AppForms.Forms.SummaryAnswerKeyForm.SectionListView.Items.Count - 1
-                li.Add(AppForms.Forms.SummaryAnswerKeyForm.SectionListView.Items(J).Text)
-                li.Item(J).SubItems.Add(AppForms.Forms.SummaryAnswerKeyForm.SectionListView.Items(J).SubItems(1).Text)
+            For J = 0 To My.Forms.AnswerKeyForm4.SectionListView.Items.Count - 1
+                li.Add(My.Forms.AnswerKeyForm4.SectionListView.Items(J).Text)
+                li.Item(J).SubItems.Add(My.Forms.AnswerKeyForm4.SectionListView.Items(J).SubItems(1).Text)
             Next
         Else
             ' The list was cleared above, so this is always true. Both branches below build the
@@ -183,8 +183,8 @@ Public Class AnswerKeySectionForm2
 
         ' Schemes "C" and "V" read the class answer key screen and "S" reads the summary one. Each
         ' takes the question number from sub-item 2 of each answer key row.
-        If ClassInfo.SchemeCD = "C" Or ClassInfo.SchemeCD = "V" Then ''MCQ/Vocab
-            li = AppForms.Forms.ClassSelectionForm.AnswerKeyListView.Items
+        If ClassInfo.ClassType = "C" Or ClassInfo.ClassType = "V" Then ''MCQ/Vocab
+            li = My.Forms.AnswerKeyForm.AnswerListView.Items
 
             For intX = 0 To li.Count - 1
                 ' Val turns non-numeric text into 0. CShort throws if the number exceeds 32767.
@@ -198,8 +198,8 @@ Public Class AnswerKeySectionForm2
             Next
             li = Nothing
 
-        ElseIf ClassInfo.SchemeCD = "S" Then  '----summary
-            li = AppForms.Forms.SummaryAnswerKeyForm.AnswerKeyListView.Items
+        ElseIf ClassInfo.ClassType = "S" Then  '----summary
+            li = My.Forms.AnswerKeyForm4.AnswerKeyListView.Items
 
             For intX = 0 To li.Count - 1
                 intQnoFromx = CShort(Val(li.Item(intX).SubItems(2).Text))
@@ -390,21 +390,21 @@ Public Class AnswerKeySectionForm2
             If CallerLabel.Text = "frmAnsKey" Then
 
                 For intX = 0 To SectionDataGridView.Rows.Count - 1
-                    For intY = 0 To AppForms.Forms.ClassSelectionForm.SectionCommonListView.Items.Count - 1
+                    For intY = 0 To My.Forms.AnswerKeyForm.ResultListView.Items.Count - 1
 
                         ' The inner loop rewrites the same two cells on every pass, so the result
                         ' is that of a single pass.
-                        SectionDataGridView.Item(0, intX).Value = AppForms.Forms.ClassSelectionForm.SectionCommonListView.Items.Item(intX).Text
-                        SectionDataGridView.Item(1, intX).Value = AppForms.Forms.ClassSelectionForm.SectionCommonListView.Items.Item(intX).SubItems(1).Text
+                        SectionDataGridView.Item(0, intX).Value = My.Forms.AnswerKeyForm.ResultListView.Items.Item(intX).Text
+                        SectionDataGridView.Item(1, intX).Value = My.Forms.AnswerKeyForm.ResultListView.Items.Item(intX).SubItems(1).Text
 
                     Next
                 Next
             ElseIf CallerLabel.Text = "frmSAnsKey" Then
 
                 For intX = 0 To SectionDataGridView.Rows.Count - 1
-                    For intY = 0 To AppForms.Forms.SummaryAnswerKeyForm.SectionCommonListView.Items.Count - 1
-                        SectionDataGridView.Item(0, intX).Value = AppForms.Forms.SummaryAnswerKeyForm.SectionCommonListView.Items.Item(intX).Text
-                        SectionDataGridView.Item(1, intX).Value = AppForms.Forms.SummaryAnswerKeyForm.SectionCommonListView.Items.Item(intX).SubItems(1).Text
+                    For intY = 0 To My.Forms.AnswerKeyForm4.QuestionSectionListView.Items.Count - 1
+                        SectionDataGridView.Item(0, intX).Value = My.Forms.AnswerKeyForm4.QuestionSectionListView.Items.Item(intX).Text
+                        SectionDataGridView.Item(1, intX).Value = My.Forms.AnswerKeyForm4.QuestionSectionListView.Items.Item(intX).SubItems(1).Text
                     Next
                 Next
             End If
@@ -685,7 +685,7 @@ Public Class AnswerKeySectionForm2
                     intSSID = Val(Strings.Left(PaperValueLabel.Text, 3))
                     'Updating database
                     ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE ClassType = ? AND SSID = ?", _
-                               strSSNo, strSSName, ClassInfo.SchemeCD, intSSID)
+                               strSSNo, strSSName, ClassInfo.ClassType, intSSID)
 
                     ' Each grid row's column 0 is taken as a question number and its ANSWERKEY row
                     ' gets blank section fields.
@@ -694,8 +694,8 @@ Public Class AnswerKeySectionForm2
                         strQnNo = SectionDataGridView.Item(0, i).Value
                         ExecuteSql("UPDATE ANSWERKEY Set SECID = ?, SECName = ? WHERE ClassType = ? AND SSID = ? AND Yr = ?" & _
                                    " AND StudLevel = ? AND StudClass = ? AND QuestionNo = ?", _
-                                   strSSNo, strSSName, ClassInfo.SchemeCD, intSSID, Val(ClassInfo.Yr), _
-                                   ClassInfo.StudLevel, ClassInfo.StudClass, Val(strQnNo))
+                                   strSSNo, strSSName, ClassInfo.ClassType, intSSID, Val(ClassInfo.SubjectCode), _
+                                   ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(strQnNo))
                     Next i
 
                 End If
@@ -791,8 +791,8 @@ Public Class AnswerKeySectionForm2
         Dim i As Short
         Dim j As Short
 
-        If ClassInfo.SchemeCD = "C" Or ClassInfo.SchemeCD = "V" Then ''MCQ/Vocab
-            With AppForms.Forms.ClassSelectionForm.AnswerKeyListView.Items
+        If ClassInfo.ClassType = "C" Or ClassInfo.ClassType = "V" Then ''MCQ/Vocab
+            With My.Forms.AnswerKeyForm.AnswerListView.Items
 
                 ' Grid row i is matched to answer key item i by position. This holds because
                 ' LoadQuestions built the rows from that list in order.
@@ -817,15 +817,15 @@ Public Class AnswerKeySectionForm2
             End With
 
             ' Widths are reset so the section number and name columns show after the update.
-            AppForms.Forms.ClassSelectionForm.AnswerKeyListView.Columns(0).Width = 65
-            AppForms.Forms.ClassSelectionForm.AnswerKeyListView.Columns(1).Width = 120
+            My.Forms.AnswerKeyForm.AnswerListView.Columns(0).Width = 65
+            My.Forms.AnswerKeyForm.AnswerListView.Columns(1).Width = 120
 
             ' Ticking the caller's checkbox marks its answer key as sectioned. btnCANCEL clears it
             ' when no question has a section.
-            AppForms.Forms.ClassSelectionForm.AssignSectionCheckBox.Checked = True
-            AppForms.Forms.ClassSelectionForm.QuestionTotalLabel.Text = TotalSectionLabel.Text
-        ElseIf ClassInfo.SchemeCD = "S" Then  ''Summary
-            With AppForms.Forms.SummaryAnswerKeyForm.AnswerKeyListView.Items
+            My.Forms.AnswerKeyForm.SectionScoreCheck.Checked = True
+            My.Forms.AnswerKeyForm.ScoreLabel.Text = TotalSectionLabel.Text
+        ElseIf ClassInfo.ClassType = "S" Then  ''Summary
+            With My.Forms.AnswerKeyForm4.AnswerKeyListView.Items
 
                 For i = 0 To SectionDataGridView.Rows.Count - 1
                     strCQNo = SectionDataGridView.Item(0, i).Value
@@ -845,11 +845,11 @@ Public Class AnswerKeySectionForm2
 
             End With
 
-            AppForms.Forms.SummaryAnswerKeyForm.AnswerKeyListView.Columns(0).Width = 65
-            AppForms.Forms.SummaryAnswerKeyForm.AnswerKeyListView.Columns(1).Width = 120
+            My.Forms.AnswerKeyForm4.AnswerKeyListView.Columns(0).Width = 65
+            My.Forms.AnswerKeyForm4.AnswerKeyListView.Columns(1).Width = 120
 
-            AppForms.Forms.SummaryAnswerKeyForm.AssignSectionCheckBox.Checked = True
-            AppForms.Forms.SummaryAnswerKeyForm.QuestionTotalLabel.Text = TotalSectionLabel.Text
+            My.Forms.AnswerKeyForm4.SectionScoreCheckBox.Checked = True
+            My.Forms.AnswerKeyForm4.SectionLabel.Text = TotalSectionLabel.Text
 
         End If
 
@@ -868,7 +868,7 @@ Public Class AnswerKeySectionForm2
         Dim intTest As Short = 0
         Dim strSec As String = ""
         Dim strSecN As String = ""
-        Dim intSC As Integer = ClassInfo.SSID
+        Dim intSC As Integer = ClassInfo.Size
 
         Dim i As Short
         Dim j As Short
@@ -881,25 +881,25 @@ Public Class AnswerKeySectionForm2
         intSubject = Val(Strings.Left(CallerLabel.Text, 3))
         intTest = Val(Strings.Left(Me.PaperValueLabel.Text, 3))
 
-        ' A StudSS of 0 means every checked class. Only scheme "C" is handled there.
-        If ClassInfo.StudSS = 0 Then  'all ss in class
-            If ClassInfo.SchemeCD = "C" Then
-                For i = 0 To AppForms.Forms.ClassSelectionForm.ClassCheckedListBox.Items.Count - 1
+        ' A Flag of 0 means every checked class. Only scheme "C" is handled there.
+        If ClassInfo.Flag = 0 Then  'all ss in class
+            If ClassInfo.ClassType = "C" Then
+                For i = 0 To My.Forms.AnswerKeyForm.SectionCheckedList.Items.Count - 1
 
-                    If AppForms.Forms.ClassSelectionForm.ClassCheckedListBox.GetItemChecked(i) = True Then
+                    If My.Forms.AnswerKeyForm.SectionCheckedList.GetItemChecked(i) = True Then
 
                         strSec = ""
                         strSecN = ""
 
                         ' The class name is the item text from the seventh character on, trimmed.
-                        strStudClass = Mid(AppForms.Forms.ClassSelectionForm.ClassCheckedListBox.Items.Item(i), 7).Trim()
+                        strStudClass = Mid(My.Forms.AnswerKeyForm.SectionCheckedList.Items.Item(i), 7).Trim()
                         intSSID = ScanControl.GetSSID(intSubject, intTest, strStudClass)
                         ' strSec and strSecN are still empty here, so this first update blanks the
                         ' fields.
                         ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE Yr = ? AND ClassType = ?" & _
                                    " AND SSID = ? AND StudLevel = ? AND StudClass = ? AND Subject = ? AND Test = ?", _
-                                   strSec, strSecN, Val(ClassInfo.Yr), ClassInfo.SchemeCD, _
-                                   intSSID, ClassInfo.StudLevel, strStudClass, CStr(intSubject), CStr(intTest))
+                                   strSec, strSecN, Val(ClassInfo.SubjectCode), ClassInfo.ClassType, _
+                                   intSSID, ClassInfo.LevelCode, strStudClass, CStr(intSubject), CStr(intTest))
 
                         ' Builds pipe-terminated lists. For example, sections 1 "Grammar" and 2
                         ' "Reading" give SECID "1|2|" and SECName "Grammar|Reading|".
@@ -917,8 +917,8 @@ Public Class AnswerKeySectionForm2
 
                         ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE Yr = ? AND ClassType = ?" & _
                                    " AND SSID = ? AND StudLevel = ? AND StudClass = ? AND Subject = ? AND Test = ?", _
-                                   strSec, strSecN, Val(ClassInfo.Yr), ClassInfo.SchemeCD, _
-                                   intSSID, ClassInfo.StudLevel, strStudClass, CStr(intSubject), CStr(intTest))
+                                   strSec, strSecN, Val(ClassInfo.SubjectCode), ClassInfo.ClassType, _
+                                   intSSID, ClassInfo.LevelCode, strStudClass, CStr(intSubject), CStr(intTest))
 
                         ' strSec and strSecN are reused here for one question's section number and
                         ' name.
@@ -940,26 +940,26 @@ Public Class AnswerKeySectionForm2
 
                             ExecuteSql("UPDATE ANSWERKEY Set SECID = ?, SECName = ? WHERE ClassType = ? AND SSID = ? AND Yr = ?" & _
                                        " AND StudLevel = ? AND StudClass = ? AND QuestionNo = ?", _
-                                       strSec, strSecN, ClassInfo.SchemeCD, intSSID, Val(ClassInfo.Yr), _
-                                       ClassInfo.StudLevel, strStudClass, Val(strCQNo))
+                                       strSec, strSecN, ClassInfo.ClassType, intSSID, Val(ClassInfo.SubjectCode), _
+                                       ClassInfo.LevelCode, strStudClass, Val(strCQNo))
                         Next j
                     End If
                 Next i
-                AppForms.Forms.ClassSelectionForm.QuestionTotalLabel.Text = TotalSectionLabel.Text
+                My.Forms.AnswerKeyForm.ScoreLabel.Text = TotalSectionLabel.Text
             End If
         Else  'single ss in class
             ' The single-session path uses ClassInfo.SSID directly. Only scheme "C" also filters
             ' by class, subject and test.
             strSec = ""
             strSecN = ""
-            If ClassInfo.SchemeCD = "C" Then
+            If ClassInfo.ClassType = "C" Then
                 ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE Yr = ? AND ClassType = ?" & _
                            " AND SSID = ? AND StudLevel = ? AND StudClass = ? AND Subject = ? AND Test = ?", _
-                           strSec, strSecN, Val(ClassInfo.Yr), ClassInfo.SchemeCD, _
-                           intSC, ClassInfo.StudLevel, ClassInfo.StudClass, CStr(intSubject), CStr(intTest))
+                           strSec, strSecN, Val(ClassInfo.SubjectCode), ClassInfo.ClassType, _
+                           intSC, ClassInfo.LevelCode, ClassInfo.StdSuffix, CStr(intSubject), CStr(intTest))
             Else
                 ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE Yr = ? AND ClassType = ? AND SSID = ?", _
-                           strSec, strSecN, Val(ClassInfo.Yr), ClassInfo.SchemeCD, intSC)
+                           strSec, strSecN, Val(ClassInfo.SubjectCode), ClassInfo.ClassType, intSC)
             End If
             For j = 0 To SectionListView.Items.Count - 1
                 If SectionListView.Items.Item(j).Text.Trim() <> "" Then
@@ -971,14 +971,14 @@ Public Class AnswerKeySectionForm2
                 End If
             Next j
 
-            If ClassInfo.SchemeCD = "C" Then
+            If ClassInfo.ClassType = "C" Then
                 ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE Yr = ? AND ClassType = ?" & _
                            " AND SSID = ? AND StudLevel = ? AND StudClass = ? AND Subject = ? AND Test = ?", _
-                           strSec, strSecN, Val(ClassInfo.Yr), ClassInfo.SchemeCD, _
-                           intSC, ClassInfo.StudLevel, ClassInfo.StudClass, CStr(intSubject), CStr(intTest))
+                           strSec, strSecN, Val(ClassInfo.SubjectCode), ClassInfo.ClassType, _
+                           intSC, ClassInfo.LevelCode, ClassInfo.StdSuffix, CStr(intSubject), CStr(intTest))
             Else
                 ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE Yr = ? AND ClassType = ? AND SSID = ?", _
-                           strSec, strSecN, Val(ClassInfo.Yr), ClassInfo.SchemeCD, intSC)
+                           strSec, strSecN, Val(ClassInfo.SubjectCode), ClassInfo.ClassType, intSC)
             End If
 
             For j = 0 To SectionDataGridView.Rows.Count - 1
@@ -994,27 +994,27 @@ Public Class AnswerKeySectionForm2
                     End If
                 Next k
                 ' The ANSWERKEY filter depends on the scheme. Only "C" includes StudClass.
-                If ClassInfo.SchemeCD = "C" Then
+                If ClassInfo.ClassType = "C" Then
                     ExecuteSql("UPDATE ANSWERKEY Set SECID = ?, SECName = ? WHERE ClassType = ? AND SSID = ? AND Yr = ?" & _
                                " AND StudLevel = ? AND StudClass = ? AND QuestionNo = ?", _
-                               strSec, strSecN, ClassInfo.SchemeCD, intSC, Val(ClassInfo.Yr), _
-                               ClassInfo.StudLevel, ClassInfo.StudClass, Val(strCQNo))
+                               strSec, strSecN, ClassInfo.ClassType, intSC, Val(ClassInfo.SubjectCode), _
+                               ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(strCQNo))
 
-                    AppForms.Forms.ClassSelectionForm.QuestionTotalLabel.Text = TotalSectionLabel.Text
-                ElseIf ClassInfo.SchemeCD = "S" Then
+                    My.Forms.AnswerKeyForm.ScoreLabel.Text = TotalSectionLabel.Text
+                ElseIf ClassInfo.ClassType = "S" Then
                     ExecuteSql("UPDATE ANSWERKEY Set SECID = ?, SECName = ? WHERE ClassType = ? AND SSID = ? AND Yr = ?" & _
                                " AND StudLevel = ? AND QuestionNo = ?", _
-                               strSec, strSecN, ClassInfo.SchemeCD, intSC, Val(ClassInfo.Yr), _
-                               ClassInfo.StudLevel, Val(strCQNo))
+                               strSec, strSecN, ClassInfo.ClassType, intSC, Val(ClassInfo.SubjectCode), _
+                               ClassInfo.LevelCode, Val(strCQNo))
 
-                    AppForms.Forms.SummaryAnswerKeyForm.QuestionTotalLabel.Text = TotalSectionLabel.Text
+                    My.Forms.AnswerKeyForm4.SectionLabel.Text = TotalSectionLabel.Text
                 Else
                     ExecuteSql("UPDATE ANSWERKEY Set SECID = ?, SECName = ? WHERE ClassType = ? AND SSID = ? AND Yr = ?" & _
                                " AND StudLevel = ?  AND QuestionNo = ?", _
-                               strSec, strSecN, ClassInfo.SchemeCD, intSC, Val(ClassInfo.Yr), _
-                               ClassInfo.StudLevel, Val(strCQNo))
+                               strSec, strSecN, ClassInfo.ClassType, intSC, Val(ClassInfo.SubjectCode), _
+                               ClassInfo.LevelCode, Val(strCQNo))
 
-                    AppForms.Forms.ClassSelectionForm.QuestionTotalLabel.Text = TotalSectionLabel.Text
+                    My.Forms.AnswerKeyForm.ScoreLabel.Text = TotalSectionLabel.Text
                 End If
             Next j
         End If
@@ -1163,8 +1163,8 @@ Public Class AnswerKeySectionForm2
         If CallerLabel.Text = "frmAnsKey" Then
 
             ' ensure all qns already assign sect
-            For i = 0 To AppForms.Forms.ClassSelectionForm.AnswerKeyListView.Items.Count - 1
-                If AppForms.Forms.ClassSelectionForm.AnswerKeyListView.Items.Item(i).SubItems(1).Text <> "" Then
+            For i = 0 To My.Forms.AnswerKeyForm.AnswerListView.Items.Count - 1
+                If My.Forms.AnswerKeyForm.AnswerListView.Items.Item(i).SubItems(1).Text <> "" Then
                     strTemp = "Y"
                     Exit For
                 End If
@@ -1173,29 +1173,29 @@ Public Class AnswerKeySectionForm2
             ' "Y" was set when at least one question had a section, so the caller's section state
             ' is left as it was.
             If strTemp = "" Then
-                AppForms.Forms.ClassSelectionForm.AssignSectionCheckBox.Checked = False
-                AppForms.Forms.ClassSelectionForm.SectionScoreLabel.Visible = False
-                AppForms.Forms.ClassSelectionForm.QuestionTotalLabel.Visible = False
-                AppForms.Forms.ClassSelectionForm.SectionListView.Items.Clear()
-                AppForms.Forms.ClassSelectionForm.SectionCommonListView.Items.Clear()
+                My.Forms.AnswerKeyForm.SectionScoreCheck.Checked = False
+                My.Forms.AnswerKeyForm.SectionScoreButton.Visible = False
+                My.Forms.AnswerKeyForm.ScoreLabel.Visible = False
+                My.Forms.AnswerKeyForm.ScanListView.Items.Clear()
+                My.Forms.AnswerKeyForm.ResultListView.Items.Clear()
             End If
 
         ElseIf CallerLabel.Text = "frmSAnsKey" Then
 
             ' ensure all qns already assign sect
-            For i = 0 To AppForms.Forms.SummaryAnswerKeyForm.AnswerKeyListView.Items.Count - 1
-                If AppForms.Forms.SummaryAnswerKeyForm.AnswerKeyListView.Items.Item(i).SubItems(1).Text <> "" Then
+            For i = 0 To My.Forms.AnswerKeyForm4.AnswerKeyListView.Items.Count - 1
+                If My.Forms.AnswerKeyForm4.AnswerKeyListView.Items.Item(i).SubItems(1).Text <> "" Then
                     strTemp = "Y"
                     Exit For
                 End If
             Next
 
             If strTemp = "" Then
-                AppForms.Forms.SummaryAnswerKeyForm.AssignSectionCheckBox.Checked = False
-                AppForms.Forms.SummaryAnswerKeyForm.SectionScoreLabel.Visible = False
-                AppForms.Forms.SummaryAnswerKeyForm.QuestionTotalLabel.Visible = False
-                AppForms.Forms.SummaryAnswerKeyForm.SectionListView.Items.Clear()
-                AppForms.Forms.SummaryAnswerKeyForm.SectionCommonListView.Items.Clear()
+                My.Forms.AnswerKeyForm4.SectionScoreCheckBox.Checked = False
+                My.Forms.AnswerKeyForm4.SectionScoreButton.Visible = False
+                My.Forms.AnswerKeyForm4.SectionLabel.Visible = False
+                My.Forms.AnswerKeyForm4.SectionListView.Items.Clear()
+                My.Forms.AnswerKeyForm4.QuestionSectionListView.Items.Clear()
             End If
         End If
 
@@ -1338,37 +1338,37 @@ Public Class AnswerKeySectionForm2
     Private Sub CopyAKeySectionData()
         If CallerLabel.Text = "frmAnsKey" Then
 
-            AppForms.Forms.ClassSelectionForm.SectionListView.Items.Clear()
+            My.Forms.AnswerKeyForm.ScanListView.Items.Clear()
             For intCTR As Short = 0 To SectionListView.Items.Count - 1
                 If SectionListView.Items.Item(intCTR).Text.Trim() <> "" Then
-                    AppForms.Forms.ClassSelectionForm.SectionListView.Items.Add(SectionListView.Items.Item(intCTR).Text)
-                    AppForms.Forms.ClassSelectionForm.SectionListView.Items(intCTR).SubItems.Add(SectionListView.Items.Item(intCTR).SubItems(1).Text)
+                    My.Forms.AnswerKeyForm.ScanListView.Items.Add(SectionListView.Items.Item(intCTR).Text)
+                    My.Forms.AnswerKeyForm.ScanListView.Items(intCTR).SubItems.Add(SectionListView.Items.Item(intCTR).SubItems(1).Text)
                 End If
             Next
 
-            AppForms.Forms.ClassSelectionForm.SectionCommonListView.Items.Clear()
+            My.Forms.AnswerKeyForm.ResultListView.Items.Clear()
             ' Each grid row becomes one SectionCommonListView item: the question number, then its
             ' section.
             For intX As Short = 0 To SectionDataGridView.Rows.Count - 1
-                AppForms.Forms.ClassSelectionForm.SectionCommonListView.Items.Add(SectionDataGridView.Item(0, intX).Value)
-                AppForms.Forms.ClassSelectionForm.SectionCommonListView.Items(intX).SubItems.Add(SectionDataGridView.Item(1, intX).Value)
+                My.Forms.AnswerKeyForm.ResultListView.Items.Add(SectionDataGridView.Item(0, intX).Value)
+                My.Forms.AnswerKeyForm.ResultListView.Items(intX).SubItems.Add(SectionDataGridView.Item(1, intX).Value)
             Next
 
         ElseIf CallerLabel.Text = "frmSAnsKey" Then
 
-            AppForms.Forms.SummaryAnswerKeyForm.SectionListView.Items.Clear()
+            My.Forms.AnswerKeyForm4.SectionListView.Items.Clear()
             For intCTR As Short = 0 To SectionListView.Items.Count - 1
                 If SectionListView.Items.Item(intCTR).Text.Trim() <> "" Then
-                    AppForms.Forms.SummaryAnswerKeyForm.SectionListView.Items.Add(SectionListView.Items.Item(intCTR).Text)
-                    AppForms.Forms.SummaryAnswerKeyForm.SectionListView.Items(intCTR).SubItems.Add(SectionListView.Items.Item(intCTR).SubItems(1).Text)
+                    My.Forms.AnswerKeyForm4.SectionListView.Items.Add(SectionListView.Items.Item(intCTR).Text)
+                    My.Forms.AnswerKeyForm4.SectionListView.Items(intCTR).SubItems.Add(SectionListView.Items.Item(intCTR).SubItems(1).Text)
                 End If
             Next
 
-            AppForms.Forms.SummaryAnswerKeyForm.SectionCommonListView.Items.Clear()
+            My.Forms.AnswerKeyForm4.QuestionSectionListView.Items.Clear()
             For intX As Short = 0 To SectionDataGridView.Rows.Count - 1
 
-                AppForms.Forms.SummaryAnswerKeyForm.SectionCommonListView.Items.Add(SectionDataGridView.Item(0, intX).Value)
-                AppForms.Forms.SummaryAnswerKeyForm.SectionCommonListView.Items(intX).SubItems.Add(SectionDataGridView.Item(1, intX).Value)
+                My.Forms.AnswerKeyForm4.QuestionSectionListView.Items.Add(SectionDataGridView.Item(0, intX).Value)
+                My.Forms.AnswerKeyForm4.QuestionSectionListView.Items(intX).SubItems.Add(SectionDataGridView.Item(1, intX).Value)
 
             Next
 

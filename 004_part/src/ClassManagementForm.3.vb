@@ -47,25 +47,25 @@ Partial Public Class ClassManagementForm
                     KeyFound = Split(Settings.ExistingKeys(i), "|", -1, CompareMethod.Text)
                     ' The scan stops at row 16000 or at the first empty register number, whichever
                     ' comes first.
-                    For row As Integer = MainModule.Settings.StartRow To 16000
+                    For row As Integer = MainModule.Settings.ImpStartIdx To 16000
                         If Not UseCellReferences Then
                             sRegno = RegisterNoCells(row)
                             sStudentName = StudentNameCells(row)
                             sClass = ClassCells(row)
-                            If MainModule.Settings.NricColumn.Trim <> "" Then
+                            If MainModule.Settings.StudIdIdx.Trim <> "" Then
                                 sNRIC = NricCells(row)
                             End If
                         Else
 
                             ' The text after the first "|" in the setting is used as a column
                             ' letter, so a value ending "|C" read at row 12 becomes C12.
-                            sRegno = cb.ReadCell(MainModule.Settings.RegNo.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                            sRegno = cb.ReadCell(MainModule.Settings.RegNoIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
 
 
-                            sStudentName = cb.ReadCell(MainModule.Settings.StudentName.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
-                            sClass = cb.ReadCell(MainModule.Settings.Class.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
-                            If MainModule.Settings.NricColumn.Trim <> "" Then
-                                sNRIC = cb.ReadCell(MainModule.Settings.NricColumn.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                            sStudentName = cb.ReadCell(MainModule.Settings.StudNameIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                            sClass = cb.ReadCell(MainModule.Settings.StudClassIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                            If MainModule.Settings.StudIdIdx.Trim <> "" Then
+                                sNRIC = cb.ReadCell(MainModule.Settings.StudIdIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
                             End If
                         End If
                         ' "4-Blue" becomes "Blue"; a class with no dash or more than one dash is
@@ -81,7 +81,7 @@ Partial Public Class ClassManagementForm
 
                             ' Shortening happens after FoundDuplicate, so the lookup sees the full
                             ' value and result stores the last four characters.
-                            If MainModule.Settings.RemoveVerticalBaret Then
+                            If MainModule.Settings.TrimNric Then
                                 sNRIC = Microsoft.VisualBasic.Right(sNRIC, 4).Trim
                             End If
 
@@ -154,23 +154,23 @@ Partial Public Class ClassManagementForm
                     inputline = st.ReadLine
                     If inputline <> "" Then
                         With Settings
-                            If .FileType = "T" Then
+                            If .FormatType = "T" Then
                                 ' Split returns a new array, so a non-empty line with fewer than
                                 ' six fields throws here. The text branch has no Catch.
                                 itemvalue = Microsoft.VisualBasic.Split(inputline, vbTab, -1, CompareMethod.Text)
-                            ElseIf .FileType = "D" Then
-                                itemvalue = Microsoft.VisualBasic.Split(inputline, .Delimeted, -1, CompareMethod.Text)
-                            ElseIf .FileType = "F" Then
+                            ElseIf .FormatType = "D" Then
+                                itemvalue = Microsoft.VisualBasic.Split(inputline, .Delimiter, -1, CompareMethod.Text)
+                            ElseIf .FormatType = "F" Then
                                 ' Each fixed-width setting is read as "start-length" and must
                                 ' contain a "-"; "11-8" takes 8 characters starting at column 11.
                                 ' In this layout field 0 becomes the NRIC and field 5 the register
                                 ' number.
-                                itemvalue(0) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileRegNum, InStr(.FileRegNum, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileRegNum, Len(.FileRegNum) - InStr(.FileRegNum, "-", CompareMethod.Text))))
-                                itemvalue(1) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSName, InStr(.FileSName, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSName, Len(.FileSName) - InStr(.FileSName, "-", CompareMethod.Text))))
-                                itemvalue(2) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSYr, InStr(.FileSYr, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSYr, Len(.FileSYr) - InStr(.FileSYr, "-", CompareMethod.Text))))
-                                itemvalue(3) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSLevel, InStr(.FileSLevel, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSLevel, Len(.FileSLevel) - InStr(.FileSLevel, "-", CompareMethod.Text))))
-                                itemvalue(4) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSClass, InStr(.FileSClass, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSClass, Len(.FileSClass) - InStr(.FileSClass, "-", CompareMethod.Text))))
-                                itemvalue(5) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.FileSIndexNo, InStr(.FileSIndexNo, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSIndexNo, Len(.FileSIndexNo) - InStr(.FileSIndexNo, "-", CompareMethod.Text))))
+                                itemvalue(0) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.NRIC, InStr(.NRIC, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.NRIC, Len(.NRIC) - InStr(.NRIC, "-", CompareMethod.Text))))
+                                itemvalue(1) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.StudName, InStr(.StudName, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.StudName, Len(.StudName) - InStr(.StudName, "-", CompareMethod.Text))))
+                                itemvalue(2) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.Yr, InStr(.Yr, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.Yr, Len(.Yr) - InStr(.Yr, "-", CompareMethod.Text))))
+                                itemvalue(3) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.StudLevel, InStr(.StudLevel, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.StudLevel, Len(.StudLevel) - InStr(.StudLevel, "-", CompareMethod.Text))))
+                                itemvalue(4) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.StudClass, InStr(.StudClass, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.StudClass, Len(.StudClass) - InStr(.StudClass, "-", CompareMethod.Text))))
+                                itemvalue(5) = Mid$(inputline, Val(Microsoft.VisualBasic.Left(.RegNo, InStr(.RegNo, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.RegNo, Len(.RegNo) - InStr(.RegNo, "-", CompareMethod.Text))))
                             End If
                         End With
                         ' Field order: 0 NRIC, 1 name, 2 year, 3 level, 4 class, 5 register
@@ -185,7 +185,7 @@ Partial Public Class ClassManagementForm
 
                             line1 = FoundDuplicate(result, sRegno, sNRIC, sStudentName)
 
-                            If MainModule.Settings.RemoveVerticalBaret Then
+                            If MainModule.Settings.TrimNric Then
                                 sNRIC = Microsoft.VisualBasic.Right(sNRIC, 4).Trim
                             End If
 
@@ -259,25 +259,25 @@ Partial Public Class ClassManagementForm
                 datastudiv = cb.ReadCell("A5").Split(":")(1).ToString.Trim.ToUpper
 
 
-                For row As Int32 = MainModule.Settings.StartRow To 16000
+                For row As Int32 = MainModule.Settings.ImpStartIdx To 16000
 
 
                     If Not UseCellReferences Then
                         dataregNo = RegisterNoCells(row)
                         datastudentName = StudentNameCells(row)
                         datacla = ClassCells(row)
-                        If MainModule.Settings.NricColumn.Trim <> "" Then
+                        If MainModule.Settings.StudIdIdx.Trim <> "" Then
                             dataNRIC = NricCells(row)
                         End If
 
                     Else
 
-                        dataregNo = cb.ReadCell(MainModule.Settings.RegNo.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                        dataregNo = cb.ReadCell(MainModule.Settings.RegNoIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
 
-                        datastudentName = cb.ReadCell(MainModule.Settings.StudentName.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
-                        datacla = cb.ReadCell(MainModule.Settings.Class.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
-                        If MainModule.Settings.NricColumn.Trim <> "" Then
-                            dataNRIC = cb.ReadCell(MainModule.Settings.NricColumn.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                        datastudentName = cb.ReadCell(MainModule.Settings.StudNameIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                        datacla = cb.ReadCell(MainModule.Settings.StudClassIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                        If MainModule.Settings.StudIdIdx.Trim <> "" Then
+                            dataNRIC = cb.ReadCell(MainModule.Settings.StudIdIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
                         End If
                     End If
                     If datacla.Split("-"c).Count > 1 Then
@@ -285,7 +285,7 @@ Partial Public Class ClassManagementForm
                     End If
                     ' Shortening happens before the stop check and insert, so only the last four
                     ' characters are stored.
-                    If MainModule.Settings.RemoveVerticalBaret Then dataNRIC = Microsoft.VisualBasic.Right(dataNRIC, 4).Trim
+                    If MainModule.Settings.TrimNric Then dataNRIC = Microsoft.VisualBasic.Right(dataNRIC, 4).Trim
                     ' This stops at the first row missing register number, name or class.
                     ' ValidateDuplicate stops only on an empty register number.
                     If Not (dataregNo.Trim <> "" And datastudentName.Trim <> "" And datacla.Trim <> "") Then Exit For
@@ -333,17 +333,17 @@ Partial Public Class ClassManagementForm
                     If InputLine <> "" Then
 
                         With Settings
-                            If .FileType = "T" Then
+                            If .FormatType = "T" Then
                                 ItemValue = Microsoft.VisualBasic.Split(InputLine, vbTab, -1, CompareMethod.Text)
-                            ElseIf .FileType = "D" Then
-                                ItemValue = Microsoft.VisualBasic.Split(InputLine, .Delimeted, -1, CompareMethod.Text)
-                            ElseIf .FileType = "F" Then
-                                ItemValue(0) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileRegNum, InStr(.FileRegNum, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileRegNum, Len(.FileRegNum) - InStr(.FileRegNum, "-", CompareMethod.Text))))
-                                ItemValue(1) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSName, InStr(.FileSName, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSName, Len(.FileSName) - InStr(.FileSName, "-", CompareMethod.Text))))
-                                ItemValue(2) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSYr, InStr(.FileSYr, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSYr, Len(.FileSYr) - InStr(.FileSYr, "-", CompareMethod.Text))))
-                                ItemValue(3) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSLevel, InStr(.FileSLevel, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSLevel, Len(.FileSLevel) - InStr(.FileSLevel, "-", CompareMethod.Text))))
-                                ItemValue(4) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSClass, InStr(.FileSClass, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSClass, Len(.FileSClass) - InStr(.FileSClass, "-", CompareMethod.Text))))
-                                ItemValue(5) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.FileSIndexNo, InStr(.FileSIndexNo, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.FileSIndexNo, Len(.FileSIndexNo) - InStr(.FileSIndexNo, "-", CompareMethod.Text))))
+                            ElseIf .FormatType = "D" Then
+                                ItemValue = Microsoft.VisualBasic.Split(InputLine, .Delimiter, -1, CompareMethod.Text)
+                            ElseIf .FormatType = "F" Then
+                                ItemValue(0) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.NRIC, InStr(.NRIC, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.NRIC, Len(.NRIC) - InStr(.NRIC, "-", CompareMethod.Text))))
+                                ItemValue(1) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.StudName, InStr(.StudName, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.StudName, Len(.StudName) - InStr(.StudName, "-", CompareMethod.Text))))
+                                ItemValue(2) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.Yr, InStr(.Yr, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.Yr, Len(.Yr) - InStr(.Yr, "-", CompareMethod.Text))))
+                                ItemValue(3) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.StudLevel, InStr(.StudLevel, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.StudLevel, Len(.StudLevel) - InStr(.StudLevel, "-", CompareMethod.Text))))
+                                ItemValue(4) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.StudClass, InStr(.StudClass, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.StudClass, Len(.StudClass) - InStr(.StudClass, "-", CompareMethod.Text))))
+                                ItemValue(5) = Mid$(InputLine, Val(Microsoft.VisualBasic.Left(.RegNo, InStr(.RegNo, "-", CompareMethod.Text) - 1)), Val(Microsoft.VisualBasic.Right(.RegNo, Len(.RegNo) - InStr(.RegNo, "-", CompareMethod.Text))))
                             End If
                         End With
                         datayear = ItemValue(2).Trim
@@ -354,7 +354,7 @@ Partial Public Class ClassManagementForm
                         dataIndexNo = ""
                         datastudentName = ItemValue(1).Trim
                         ' As in the Excel branch, the NRIC is shortened before the insert.
-                        If MainModule.Settings.RemoveVerticalBaret Then
+                        If MainModule.Settings.TrimNric Then
                             dataNRIC = Microsoft.VisualBasic.Right(dataNRIC, 4).Trim
                         End If
 

@@ -26,7 +26,7 @@ Partial Public Class ClassManagementForm
             'User Config to filter Student Level of Class
             If RunQuery(rsTemp, "SELECT DISTINCT StudLevel FROM STUDCLASS WHERE ClassType = 'C' AND Yr = " & Val(YearChoiceListBox.Text) & " ORDER BY StudLevel") Then
                 Do While rsTemp.EOF = False
-                    .Add(New TreeNode(MainModule.Settings.levelterm & " " & rsTemp.Fields(0).Value, 0, 0))
+                    .Add(New TreeNode(MainModule.Settings.SchoolLevelPrefix & " " & rsTemp.Fields(0).Value, 0, 0))
                     .Item(.Count - 1).ForeColor = System.Drawing.Color.BlueViolet
                     rsTemp.MoveNext()
                 Loop
@@ -34,7 +34,7 @@ Partial Public Class ClassManagementForm
 
             .Add(New TreeNode("Virtual", 0, 0))
             .Item(.Count - 1).ForeColor = System.Drawing.Color.DarkRed
-            If Not MainModule.Settings.acs = 1 Then
+            If Not MainModule.Settings.ClassMode = 1 Then
                 .Add(New TreeNode("Enhanced Virtual", 0, 0))
                 .Item(.Count - 1).ForeColor = System.Drawing.Color.DarkOrange
             End If
@@ -46,10 +46,10 @@ Partial Public Class ClassManagementForm
             rsTemp = New ADODB.Recordset
             ' Quotes are doubled so a level or class name with an apostrophe stays inside the SQL
             ' literal.
-            If RunQuery(rsTemp, "SELECT DISTINCT StudClass FROM STUDCLASS WHERE ClassType = 'C' AND Yr = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(j).Text, MainModule.Settings.levelterm.Trim.Length + 1).Trim, "'", "''") & "' ORDER BY StudClass") Then
+            If RunQuery(rsTemp, "SELECT DISTINCT StudClass FROM STUDCLASS WHERE ClassType = 'C' AND Yr = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(j).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim, "'", "''") & "' ORDER BY StudClass") Then
                 Do While rsTemp.EOF = False
                     With NodeTreeView.Nodes(j).Nodes
-                        .Add(New TreeNode(MainModule.Settings.classterm & "-" & rsTemp.Fields(0).Value, 8, 8))
+                        .Add(New TreeNode(MainModule.Settings.SchoolClassPrefix & "-" & rsTemp.Fields(0).Value, 8, 8))
                         .Item(.Count - 1).EnsureVisible()
                     End With
                     rsTemp.MoveNext()
@@ -62,18 +62,18 @@ Partial Public Class ClassManagementForm
             For i As Integer = 0 To NodeTreeView.Nodes(k).Nodes.Count - 1
                 rsTemp = New ADODB.Recordset
                 'User Config to filter subject and Test 
-                If MainModule.ClassInfo.sbjDefine = 0 And MainModule.ClassInfo.TestDefine = 0 Then
+                If MainModule.ClassInfo.Index = 0 And MainModule.ClassInfo.Offset = 0 Then
                     ' The level is the root text after the level term, and the class is the child
                     ' text after its first hyphen. For example, "Form 3" gives 3 and "Class-2A"
-                    ' gives 2A. Changing the node text built above, or a hyphen inside classterm,
+                    ' gives 2A. Changing the node text built above, or a hyphen inside SchoolClassPrefix,
                     ' breaks these matches.
-                    strSQL = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION WHERE ClassType = 'C' AND YR = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(k).Text, MainModule.Settings.levelterm.Trim.Length + 1).Trim, "'", "''") & "' AND StudClass = '" & Replace(Mid(NodeTreeView.Nodes(k).Nodes(i).Text, InStr(NodeTreeView.Nodes(k).Nodes(i).Text, "-", vbTextCompare) + 1).Trim, "'", "''") & "' ORDER BY Subject,Test,SSID"
-                ElseIf MainModule.ClassInfo.sbjDefine > 0 And MainModule.ClassInfo.TestDefine > 0 Then
-                    strSQL = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION WHERE ClassType = 'C' AND YR = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(k).Text, MainModule.Settings.levelterm.Trim.Length + 1).Trim, "'", "''") & "' AND StudClass = '" & Replace(Mid(NodeTreeView.Nodes(k).Nodes(i).Text, InStr(NodeTreeView.Nodes(k).Nodes(i).Text, "-", vbTextCompare) + 1).Trim, "'", "''") & "' AND Subject = '" & MainModule.ClassInfo.sbjDefine & "' AND Test = '" & MainModule.ClassInfo.TestDefine & "' ORDER BY Subject,Test,SSID"
-                ElseIf MainModule.ClassInfo.sbjDefine = 0 And MainModule.ClassInfo.TestDefine > 0 Then
-                    strSQL = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION WHERE ClassType = 'C' AND YR = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(k).Text, MainModule.Settings.levelterm.Trim.Length + 1).Trim, "'", "''") & "' AND StudClass = '" & Replace(Mid(NodeTreeView.Nodes(k).Nodes(i).Text, InStr(NodeTreeView.Nodes(k).Nodes(i).Text, "-", vbTextCompare) + 1).Trim, "'", "''") & "' AND Test = '" & MainModule.ClassInfo.TestDefine & "' ORDER BY Subject,Test,SSID"
-                ElseIf MainModule.ClassInfo.sbjDefine > 0 And MainModule.ClassInfo.TestDefine = 0 Then
-                    strSQL = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION WHERE ClassType = 'C' AND YR = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(k).Text, MainModule.Settings.levelterm.Trim.Length + 1).Trim, "'", "''") & "' AND StudClass = '" & Replace(Mid(NodeTreeView.Nodes(k).Nodes(i).Text, InStr(NodeTreeView.Nodes(k).Nodes(i).Text, "-", vbTextCompare) + 1).Trim, "'", "''") & "' AND Subject = '" & MainModule.ClassInfo.sbjDefine & "' ORDER BY Subject,Test,SSID"
+                    strSQL = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION WHERE ClassType = 'C' AND YR = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(k).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim, "'", "''") & "' AND StudClass = '" & Replace(Mid(NodeTreeView.Nodes(k).Nodes(i).Text, InStr(NodeTreeView.Nodes(k).Nodes(i).Text, "-", vbTextCompare) + 1).Trim, "'", "''") & "' ORDER BY Subject,Test,SSID"
+                ElseIf MainModule.ClassInfo.Index > 0 And MainModule.ClassInfo.Offset > 0 Then
+                    strSQL = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION WHERE ClassType = 'C' AND YR = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(k).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim, "'", "''") & "' AND StudClass = '" & Replace(Mid(NodeTreeView.Nodes(k).Nodes(i).Text, InStr(NodeTreeView.Nodes(k).Nodes(i).Text, "-", vbTextCompare) + 1).Trim, "'", "''") & "' AND Subject = '" & MainModule.ClassInfo.Index & "' AND Test = '" & MainModule.ClassInfo.Offset & "' ORDER BY Subject,Test,SSID"
+                ElseIf MainModule.ClassInfo.Index = 0 And MainModule.ClassInfo.Offset > 0 Then
+                    strSQL = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION WHERE ClassType = 'C' AND YR = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(k).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim, "'", "''") & "' AND StudClass = '" & Replace(Mid(NodeTreeView.Nodes(k).Nodes(i).Text, InStr(NodeTreeView.Nodes(k).Nodes(i).Text, "-", vbTextCompare) + 1).Trim, "'", "''") & "' AND Test = '" & MainModule.ClassInfo.Offset & "' ORDER BY Subject,Test,SSID"
+                ElseIf MainModule.ClassInfo.Index > 0 And MainModule.ClassInfo.Offset = 0 Then
+                    strSQL = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION WHERE ClassType = 'C' AND YR = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(k).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim, "'", "''") & "' AND StudClass = '" & Replace(Mid(NodeTreeView.Nodes(k).Nodes(i).Text, InStr(NodeTreeView.Nodes(k).Nodes(i).Text, "-", vbTextCompare) + 1).Trim, "'", "''") & "' AND Subject = '" & MainModule.ClassInfo.Index & "' ORDER BY Subject,Test,SSID"
                 End If
                 If RunQuery(rsTemp, strSQL) Then
                     Do While rsTemp.EOF = False
@@ -102,7 +102,7 @@ Partial Public Class ClassManagementForm
             Do While rsTemp.EOF = False
                 ' With acs = 1 there is no Enhanced Virtual root, so Virtual is the last root.
                 ' Otherwise it is second to last.
-                If MainModule.Settings.acs = 1 Then
+                If MainModule.Settings.ClassMode = 1 Then
                     With NodeTreeView.Nodes(NodeTreeView.Nodes.Count - 1).Nodes
                         If MainModule.ScanControl.ScanDataExist(CShort(rsTemp.Fields(0).Value), YearChoiceListBox.Text, "V", "", "V") = True Then
                             .Add(New TreeNode(Format(rsTemp.Fields(0).Value, "000") & "-" & rsTemp.Fields(1).Value, 2, 4))
@@ -135,7 +135,7 @@ Partial Public Class ClassManagementForm
                 With NodeTreeView.Nodes(NodeTreeView.Nodes.Count - 1).Nodes
                     ' Image 8 is the same as for class nodes. The click handler tells these apart
                     ' by their parent's text.
-                    .Add(New TreeNode(MainModule.Settings.levelterm & " " & rsTemp.Fields(0).Value, 8, 8))
+                    .Add(New TreeNode(MainModule.Settings.SchoolLevelPrefix & " " & rsTemp.Fields(0).Value, 8, 8))
                     .Item(.Count - 1).ForeColor = System.Drawing.Color.BlueViolet
                 End With
                 rsTemp.MoveNext()
@@ -145,7 +145,7 @@ Partial Public Class ClassManagementForm
 
         For j As Integer = 0 To NodeTreeView.Nodes(NodeTreeView.Nodes.Count - 1).Nodes.Count - 1
             rsTemp = New ADODB.Recordset
-            If RunQuery(rsTemp, "SELECT SSID,VirtualClassName FROM TSESSION WHERE ClassType = 'S' AND Yr = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(NodeTreeView.Nodes.Count - 1).Nodes(j).Text, MainModule.Settings.levelterm.Trim.Length + 1).Trim, "'", "''") & "' ORDER BY SSID") Then
+            If RunQuery(rsTemp, "SELECT SSID,VirtualClassName FROM TSESSION WHERE ClassType = 'S' AND Yr = " & Val(YearChoiceListBox.Text) & " AND StudLevel = '" & Replace(Mid(NodeTreeView.Nodes(NodeTreeView.Nodes.Count - 1).Nodes(j).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim, "'", "''") & "' ORDER BY SSID") Then
                 Do While rsTemp.EOF = False
                     With NodeTreeView.Nodes(NodeTreeView.Nodes.Count - 1).Nodes(j).Nodes
                         If MainModule.ScanControl.ScanDataExist(CShort(rsTemp.Fields(0).Value), YearChoiceListBox.Text, "S", "", "S") = True Then
@@ -172,7 +172,7 @@ Partial Public Class ClassManagementForm
     End Sub
 
     ' Untuk collapse node
-    Private Sub btnCollapse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCollapse.Click
+    Private Sub btnCollapse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CollapseButton.Click
         LogMessage("CM: btnCollapse~")
         CollapseNodes()
     End Sub
@@ -201,7 +201,7 @@ Partial Public Class ClassManagementForm
     End Sub
 
     ' Untuk buka node
-    Private Sub btnExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExpand.Click
+    Private Sub btnExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpandButton.Click
         LogMessage("CM:btnExpand~")
         ExpandNode()
     End Sub

@@ -25,7 +25,7 @@ Partial Public Class ClassManagementForm
             If e.Node.ImageIndex <> 2 And e.Node.ImageIndex <> 9 Then
                 DetailTextBox2.Text = _yearText
 
-                LevelTextBox.Text = Mid(e.Node.Parent.Parent.Text, MainModule.Settings.LLevelPos.Trim.Length + 1).Trim
+                LevelTextBox.Text = Mid(e.Node.Parent.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                 levelCode = LevelTextBox.Text
                 ClassNameTextBox.Text = Mid(e.Node.Parent.Text, InStr(e.Node.Parent.Text, "-", CompareMethod.Text) + 1).Trim
                 ListLabel.Text = "Test Title : " & e.Node.Text
@@ -36,7 +36,7 @@ Partial Public Class ClassManagementForm
                 SpecialClassLabel.Text = CStr(_sessionId)
                 classType = "S"
                 StartYearTextBox.Text = YearChoiceListBox.Text
-                levelCode = Mid(e.Node.Parent.Text, MainModule.Settings.LLevelPos.Trim.Length + 1).Trim
+                levelCode = Mid(e.Node.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                 LoadSelSLevel(_yearText)
                 Dim i3 As Integer = -1
                 For i As Integer = 0 To ClassComboBox.Items.Count - 1
@@ -49,7 +49,7 @@ Partial Public Class ClassManagementForm
                     ClassComboBox.SelectedIndex = i3
                 End If
 
-                ClassComboBox.Text = Mid(e.Node.Parent.Text, MainModule.Settings.LLevelPos.Trim.Length + 1).Trim
+                ClassComboBox.Text = Mid(e.Node.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                 ClassComboBox.Enabled = False
                 ClassComboBox.DropDownStyle = ComboBoxStyle.DropDown
                 SubjectTitleTextBox.Text = Mid(e.Node.Text, 5).Trim
@@ -94,10 +94,10 @@ Partial Public Class ClassManagementForm
             End If
 
             If e.Node.Text <> "Virtual" And e.Node.Text <> "Enhanced Virtual" Then
-                levelCode = Mid(e.Node.Text, MainModule.Settings.LLevelPos.Trim.Length + 1).Trim
+                levelCode = Mid(e.Node.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                 classType = "C"
                 DetailTextBox2.Text = _yearText
-                LevelTextBox.Text = Mid(e.Node.Text, MainModule.Settings.LLevelPos.Trim.Length + 1).Trim
+                LevelTextBox.Text = Mid(e.Node.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                 levelCode = LevelTextBox.Text
                 ClassNameTextBox.Text = ""
                 ListLabel.Text = ""
@@ -110,7 +110,7 @@ Partial Public Class ClassManagementForm
                 _sessionId = 0
                 classType = "C"
                 DetailTextBox2.Text = _yearText
-                LevelTextBox.Text = Mid(e.Node.Parent.Text, MainModule.Settings.LLevelPos.Trim.Length + 1).Trim
+                LevelTextBox.Text = Mid(e.Node.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                 levelCode = LevelTextBox.Text
                 ClassNameTextBox.Text = Mid(e.Node.Text, InStr(e.Node.Text, "-", CompareMethod.Text) + 1).Trim
                 ListLabel.Text = ""
@@ -122,7 +122,7 @@ Partial Public Class ClassManagementForm
                 SpecialClassLabel.Text = CStr(_sessionId)
                 classType = "S"
                 StartYearTextBox.Text = YearChoiceListBox.Text
-                levelCode = Mid(e.Node.Text, MainModule.Settings.LLevelPos.Trim.Length + 1).Trim
+                levelCode = Mid(e.Node.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                 LoadSelSLevel(_yearText)
                 Dim i3 As Integer = -1
                 For i As Integer = 0 To ClassComboBox.Items.Count - 1
@@ -135,7 +135,7 @@ Partial Public Class ClassManagementForm
                     ClassComboBox.SelectedIndex = i3
                 End If
 
-                ClassComboBox.Text = Mid(e.Node.Text, MainModule.Settings.LLevelPos.Trim.Length + 1).Trim
+                ClassComboBox.Text = Mid(e.Node.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                 ClassComboBox.Enabled = False
                 ClassComboBox.DropDownStyle = ComboBoxStyle.DropDown
                 SubjectTitleTextBox.Text = ""
@@ -180,7 +180,7 @@ Partial Public Class ClassManagementForm
 #Region "SUB SetNode"
     Private Sub SetNode(ByVal pTVW As TreeView)
         'pTVW is the tree view whose node is to be selected
-        Dim Node() As String = Split(ClassInfo.ThreeNodes, "|", -1, CompareMethod.Text)
+        Dim Node() As String = Split(ClassInfo.Owner, "|", -1, CompareMethod.Text)
         Dim FirstNode As Short = CShort(Val(Node(1)))
         Dim SecondNode As Short = CShort(Val(Node(2)))
         Dim ThirdNode As Short = CShort(Val(Node(3)))
@@ -207,7 +207,7 @@ Partial Public Class ClassManagementForm
 
 #Region "SUB SET THE RUN YEAR"
 
-    Private Sub btnOK_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         btnOK_Click(sender, e)
     End Sub
 
@@ -215,7 +215,7 @@ Partial Public Class ClassManagementForm
 
 #Region "SUB OPTION OK"
 
-    Private Sub OPTIONEXIT_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPTIONEXIT.Click
+    Private Sub OPTIONEXIT_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitOptionButton.Click
         OptionsPanel.Visible = False
     End Sub
 
@@ -223,7 +223,7 @@ Partial Public Class ClassManagementForm
 
 #Region "SUB OPTION DELETE"
 
-    Private Sub mnuDELETE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDELETE.Click
+    Private Sub mnuDELETE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteMenuItem.Click
         If ClassManagementTabs.SelectedIndex = 0 Then
             DeleteStandard()
         ElseIf ClassManagementTabs.SelectedIndex = 1 Then
@@ -266,7 +266,7 @@ Partial Public Class ClassManagementForm
 
 #Region "SUB BUTTON IMPORT FROM SCHOOL COCKPIT"
 
-    Private Sub btnIMPORTCPK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIMPORTCPK.Click
+    Private Sub btnIMPORTCPK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportCpkButton.Click
         LogMessage("")
         Try
             Settings.Action = "School Cockpit"
@@ -280,7 +280,7 @@ Partial Public Class ClassManagementForm
 
 #End Region
 
-    Private Sub btnIMPORTOTH_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIMPORTOTH.Click
+    Private Sub btnIMPORTOTH_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportOtherButton.Click
         Dim tmpRs As Recordset = New ADODB.Recordset
         LogMessage("CM: IMPORTother~")
         OptionsPanel.Visible = True
@@ -304,7 +304,7 @@ Partial Public Class ClassManagementForm
 
 #Region "SUB RENAME CLASS OR LEVEL"
 
-    Private Sub mnuRENAME_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRENAME.Click
+    Private Sub mnuRENAME_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RenameMenuItem.Click
         If ClassManagementTabs.SelectedIndex <> 0 Then Exit Sub
 
         FooterPanel.Enabled = False
@@ -342,7 +342,7 @@ Partial Public Class ClassManagementForm
 
 #End Region
 
-    Private Sub btnRenameExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRenameExit.Click
+    Private Sub btnRenameExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RenameExitButton.Click
         RenamePanel.Visible = False
         FooterPanel.Enabled = True
         ClassManagementTabs.Enabled = True
@@ -356,7 +356,7 @@ Partial Public Class ClassManagementForm
 
 #Region "SUB RENAME OK"
 
-    Private Sub btnRenameOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRenameOK.Click
+    Private Sub btnRenameOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RenameOkButton.Click
         If _deleteAction = 8 Then
             If RenameTextBox.Text <> "" Then
                 If HasNoInvalidFileChars(RenameTextBox.Text.Trim) Then

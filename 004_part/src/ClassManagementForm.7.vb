@@ -19,8 +19,8 @@ Partial Public Class ClassManagementForm
             ' The backup name uses only the date, so every backup taken on the same day maps to
             ' the same file. BackupPath holds the path without ".mdb", and both backup and restore
             ' append it.
-            BackupPath = Settings.DataPath & "TORRERO8_" & Format(Now, "yyyyMMdd")
-            FileCopy(Settings.DatabasePath, BackupPath & ".mdb")
+            BackupPath = MainModule.Settings.DataFolder & "TORRERO8_" & Format(Now, "yyyyMMdd")
+            FileCopy(MainModule.Settings.DatabasePath, BackupPath & ".mdb")
         Catch ex As Exception
             BackupSucceeded = False
             Dim lineNumber As String
@@ -47,10 +47,10 @@ Partial Public Class ClassManagementForm
             ' cannot be removed. If a step after the delete fails, no database file may be left.
             ' The log lines below give the manual recovery steps for that case.
             MainDb.Close()
-            File.Delete(Settings.DatabasePath)
+            File.Delete(MainModule.Settings.DatabasePath)
             ' The path comes from BackupPath, which only BackupDatabase sets on this form. Restore
             ' is only meaningful after a backup in the same session.
-            FileCopy(BackupPath & ".mdb", Settings.DatabasePath)
+            FileCopy(BackupPath & ".mdb", MainModule.Settings.DatabasePath)
             ConnectDatabase()
             If pRename = "C" Then
                 WriteSupportLog("Backup Database had been Successful Restored.  Renamed >>   Year: " & CStr(Val(CodeTextBox.Text)) & "  Level: " & ValueTextBox.Text & "  Class: " & DetailTextBox.Text & "  New Class: " & RenameTextBox.Text.Trim())
@@ -307,7 +307,7 @@ Partial Public Class ClassManagementForm
         End Try
     End Sub
 
-    Private Sub mnuRESHUFFLE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRESHUFFLE.Click
+    Private Sub mnuRESHUFFLE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReshuffleMenuItem.Click
         ' Owner is cast to the list form type that matches CallerFormName. An owner of any other
         ' type makes CType throw.
         If CallerFormName = "frmStudList" Then

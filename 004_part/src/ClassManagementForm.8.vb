@@ -39,7 +39,7 @@ Partial Public Class ClassManagementForm
                     End If
                     ' Keeps only the last four characters of the NRIC, so "S1234567D" is saved as
                     ' "567D".
-                    If MainModule.Settings.acknownrictodisplay = True Then strStudentNRIC = Strings.Right(strStudentNRIC, 4).Trim
+                    If MainModule.Settings.TrimNric = True Then strStudentNRIC = Strings.Right(strStudentNRIC, 4).Trim
                     ' Called for every student, before the entry count is read for the next
                     ' registration number.
                     clsStud.LoadStudentList()
@@ -181,22 +181,22 @@ Partial Public Class ClassManagementForm
     End Sub
 
     'Manage School Class
-    Private Sub mnuMngClass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMngClass.Click
+    Private Sub mnuMngClass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManageClassMenuItem.Click
         btnMngClass_Click(sender, e)
     End Sub
-    Private Sub btnMngClass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMngClass.Click
+    Private Sub btnMngClass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManageClassButton.Click
         Dim frmStudMngCls As New ManageClassDialog
         Dim p, q As Point
         Try
-            p.Y = AppForms.Forms.ExportOptions.Location.Y + 160
-            p.X = AppForms.Forms.ExportOptions.Location.X + 20
+            p.Y = My.Forms.MainForm.Location.Y + 160
+            p.X = My.Forms.MainForm.Location.X + 20
             Me.StartPosition = FormStartPosition.Manual
             Me.Location = p
             ' With no node selected this throws, and the dialog is never shown.
             frmStudMngCls.lblCategory.Text = NodeTreeView.SelectedNode.Text
 
             ' The dialog opens 5 pixels to the right of this form, so the two do not overlap.
-            q.Y = AppForms.Forms.ExportOptions.Location.Y + 5
+            q.Y = My.Forms.MainForm.Location.Y + 5
             q.X = Me.Location.X + Me.Width + 5
             frmStudMngCls.StartPosition = FormStartPosition.Manual
             frmStudMngCls.Location = q
@@ -212,7 +212,7 @@ Partial Public Class ClassManagementForm
             frmStudMngCls.Dispose()
             frmStudMngCls = Nothing
             If MainModule.IsFirstRun Then
-                AppForms.Forms.ExportOptions.LoadTVWContent()
+                My.Forms.MainForm.LoadTVWContent()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -231,7 +231,7 @@ Partial Public Class ClassManagementForm
     End Sub
 
     'year
-    Private Sub txtVYEAR_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVYEAR.Leave
+    Private Sub txtVYEAR_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToYearTextBox.Leave
         ' A value of 7 shows as "007".
         SpecialYearLabel.Text = Format(GetNewSSID(), "000")
     End Sub

@@ -481,7 +481,7 @@ Partial Public Class ClassManagementForm
 
                                     ' NRIC is read only when a column is configured and NRIC has
                                     ' not been disabled above.
-                                    If MainModule.Settings.NricColumn.Trim <> "" And ReportDate <> "0" Then
+                                    If MainModule.Settings.StudIdIdx.Trim <> "" And ReportDate <> "0" Then
                                         Stud_nric = excelmng.ReadCell(LetterGrades(5).Trim & stm.ToString).ToString.Trim
                                         NricCells(i) = Stud_nric
                                     End If
@@ -500,7 +500,7 @@ Partial Public Class ClassManagementForm
                                         End If
                                     End If
 
-                                    If MainModule.Settings.NricColumn.Trim <> "" And ReportDate <> "0" Then
+                                    If MainModule.Settings.StudIdIdx.Trim <> "" And ReportDate <> "0" Then
                                         If Stud_nric.Trim = "" Then
                                             result = result & "Line " & row & " - NRIC No. Is Missing (" & currentUser & " | " & dataPath & " | " & Stud_level & " | " & Stud_name & ")" & vbNewLine
                                         End If

@@ -247,7 +247,7 @@ Partial Public Class ClassManagementForm
                     MainModule.MainDb.Execute("DELETE FROM " & tblName(i) & " WHERE Yr = " & Val(Me.DetailTextBox2.Text) & " AND StudLevel = '" & Replace(Me.LevelTextBox.Text, "'", "''") & "' AND StudClass = '" & Replace(Me.ClassNameTextBox.Text, "'", "''") & "' AND SSID = " & Val(_sessionId) & " AND ClassType = 'C' ")
                 Next
 
-                MainModule.ClassInfo.TempCtrlNode = "1|0|-|-"
+                MainModule.ClassInfo.Owner = "1|0|-|-"
                 MainModule.IsFirstRun = True
 
                 LoadTVWContent()
@@ -282,7 +282,7 @@ Partial Public Class ClassManagementForm
                 ' Clearing the remembered class makes LoadLBClass fall back to the first class
                 ' instead of looking for the deleted one.
                 _currentRecord.SelectedClass = ""
-                MainModule.ClassInfo.TempCtrlNode = "1|0|-|-"
+                MainModule.ClassInfo.Owner = "1|0|-|-"
                 MainModule.IsFirstRun = True
 
                 LoadTVWContent()
@@ -313,7 +313,7 @@ Partial Public Class ClassManagementForm
                 ' their first entries after the reload.
                 _currentRecord.SelectedLevel = ""
                 _currentRecord.SelectedClass = ""
-                MainModule.ClassInfo.TempCtrlNode = "1|0|-|-"
+                MainModule.ClassInfo.Owner = "1|0|-|-"
                 MainModule.IsFirstRun = True
 
                 LoadTVWContent()

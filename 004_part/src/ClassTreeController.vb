@@ -11,7 +11,18 @@ Public Class ClassTreeController
     Dim oLVW As ListView
     Dim oSubLVW As ListView
     Private oLVColumnSorter As ListViewColumnSorter
-    Public Property sYear As String
+    Public Property sYear As String Implements IClassUi.sYear
+    Public Property ClassType As String Implements IClassUi.ClassType
+    Public Property ScanMenuTag As String Implements IClassUi.ScanMenuTag
+    Public Property ModifyMenuTag As String Implements IClassUi.ModifyMenuTag
+    Public Property SummaryReportProc As String Implements IClassUi.SummaryReportProc
+    Public Property IndividualReportProc As String Implements IClassUi.IndividualReportProc
+    Public Property ClassReportProc As String Implements IClassUi.ClassReportProc
+    Public Property IAReportProc As String Implements IClassUi.IAReportProc
+    Public Property ExportRawDataProc As String Implements IClassUi.ExportRawDataProc
+    Public Property ExportScoreProc As String Implements IClassUi.ExportScoreProc
+    Public Property IAGroupReportProc As String Implements IClassUi.IAGroupReportProc
+    Public Property SummaryGroupReportProc As String Implements IClassUi.SummaryGroupReportProc
     Public ofmRptMenu As ReportMenuForm
 
 #Region " IDisposable Support "
@@ -41,7 +52,7 @@ Public Class ClassTreeController
         oLVColumnSorter = New ListViewColumnSorter
     End Sub
 
-    Public Sub loadMainFrmEvtHandler(ByVal fMain As MainForm)
+    Public Sub loadMainFrmEvtHandler(ByVal fMain As MainForm) Implements IClassUi.loadMainFrmEvtHandler
         If fMain.tvwMain IsNot Nothing Then
             ' Each call adds another handler, so this must run once per form or every selection is
             ' processed more than once.
@@ -49,7 +60,7 @@ Public Class ClassTreeController
         End If
     End Sub
 
-    Public Sub TVAfterSelectEvent(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+    Public Sub TVAfterSelectEvent(ByVal sender As Object, ByVal e As TreeViewEventArgs) Implements IClassUi.TVAfterSelectEvent
         Dim frmMain As MainForm
 
         Dim tv As TreeView = DirectCast(sender, TreeView)
@@ -58,7 +69,7 @@ Public Class ClassTreeController
             If frmMain IsNot Nothing Then
                 oLVW = frmMain.lvwMain
                 oSubLVW = frmMain.lvwSubMain
-                Dim btnSelectAll As Button = frmMain.cmdSelectAll
+                Dim btnSelectAll As Button = frmMain.btnMARKALL
                 Dim chkNAME As CheckBox = frmMain.Controls.Find("chkShowStudName", True).GetValue(0)
 
 
@@ -86,13 +97,13 @@ Public Class ClassTreeController
                     ClassInfo.Flag = CShort(e.Node.ImageIndex)
                     ClassInfo.SubjectCode = Me.sYear
                     If (e.Node.ImageIndex <> 2) And (e.Node.ImageIndex <> 9) Then '2 virtual class
-                        ' Class node text is ClassPrefix & "-" & class. Everything after the first
+                        ' Class node text is SchoolClassPrefix & "-" & class. Everything after the first
                         ' "-" is the class code.
                         ClassInfo.StdSuffix = Mid(e.Node.Parent.Text, InStr(e.Node.Parent.Text, "-", CompareMethod.Text) + 1).Trim
-                        ' Level node text is LevelPrefix & " " & level. Skipping the prefix length
+                        ' Level node text is SchoolLevelPrefix & " " & level. Skipping the prefix length
                         ' and trimming leaves the level code, e.g. prefix "Level" and text "Level
                         ' 3" give "3".
-                        ClassInfo.LevelCode = Mid(e.Node.Parent.Parent.Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim
+                        ClassInfo.LevelCode = Mid(e.Node.Parent.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                         ' The subject name runs from character 5 up to the next "-". For
                         ' "012-Math-T1", Mid(text, 5) is "Math-T1", the "-" is at 5, and the 4
                         ' characters give "Math". A subject name containing "-" would be cut at
@@ -108,7 +119,7 @@ Public Class ClassTreeController
                     ElseIf e.Node.ImageIndex = 9 Then
                         ClassInfo.StdSuffix = ""
                         Dim strItems As String() = e.Node.Text.Split("_"c)
-                        ClassInfo.LevelCode = Mid(e.Node.Parent.Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim
+                        ClassInfo.LevelCode = Mid(e.Node.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                         ClassInfo.Size = Val(Left(e.Node.Text, 3))
                         ClassInfo.ClassType = "S"
                         ClassInfo.ClassSuffix = e.Node.Text
@@ -173,17 +184,17 @@ Public Class ClassTreeController
                         ClassInfo.KeyTwo = ""
                     End If
                     ' Any other root is a level, so its level code is cut from the text after
-                    ' LevelPrefix.
+                    ' SchoolLevelPrefix.
                     If e.Node.Text <> "Virtual" And e.Node.Text <> "Enhanced Virtual" Then
-                        ClassInfo.LevelCode = Mid(e.Node.Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim
+                        ClassInfo.LevelCode = Mid(e.Node.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                         ClassInfo.ClassType = "C"
                     End If
-                    ' KeyLoaded is reset with the counts so no question columns or scores are
+                    ' IsActive is reset with the counts so no question columns or scores are
                     ' shown for a root.
-                    MainModule.Questions.AnswerKeyTimeStamp = ""
-                    MainModule.Questions.MaxNoOfQns = 0
-                    MainModule.Questions.MaxActiveQns = 0
-                    MainModule.Questions.KeyLoaded = False
+                    MainModule.Questions.Title = ""
+                    MainModule.Questions.Pages = 0
+                    MainModule.Questions.Columns = 0
+                    MainModule.Questions.IsActive = False
                     ClassInfo.Priority = 0
                     frmMain.InitColumnWidth()
                     oLVW.Items.Clear()
@@ -198,23 +209,23 @@ Public Class ClassTreeController
                     ClassInfo.SubjectCode = Me.sYear
                     ClassInfo.KeyOne = ""
                     ClassInfo.KeyTwo = ""
-                    MainModule.Questions.AnswerKeyTimeStamp = ""
-                    MainModule.Questions.MaxNoOfQns = 0
-                    MainModule.Questions.MaxActiveQns = 0
-                    MainModule.Questions.KeyLoaded = False
+                    MainModule.Questions.Title = ""
+                    MainModule.Questions.Pages = 0
+                    MainModule.Questions.Columns = 0
+                    MainModule.Questions.IsActive = False
 
                     ' A class under a level takes its class code after the first "-" and its level
                     ' code from the parent.
                     If ((e.Node.Parent.Text <> "Virtual") And (e.Node.Parent.Text <> "Enhanced Virtual")) Then
                         ClassInfo.Size = 0
                         ClassInfo.StdSuffix = Mid(e.Node.Text, InStr(e.Node.Text, "-", CompareMethod.Text) + 1).Trim
-                        ClassInfo.LevelCode = Mid(e.Node.Parent.Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim
+                        ClassInfo.LevelCode = Mid(e.Node.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                         ClassInfo.ClassType = "C"
                         ClassInfo.ClassSuffix = ""
                     ElseIf e.Node.Parent.Text = "Enhanced Virtual" Then
                         ' A level under Enhanced Virtual takes its level code from its own text.
                         ClassInfo.Size = 0
-                        ClassInfo.LevelCode = Mid(e.Node.Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim
+                        ClassInfo.LevelCode = Mid(e.Node.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                         ClassInfo.ClassType = "S"
                         ClassInfo.ClassSuffix = ""
                     Else
@@ -252,12 +263,12 @@ Public Class ClassTreeController
             st = New System.Diagnostics.StackTrace(exErr, True)
             MainModule.WriteSupportLog("clsClassUIlib TVAfterSelectEvent, " & exErr.Message & ".." & exErr.StackTrace.ToString)
             MainModule.WriteSupportLog("clsClassUIlib TVAfterSelectEvent, " & exErr.Message & " Line: " & st.GetFrame(0).GetFileLineNumber().ToString)
-            MainModule.WriteLog("clsClassUIlib TVAfterSelectEvent, ", exErr, True)
+            MainModule.LogMessage("clsClassUIlib TVAfterSelectEvent, ", exErr, True)
         End Try
     End Sub
 
     ' Load class list and virtual class list into treeview
-    Public Sub loadTVForYear(ByVal tvwMAIN As TreeView)
+    Public Sub loadTVForYear(ByVal tvwMAIN As TreeView) Implements IClassUi.loadTVForYear
         ' The tree's roots are one node per level (image 0), then "Virtual", then "Enhanced
         ' Virtual" only when ClassMode is not 1. Code below finds the virtual roots by their
         ' position from the end.
@@ -271,9 +282,9 @@ Public Class ClassTreeController
             If MainModule.RunQuery(objRecordset, "SELECT DISTINCT StudLevel FROM STUDCLASS " & _
                                 "WHERE ClassType = 'C' AND Yr = " & Val(sYear) & " ORDER BY StudLevel") Then
                 Do While Not objRecordset.EOF
-                    ' This text format is parsed back everywhere by skipping LevelPrefix's length
+                    ' This text format is parsed back everywhere by skipping SchoolLevelPrefix's length
                     ' and trimming, so the separating space must stay.
-                    .Add(New TreeNode(MainModule.Settings.LevelPrefix & " " & objRecordset.Fields("StudLevel").Value, 0, 0))
+                    .Add(New TreeNode(MainModule.Settings.SchoolLevelPrefix & " " & objRecordset.Fields("StudLevel").Value, 0, 0))
                     .Item(.Count - 1).ForeColor = System.Drawing.Color.BlueViolet
                     objRecordset.MoveNext()
                 Loop
@@ -293,12 +304,12 @@ Public Class ClassTreeController
         For j As Int32 = 0 To tvwMAIN.Nodes.Count - 1
             objRecordset = New Recordset
             If MainModule.RunQuery(objRecordset, "SELECT DISTINCT StudClass FROM STUDCLASS " & _
-                                "WHERE ClassType = 'C' AND Yr = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim) & "' ORDER BY StudClass") Then
+                                "WHERE ClassType = 'C' AND Yr = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim) & "' ORDER BY StudClass") Then
                 Do While Not objRecordset.EOF
                     With tvwMAIN.Nodes.Item(j).Nodes
                         ' Class nodes use image 8. Their text is parsed back by splitting at the
                         ' first "-".
-                        .Add(New TreeNode(MainModule.Settings.ClassPrefix & "-" & objRecordset.Fields("StudClass").Value, 8, 8))
+                        .Add(New TreeNode(MainModule.Settings.SchoolClassPrefix & "-" & objRecordset.Fields("StudClass").Value, 8, 8))
                         .Item(.Count - 1).EnsureVisible()
                     End With
                     objRecordset.MoveNext()
@@ -312,21 +323,21 @@ Public Class ClassTreeController
                 'filter the SQL
                 If ClassInfo.Index = 0 And ClassInfo.Offset = 0 Then 'for all sbjt, all test
                     mSQLstring = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION " & _
-                                 "WHERE ClassType = 'C' AND YR = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim) & "' AND " & _
+                                 "WHERE ClassType = 'C' AND YR = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim) & "' AND " & _
                                  "StudClass = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Nodes(i).Text, InStr(tvwMAIN.Nodes.Item(j).Nodes(i).Text, "-", CompareMethod.Text) + 1).Trim) & "' ORDER BY Subject,Test,SSID"
                 ElseIf ClassInfo.Index > 0 And ClassInfo.Offset > 0 Then 'for sbjt, for single test
                     mSQLstring = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION " & _
-                                 "WHERE ClassType = 'C' AND YR = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim) & "' AND " & _
+                                 "WHERE ClassType = 'C' AND YR = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim) & "' AND " & _
                                  "StudClass = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Nodes(i).Text, InStr(tvwMAIN.Nodes.Item(j).Nodes(i).Text, "-", CompareMethod.Text) + 1).Trim) & "' AND " & _
                                  "Subject = '" & ClassInfo.Index & "' AND Test = '" & ClassInfo.Offset & "' ORDER BY Subject,Test,SSID"
                 ElseIf ClassInfo.Index = 0 And ClassInfo.Offset > 0 Then 'for all sbjt, single test
                     mSQLstring = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION " & _
-                                 "WHERE ClassType = 'C' AND YR = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim) & "' AND " & _
+                                 "WHERE ClassType = 'C' AND YR = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim) & "' AND " & _
                                  "StudClass = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Nodes(i).Text, InStr(tvwMAIN.Nodes.Item(j).Nodes(i).Text, "-", CompareMethod.Text) + 1).Trim) & "' AND " & _
                                  "Test = '" & ClassInfo.Offset & "' ORDER BY Subject,Test,SSID"
                 ElseIf ClassInfo.Index > 0 And ClassInfo.Offset = 0 Then 'for single sbjt, all test
                     mSQLstring = "SELECT SSID,StudLevel,StudClass,Subject,Test FROM TSESSION " & _
-                                 "WHERE ClassType = 'C' AND YR = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim) & "' AND " & _
+                                 "WHERE ClassType = 'C' AND YR = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim) & "' AND " & _
                                  "StudClass = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(j).Nodes(i).Text, InStr(tvwMAIN.Nodes.Item(j).Nodes(i).Text, "-", CompareMethod.Text) + 1).Trim) & "' AND " & _
                                  "Subject = '" & ClassInfo.Index & "' ORDER BY Subject,Test,SSID"
                 End If
@@ -391,7 +402,7 @@ Public Class ClassTreeController
                             "WHERE ClassType = 'S' AND Yr = " & Val(sYear) & " ORDER BY StudLevel") Then
             Do While Not objRecordset.EOF
                 With tvwMAIN.Nodes.Item(tvwMAIN.Nodes.Count - 1).Nodes
-                    .Add(New TreeNode(MainModule.Settings.LevelPrefix & " " & objRecordset.Fields("StudLevel").Value, 8, 8))
+                    .Add(New TreeNode(MainModule.Settings.SchoolLevelPrefix & " " & objRecordset.Fields("StudLevel").Value, 8, 8))
                     .Item(.Count - 1).ForeColor = System.Drawing.Color.BlueViolet
                 End With
                 objRecordset.MoveNext()
@@ -403,7 +414,7 @@ Public Class ClassTreeController
         For i As Int32 = 0 To tvwMAIN.Nodes.Item(tvwMAIN.Nodes.Count - 1).Nodes.Count - 1
             objRecordset = New Recordset
             If MainModule.RunQuery(objRecordset, "SELECT SSID,VirtualClassName FROM TSESSION " & _
-                                "WHERE ClassType = 'S' AND Yr = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(tvwMAIN.Nodes.Count - 1).Nodes.Item(i).Text, MainModule.Settings.LevelPrefix.Trim.Length + 1).Trim) & "' " & _
+                                "WHERE ClassType = 'S' AND Yr = " & Val(sYear) & " AND StudLevel = '" & QuoteSql(Mid(tvwMAIN.Nodes.Item(tvwMAIN.Nodes.Count - 1).Nodes.Item(i).Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim) & "' " & _
                                "ORDER BY SSID") Then
                 Do While Not objRecordset.EOF
                     With tvwMAIN.Nodes.Item(tvwMAIN.Nodes.Count - 1).Nodes.Item(i).Nodes
@@ -428,7 +439,7 @@ Public Class ClassTreeController
     ''' Guidance text follows the node kind recorded in ClassInfo.Flag and ClassInfo.ClassType by
     ''' the last selection.
     ''' </summary>
-    Public Sub setGuideLabel(ByVal tvwMAIN As TreeView, ByVal lblGUIDE As Label)
+    Public Sub setGuideLabel(ByVal tvwMAIN As TreeView, ByVal lblGUIDE As Label) Implements IClassUi.setGuideLabel
         If lblGUIDE IsNot Nothing Then
             With ClassInfo
                 If tvwMAIN.Nodes.Count = 0 Then
@@ -466,7 +477,7 @@ Public Class ClassTreeController
     ''' The status bar is cleared and the ClassInfo fields for the selected form are reset first.
     ''' Then the fields are refilled only for a session node whose list has rows.
     ''' </summary>
-    Public Sub refreshStatusBar(ByVal stbMAIN As StatusBar)
+    Public Sub refreshStatusBar(ByVal stbMAIN As StatusBar) Implements IClassUi.refreshStatusBar
         With ClassInfo
             stbMAIN.Panels(0).Text = ""
             stbMAIN.Panels(1).Text = "Student No. :" & Space(15) & "Form No. :"
@@ -481,7 +492,7 @@ Public Class ClassTreeController
             ' set it to 0.
             If .Size > 0 Then
                 If .ClassType = "C" Then
-                    stbMAIN.Panels(0).Text = MainModule.Settings.LevelPrefix & " " & .LevelCode & " | " & MainModule.Settings.ClassPrefix & "-" & .StdSuffix & " | " & .ClassSuffix
+                    stbMAIN.Panels(0).Text = MainModule.Settings.SchoolLevelPrefix & " " & .LevelCode & " | " & MainModule.Settings.SchoolClassPrefix & "-" & .StdSuffix & " | " & .ClassSuffix
                 Else
                     stbMAIN.Panels(0).Text = .ClassSuffix
                 End If
@@ -521,7 +532,7 @@ Public Class ClassTreeController
     ''' then one column per question. After those come Form Page 1, Form Page 2, Date Scanned, Key
     ''' Type, RecNo., RecSRC and Edited. loadLVData adds subitems in exactly this order.
     ''' </summary>
-    Public Sub loadLVHeaders(ByVal lvwMAIN As ListView, ByVal lvwSUBMAIN As ListView)
+    Public Sub loadLVHeaders(ByVal lvwMAIN As ListView, ByVal lvwSUBMAIN As ListView) Implements IClassUi.loadLVHeaders
         Dim shQnWidth As Int16 = 45
         lvwMAIN.Visible = False
         Try
@@ -544,7 +555,7 @@ Public Class ClassTreeController
                 .Add("Form No.", 0, HorizontalAlignment.Left)
                 .Add("Score", 55, HorizontalAlignment.Right)
                 .Add("Score(%)", 75, HorizontalAlignment.Right)
-                For i As Int16 = 1 To MainModule.Settings.MaxQuestionOnForm
+                For i As Int16 = 1 To MainModule.Settings.MaxQuestionsPerForm
                     ' From Q100 on, the header has three digits and gets width 50 instead of 45.
                     If i > 99 Then
                         shQnWidth = 50
@@ -562,7 +573,7 @@ Public Class ClassTreeController
                 If MainModule.Settings.EditMode = 1 Then
                     .Add("Edited", 0, HorizontalAlignment.Left)
                 Else
-                    If MainModule.Settings.ScanMode.Trim = "Document - Scan" Or MainModule.Settings.ScanMode.Trim = "Document - Import" Then
+                    If MainModule.Settings.ScannerModel.Trim = "Document - Scan" Or MainModule.Settings.ScannerModel.Trim = "Document - Import" Then
                         If MainModule.Settings.ShowEdited Then
                             .Add("Edited", 100, HorizontalAlignment.Left)
                         Else
@@ -613,7 +624,7 @@ Public Class ClassTreeController
 
         Catch ex As Exception
             MainModule.WriteSupportLog("clsClassUIlib LoadLVHeaders, " & ex.Message & ".." & ex.StackTrace.ToString)
-            MainModule.WriteLog("clsClassUIlib LoadLVHeaders, ", ex, True)
+            MainModule.LogMessage("clsClassUIlib LoadLVHeaders, ", ex, True)
         End Try
     End Sub
 
@@ -621,7 +632,7 @@ Public Class ClassTreeController
     ''' Rows are loaded in two passes. Numeric student numbers come first, sorted by value;
     ''' non-numeric ones follow, sorted as text. "2", "10", "A5" therefore list as 2, 10, A5.
     ''' </summary>
-    Public Sub loadLVData(ByVal fMain As MainForm)
+    Public Sub loadLVData(ByVal fMain As MainForm) Implements IClassUi.loadLVData
         Dim qns As New Collection
         Dim objRecordset As Recordset
         Dim studInfo As String()
@@ -705,23 +716,23 @@ Public Class ClassTreeController
                                         ' 1: "A|B||D" leaves Q3 blank. The field list must be at
                                         ' least MaxNoOfQns long, and questions with a blank key
                                         ' answer add nothing to the score.
-                                        For i As Int16 = 0 To MainModule.Questions.MaxNoOfQns - 1
-                                            If MainModule.Questions.Answer(i + 1) <> "" Then
+                                        For i As Int16 = 0 To MainModule.Questions.Pages - 1
+                                            If MainModule.Questions.LabelList(i + 1) <> "" Then
                                                 TotScore = TotScore + Val(MainModule.ScanControl.GetScore(i + 1, studInfo(i)))
                                             End If
                                         Next
                                         .Add("" & TotScore)
-                                        If MainModule.Questions.MaxMarks > 0 Then
+                                        If MainModule.Questions.Average > 0 Then
                                             ' Score % is the total over MaxMarks, e.g. 18 of 25
                                             ' gives "72.00". A zero MaxMarks shows "0.00" instead
                                             ' of dividing.
-                                            .Add(Format((TotScore / MainModule.Questions.MaxMarks) * 100, "0.00") & "")
+                                            .Add(Format((TotScore / MainModule.Questions.Average) * 100, "0.00") & "")
                                         Else
                                             .Add("0.00")
                                         End If
 
                                         'qn answers location
-                                        For iCtr = 0 To CShort(MainModule.Settings.MaxQuestionOnForm - 1)
+                                        For iCtr = 0 To CShort(MainModule.Settings.MaxQuestionsPerForm - 1)
                                             ' Survey virtual classes show every response present
                                             ' and "-" past the end of the response list. Other
                                             ' classes show "-" wherever the key has no answer.
@@ -738,7 +749,7 @@ Public Class ClassTreeController
                                             Else
                                                 ' Every question with a key answer reads its
                                                 ' response field, up to MaxQuestionOnForm.
-                                                If MainModule.Questions.Answer(iCtr + 1) <> "" Then 'if the answerkey is not NULL
+                                                If MainModule.Questions.LabelList(iCtr + 1) <> "" Then 'if the answerkey is not NULL
                                                     If studInfo(iCtr).Trim <> "" Then
                                                         .Add(studInfo(iCtr) & "")
                                                     Else
@@ -770,7 +781,7 @@ Public Class ClassTreeController
                                         ' In EditMode 1 the Edited cell is not added, so such rows
                                         ' have one subitem fewer than the header count.
                                         If MainModule.Settings.EditMode <> 1 Then
-                                            If MainModule.Settings.ScanMode.Trim = "Document - Scan" Or MainModule.Settings.ScanMode.Trim = "Document - Import" Then
+                                            If MainModule.Settings.ScannerModel.Trim = "Document - Scan" Or MainModule.Settings.ScannerModel.Trim = "Document - Import" Then
                                                 .Add(objRecordset.Fields("GroupNo").Value & "")
                                             Else
                                                 .Add("")
@@ -816,16 +827,16 @@ Public Class ClassTreeController
                         .SubItems.Add("Answer >")
                         ' Chr(143) runs are filler for columns that have no value in this row.
                         .SubItems.Add(StrDup(20, Chr(143))) 'weightage
-                        .SubItems.Add(("" & MainModule.Questions.MaxMarks)) 'total score
+                        .SubItems.Add(("" & MainModule.Questions.Average)) 'total score
 
-                        For iCtr = 1 To MainModule.Settings.MaxQuestionOnForm
+                        For iCtr = 1 To MainModule.Settings.MaxQuestionsPerForm
                             ' Columns past MaxNoOfQns stay empty, and questions with no key answer
                             ' show "-". The same rule applies to all five rows.
-                            If iCtr > MainModule.Questions.MaxNoOfQns Then
+                            If iCtr > MainModule.Questions.Pages Then
                                 .SubItems.Add("")
                             Else
-                                If MainModule.Questions.Answer(iCtr).Trim <> "" Then
-                                    .SubItems.Add(MainModule.Questions.Answer(iCtr) & "")
+                                If MainModule.Questions.LabelList(iCtr).Trim <> "" Then
+                                    .SubItems.Add(MainModule.Questions.LabelList(iCtr) & "")
                                 Else
                                     .SubItems.Add("-")
                                 End If
@@ -840,12 +851,12 @@ Public Class ClassTreeController
                         ' columns.
                         .SubItems.Add("   Correct >")
 
-                        For iCtr = 1 To MainModule.Settings.MaxQuestionOnForm
-                            If iCtr > MainModule.Questions.MaxNoOfQns Then
+                        For iCtr = 1 To MainModule.Settings.MaxQuestionsPerForm
+                            If iCtr > MainModule.Questions.Pages Then
                                 .SubItems.Add("")
                             Else
-                                If MainModule.Questions.Answer(iCtr).Trim <> "" Then
-                                    .SubItems.Add(MainModule.Questions.Correct(iCtr) & "")
+                                If MainModule.Questions.LabelList(iCtr).Trim <> "" Then
+                                    .SubItems.Add(MainModule.Questions.ScoreA(iCtr) & "")
                                 Else
                                     .SubItems.Add("-")
                                 End If
@@ -859,12 +870,12 @@ Public Class ClassTreeController
 
                         .SubItems.Add("     Wrong >")
 
-                        For iCtr = 1 To MainModule.Settings.MaxQuestionOnForm
-                            If iCtr > MainModule.Questions.MaxNoOfQns Then
+                        For iCtr = 1 To MainModule.Settings.MaxQuestionsPerForm
+                            If iCtr > MainModule.Questions.Pages Then
                                 .SubItems.Add("")
                             Else
-                                If MainModule.Questions.Answer(iCtr).Trim <> "" Then
-                                    .SubItems.Add(MainModule.Questions.Wrong(iCtr) & "")
+                                If MainModule.Questions.LabelList(iCtr).Trim <> "" Then
+                                    .SubItems.Add(MainModule.Questions.ScoreB(iCtr) & "")
                                 Else
                                     .SubItems.Add("-")
                                 End If
@@ -876,12 +887,12 @@ Public Class ClassTreeController
                         .SubItems.Add(StrDup(25, Chr(143))) 'weightage
                         .SubItems.Add(StrDup(20, Chr(143))) 'score
                         .SubItems.Add("  Multiple >")
-                        For iCtr = 1 To MainModule.Settings.MaxQuestionOnForm
-                            If iCtr > MainModule.Questions.MaxNoOfQns Then
+                        For iCtr = 1 To MainModule.Settings.MaxQuestionsPerForm
+                            If iCtr > MainModule.Questions.Pages Then
                                 .SubItems.Add("")
                             Else
-                                If MainModule.Questions.Answer(iCtr).Trim <> "" Then
-                                    .SubItems.Add(MainModule.Questions.Multiple(iCtr) & "")
+                                If MainModule.Questions.LabelList(iCtr).Trim <> "" Then
+                                    .SubItems.Add(MainModule.Questions.ScoreC(iCtr) & "")
                                 Else
                                     .SubItems.Add("-")
                                 End If
@@ -895,12 +906,12 @@ Public Class ClassTreeController
                         .SubItems.Add(StrDup(20, Chr(143))) 'score
 
                         .SubItems.Add("     Blank >")
-                        For iCtr = 1 To MainModule.Settings.MaxQuestionOnForm
-                            If iCtr > MainModule.Questions.MaxNoOfQns Then
+                        For iCtr = 1 To MainModule.Settings.MaxQuestionsPerForm
+                            If iCtr > MainModule.Questions.Pages Then
                                 .SubItems.Add("")
                             Else
-                                If MainModule.Questions.Answer(iCtr).Trim <> "" Then
-                                    .SubItems.Add(MainModule.Questions.Blank(iCtr) & "")
+                                If MainModule.Questions.LabelList(iCtr).Trim <> "" Then
+                                    .SubItems.Add(MainModule.Questions.ScoreD(iCtr) & "")
                                 Else
                                     .SubItems.Add("-")
                                 End If
@@ -913,7 +924,7 @@ Public Class ClassTreeController
                 objRecordset = Nothing
             End With
         Catch ex As Exception
-            MainModule.WriteLog("clsClassUIlib LoadLVData, ", ex, True)
+            MainModule.LogMessage("clsClassUIlib LoadLVData, ", ex, True)
             MainModule.WriteSupportLog("clsClassUIlib LoadLVData, " & ex.Message & ".." & ex.StackTrace.ToString)
         End Try
     End Sub
@@ -922,7 +933,7 @@ Public Class ClassTreeController
     ''' Hides every column of both lists for a root node (Owner starting "1"), a class or level node
     ''' ("2"), or an enhanced virtual session (Flag 9).
     ''' </summary>
-    Public Sub initColumnWidth(ByVal oMain As MainForm)
+    Public Sub initColumnWidth(ByVal oMain As MainForm) Implements IClassUi.initColumnWidth
         If oMain Is Nothing Then
             Exit Sub
         End If
@@ -948,7 +959,7 @@ Public Class ClassTreeController
     ''' Widths come from Answers.Codes as recorded by loadLVHeaders. This uses the oLVW and oSubLVW
     ''' fields, so TVAfterSelectEvent or loadLVData must have set them first.
     ''' </summary>
-    Public Sub ResetColumnWidth(ByVal oMain As MainForm)
+    Public Sub ResetColumnWidth(ByVal oMain As MainForm) Implements IClassUi.ResetColumnWidth
         Try
             Dim idx As Integer
             With oMain.lvwMain.Columns
@@ -973,8 +984,8 @@ Public Class ClassTreeController
                 Next
                 ' Question i is column i + 6. It is shown within MaxNoOfQns, or within the survey
                 ' count for virtual classes.
-                For i As Int16 = 1 To MainModule.Settings.MaxQuestionOnForm
-                    If i <= MainModule.Questions.MaxNoOfQns Or (ClassInfo.ClassType = "V" And i <= ClassInfo.Priority) Then
+                For i As Int16 = 1 To MainModule.Settings.MaxQuestionsPerForm
+                    If i <= MainModule.Questions.Pages Or (ClassInfo.ClassType = "V" And i <= ClassInfo.Priority) Then
                         ' In debug mode a column the user has hidden (IsMarked False) stays
                         ' hidden.
                         If MainModule.IsDebugMode And Answers.IsMarked(i + 6) = False Then
@@ -1006,7 +1017,7 @@ Public Class ClassTreeController
                 idx = MainModule.ScanControl.setColIdxOffSet(133)
                 ' Edited (133) is shown only with EditMode 0 in the two document modes. CBool
                 ' treats any non-zero EditMode as on.
-                If Not CBool(MainModule.Settings.EditMode) And (MainModule.Settings.ScanMode.Trim = "Document - Scan" Or MainModule.Settings.ScanMode.Trim = "Document - Import") Then
+                If Not CBool(MainModule.Settings.EditMode) And (MainModule.Settings.ScannerModel.Trim = "Document - Scan" Or MainModule.Settings.ScannerModel.Trim = "Document - Import") Then
                     .Item(idx).Width = Answers.Codes(idx)
                     Answers.IsMarked(idx) = True
                 Else
@@ -1028,8 +1039,8 @@ Public Class ClassTreeController
             End If
             ' Sub-list question column i + 3 follows main column i + 6, so key rows line up under
             ' Q headers. With no key loaded, all of them are hidden.
-            If MainModule.Questions.MaxNoOfQns > 0 Then
-                For i As Int16 = 1 To MainModule.Settings.MaxQuestionOnForm
+            If MainModule.Questions.Pages > 0 Then
+                For i As Int16 = 1 To MainModule.Settings.MaxQuestionsPerForm
                     oSubLVW.Columns.Item(i + 3).Width = oLVW.Columns.Item(i + 6).Width
                 Next
             Else
@@ -1040,7 +1051,7 @@ Public Class ClassTreeController
 
 
         Catch ex As Exception
-            MainModule.WriteLog("clsClassUIlib ResetColumnWidth, ", ex, True)
+            MainModule.LogMessage("clsClassUIlib ResetColumnWidth, ", ex, True)
             MainModule.WriteSupportLog("clsClassUIlib ResetColumnWidth, " & ex.Message & ".." & ex.StackTrace.ToString)
 
         End Try
@@ -1057,11 +1068,11 @@ Public Class ClassTreeController
             If oMain IsNot Nothing Then
                 oLVItems = oMain.lvwMain.Items
                 If oLVItems.Count > 0 Then
-                    MainModule.WriteLog("MB:-CU: DeleteRecord: (*Main records ): Are You Sure You Want To Delete The Selected Record(s) ?")
+                    MainModule.LogMessage("MB:-CU: DeleteRecord: (*Main records ): Are You Sure You Want To Delete The Selected Record(s) ?")
                     ' Yes is the default button, so Enter confirms the delete.
                     If MessageBox.Show("Are You Sure You Want To Delete The Selected Record(s) ?", "Delete Record", MessageBoxButtons.YesNo, _
                                     MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, 0, False) = DialogResult.Yes Then
-                        MainModule.WriteLog("MB:->>Yes")
+                        MainModule.LogMessage("MB:->>Yes")
 
                         ' Rows are not removed inside this loop, so the indices stay valid. The
                         ' list is reloaded once after it.
@@ -1083,12 +1094,12 @@ Public Class ClassTreeController
                                                 If sImgSed.IndexOf(".") > 0 Then 'mean this sImgSed is formatYes or sig image
                                                     ' The path is plain concatenation, so ImageStorePath
                                                     ' must end with a separator.
-                                                    If System.IO.File.Exists(MainModule.Settings.ImageStorePath & sImgSed) Then
-                                                        System.IO.File.Delete(MainModule.Settings.ImageStorePath & sImgSed)
+                                                    If System.IO.File.Exists(MainModule.Settings.ImageFolder & sImgSed) Then
+                                                        System.IO.File.Delete(MainModule.Settings.ImageFolder & sImgSed)
                                                     End If
                                                 Else
-                                                    If System.IO.File.Exists(MainModule.Settings.ImageStorePath & sImgSed & ".jpg") Then
-                                                        System.IO.File.Delete(MainModule.Settings.ImageStorePath & sImgSed & ".jpg")
+                                                    If System.IO.File.Exists(MainModule.Settings.ImageFolder & sImgSed & ".jpg") Then
+                                                        System.IO.File.Delete(MainModule.Settings.ImageFolder & sImgSed & ".jpg")
                                                     End If
                                                 End If
                                             End If
@@ -1120,12 +1131,12 @@ Public Class ClassTreeController
                             End If
                         End If
                     Else
-                        MainModule.WriteLog("MB:->>Not")
+                        MainModule.LogMessage("MB:->>Not")
                     End If
                 End If
             End If
         Catch ex As Exception
-            MainModule.WriteLog("clsClassUIlib DeleteRecord, ", ex, True)
+            MainModule.LogMessage("clsClassUIlib DeleteRecord, ", ex, True)
             MainModule.WriteSupportLog("clsClassUIlib DeleteRecord, " & ex.Message & ".." & ex.StackTrace.ToString)
         End Try
     End Sub
@@ -1133,10 +1144,10 @@ Public Class ClassTreeController
     ''' <summary>
     ''' Does nothing unless ofmRptMenu has been set by the caller.
     ''' </summary>
-    Public Sub generateRpt(ByVal sRptProcName As String, ByVal bRptPREVIEW As Boolean)
+    Public Sub generateRpt(ByVal sRptProcName As String, ByVal bRptPREVIEW As Boolean) Implements IClassUi.generateRpt
 
         Try
-            MainModule.WriteLog("+clsClassUIlib: GenerateRpt:~")
+            MainModule.LogMessage("+clsClassUIlib: GenerateRpt:~")
 
             If Not ofmRptMenu Is Nothing Then
 
@@ -1161,33 +1172,33 @@ Public Class ClassTreeController
                     iTotMergeClass = LoadClassList()
                 End If
 
-                MainModule.WriteLog("+clsClassUIlib:~  oTORRERO8RptLIB._udtPARAMS start to assign values ")
+                MainModule.LogMessage("+clsClassUIlib:~  oTORRERO8RptLIB._udtPARAMS start to assign values ")
                 With objReportLIB._udtPARAMS
-                    .INIFileName = MainModule.Settings.IniFileName
+                    .INIFileName = MainModule.Settings.IniPath
 
-                    .DataBaseName = MainModule.Settings.DatabaseName
-                    .AppID = MainModule.Settings.AppId
+                    .DataBaseName = MainModule.Settings.DatabasePath
+                    .AppID = MainModule.Settings.ModuleCode
                     .AppTitle = MainModule.Settings.AppTitle & " " & Application.ProductVersion
                     .AppPath = MainModule.Settings.AppPath & "\"
 
-                    .ReportPath = MainModule.Settings.ReportPath
-                    .ImageStorePath = MainModule.Settings.ImageStorePath
+                    .ReportPath = MainModule.Settings.ReportFolder
+                    .ImageStorePath = MainModule.Settings.ImageFolder
 
                     .Year = ClassInfo.SubjectCode
                     .SessionNo = ClassInfo.Size
                     .SessionName = ClassInfo.ClassSuffix
 
                     .colSTUDINFO = colSTUDINFO
-                    .SchoolLevelPrefix = MainModule.Settings.LevelPrefix
+                    .SchoolLevelPrefix = MainModule.Settings.SchoolLevelPrefix
                     .StudentLevel = ClassInfo.LevelCode
-                    .SchoolClassPrefix = MainModule.Settings.ClassPrefix
+                    .SchoolClassPrefix = MainModule.Settings.SchoolClassPrefix
                     .StudentClass = ClassInfo.StdSuffix
                     .StudentClassType = ClassInfo.ClassType
                     .StudentNoType = ClassInfo.Batch
 
                     .StudentSubject = ""
                     .StudentTest = ""
-                    .screenPercentage = MainModule.Settings.ScreenPercentage
+                    .screenPercentage = MainModule.Settings.Retries
                     If .StudentClassType = "C" Or .StudentClassType = "S" Then
                         ' For enhanced virtual sessions a zero or blank code (Val gives 0) sends
                         ' an empty subject or test.
@@ -1210,24 +1221,24 @@ Public Class ClassTreeController
                     .RecSourceRef = ClassInfo.ClassCode
 
                     .oForm = ofmRptMenu
-                    .oListView = AppForms.Forms.ExportOptions.lvwMain
+                    .oListView = My.Forms.MainForm.lvwMain
 
                     .TotalRecordCount = ClassInfo.Seq
-                    .AnswerKeyTimeStamp = MainModule.Questions.AnswerKeyTimeStamp
-                    .SectionNo = MainModule.Questions.SectionNo
-                    .SectionName = MainModule.Questions.SectionName
+                    .AnswerKeyTimeStamp = MainModule.Questions.Title
+                    .SectionNo = MainModule.Questions.Keys
+                    .SectionName = MainModule.Questions.Notes
                     .TotSection = totSection
                     .TotMergeClass = iTotMergeClass
                     .oGridView = ofmRptMenu.SectionGrid
 
-                    .Answer = MainModule.Questions.Answer
-                    .Correct = MainModule.Questions.Correct
-                    .Wrong = MainModule.Questions.Wrong
-                    .Multiple = MainModule.Questions.Multiple
-                    .Blank = MainModule.Questions.Blank
-                    .MaxNoOfQns = MainModule.Questions.MaxNoOfQns
-                    .MaxActiveQns = MainModule.Questions.MaxActiveQns
-                    .MaxMarks = MainModule.Questions.MaxMarks
+                    .Answer = MainModule.Questions.LabelList
+                    .Correct = MainModule.Questions.ScoreA
+                    .Wrong = MainModule.Questions.ScoreB
+                    .Multiple = MainModule.Questions.ScoreC
+                    .Blank = MainModule.Questions.ScoreD
+                    .MaxNoOfQns = MainModule.Questions.Pages
+                    .MaxActiveQns = MainModule.Questions.Columns
+                    .MaxMarks = MainModule.Questions.Average
                     .FormImage = ClassInfo.ExtraKeys
 
                     .dblHighestQT = ClassInfo.HighestQuartile
@@ -1241,25 +1252,50 @@ Public Class ClassTreeController
                     If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Then 'for virtual class
                         .MaxNoOfQns = CShort(.TotSurvey) 'assign totsurvey into maxnoofqns
                     End If
-                    .MaxQuestionOnForm = MainModule.Settings.MaxQuestionOnForm
+                    .MaxQuestionOnForm = MainModule.Settings.MaxQuestionsPerForm
                 End With
-                MainModule.WriteLog("+clsClassUIlib: oTORRERO8RptLIB._udtPARAMS  assignment done:  oTORRERO8RptLIB.Print // here go to dll")
-                objReportLIB.AQLog_FN_assignvalue(MainModule.AqLogPath, MainModule.Settings.AqLogFileName)
+                MainModule.LogMessage("+clsClassUIlib: oTORRERO8RptLIB._udtPARAMS  assignment done:  oTORRERO8RptLIB.Print // here go to dll")
+                objReportLIB.AQLog_FN_assignvalue(MainModule.AqLogPath, MainModule.Settings.SlogMode)
                 ' The report library is disposed after Print returns.
                 objReportLIB.Print()
-                MainModule.WriteLog("+clsClassUllib: GenerateRpt: Aft- Print:")
+                MainModule.LogMessage("+clsClassUllib: GenerateRpt: Aft- Print:")
                 colSTUDINFO = Nothing
                 If objReportLIB IsNot Nothing Then
                     objReportLIB.Dispose()
                 End If
                 objReportLIB = Nothing
             End If
-            MainModule.WriteLog("+clsClassUllib: GenerateRpt: Print:x")
+            MainModule.LogMessage("+clsClassUllib: GenerateRpt: Print:x")
 
         Catch ex As Exception
-            MainModule.WriteLog("clsClassUllib: GenerateRpt: ExError", ex, True)
+            MainModule.LogMessage("clsClassUllib: GenerateRpt: ExError", ex, True)
             MainModule.WriteSupportLog("Print Start.." & ex.Message & ".." & ex.StackTrace.ToString)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The session dialogs of IClassUi all open the session dialog, as SessionController does: the
+    ''' tree is rebuilt and the list cleared when the dialog set IsFirstRun.
+    ''' </summary>
+    Public Sub LoadFormSession(ByVal frmMain As MainForm) Implements IClassUi.LoadFormSession, IClassUi.LoadFormSessionLevel, IClassUi.LoadFormSessionSurvey
+        Dim oForm As New SurveySessionForm
+        If Not frmMain Is Nothing Then
+            oForm.ShowDialog(frmMain.lvwMain)
+            If IsFirstRun = True Then
+                loadTVForYear(frmMain.tvwMain)
+                frmMain.lvwMain.Items.Clear()
+            End If
+        End If
+        oForm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Answer keys belong to sessions, so the session presenter opens them.
+    ''' </summary>
+    Public Sub LoadAnswerKey(ByVal sName As String) Implements IClassUi.LoadAnswerKey
+        Using oSession As New SessionController
+            oSession.LoadAnswerKey(sName)
+        End Using
     End Sub
 
     ''' <summary>
@@ -1294,8 +1330,8 @@ Public Class ClassTreeController
             objRecordset = Nothing
             Return iTotMergeClass
         Catch ex As Exception
-            MainModule.WriteLog("clsClassUllib: LoadClassList: ExERROR: ")
-            MainModule.WriteLog("", ex, True)
+            MainModule.LogMessage("clsClassUllib: LoadClassList: ExERROR: ")
+            MainModule.LogMessage("", ex, True)
         End Try
     End Function
 
@@ -1353,18 +1389,18 @@ Public Class ClassTreeController
                     "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & QuoteSql(ClassInfo.LevelCode) & "' AND StudClass = '" & QuoteSql(pCLASS) & "' " & _
                          "AND SSID = " & pSSID & " AND ClassType = 'C'") Then
             Do While Not objRecordset.EOF
-                If objRecordset.Fields("Answer").Value <> MainModule.Questions.Answer(objRecordset.Fields("QuestionNo").Value) Then
+                If objRecordset.Fields("Answer").Value <> MainModule.Questions.LabelList(objRecordset.Fields("QuestionNo").Value) Then
                     mSameAnskey = False
                     Exit Do
                 End If
                 If Not IsDBNull(objRecordset.Fields("SECID").Value) Then
-                    If objRecordset.Fields("SECID").Value <> MainModule.Questions.SectionNo(objRecordset.Fields("QuestionNo").Value) Then
+                    If objRecordset.Fields("SECID").Value <> MainModule.Questions.Keys(objRecordset.Fields("QuestionNo").Value) Then
                         mSameAnskey = False
                         Exit Do
                     End If
                 End If
                 If Not IsDBNull(objRecordset.Fields("SECName").Value) Then
-                    If objRecordset.Fields("SECName").Value <> MainModule.Questions.SectionName(objRecordset.Fields("QuestionNo").Value) Then
+                    If objRecordset.Fields("SECName").Value <> MainModule.Questions.Notes(objRecordset.Fields("QuestionNo").Value) Then
                         mSameAnskey = False
                         Exit Do
                     End If

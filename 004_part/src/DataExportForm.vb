@@ -83,7 +83,7 @@ Public Class DataExportForm
     End Sub
 
     Private Sub picFOLDER_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FolderPictureBox.Click
-        Dim path As String = MainModule.GetDesktopPath(MainModule.Settings.DataFolder).Trim
+        Dim path As String = MainModule.PickFolder(MainModule.Settings.DataFolder).Trim
 
         ' An empty or missing folder leaves the current choice unchanged.
         If (path <> "") Then
@@ -111,11 +111,11 @@ Public Class DataExportForm
                 ' The second argument picks the output: 0 responses, 1 score percentages (459), 2
                 ' scored responses (475). Val turns non-numeric text into 0 and reads only the
                 ' leading digits, so "75x" gives 75. MaxLength 3 caps the value at 999.
-                Result(1) = .ExportData(AppForms.Forms.ExportOptions.Answers, 0, CShort(Val(PercentageTextBox.Text)), WithAnswerKeyCheckBox.Checked)
+                Result(1) = .ExportData(My.Forms.MainForm.lvwMAIN, 0, CShort(Val(PercentageTextBox.Text)), WithAnswerKeyCheckBox.Checked)
             End If
 
             If (Me.PercentageCheckBox.Checked) Then
-                Result(2) = .ExportData(AppForms.Forms.ExportOptions.Answers, 1, CShort(Val(PercentageTextBox.Text)), WithAnswerKeyCheckBox.Checked)
+                Result(2) = .ExportData(My.Forms.MainForm.lvwMAIN, 1, CShort(Val(PercentageTextBox.Text)), WithAnswerKeyCheckBox.Checked)
             End If
 
             If (Me.StudentListCheckBox.Checked) Then
@@ -127,11 +127,11 @@ Public Class DataExportForm
             End If
 
             If (Me.ItemAnalysisCheckBox.Checked) Then
-                Result(5) = .ExportIA(AppForms.Forms.ExportOptions.Answers)
+                Result(5) = .ExportIA(My.Forms.MainForm.lvwMAIN)
             End If
 
             If (Me.ScoreResponsesCheckBox.Checked) Then
-                Result(6) = .ExportData(AppForms.Forms.ExportOptions.Answers, 2, CShort(Val(PercentageTextBox.Text)), WithAnswerKeyCheckBox.Checked)
+                Result(6) = .ExportData(My.Forms.MainForm.lvwMAIN, 2, CShort(Val(PercentageTextBox.Text)), WithAnswerKeyCheckBox.Checked)
             End If
 
             ' The message shows only if at least one export returned True, so nothing appears when

@@ -15,8 +15,8 @@ Public Class ExamDatabase3
                     .Execute("DELETE * FROM " & oTable)
                 Next
 
-                If IO.Directory.GetFiles(MainModule.Settings.ImagesFolder).Length > 1 Then
-                    Kill(MainModule.Settings.ImagesFolder & "*.jpg")
+                If IO.Directory.GetFiles(MainModule.Settings.ImageFolder).Length > 1 Then
+                    Kill(MainModule.Settings.ImageFolder & "*.jpg")
                 End If
             End With
 

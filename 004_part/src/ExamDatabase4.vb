@@ -1307,7 +1307,7 @@ Public Class ExamDatabase4
     ''' Returns the section count from the first matching session row that has both SECID and
     ''' SECName set. The count is the number of "|"-separated parts in SECID minus one, so "1|2|3|"
     ''' gives 3, and 0 means no row qualified. With Flag 0 only type "C" is handled, and only the
-    ''' first checked class in ClassSelectionForm counts.
+    ''' first checked class in AnswerKeyForm counts.
     ''' </summary>
     Public Function GetTotSection(ByVal pSSID As Short, _
                                   ByVal pYEAR As Short, _
@@ -1325,11 +1325,11 @@ Public Class ExamDatabase4
             Dim calcSECID() As String
             If ClassInfo.Flag = 0 Then
                 If ClassInfo.ClassType = "C" Then
-                    For K As Int16 = 0 To ClassSelectionForm.cbxClass.Items.Count - 1
-                        If ClassSelectionForm.cbxClass.GetItemChecked(K) = True Then
+                    For K As Int16 = 0 To AnswerKeyForm.SectionCheckedList.Items.Count - 1
+                        If AnswerKeyForm.SectionCheckedList.GetItemChecked(K) = True Then
                             ' Mid from position 7 drops the first six characters of the list text
                             ' to leave the class name, so the list text must keep that layout.
-                            strClass = Mid(ClassSelectionForm.cbxClass.Items.Item(K), 7).Trim
+                            strClass = Mid(AnswerKeyForm.SectionCheckedList.Items.Item(K), 7).Trim
 
                             intSSID = ScanControl.GetSSID(pSUBJECT, pTEST, strClass)
 

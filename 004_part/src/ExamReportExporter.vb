@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Builds the four exam reports from the Excel templates under Settings.glbPath_ReportTemplate.
+''' Builds the four exam reports from the Excel templates under Settings.ReportTemplatePath.
 ''' Each report drives its own Excel instance through the shared PendingState and is saved to
-''' Settings.gblPath_Report.
+''' Settings.ReportFolder.
 ''' </summary>
 Public Class ExamReportExporter
 
@@ -24,16 +24,16 @@ Public Class ExamReportExporter
         Dim lSQL As String = ""
         Dim lPASS As Integer = 0
         Dim lFAIL As Integer = 0
-        Dim lTEMPLATE As String = Settings.glbPath_ReportTemplate + "RptCLASS.xls"
+        Dim lTEMPLATE As String = Settings.ReportTemplatePath + "RptCLASS.xls"
         Dim lPRNT_DATE As String = ""
 
         Try
-            ' COURSE_DATE is read as two-character day, month number and year fields. If MonthName
+            ' Schedule is read as two-character day, month number and year fields. If MonthName
             ' rejects the middle two characters, the catch falls back to plain slash-separated
             ' fields.
-            lPRNT_DATE = Left(ClassInfo.COURSE_DATE, 2) & " " & MonthName(Mid(ClassInfo.COURSE_DATE, 3, 2)) & " " & Right(ClassInfo.COURSE_DATE, 2)
+            lPRNT_DATE = Left(ClassInfo.Schedule, 2) & " " & MonthName(Mid(ClassInfo.Schedule, 3, 2)) & " " & Right(ClassInfo.Schedule, 2)
         Catch ex As Exception
-            lPRNT_DATE = Left(ClassInfo.COURSE_DATE, 2) + "/" + Mid(ClassInfo.COURSE_DATE, 3, 2) + "/" + Right(ClassInfo.COURSE_DATE, 2)
+            lPRNT_DATE = Left(ClassInfo.Schedule, 2) + "/" + Mid(ClassInfo.Schedule, 3, 2) + "/" + Right(ClassInfo.Schedule, 2)
         End Try
 
         Try
@@ -41,7 +41,7 @@ Public Class ExamReportExporter
             ' The file name depends only on course type and course date, so a rerun for the same
             ' class replaces the earlier report. If the old file is locked, Delete throws and the
             ' outer Catch reports it.
-            lEXCELFILE = Settings.gblPath_Report + "ExamClassReport_" + PrintEngineInstance.CourseType(ClassInfo.COURSE_CODE) + "_" + ClassInfo.COURSE_DATE + utilFunction.FileExtension
+            lEXCELFILE = Settings.ReportFolder + "ExamClassReport_" + PrintEngineInstance.CourseType(ClassInfo.Reference) + "_" + ClassInfo.Schedule + utilFunction.FileExtension
             If System.IO.File.Exists(lEXCELFILE) = True Then
                 System.IO.File.Delete(lEXCELFILE)
             End If
@@ -73,12 +73,12 @@ Public Class ExamReportExporter
                 Next
 
                 With utilFunction
-                    .WriteCell("D2", ClassInfo.COURSE_TITLE)
-                    .WriteCell("D3", PrintEngineInstance.CourseType(ClassInfo.COURSE_CODE))
+                    .WriteCell("D2", ClassInfo.Location)
+                    .WriteCell("D3", PrintEngineInstance.CourseType(ClassInfo.Reference))
                     .WriteCell("D4", lPRNT_DATE)
                     .WriteCell("D5", ClassInfo.COURSE_LOCN)
-                    ' Val gives 0 for a non-numeric PAPERNO. CShort throws above 32767.
-                    .WriteCell("D6", PrintEngineInstance.PaperNoText(CShort(Val(ClassInfo.PAPERNO))))
+                    ' Val gives 0 for a non-numeric Code. CShort throws above 32767.
+                    .WriteCell("D6", PrintEngineInstance.PaperNoText(CShort(Val(ClassInfo.Code))))
                     .WriteCell("D7", ClassInfo.COURSE_TMETABLE)
                     .WriteCell("D8", lPASS)
                     .WriteCell("D9", lFAIL)
@@ -141,11 +141,11 @@ Public Class ExamReportExporter
     Public Sub PrintIAReport(ByVal pLVW As ListView)
         Dim lFRM As StatusForm
         Dim lEXCELFILE As String
-        Dim lTEMPLATE As String = Settings.glbPath_ReportTemplate + "RptIA.xls"
+        Dim lTEMPLATE As String = Settings.ReportTemplatePath + "RptIA.xls"
 
         Try
 
-            lEXCELFILE = Settings.gblPath_Report + "ExamItemAnalysis_" + PrintEngineInstance.CourseType(ClassInfo.COURSE_CODE) + "_" + ClassInfo.COURSE_DATE + utilFunction.FileExtension
+            lEXCELFILE = Settings.ReportFolder + "ExamItemAnalysis_" + PrintEngineInstance.CourseType(ClassInfo.Reference) + "_" + ClassInfo.Schedule + utilFunction.FileExtension
             If System.IO.File.Exists(lEXCELFILE) = True Then
                 System.IO.File.Delete(lEXCELFILE)
             End If
@@ -166,8 +166,8 @@ Public Class ExamReportExporter
                 End If
 
                 ' The answer for question N sits in SubItem N + 6, so Q1 is SubItem 7.
-                For lQNO As Short = 1 To Questions.NofOfQueston
-                    Dim lANSW_ACT As String = Questions.CorrectAns(lQNO)
+                For lQNO As Short = 1 To Questions.Pages
+                    Dim lANSW_ACT As String = Questions.LabelList(lQNO)
                     Dim lA_CNT As Long = 0
                     Dim lB_CNT As Long = 0
                     Dim lC_CNT As Long = 0
@@ -255,12 +255,12 @@ Public Class ExamReportExporter
         Dim lSQL1 As String = ""
         Dim lPASS As Integer = 0
         Dim lFAIL As Integer = 0
-        Dim lTEMPLATE As String = Settings.glbPath_ReportTemplate + "RptINDV1.xls"
+        Dim lTEMPLATE As String = Settings.ReportTemplatePath + "RptINDV1.xls"
 
 
         Try
 
-            lEXCELFILE = Settings.gblPath_Report + "ExamIndividualReport_" + PrintEngineInstance.CourseType(ClassInfo.COURSE_CODE) + "_" + ClassInfo.COURSE_DATE + utilFunction.FileExtension
+            lEXCELFILE = Settings.ReportFolder + "ExamIndividualReport_" + PrintEngineInstance.CourseType(ClassInfo.Reference) + "_" + ClassInfo.Schedule + utilFunction.FileExtension
             If System.IO.File.Exists(lEXCELFILE) = True Then
                 System.IO.File.Delete(lEXCELFILE)
             End If
@@ -292,17 +292,17 @@ Public Class ExamReportExporter
 
 
                 With utilFunction
-                    .WriteCell("C4", ClassInfo.COURSE_TITLE)
-                    .WriteCell("C5", PrintEngineInstance.CourseType(ClassInfo.COURSE_CODE))
-                    .WriteCell("C6", Left(ClassInfo.COURSE_DATE, 2) & "/" & Mid(ClassInfo.COURSE_DATE, 3, 2) & "/" & Right(ClassInfo.COURSE_DATE, 2))
-                    .WriteCell("C7", PrintEngineInstance.PaperNoText(CShort(Val(ClassInfo.PAPERNO))))
+                    .WriteCell("C4", ClassInfo.Location)
+                    .WriteCell("C5", PrintEngineInstance.CourseType(ClassInfo.Reference))
+                    .WriteCell("C6", Left(ClassInfo.Schedule, 2) & "/" & Mid(ClassInfo.Schedule, 3, 2) & "/" & Right(ClassInfo.Schedule, 2))
+                    .WriteCell("C7", PrintEngineInstance.PaperNoText(CShort(Val(ClassInfo.Code))))
                     .WriteCell("C8", lPASS)
                     .WriteCell("C9", lFAIL)
                 End With
 
                 ' The question headers start at G11 because each candidate row fills A to F first
                 ' and its answers then continue from column G.
-                For lQNO As Short = 1 To Questions.NofOfQueston
+                For lQNO As Short = 1 To Questions.Pages
                     lSQL = lSQL & "Q" + CStr(lQNO) & vbTab
                 Next
 
@@ -314,7 +314,7 @@ Public Class ExamReportExporter
 
                     lSQL1 = lSQL1 & CStr(lSNO + 1) & vbTab & pLVW.Items(lSNO).SubItems(3).Text & vbTab & pLVW.Items(lSNO).SubItems(1).Text & vbTab & pLVW.Items(lSNO).SubItems(2).Text & vbTab & pLVW.Items(lSNO).SubItems(5).Text & vbTab & pLVW.Items(lSNO).SubItems(6).Text & vbTab
 
-                    For lQNO As Short = 1 To Questions.NofOfQueston
+                    For lQNO As Short = 1 To Questions.Pages
                         lSQL1 = lSQL1 + pLVW.Items(lSNO).SubItems(lQNO + 6).Text & vbTab
                     Next
 
@@ -358,7 +358,7 @@ Public Class ExamReportExporter
 
     Public Sub PrintINDIVImgRpt(ByVal pLVW As ListView)
         Dim lEXCELFILE As String = ""
-        Dim lTEMPLATE As String = Settings.glbPath_ReportTemplate + "RptINDV2.xls"
+        Dim lTEMPLATE As String = Settings.ReportTemplatePath + "RptINDV2.xls"
         Dim lCELL_CNT As Integer = 0
         Dim lFRM As StatusForm
 
@@ -367,7 +367,7 @@ Public Class ExamReportExporter
             ' Lets the UI finish pending paints before the long Excel work starts.
             Application.DoEvents()
 
-            lEXCELFILE = Settings.gblPath_Report + "ExamIndividualImageReport_" + PrintEngineInstance.CourseType(ClassInfo.COURSE_CODE) + "_" + ClassInfo.COURSE_DATE + utilFunction.FileExtension
+            lEXCELFILE = Settings.ReportFolder + "ExamIndividualImageReport_" + PrintEngineInstance.CourseType(ClassInfo.Reference) + "_" + ClassInfo.Schedule + utilFunction.FileExtension
             If System.IO.File.Exists(lEXCELFILE) = True Then
                 System.IO.File.Delete(lEXCELFILE)
             End If
@@ -414,17 +414,17 @@ Public Class ExamReportExporter
                             .SetRowHeight("A" + CStr(lCELL_CNT), 18)
                             lCELL_CNT = lCELL_CNT + 2
 
-                            .WriteCell("A" + CStr(lCELL_CNT), "Course Title : " + ClassInfo.COURSE_TITLE)
+                            .WriteCell("A" + CStr(lCELL_CNT), "Course Title : " + ClassInfo.Location)
                             .SetCellFont("A" + CStr(lCELL_CNT), "Arial", 10, True, 0)
                             .SetCellAlignment("A" + CStr(lCELL_CNT), "Left")
-                            .WriteCell("O" + CStr(lCELL_CNT), "Date : " & Left(ClassInfo.COURSE_DATE, 2) & "/" & Mid(ClassInfo.COURSE_DATE, 3, 2) & "/" & Right(ClassInfo.COURSE_DATE, 2)) 'Course Date
+                            .WriteCell("O" + CStr(lCELL_CNT), "Date : " & Left(ClassInfo.Schedule, 2) & "/" & Mid(ClassInfo.Schedule, 3, 2) & "/" & Right(ClassInfo.Schedule, 2)) 'Course Date
                             .SetCellFont("O" + CStr(lCELL_CNT), "Arial", 10, True, 0)
                             .SetCellAlignment("O" + CStr(lCELL_CNT), "Right")
 
                             lCELL_CNT = lCELL_CNT + 2
-                            .WriteCell("A" + CStr(lCELL_CNT), "Course Type : " + PrintEngineInstance.CourseType(ClassInfo.COURSE_CODE))
+                            .WriteCell("A" + CStr(lCELL_CNT), "Course Type : " + PrintEngineInstance.CourseType(ClassInfo.Reference))
                             .MergeCell("F" + CStr(lCELL_CNT) + ":J" + CStr(lCELL_CNT))
-                            .WriteCell("G" + CStr(lCELL_CNT), "Paper : " + PrintEngineInstance.PaperNoText(ClassInfo.PAPERNO))
+                            .WriteCell("G" + CStr(lCELL_CNT), "Paper : " + PrintEngineInstance.PaperNoText(ClassInfo.Code))
                             .WriteCell("O" + CStr(lCELL_CNT), "Page 1")
                             .SetCellFont("A" + CStr(lCELL_CNT) + ":O" + CStr(lCELL_CNT), "Arial", 10, True, 0)
                             .SetCellAlignment("A" + CStr(lCELL_CNT), "Left")
@@ -434,7 +434,7 @@ Public Class ExamReportExporter
 
                             ' The Page2 headers are written before Page1 is selected, so Page1 is
                             ' the selected sheet when the OutputLine calls below run.
-                            If Questions.NofOfQueston > 50 Then
+                            If Questions.Pages > 50 Then
                                 PendingState.Sheets("Page2").Select()
                                 .WriteCell("A1", "Employee No. : " + pLVW.Items(lSNO).SubItems(1).Text)
                                 .WriteCell("F1", "Foreign No. : " + pLVW.Items(lSNO).SubItems(2).Text)
@@ -462,14 +462,14 @@ Public Class ExamReportExporter
                         ' extension, and SubItem 208 holds the one for page two. A blank name
                         ' skips the picture but still reserves its rows.
                         If pLVW.Items(lSNO).SubItems(207).Text.Trim <> "" Then
-                            utilFunction.InsertPicture("A" + CStr(lCELL_CNT), Settings.gblPath_SignatureImage + pLVW.Items(lSNO).SubItems(207).Text.Trim + ".jpg", "", 470, 520)
+                            utilFunction.InsertPicture("A" + CStr(lCELL_CNT), Settings.ImageFolder + pLVW.Items(lSNO).SubItems(207).Text.Trim + ".jpg", "", 470, 520)
                         End If
 
                         ' 40 rows are reserved for the 520-high picture on page one, and 34 rows
                         ' for the 440-high picture on page two.
                         lCELL_CNT = lCELL_CNT + 40
 
-                        If Questions.NofOfQueston > 50 Then
+                        If Questions.Pages > 50 Then
 
                             lCELL_CNT = lCELL_CNT + 1
 
@@ -490,7 +490,7 @@ Public Class ExamReportExporter
                             lCELL_CNT = lCELL_CNT + 22
 
                             If pLVW.Items(lSNO).SubItems(208).Text.Trim <> "" Then
-                                utilFunction.InsertPicture("A" + CStr(lCELL_CNT), Settings.gblPath_SignatureImage + pLVW.Items(lSNO).SubItems(208).Text.Trim + ".jpg", "", 470, 440)
+                                utilFunction.InsertPicture("A" + CStr(lCELL_CNT), Settings.ImageFolder + pLVW.Items(lSNO).SubItems(208).Text.Trim + ".jpg", "", 470, 440)
                             End If
 
                             lCELL_CNT = lCELL_CNT + 34
@@ -549,7 +549,7 @@ Public Class ExamReportExporter
     End Function
 
     ''' <summary>
-    ''' A non-blank answer is written as is. A blank answer for a question within NofOfQueston
+    ''' A non-blank answer is written as is. A blank answer for a question within Pages
     ''' becomes an empty cell, and one past it becomes "-". With 48 questions, a 46 to 50 line with
     ''' blanks gives three empty cells, then "-" and "-".
     ''' </summary>
@@ -559,7 +559,7 @@ Public Class ExamReportExporter
         For lQNO As Short = pQNStart To pQNEnd
             If pLVW.Items(pITEM).SubItems(lQNO + 6).Text.Trim <> "" Then
                 lSQL = lSQL & pLVW.Items(pITEM).SubItems(lQNO + 6).Text & vbTab
-            ElseIf lQNO <= Questions.NofOfQueston Then
+            ElseIf lQNO <= Questions.Pages Then
                 lSQL = lSQL & vbTab
             Else
                 lSQL = lSQL & "-" & vbTab

@@ -8,7 +8,7 @@ Imports DSLib
 
 
 ''' <summary>
-''' All members work on the shared ExcelApp and mostly on the active workbook, the active sheet and
+''' All members work on the shared PendingState and mostly on the active workbook, the active sheet and
 ''' the current selection. The order of calls therefore decides which sheet and cell are affected.
 ''' </summary>
 Public Class ExcelHelper
@@ -69,18 +69,18 @@ Public Class ExcelHelper
     ' PURPOSE : Detect Excel Application in existence?
     '-------------------------------------------------------------------------------------------------------
     Public Function ExcelAppsExist() As Boolean
-        ' Returns False only when creating, closing or quitting Excel throws. ExcelApp is always
+        ' Returns False only when creating, closing or quitting Excel throws. PendingState is always
         ' Nothing afterwards.
         ExcelAppsExist = True
         Try
             WriteDebugLog("+ clsExcel : ExcelAppsExist~")
-            ExcelApp = CreateObject("Excel.Application")
-            If Not ExcelApp.Workbooks Is Nothing Then
-                ExcelApp.Workbooks.Close()
+            PendingState = CreateObject("Excel.Application")
+            If Not PendingState.Workbooks Is Nothing Then
+                PendingState.Workbooks.Close()
             End If
             WriteDebugLog("+ clsExcel : ExcelAppsExist:inMiddle@1")
-            If Not ExcelApp Is Nothing Then
-                ExcelApp.Quit()
+            If Not PendingState Is Nothing Then
+                PendingState.Quit()
                 WriteDebugLog("+clsExcel : ExcelAppsExist:inMiddle@2")
             End If
             WriteDebugLog("+ clsExcel : ExcelAppsExist: b4 Catch")
@@ -89,15 +89,15 @@ Public Class ExcelHelper
             ExcelAppsExist = False
 
         Finally
-            If Not ExcelApp Is Nothing Then
+            If Not PendingState Is Nothing Then
                 WriteDebugLog("+clsExcel : ExcelAppsExist: bef_ReleaseComObject")
                 ' Releasing the COM reference and then collecting lets the runtime wrapper let go
                 ' of Excel, so the process can exit.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
                 WriteDebugLog("+clsExcel : ExcelAppsExist: bef_Collect")
                 System.GC.Collect()
                 WriteDebugLog("+clsExcel : ExcelAppsExist: aft_GC.Collect()")
-                ExcelApp = Nothing
+                PendingState = Nothing
                 WriteDebugLog("+clsExcel : ExcelAppsExist: AFT_objExcel = Nothing")
             End If
         End Try
@@ -110,22 +110,22 @@ Public Class ExcelHelper
         WriteDebugLog("+clsExcel : ExcelOpenWorkBook~")
         ExcelOpenWorkBook = False
         Try
-            ' ExcelApp must already be set. When it is Nothing, nothing is opened, yet the
+            ' PendingState must already be set. When it is Nothing, nothing is opened, yet the
             ' function still returns True.
-            If Not ExcelApp Is Nothing Then
-                ExcelApp.Workbooks.Open(FileName:=wkBookName)
+            If Not PendingState Is Nothing Then
+                PendingState.Workbooks.Open(FileName:=wkBookName)
             End If
             ExcelOpenWorkBook = True
         Catch ex As Exception
             LogMessage("-@- ExcelOpenWorkBook: " & wkBookName, ex, True)
-            ' After a failed open, the whole application is closed, quit and released, so ExcelApp
+            ' After a failed open, the whole application is closed, quit and released, so PendingState
             ' must be created again before further calls.
-            If Not ExcelApp Is Nothing Then
-                ExcelApp.Workbooks.Close()
-                ExcelApp.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
+            If Not PendingState Is Nothing Then
+                PendingState.Workbooks.Close()
+                PendingState.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
                 System.GC.Collect()
-                ExcelApp = Nothing
+                PendingState = Nothing
             End If
             WriteSupportLog("-@- Error Open Workbook.." & ex.Message)
             LogMessage("-@- Open wb Err", ex, True)
@@ -140,8 +140,8 @@ Public Class ExcelHelper
         WriteDebugLog("+clsExcel : ExcelSaveWorkBook~")
         ExcelSaveWorkBook = True
         Try
-            If Not ExcelApp Is Nothing Then
-                ExcelApp.ActiveWorkbook.SaveAs(FileName:=mFilename, FileFormat:=FileFormat, PassWord:="", WriteResPassword:="", ReadOnlyRecommended:=False, CreateBackup:=False)
+            If Not PendingState Is Nothing Then
+                PendingState.ActiveWorkbook.SaveAs(FileName:=mFilename, FileFormat:=FileFormat, PassWord:="", WriteResPassword:="", ReadOnlyRecommended:=False, CreateBackup:=False)
             End If
             WriteDebugLog("+ clsExcel : ExcelSaveWorkBook:x")
         Catch ex As Exception
@@ -155,8 +155,8 @@ Public Class ExcelHelper
     Public Sub ExcelCloseWorkBook(strWkBook As String)
         Try
             LogMessage("+clsExcel : ExcelCloseWorkBook~")
-            If Not ExcelApp Is Nothing Then
-                With ExcelApp
+            If Not PendingState Is Nothing Then
+                With PendingState
                     ' The name is only checked for being non-empty; the workbook closed is always
                     ' the active one.
                     If strWkBook.Length > 0 Then
@@ -174,8 +174,8 @@ Public Class ExcelHelper
     Public Sub ExcelCloseWorkBookNoSave(strWkBook As String)
         LogMessage("+clsExcel : ExcelCloseWorkBookNoSave~")
         Try
-            If Not ExcelApp Is Nothing Then
-                With ExcelApp
+            If Not PendingState Is Nothing Then
+                With PendingState
                     If strWkBook.Length > 0 Then
                         .ActiveWorkbook.Close(savechanges:=False)
                     End If
@@ -190,7 +190,7 @@ Public Class ExcelHelper
     Public Function ReadCell(strCell As String) As Object
         ReadCell = ""
         Try
-            With ExcelApp
+            With PendingState
                 .Range(strCell).Select()
                 ' Text returns the cell's displayed, formatted text rather than its value. On any
                 ' error the result is "".
@@ -202,7 +202,7 @@ Public Class ExcelHelper
     End Function
     Public Sub WriteCell(strCell As String, varValue As Object)
         Try
-            With ExcelApp
+            With PendingState
                 .Range(strCell).Select()
                 ' A value starting with "=" is taken as a formula in R1C1 notation, for example
                 ' "=R1C1+1". Other values are stored as constants.
@@ -215,11 +215,11 @@ Public Class ExcelHelper
     Public Sub CopyPasteCell(strSourceCellRange As String, strTargetCellRange As String)
         Try
             Clipboard.Clear()
-            ExcelApp.Range(strSourceCellRange).Select()
-            ExcelApp.Selection.Copy()
-            ExcelApp.Range(strTargetCellRange).Select()
+            PendingState.Range(strSourceCellRange).Select()
+            PendingState.Selection.Copy()
+            PendingState.Range(strTargetCellRange).Select()
             Thread.Sleep(100)
-            ExcelApp.ActiveSheet.Paste()
+            PendingState.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- CopyPasteCell", ex, True)
             Call CopyPasteCell(strSourceCellRange, strTargetCellRange)
@@ -238,9 +238,9 @@ Public Class ExcelHelper
             ' above. Pasting text lets Excel split it like typed input, so tab-separated text
             ' fills adjacent columns.
             Clipboard.SetText(varValue)
-            ExcelApp.Range(strCell).Select()
+            PendingState.Range(strCell).Select()
             Thread.Sleep(100)
-            ExcelApp.ActiveSheet.Paste()
+            PendingState.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- PasteCell:2", ex, True)
             Call PasteCell(strCell, varValue)
@@ -256,17 +256,17 @@ Public Class ExcelHelper
                 Exit Sub
             End If
             Clipboard.SetText(pValue)
-            ExcelApp.Sheets(pTargetSheet).Select()
-            ExcelApp.Range(pCell).Select()
+            PendingState.Sheets(pTargetSheet).Select()
+            PendingState.Range(pCell).Select()
             Thread.Sleep(100)
-            ExcelApp.ActiveSheet.Paste()
+            PendingState.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- PasteCell:3:", ex, True)
             Call PasteCell(pTargetSheet, pCell, pValue)
         End Try
     End Sub
     Public Sub InsertPageBreak(pCellRange As String)
-        With ExcelApp
+        With PendingState
             ' The page break goes above the top row of the given range.
             .ActiveSheet.HPageBreaks.Add(.Range(pCellRange))
         End With
@@ -274,7 +274,7 @@ Public Class ExcelHelper
 
     Public Sub SetCellFont(strCell As String, strFontName As String, intFontSize As Integer, blnBold As Boolean, intColorIdx As Integer)
         Try
-            With ExcelApp
+            With PendingState
                 .Range(strCell).Select()
                 With .Selection.Font
                     .Name = strFontName
@@ -291,12 +291,12 @@ Public Class ExcelHelper
     End Sub
     Public Sub AddChartTitle(pChartName As String, pTitle As String)
 
-        With ExcelApp.ActiveSheet.ChartObjects(pChartName)
+        With PendingState.ActiveSheet.ChartObjects(pChartName)
             ' The chart must be activated so that ActiveChart refers to it.
             .Activate()
         End With
-        ExcelApp.ActiveChart.ChartArea.Select()
-        With ExcelApp.ActiveChart
+        PendingState.ActiveChart.ChartArea.Select()
+        With PendingState.ActiveChart
             .HasTitle = True
             .ChartTitle.Characters.Text = pTitle
         End With
@@ -308,11 +308,11 @@ Public Class ExcelHelper
 
 
         Try
-            ' A new application replaces whatever ExcelApp held. The Finally block quits and
-            ' releases it, so ExcelApp is Nothing after this method returns, whether it succeeds
+            ' A new application replaces whatever PendingState held. The Finally block quits and
+            ' releases it, so PendingState is Nothing after this method returns, whether it succeeds
             ' or fails.
-            ExcelApp = CreateObject("Excel.Application")
-            With ExcelApp
+            PendingState = CreateObject("Excel.Application")
+            With PendingState
                 If ExcelOpenWorkBook(strRptName) = True Then
                     Dim I As Integer = 1
                     Dim pSheetExists As Boolean = True
@@ -351,24 +351,24 @@ Public Class ExcelHelper
             ' Only the message is rethrown; the original exception type and stack trace are lost.
             Throw New Exception(ex.Message)
         Finally
-            If Not ExcelApp Is Nothing Then
-                ExcelApp.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
+            If Not PendingState Is Nothing Then
+                PendingState.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
                 System.GC.Collect()
-                ExcelApp = Nothing
+                PendingState = Nothing
             End If
         End Try
 
 
     End Sub
     Public Sub SetColumnWidth(pColumn As String, pWidth As Double)
-        With ExcelApp
+        With PendingState
             .Range(pColumn).Select()
             .Selection.ColumnWidth = pWidth
         End With
     End Sub
     Public Sub InsertHeader(pHDR As String, pLOC As String)
-        With ExcelApp.ActiveSheet.PageSetup
+        With PendingState.ActiveSheet.PageSetup
             If pLOC = "Left" Then
                 ' &"Arial,Bold" sets the font and style, and &10 sets 10 pt. For example, "Report"
                 ' becomes &"Arial,Bold"&10Report. pLOC must be exactly "Left", "Center" or
@@ -384,7 +384,7 @@ Public Class ExcelHelper
     Public Sub InsertFooter(pFOOTER As String, pLOC As String)
         LogMessage("+clsExcel :  InsertFooter~")
 
-        With ExcelApp.ActiveSheet.PageSetup
+        With PendingState.ActiveSheet.PageSetup
             If pLOC = "Left" Then
                 .LeftFooter = "&" & Chr(34) & "Arial,Bold" & Chr(34) & "&9" & pFOOTER
             ElseIf pLOC = "Center" Then
@@ -398,7 +398,7 @@ Public Class ExcelHelper
     Public Sub InsertPicture(pCellRange As String, pFName As String, pRotation As String, pWidth As Integer, pHeight As Integer)
         LogMessage("+clsExcel :  InsertPicture~")
         Dim NewImage
-        With ExcelApp
+        With PendingState
             If TypeName(.ActiveSheet) = "Worksheet" Then
                 If File.Exists(pFName) Then
                     ' The picture is placed at 0,0 at the given size and then moved. It is
@@ -421,7 +421,7 @@ Public Class ExcelHelper
         LogMessage("+clsExcel :  InsertPicture:x")
     End Sub
     Public Sub SetRowHeight(pCell As String, pHeight As Double)
-        With ExcelApp
+        With PendingState
             .Range(pCell).Select()
             .Selection.RowHeight = pHeight
         End With
@@ -429,10 +429,10 @@ Public Class ExcelHelper
     Public Sub CopyPasteCellRange(strSourceCellRange As String, strTargetCellRange As String)
         Try
             Clipboard.Clear()
-            Dim oxlSheet As ExcelSheetObject = ExcelApp.ActiveSheet
-            Dim currentsheet As ExcelRange = oxlSheet.Range(strSourceCellRange)
+            Dim oxlSheet As Excel.Worksheet = PendingState.ActiveSheet
+            Dim currentsheet As Excel.Range = oxlSheet.Range(strSourceCellRange)
             Thread.Sleep(100)
-            Dim targetrange As ExcelRange = Nothing
+            Dim targetrange As Excel.Range = Nothing
             targetrange = oxlSheet.Range(strTargetCellRange)
             ' Range.Copy with a destination copies directly, without going through the clipboard.
             currentsheet.Copy(targetrange)
@@ -445,33 +445,33 @@ Public Class ExcelHelper
     Public Function ExcelGetWorkBook() As Object
         LogMessage("+clsExcel :  ExcelGetWorkBook~")
         ExcelGetWorkBook = Nothing
-        If Not ExcelApp.Workbooks Is Nothing Then
-            ExcelGetWorkBook = ExcelApp.ActiveWorkbook
+        If Not PendingState.Workbooks Is Nothing Then
+            ExcelGetWorkBook = PendingState.ActiveWorkbook
         End If
-        LogMessage("+clsExcel :  ExcelGetWorkBook:x  " & ExcelGetWorkBook)
+        LogMessage("+clsExcel :  ExcelGetWorkBook:x")
         ExcelGetWorkBook = ExcelGetWorkBook
     End Function
     Public Sub ExcelCloseWorkBook()
         ' Closes every open workbook, whereas the no-save overload closes only the active one.
-        ExcelApp.Workbooks.Close()
+        PendingState.Workbooks.Close()
     End Sub
     Public Sub ExcelCloseWorkBookNoSave()
-        ExcelApp.ActiveWorkbook.Close(savechanges:=False)
+        PendingState.ActiveWorkbook.Close(savechanges:=False)
     End Sub
     Public Sub MergeCell(pCell As String)
-        With ExcelApp
+        With PendingState
             .Range(pCell).Select()
             .Selection.Merge()
         End With
     End Sub
     Public Sub DeleteCell(pCellRange As String)
-        With ExcelApp
+        With PendingState
             .Range(pCellRange).Select()
             .Selection.ClearContents()
         End With
     End Sub
     Public Sub DeleteWorkSheet(pWKSHEETNAME As String)
-        With ExcelApp
+        With PendingState
             ' Alerts are turned off to suppress Excel's delete confirmation, then turned back on.
             .Application.DisplayAlerts = False
             .Worksheets(pWKSHEETNAME).Delete()
@@ -480,7 +480,7 @@ Public Class ExcelHelper
 
     End Sub
     Public Sub AddWorkSheet(pWKNAME As String)
-        With ExcelApp
+        With PendingState
             .Sheets.Add()
             ' The new sheet is looked up as "Sheet" followed by the sheet count. For example, with
             ' four sheets after the add it is "Sheet4", and that sheet is the one renamed.
@@ -496,7 +496,7 @@ Public Class ExcelHelper
     ''' </summary>
     Public Sub CopyPasteCell(pSourceSheet As String, pSourceCellRange As String, pTargetSheet As String, pTargetCellRange As String)
         Clipboard.Clear()
-        With ExcelApp
+        With PendingState
             .Sheets(pSourceSheet).Select()
             .Range(pSourceCellRange).Select()
             .Selection.Copy()
@@ -506,7 +506,7 @@ Public Class ExcelHelper
         End With
     End Sub
     Public Sub AutoFitCell(pSheetName As String)
-        With ExcelApp
+        With PendingState
             .Sheets(pSheetName).Select()
             .Cells.Select()
             ' Autofits every column on the sheet.
@@ -528,14 +528,14 @@ Public Class ExcelHelper
             Case "RIGHT", "R"
                 I = -4152
         End Select
-        With ExcelApp
+        With PendingState
             .Range(pCell).Select()
             .Selection.HorizontalAlignment = I
         End With
 
     End Sub
     Public Sub SetCellColor(pCell As String, pForeColor As Integer, pBackColor As Integer)
-        With ExcelApp
+        With PendingState
             .Range(pCell).Select()
             With .Selection.Font
                 ' Color takes an RGB long computed as R + G*256 + B*65536. For example, pure red
@@ -555,7 +555,7 @@ Public Class ExcelHelper
 
     End Sub
     Public Sub SetSheetVisible(pSheetName As String, pShow As Boolean)
-        With ExcelApp
+        With PendingState
             .Sheets(pSheetName).Select()
             ' Excel refuses to hide the last visible sheet of a workbook.
             .ActiveWindow.SelectedSheets.Visible = pShow

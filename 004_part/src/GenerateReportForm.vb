@@ -114,9 +114,9 @@ Public Class GenerateReportForm
                 strProjNo = Format(.Size, "000")
             End If
 
-            ' Example: MDLPath & "Scanned Data - 007-" & suffix & "- Scanffolding_Report_110215" &
+            ' Example: DataFolder & "Scanned Data - 007-" & suffix & "- Scanffolding_Report_110215" &
             ' extension.
-            strRptPath = MainModule.Settings.MDLPath & "Scanned Data - " & strProjNo & "-" & MainModule.ClassInfo.ClassSuffix & "- Scanffolding_Report_" & strDate & clsMenu.FileExtension
+            strRptPath = MainModule.Settings.DataFolder & "Scanned Data - " & strProjNo & "-" & MainModule.ClassInfo.ClassSuffix & "- Scanffolding_Report_" & strDate & clsMenu.FileExtension
         End With
 
         If AllRadioButton.Checked Then
@@ -134,8 +134,8 @@ Public Class GenerateReportForm
 
         ActiveClasses = New Collection
 
-        With My.Forms.ExportOptions.lvFreeze.Items
-            For i = 0 To My.Forms.ExportOptions.lvFreeze.Items.Count - 1
+        With My.Forms.MainForm.lvwMAIN.Items
+            For i = 0 To My.Forms.MainForm.lvwMAIN.Items.Count - 1
                 ' Builds the same yyyyMMdd key from the text in SubItems(24), so that column must
                 ' also be laid out as dd-MMM-yyyy.
                 strInputDate = Microsoft.VisualBasic.Strings.Right(.Item(i).SubItems(24).Text.Trim, 4) & GetMonth(Microsoft.VisualBasic.Strings.Mid(.Item(i).SubItems(24).Text.Trim, 4, 3)) & Microsoft.VisualBasic.Strings.Left(.Item(i).SubItems(24).Text.Trim, 2)
@@ -193,8 +193,8 @@ Public Class GenerateReportForm
                 clsMenu.ExcelOpenWorkBook(strExcelFile)
                 PendingState.sheets("Data").Select()
 
-                With My.Forms.ExportOptions.lvFreeze.Items
-                    For i = 0 To My.Forms.ExportOptions.lvFreeze.Items.Count - 1
+                With My.Forms.MainForm.lvwMAIN.Items
+                    For i = 0 To My.Forms.MainForm.lvwMAIN.Items.Count - 1
                         ' Application.Range works on the active sheet, so "Data" is selected again
                         ' before each row is written.
                         PendingState.sheets("Data").Select()
@@ -396,7 +396,7 @@ Public Class GenerateReportForm
     End Function
     Private Sub btnOpenFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FolderButton.Click
         BackupRoot = "OpenFolder explorer"
-        System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.MDLPath)
+        System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.DataFolder)
 
     End Sub
 

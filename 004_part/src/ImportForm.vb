@@ -38,7 +38,7 @@ Public Class ImportForm
             If Me.StudentListView.Items.Count > 0 Then
                 If Me.oExclUtil.ExcelAppsExist Then
                     If MessageBox.Show("Student List Exist. Do You Want To Replace ?", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                        Call ImportStudentList(file, MainModule.Settings.ImportStartRow)
+                        Call ImportStudentList(file, MainModule.Settings.ImpStudStartIndex)
                         Call Me.LoadLVWData()
                     End If
                 Else
@@ -46,7 +46,7 @@ Public Class ImportForm
                 End If
             Else
                 If Me.oExclUtil.ExcelAppsExist Then
-                    Call ImportStudentList(file, MainModule.Settings.ImportStartRow)
+                    Call ImportStudentList(file, MainModule.Settings.ImpStudStartIndex)
                     Call Me.LoadLVWData()
                 Else
                     MsgBox("Excel Application Not Installed !!!", MsgBoxStyle.Exclamation)
@@ -76,7 +76,7 @@ Public Class ImportForm
             .Add("Name", 270)
             ' The Sub Group column is always added so every row's fourth sub-item has a column.
             ' Width 0 hides it when no sub group column is configured.
-            If (MainModule.Settings.SubGroupColumn.Trim() = "") Then
+            If (MainModule.Settings.SubGroupCellColumn.Trim() = "") Then
                 .Add("Sub Group", 0)
             Else
                 .Add("Sub Group", 90)
@@ -94,7 +94,7 @@ Public Class ImportForm
         ' "txtAcademicYr" filters on AcademicYr as quoted text taken from Room. Otherwise the
         ' filter is on Yr as the number Val(SubjectCode), e.g. "3A" gives 3 and non-numeric text
         ' gives 0.
-        If (MainModule.Settings.AcademicYearField.Trim() = "txtAcademicYr") Then
+        If (MainModule.Settings.YearKeyField.Trim() = "txtAcademicYr") Then
             strAcademicYr = "AcademicYr"
             strAcademicYrValue = MainModule.ClassInfo.Room.Trim
             boolIsNumericValue = False
@@ -109,7 +109,7 @@ Public Class ImportForm
         ' unquoted as a number.
         sql = "SELECT * FROM STUDLIST WHERE SSID = " & MainModule.ClassInfo.Size & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & _
               "' "
-        If MainModule.Settings.FilterByYear Then
+        If MainModule.Settings.OperatedByYear Then
             ' The same year filter is built in LoadLVWData and in both DELETEs of
             ' ImportStudentList. They must stay identical so the rows deleted and inserted are the
             ' ones this list shows. IIf evaluates both branches, so Val runs even for the text
@@ -157,7 +157,7 @@ Public Class ImportForm
         Dim strAcademicYr As String = ""
         Dim strAcademicYrValue As String = ""
         Dim boolIsNumericValue As Boolean = True
-        If (MainModule.Settings.AcademicYearField.Trim() = "txtAcademicYr") Then
+        If (MainModule.Settings.YearKeyField.Trim() = "txtAcademicYr") Then
             strAcademicYr = "AcademicYr"
             strAcademicYrValue = MainModule.ClassInfo.Room.Trim
             boolIsNumericValue = False
@@ -187,16 +187,16 @@ Public Class ImportForm
                     With MainModule.ClassInfo
                         strSQL = "DELETE FROM SCANFORM WHERE SSID=" & .Size & _
                                 " AND ClassType='" & Replace(.ClassType, "'", "''") & "' "
-                        If MainModule.Settings.FilterByYear Then
+                        If MainModule.Settings.OperatedByYear Then
                             strSQL = strSQL & "AND " & strAcademicYr & " = " & IIf(boolIsNumericValue, Val(strAcademicYrValue), "'" & Replace(strAcademicYrValue, "'", "''") & "'") & " "
                         End If
                         ' Scan rows for the session are removed before the student list is
-                        ' replaced. IsFirstRun is set and the ExportOptions form is reloaded after
+                        ' replaced. IsFirstRun is set and the MainForm form is reloaded after
                         ' the delete.
                         MainModule.MainDb.Execute(strSQL)
                         MainModule.IsFirstRun = True
-                        My.Forms.ExportOptions.LoadLVData()
-                        My.Forms.ExportOptions.RefreshDisplay()
+                        My.Forms.MainForm.LoadLVData()
+                        My.Forms.MainForm.RefreshDisplay()
                         deletedStatus = True
                     End With
                 Else
@@ -228,7 +228,7 @@ Public Class ImportForm
                         ' far remain.
                         strSQL = "DELETE FROM STUDLIST WHERE SSID=" & .Size & _
                                 " AND ClassType='" & Replace(.ClassType, "'", "''") & "' "
-                        If MainModule.Settings.FilterByYear Then
+                        If MainModule.Settings.OperatedByYear Then
                             strSQL = strSQL & "AND " & strAcademicYr & " = " & IIf(boolIsNumericValue, Val(strAcademicYrValue), "'" & Replace(strAcademicYrValue, "'", "''") & "'") & " "
                         End If
                         MainModule.MainDb.Execute(strSQL)
@@ -241,42 +241,42 @@ Public Class ImportForm
                     Col_RegNo = ""
                     isValidFormat = True
 
-                    If Not MainModule.Settings.DefaultGroupCell.Trim() = "" Then
+                    If Not MainModule.Settings.SessionGroupCell.Trim() = "" Then
                         ' The default group is concatenated into the INSERT unescaped, so its
                         ' quotes are doubled here. Part 1 of the split cell is kept, trimmed and
                         ' upper-cased.
-                        Col_SubGroup = MainModule.SplitAndGet(oExclUtil.ReadCell(MainModule.Settings.DefaultGroupCell.Trim()).Trim().Replace("'", "''"), FILENAME, 1).Trim().ToUpper()
+                        Col_SubGroup = MainModule.SplitAndGet(oExclUtil.ReadCell(MainModule.Settings.SessionGroupCell.Trim()).Trim().Replace("'", "''"), FILENAME, 1).Trim().ToUpper()
                     Else
                         Col_SubGroup = ""
                     End If
 
                     ' At most rows importStartIndex to 16000 are read.
                     For i = importStartIndex To 16000
-                        If Not MainModule.Settings.ImportColumns.Trim() = "" Then
+                        If Not MainModule.Settings.StudImpCellSeq.Trim() = "" Then
                             Try
-                                ' ImportColumns holds "|"-separated column letters. With four
+                                ' StudImpCellSeq holds "|"-separated column letters. With four
                                 ' entries they are matric, name, NRIC and reg no, e.g. "B|C|D|E".
                                 ' Otherwise only the first two are used, and NRIC and reg no stay
                                 ' "" and are inserted empty. S/No. is always column A.
-                                If MainModule.Settings.ImportColumns.Trim().Split("|"c).Count = 4 Then
+                                If MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).Count = 4 Then
                                     Col_SeqNo = "A"
-                                    Col_MatricNo = MainModule.Settings.ImportColumns.Trim().Split("|"c).GetValue(0).ToString()
-                                    Col_StudName = MainModule.Settings.ImportColumns.Trim().Split("|"c).GetValue(1).ToString()
-                                    Col_Nric = MainModule.Settings.ImportColumns.Trim().Split("|"c).GetValue(2).ToString()
-                                    Col_RegNo = MainModule.Settings.ImportColumns.Trim().Split("|"c).GetValue(3).ToString()
+                                    Col_MatricNo = MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).GetValue(0).ToString()
+                                    Col_StudName = MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).GetValue(1).ToString()
+                                    Col_Nric = MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).GetValue(2).ToString()
+                                    Col_RegNo = MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).GetValue(3).ToString()
 
                                     cellNric = oExclUtil.ReadCell(Col_Nric & i)
                                     cellRegNo = oExclUtil.ReadCell(Col_RegNo & i)
                                 Else
                                     Col_SeqNo = "A"
-                                    Col_MatricNo = MainModule.Settings.ImportColumns.Trim().Split("|"c).GetValue(0).ToString()
-                                    Col_StudName = MainModule.Settings.ImportColumns.Trim().Split("|"c).GetValue(1).ToString()
+                                    Col_MatricNo = MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).GetValue(0).ToString()
+                                    Col_StudName = MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).GetValue(1).ToString()
                                 End If
                                 cellSeqNo = oExclUtil.ReadCell(Col_SeqNo & i)
                                 cellStudIndexNo = oExclUtil.ReadCell(Col_MatricNo & i)
                                 cellStudName = oExclUtil.ReadCell(Col_StudName & i)
                             Catch ex2 As Exception
-                                ' A failed cell read, e.g. ImportColumns with a single entry,
+                                ' A failed cell read, e.g. StudImpCellSeq with a single entry,
                                 ' aborts the import. The Return below still runs the Finally
                                 ' block, so Excel is released.
                                 isValidFormat = False
@@ -298,8 +298,8 @@ Public Class ImportForm
                                 ' because the INSERT concatenates both as they are; escaping them
                                 ' again there would double the quotes.
                                 cellStudName = cellStudName.Replace("'", "''")
-                                If Not MainModule.Settings.SubGroupColumn.Trim() = "" Then
-                                    cellSubGroup = oExclUtil.ReadCell(MainModule.Settings.SubGroupColumn.Trim() & i).Trim().Replace("'", "''").ToUpper()
+                                If Not MainModule.Settings.SubGroupCellColumn.Trim() = "" Then
+                                    cellSubGroup = oExclUtil.ReadCell(MainModule.Settings.SubGroupCellColumn.Trim() & i).Trim().Replace("'", "''").ToUpper()
                                 Else
                                     cellSubGroup = ""
                                 End If
@@ -369,9 +369,9 @@ Public Class ImportForm
         Dim tagName As String = ""
         Dim tagInfo As String = ""
         Dim cellGroup As String = ""
-        ' The header block covers HeaderStartRow to HeaderStartRow+8; rows +7 and +8 are not
+        ' The header block covers SessionImpStartIndex to SessionImpStartIndex+8; rows +7 and +8 are not
         ' checked.
-        Dim tagStart As Integer = MainModule.Settings.HeaderStartRow
+        Dim tagStart As Integer = MainModule.Settings.SessionImpStartIndex
 
         MainModule.PendingState = CreateObject("Excel.Application")
 
@@ -386,12 +386,12 @@ Public Class ImportForm
         ' With header validation on, a non-empty session label must equal ClassSuffix exactly.
         ' Load only shows ClassSuffix unchanged when it already begins with the padded Size, so a
         ' prefixed label such as "007-ABC" fails here and validation stops before any row is read.
-        If strErrMsg.Trim() = "" AndAlso MainModule.Settings.ValidateHeader AndAlso (SessionValueLabel.Text.Trim() <> "" And Me.SessionValueLabel.Text.Trim() <> MainModule.ClassInfo.ClassSuffix) Then
+        If strErrMsg.Trim() = "" AndAlso MainModule.Settings.IsSessionImport AndAlso (SessionValueLabel.Text.Trim() <> "" And Me.SessionValueLabel.Text.Trim() <> MainModule.ClassInfo.ClassSuffix) Then
             strErrMsg = strErrMsg + "Invalid Student List File, session not matched." & vbCrLf
             Return strErrMsg
         End If
 
-        If MainModule.Settings.ValidateHeader Then
+        If MainModule.Settings.IsSessionImport Then
             'StartRow to (StartRow+8)
             For i = tagStart To tagStart + 8
                 If (i = tagStart) Then
@@ -445,7 +445,7 @@ Public Class ImportForm
 
                 'default group
                 If (i = tagStart + 4 Or i = tagStart + 5) Then
-                    If Not (MainModule.Settings.DefaultGroupCell.Trim() = "") Then
+                    If Not (MainModule.Settings.SessionGroupCell.Trim() = "") Then
                         Dim cellText As String = oExclUtil.ReadCell("A" & i)
                         tagName = MainModule.SplitAndGet(cellText, FILENAME, 0)
                         tagInfo = MainModule.SplitAndGet(cellText, FILENAME, 1).Trim()
@@ -477,16 +477,16 @@ Public Class ImportForm
             Next
         End If
 
-        ' ImportStartRow is the same start row the caller passes to ImportStudentList, so
-        ' validation and import cover the same rows. Only the first two ImportColumns entries are
+        ' ImpStudStartIndex is the same start row the caller passes to ImportStudentList, so
+        ' validation and import cover the same rows. Only the first two StudImpCellSeq entries are
         ' checked here.
-        For i = MainModule.Settings.ImportStartRow To 16000
+        For i = MainModule.Settings.ImpStudStartIndex To 16000
 
-            If Not MainModule.Settings.ImportColumns.Trim() = "" Then
+            If Not MainModule.Settings.StudImpCellSeq.Trim() = "" Then
                 Try
                     Col_SeqNo = "A"
-                    Col_MatricNo = MainModule.Settings.ImportColumns.Trim().Split("|"c).GetValue(0).ToString()
-                    Col_StudName = MainModule.Settings.ImportColumns.Trim().Split("|"c).GetValue(1).ToString()
+                    Col_MatricNo = MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).GetValue(0).ToString()
+                    Col_StudName = MainModule.Settings.StudImpCellSeq.Trim().Split("|"c).GetValue(1).ToString()
 
                     cellSeqNo = oExclUtil.ReadCell(Col_SeqNo & i)
                     cellMatricNo = oExclUtil.ReadCell(Col_MatricNo & i)
@@ -535,7 +535,7 @@ Public Class ImportForm
                                            cellStudName & " Exceeded Maximum Length of 50 Characters" & _
                         vbCrLf
 
-                    ElseIf (Not MainModule.Settings.DefaultGroupCell.Trim() = "" And cellGroup.Length > 10) Then
+                    ElseIf (Not MainModule.Settings.SessionGroupCell.Trim() = "" And cellGroup.Length > 10) Then
                         strErrMsg = strErrMsg & "- Line " & i & " - Student Group. " & _
                                            cellGroup & " Exceeded Maximum Length of 10 Characters" & _
                         vbCrLf
@@ -559,7 +559,7 @@ Public Class ImportForm
         Dim academicYear As String
         Dim semester As String
 
-        If (MainModule.Settings.AcademicYearField.Trim() = "txtAcademicYr") Then
+        If (MainModule.Settings.YearKeyField.Trim() = "txtAcademicYr") Then
             academicYear = MainModule.ClassInfo.Room.Trim
         Else
             semester = MainModule.ClassInfo.SubjectCode.Trim

@@ -30,7 +30,7 @@ Public Class ImportStudentForm
 
         If TotalRecords > 0 Then
             '*** Calculating the total pages. ***
-            PageCount = CInt(Math.Ceiling(TotalRecords / CDbl(MainModule.Settings.PageSize)))
+            PageCount = CInt(Math.Ceiling(TotalRecords / CDbl(MainModule.Settings.StulstPageSize)))
         Else
             PageCount = 0
         End If
@@ -56,7 +56,7 @@ Public Class ImportStudentForm
     Private Sub cmdIMPORT0_Click(sender As Object, e As EventArgs) Handles ImportButton.Click
         Dim strSelectedFile As String = MainModule.PickExcelFile(Application.StartupPath, 4)
         If strSelectedFile.Trim() <> "" Then
-            ImportStudentListAll(strSelectedFile, MainModule.Settings.ImportStartRow)
+            ImportStudentListAll(strSelectedFile, MainModule.Settings.ImpStudStartIndex)
             ' IsFirstRun acts as a "data changed" flag. The grid is reloaded only when the import
             ' or another dialog has set it.
             If MainModule.IsFirstRun Then
@@ -137,16 +137,16 @@ Public Class ImportStudentForm
         Dim objRs As ADODB.Recordset
         Dim vSQL As String
         Dim x_lowerRowData As Integer = CurrentPage
-        Dim x_upperRowData As Integer = x_lowerRowData + MainModule.Settings.PageSize
+        Dim x_upperRowData As Integer = x_lowerRowData + MainModule.Settings.StulstPageSize
 
         ' The lower bound is the number of rows on the pages before this one. For example,
         ' PageSize 50 on page 1 gives 0, and on page 3 gives 100.
-        x_lowerRowData = MainModule.Settings.PageSize * (CurrentPage - 1)
-        x_upperRowData = x_lowerRowData + MainModule.Settings.PageSize
+        x_lowerRowData = MainModule.Settings.StulstPageSize * (CurrentPage - 1)
+        x_upperRowData = x_lowerRowData + MainModule.Settings.StulstPageSize
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim strAcademicYr As String = If(MainModule.Settings.AcademicYearField.Trim = "txtAcademicYr", MainModule.ClassInfo.Room.Trim, MainModule.ClassInfo.SubjectCode.Trim)
+        Dim strAcademicYr As String = If(MainModule.Settings.YearKeyField.Trim = "txtAcademicYr", MainModule.ClassInfo.Room.Trim, MainModule.ClassInfo.SubjectCode.Trim)
 
         vSQL = "SELECT * FROM STUDLIST WHERE ClassType = ? "
         vSQL = vSQL & "ORDER BY StudIndexNo,Yr,StudLevel,LanguageCD "
@@ -207,7 +207,7 @@ Public Class ImportStudentForm
         ' since load.
         If iTotRec > 0 Then
             '*** Calculating the total pages. ***
-            PageCount = CInt(Math.Ceiling(iTotRec / CDbl(MainModule.Settings.PageSize)))
+            PageCount = CInt(Math.Ceiling(iTotRec / CDbl(MainModule.Settings.StulstPageSize)))
         Else
             PageCount = 0
         End If
@@ -236,7 +236,7 @@ Public Class ImportStudentForm
         Dim strOrg As String = ""
         Dim strCentre As String = ""
 
-        Dim strAcademicYr As String = If(MainModule.Settings.AcademicYearField.Trim = "txtAcademicYr", MainModule.ClassInfo.Room.Trim, MainModule.ClassInfo.SubjectCode.Trim)
+        Dim strAcademicYr As String = If(MainModule.Settings.YearKeyField.Trim = "txtAcademicYr", MainModule.ClassInfo.Room.Trim, MainModule.ClassInfo.SubjectCode.Trim)
 
         Dim strAllErrorMsg As String = ""
         Dim strFile As String
@@ -275,24 +275,24 @@ Public Class ImportStudentForm
                         ' Rows are scanned from the configured start row to row 16000 at most. The
                         ' loop ends earlier at the first row with a blank index no.
                         For iNdx = importStartIndex To 16000
-                            If MainModule.Settings.ImportColumns.Trim() <> "" Then
+                            If MainModule.Settings.StudImpCellSeq.Trim() <> "" Then
                                 Try
-                                    ' The import loop treats ImportColumns as a "|" separated list
+                                    ' The import loop treats StudImpCellSeq as a "|" separated list
                                     ' of column letters. With four entries it reads id, name, NRIC
                                     ' and a fourth column; otherwise it reads only the first two.
-                                    If MainModule.Settings.ImportColumns.Trim().Split("|").Count = 4 Then
+                                    If MainModule.Settings.StudImpCellSeq.Trim().Split("|").Count = 4 Then
                                         sChar = "A"
-                                        id_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(0).ToString
-                                        name_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(1).ToString
-                                        nric_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(2).ToString
-                                        hdr_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(3).ToString
+                                        id_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(0).ToString
+                                        name_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(1).ToString
+                                        nric_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(2).ToString
+                                        hdr_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(3).ToString
 
                                         strNRIC = CStr(objExcelRoles.ReadCell(nric_strChar & iNdx))
                                         strAcademicYr = CStr(objExcelRoles.ReadCell(hdr_strChar & iNdx))
                                     Else
                                         sChar = "A"
-                                        id_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(0).ToString
-                                        name_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(1).ToString
+                                        id_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(0).ToString
+                                        name_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(1).ToString
                                     End If
 
                                     'read current value of academic year
@@ -341,7 +341,7 @@ Public Class ImportStudentForm
 
                             ' Only the last four characters are kept. For example, "S1234567D" is
                             ' stored as "567D".
-                            If MainModule.Settings.MaskNRIC Then
+                            If MainModule.Settings.TrimNric Then
                                 strNRIC = Strings.Right(strNRIC, 4).Trim
                             End If
 
@@ -443,7 +443,7 @@ Public Class ImportStudentForm
         Dim strLanguage As String = ""
         Dim strClass As String = ""
 
-        Dim intMaxRows As Integer = MainModule.Settings.HeaderRow
+        Dim intMaxRows As Integer = MainModule.Settings.SessionImpStartIndex
 
         MainModule.PendingState = CreateObject("Excel.Application")
         objExcelRoles = New ExcelHelper
@@ -459,9 +459,9 @@ Public Class ImportStudentForm
         Dim strArg1 As String = ""
         Dim strArg2 As String = ""
 
-        ' The header occupies four rows in column A starting at HeaderRow, each written as "Label:
+        ' The header occupies four rows in column A starting at SessionImpStartIndex, each written as "Label:
         ' value" and split on pSplitChar. For example, "Year: 2024" gives the value "2024".
-        If MainModule.Settings.CheckHeader Then
+        If MainModule.Settings.IsSessionImport Then
             'Check the header section
             For i As Integer = intMaxRows To intMaxRows + 3
                 If i = intMaxRows Then
@@ -529,15 +529,15 @@ Public Class ImportStudentForm
         Dim strStudNRIC As String = ""
 
         'Check the detail rows
-        For iNdx = MainModule.Settings.ImportStartRow To 16000
-            If MainModule.Settings.ImportColumns.Trim() <> "" Then
+        For iNdx = MainModule.Settings.ImpStudStartIndex To 16000
+            If MainModule.Settings.StudImpCellSeq.Trim() <> "" Then
                 Try
-                    ' Here ImportColumns must have exactly three entries. Any other count stops
+                    ' Here StudImpCellSeq must have exactly three entries. Any other count stops
                     ' validation with the cell-read message.
-                    If MainModule.Settings.ImportColumns.Trim().Split("|").Count = 3 Then
+                    If MainModule.Settings.StudImpCellSeq.Trim().Split("|").Count = 3 Then
                         sChar = "A"
-                        hdr_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(0).ToString
-                        det_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(1).ToString
+                        hdr_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(0).ToString
+                        det_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(1).ToString
 
                         strYear = CStr(objExcelRoles.ReadCell(sChar & iNdx))
                         strStudID = CStr(objExcelRoles.ReadCell(hdr_strChar & iNdx))
@@ -631,7 +631,7 @@ Public Class ImportStudentForm
     Private Sub ClearStudentList()
         Dim intRecNo As Integer
 
-        Dim strAcademicYr As String = If(MainModule.Settings.AcademicYearField.Trim = "txtAcademicYr", MainModule.ClassInfo.Room.Trim, MainModule.ClassInfo.SubjectCode.Trim)
+        Dim strAcademicYr As String = If(MainModule.Settings.YearKeyField.Trim = "txtAcademicYr", MainModule.ClassInfo.Room.Trim, MainModule.ClassInfo.SubjectCode.Trim)
         If ImportGrid.SelectedRows.Count > 0 Then
             Dim dlgResult As System.Windows.Forms.DialogResult = MessageBox.Show("This Function Will Delete The Selected Record(s) In Student List. " & vbNewLine & vbNewLine & "Proceed?", "Clear Student Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             MainModule.LogMessage("MB:-This Function Will Delete The Selected Record(s) In Student List. Proceed?")
@@ -732,15 +732,15 @@ Public Class ImportStudentForm
         ExcelStrFound = False
 
         lblMsgRefresh()
-        For iNdx = MainModule.Settings.ImportStartRow To 16000
-            If MainModule.Settings.ImportColumns.Trim() <> "" Then
+        For iNdx = MainModule.Settings.ImpStudStartIndex To 16000
+            If MainModule.Settings.StudImpCellSeq.Trim() <> "" Then
                 Try
                     ' In this mode only the three configured cells are read. The year, level,
                     ' language and class parts of the key keep their empty initial values.
-                    If MainModule.Settings.ImportColumns.Trim().Split("|").Count = 3 Then
+                    If MainModule.Settings.StudImpCellSeq.Trim().Split("|").Count = 3 Then
                         si_strChar = "A"
-                        nm_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(0).ToString
-                        ei_strChar = MainModule.Settings.ImportColumns.Trim().Split("|").GetValue(1).ToString
+                        nm_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(0).ToString
+                        ei_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(1).ToString
 
                         ai_StudNRIC = CStr(objExcelRoles.ReadCell(si_strChar & iNdx))
                         ai_StudID = CStr(objExcelRoles.ReadCell(nm_strChar & iNdx))
@@ -850,7 +850,7 @@ Public Class ImportStudentForm
 
         Me.Cursor = Cursors.WaitCursor
         iTotRec = 0
-        Dim strAcademicYr As String = If(MainModule.Settings.AcademicYearField.Trim = "txtAcademicYr", MainModule.ClassInfo.Room.Trim, MainModule.ClassInfo.SubjectCode.Trim)
+        Dim strAcademicYr As String = If(MainModule.Settings.YearKeyField.Trim = "txtAcademicYr", MainModule.ClassInfo.Room.Trim, MainModule.ClassInfo.SubjectCode.Trim)
         vSQL = "SELECT COUNT(*) FROM STUDLIST WHERE ClassType = ? "
         Dim objCmd As ADODB.Command = NewCommand(vSQL)
         objCmd.Parameters.Append(TextParameter(objCmd, MainModule.ClassInfo.ClassType))
@@ -909,7 +909,7 @@ Public Class ImportStudentForm
 
     Private Sub enablePagination()
         '*** Enable and disable pagination buttons. ***
-        If (TotalRecords = 0 Or TotalRecords <= MainModule.Settings.PageSize) Then
+        If (TotalRecords = 0 Or TotalRecords <= MainModule.Settings.StulstPageSize) Then
             btnFirs.Enabled = False
             btnPrev.Enabled = False
 

@@ -28,8 +28,8 @@ Partial Class IndividualReportForm2
         Me.ReportDataSet = New ReportScheduleDataSet()
         Me.TitleBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.ReportViewer1 = New Microsoft.Reporting.WinForms.ReportViewer()
-        Me.TitleTableAdapter = New TitleTableAdapter()
-        Me.IndividualTableAdapter = New PTitleTableAdapter()
+        Me.TitleTableAdapter = New rptSchDataSetTableAdapters.PIndividualTableAdapter()
+        Me.IndividualTableAdapter = New rptSchDataSetTableAdapters.PTitleTableAdapter()
         CType(Me.IndividualBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ReportDataSet, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TitleBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -100,7 +100,7 @@ Partial Class IndividualReportForm2
     Friend WithEvents IndividualBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents ReportDataSet As ReportScheduleDataSet
     Friend WithEvents TitleBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents TitleTableAdapter As TitleTableAdapter
-    Friend WithEvents IndividualTableAdapter As PTitleTableAdapter
+    Friend WithEvents TitleTableAdapter As rptSchDataSetTableAdapters.PIndividualTableAdapter
+    Friend WithEvents IndividualTableAdapter As rptSchDataSetTableAdapters.PTitleTableAdapter
     Private WithEvents ReportViewer1 As Microsoft.Reporting.WinForms.ReportViewer
 End Class

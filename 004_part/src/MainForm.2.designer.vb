@@ -62,4 +62,67 @@ Partial Class MainForm
     Friend WithEvents InfoLabel As System.Windows.Forms.Label
 
     Friend WithEvents AppEventLog As System.Diagnostics.EventLog
+    Friend WithEvents stbMAIN As System.Windows.Forms.StatusBar
+    Friend WithEvents StatusBarPanel1 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel2 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel3 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel4 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel5 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents tbrMAIN As System.Windows.Forms.ToolBar
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents MAINMENU As System.Windows.Forms.ContextMenu
+    Friend WithEvents mtmScan As System.Windows.Forms.Timer
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents btnTVEXPNCOLP As System.Windows.Forms.Button
+    Friend WithEvents btnFILTER As System.Windows.Forms.Button
+    Friend WithEvents btnCOLORSAVE As System.Windows.Forms.Button
+    Friend WithEvents btnCOLORRESET As System.Windows.Forms.Button
+    Friend WithEvents btnDATAEXPORT As System.Windows.Forms.Button
+    Friend WithEvents btnCOLSEL As System.Windows.Forms.Button
+    Friend WithEvents btnPASTE As System.Windows.Forms.Button
+    Friend WithEvents btnMARKALL As System.Windows.Forms.Button
+    Friend WithEvents btnDELETE As System.Windows.Forms.Button
+    Friend WithEvents btnSSEXPORT As System.Windows.Forms.Button
+    Friend WithEvents btnPAGEVIEW As System.Windows.Forms.Button
+    Friend WithEvents btnGRIDLINE As System.Windows.Forms.Button
+    Friend WithEvents btnCOPY As System.Windows.Forms.Button
+    Friend WithEvents lblFILTER As System.Windows.Forms.Label
+    Friend WithEvents lvwMAIN As System.Windows.Forms.ListView
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents tvwMAIN As System.Windows.Forms.TreeView
+    ' Named by FormResize and radANSKEY*_Click only; InitializeComponent creates none of these.
+    Friend WithEvents pctGuide As System.Windows.Forms.PictureBox
+    Friend WithEvents pctSchoolLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents picLogout As System.Windows.Forms.PictureBox
+    Friend WithEvents lblClassName As System.Windows.Forms.Label
+    Friend WithEvents tabPANELS As System.Windows.Forms.TabControl
+    Friend WithEvents dgrViews As System.Windows.Forms.Control
+    Friend WithEvents lvwSUBMAIN As System.Windows.Forms.ListView
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents btnUG As System.Windows.Forms.Button
+    Friend WithEvents btnABOUT As System.Windows.Forms.Button
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents pnlROWHEIGHT As System.Windows.Forms.Panel
+    Friend WithEvents radWIDE As System.Windows.Forms.RadioButton
+    Friend WithEvents radNORMAL As System.Windows.Forms.RadioButton
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents pnlANSKEY As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents radANSKEYHIDE As System.Windows.Forms.RadioButton
+    Friend WithEvents radANSKEYSHOW As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents btnCOLORBOTTOM As System.Windows.Forms.Button
+    Friend WithEvents btnCOLORBG As System.Windows.Forms.Button
+    Friend WithEvents btnCOLORPANEL As System.Windows.Forms.Button
+    Friend WithEvents btnCOLORTOP As System.Windows.Forms.Button
+    Friend WithEvents lblCOLORSET As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cboYEAR As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlFILTER As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents lblDEPT As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents lblDeptSTA As System.Windows.Forms.Label
+    Friend WithEvents Panel_logoSTA As System.Windows.Forms.Panel
+    Friend WithEvents CMS As System.Windows.Forms.ContextMenuStrip
 End Class

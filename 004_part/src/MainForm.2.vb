@@ -10,14 +10,14 @@ Partial Public Class MainForm
         Dim axCols As System.Windows.Forms.ListView.ColumnHeaderCollection
 
         ' Hidden while columns are rebuilt, then shown again at the end.
-        lvwScanData.Visible = False
+        lvwMAIN.Visible = False
 
         ' A new sorter clears any column sort left from the previous load.
         columnSorter = New ListViewColumnSorter
 
-        lvwScanData.ListViewItemSorter = columnSorter
+        lvwMAIN.ListViewItemSorter = columnSorter
 
-        axCols = lvwScanData.Columns
+        axCols = lvwMAIN.Columns
 
         axCols.Clear()
 
@@ -58,26 +58,26 @@ Partial Public Class MainForm
         With Answers
             ' Stores every default width so the reset and adjust routines can restore it. Codes
             ' and IsMarked must hold at least 26 entries.
-            For nIndex As Short = 0 To lvwScanData.Columns.Count - 1
-                .Codes(nIndex) = lvwScanData.Columns.Item(nIndex).Width
+            For nIndex As Short = 0 To lvwMAIN.Columns.Count - 1
+                .Codes(nIndex) = lvwMAIN.Columns.Item(nIndex).Width
                 .IsMarked(nIndex) = True
             Next
         End With
 
-        lvwScanData.Visible = True
+        lvwMAIN.Visible = True
     End Sub
     Private Sub LoadTVWContentSCAF()
         Dim rs As Recordset = New Recordset
         Dim cc As String = ""
 
-        lvwScanData.Items.Clear()
+        lvwMAIN.Items.Clear()
 
         columnSorter = New ListViewColumnSorter
 
-        lvwScanData.ListViewItemSorter = columnSorter
+        lvwMAIN.ListViewItemSorter = columnSorter
 
         '--------------------------------------------
-        With tvwSessions
+        With tvwMAIN
             .Visible = False
 
             With .Nodes
@@ -91,14 +91,14 @@ Partial Public Class MainForm
         End With
         '--------------------------------------------
 
-        For nIndex As Integer = 0 To tvwSessions.Nodes.Count - 1
+        For nIndex As Integer = 0 To tvwMAIN.Nodes.Count - 1
             rs = New Recordset
 
             ' Users outside categories A and S see only their own sessions. Single quotes are
             ' doubled so the ID stays inside the SQL literal.
             If Settings.UserCategory <> "A" And Settings.UserCategory <> "S" Then
                 cc = "SELECT SSID,Description,Location,UserID " & _
-                                     "FROM TSESSION WHERE UserID = '" & Replace(Settings.UserId, "'", "''") & "' " & _
+                                     "FROM TSESSION WHERE UserID = '" & Replace(Settings.LoginUser, "'", "''") & "' " & _
                                      "ORDER BY SSID"
             Else
                 cc = "SELECT SSID,Description,Location,UserID " & _
@@ -108,7 +108,7 @@ Partial Public Class MainForm
 
             If RunQuery(rs, cc) Then
                 Do Until rs.EOF
-                    With tvwSessions.Nodes(nIndex).Nodes
+                    With tvwMAIN.Nodes(nIndex).Nodes
 
                         If Settings.UserCategory <> "A" And Settings.UserCategory <> "S" Then
                             ' Session IDs up to 999 are padded to three digits, e.g. 7 gives
@@ -151,33 +151,33 @@ Partial Public Class MainForm
     End Sub
     Private Sub RefreshDisplaySCAF()
         With ClassInfo
-            sbStatusBar.Panels(0).Text = ""
+            stbMAIN.Panels(0).Text = ""
             If .Size > 0 Then
-                sbStatusBar.Panels(0).Text = " SESSION : " & Format(.Size, "000") & " - " & .ClassSuffix & " - " & .Target
+                stbMAIN.Panels(0).Text = " SESSION : " & Format(.Size, "000") & " - " & .ClassSuffix & " - " & .Target
             End If
 
-            sbStatusBar.Panels(1).Text = "S/No. : "
-            sbStatusBar.Panels(2).Text = "Record Count : 0"
+            stbMAIN.Panels(1).Text = "S/No. : "
+            stbMAIN.Panels(2).Text = "Record Count : 0"
 
-            If lvwScanData.Items.Count > 0 Then
+            If lvwMAIN.Items.Count > 0 Then
                 ' SubItems(1) is S/No. and SubItems(2) is Form No., following the layout from
                 ' LoadLVHeaderSCAF.
-                .Notes = lvwScanData.FocusedItem.SubItems(1).Text
-                .Term = lvwScanData.FocusedItem.SubItems(2).Text
-                .ClassName = lvwScanData.FocusedItem.Text
-                .Seq = lvwScanData.Items.Count
+                .Notes = lvwMAIN.FocusedItem.SubItems(1).Text
+                .Term = lvwMAIN.FocusedItem.SubItems(2).Text
+                .ClassName = lvwMAIN.FocusedItem.Text
+                .Seq = lvwMAIN.Items.Count
 
-                sbStatusBar.Panels(1).Text = "S/No. : " & .Notes & "-Form No. : " & .Term
-                sbStatusBar.Panels(2).Text = "Record Count : " & lvwScanData.Items.Count
+                stbMAIN.Panels(1).Text = "S/No. : " & .Notes & "-Form No. : " & .Term
+                stbMAIN.Panels(2).Text = "Record Count : " & lvwMAIN.Items.Count
             End If
         End With
     End Sub
     Private Sub AdjustColumnWidthSCAF()
         Dim axCols As System.Windows.Forms.ListView.ColumnHeaderCollection
 
-        lvwScanData.Visible = False
+        lvwMAIN.Visible = False
 
-        axCols = lvwScanData.Columns
+        axCols = lvwMAIN.Columns
 
         With Answers
             'auto adjust to set columns width to be displayed
@@ -206,7 +206,7 @@ Partial Public Class MainForm
 
         axCols = Nothing
 
-        lvwScanData.Visible = True
+        lvwMAIN.Visible = True
     End Sub
 
     Private Sub LoadLVDataSCAF()
@@ -216,16 +216,16 @@ Partial Public Class MainForm
         Dim sSQL As String = "SELECT * FROM SCANDATA WHERE SSID = " & ClassInfo.Size & " ORDER BY SNo"
         Dim saResponse() As String
 
-        lvwScanData.Visible = False
+        lvwMAIN.Visible = False
 
-        With lvwScanData.Items
+        With lvwMAIN.Items
             .Clear()
 
             columnSorter = New ListViewColumnSorter
 
-            lvwScanData.ListViewItemSorter = columnSorter
+            lvwMAIN.ListViewItemSorter = columnSorter
 
-            lvwScanData.Visible = True
+            lvwMAIN.Visible = True
 
             rsTemp.Open(sSQL, MainDb, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
@@ -316,9 +316,9 @@ Partial Public Class MainForm
     End Sub
     Private Sub ResetColumnWidthSCAF()
         Dim axCols As System.Windows.Forms.ListView.ColumnHeaderCollection
-        lvwScanData.Visible = False
+        lvwMAIN.Visible = False
 
-        axCols = lvwScanData.Columns
+        axCols = lvwMAIN.Columns
 
         With Answers
             '------------- auto adjust to set columns width to be displayed
@@ -349,22 +349,22 @@ Partial Public Class MainForm
 
         axCols = Nothing
 
-        lvwScanData.Visible = True
+        lvwMAIN.Visible = True
     End Sub
     Public Sub ResetColumnWidth()
         'clear all Columns widths
 
         Try
-            lvwScanData.Visible = False
-            lvwTorrero8Comp.Visible = False
+            lvwMAIN.Visible = False
+            lvwSUBMAIN.Visible = False
 
             ' The inner Try lets both lists become visible again even if the handler's reset
             ' fails.
             Try 'get the number of Columns
-                If Settings.AppName.Trim = "Class" Then
-                    ClassRecordHandler.ResetColumnWidth(Me)
-                ElseIf Settings.AppName.Trim = "Session" Then
-                    AnswerKeyManager.ResetColumnWidth(Me)
+                If Settings.ModuleType.Trim = "Class" Then
+                    treeController.ResetColumnWidth(Me)
+                ElseIf Settings.ModuleType.Trim = "Session" Then
+                    currentSession.ResetColumnWidth(Me)
                 End If
             Catch ex As Exception
                 WriteSupportLog("Reset column width error.." + ex.Message + ".." + ex.StackTrace)
@@ -372,9 +372,9 @@ Partial Public Class MainForm
                 LogMessage("Reset column width error..", ex, True)
             End Try
 
-            lvwScanData.Visible = True
+            lvwMAIN.Visible = True
             ' Shown even when the reset failed, so the screen is not left blank.
-            lvwTorrero8Comp.Visible = True 'display this screen anyway
+            lvwSUBMAIN.Visible = True 'display this screen anyway
         Catch ex As Exception
             WriteSupportLog("frmMain ResetColumnWidth, " + ex.Message + ".." + ex.StackTrace.ToString)
 
@@ -383,17 +383,17 @@ Partial Public Class MainForm
     End Sub
     Public Sub LoadLVData()
         Try
-            ' Any AppName other than "Class" loads through AnswerKeyManager. The year is set
+            ' Any AppName other than "Class" loads through currentSession. The year is set
             ' before loading.
-            If Settings.AppName = "Class" Then
-                ClassRecordHandler.sYear = tscYear.Text
-                ClassRecordHandler.loadLVData(Me)
-            ElseIf Settings.AppName = "Session" Then
-                AnswerKeyManager.sYear = tscYear.Text
-                AnswerKeyManager.loadLVData(Me)
+            If Settings.ModuleType = "Class" Then
+                treeController.sYear = cboYEAR.Text
+                treeController.loadLVData(Me)
+            ElseIf Settings.ModuleType = "Session" Then
+                currentSession.sYear = cboYEAR.Text
+                currentSession.loadLVData(Me)
             Else
-                AnswerKeyManager.sYear = tscYear.Text
-                AnswerKeyManager.loadLVData(Me)
+                currentSession.sYear = cboYEAR.Text
+                currentSession.loadLVData(Me)
             End If
         Catch ex As Exception
             WriteSupportLog("frmMain LoadLVData, " + ex.Message + ".." + ex.StackTrace.ToString)
@@ -448,7 +448,7 @@ Partial Public Class MainForm
     Private Sub CopyDataToClipboard()
         Dim gtextbox As New RichTextBox 'textbox to copy the text to the clipboard
         Dim fs2 As StreamWriter
-        Dim s As String = Settings.TempDir & "DSWORK.$$$"
+        Dim s As String = Settings.TempFolder & "DSWORK.$$$"
         Dim rowread As String = ""
 
         hasCopyData = False
@@ -469,7 +469,7 @@ Partial Public Class MainForm
             End If
         End If
 
-        If lvwScanData.Items.Count > 0 Then
+        If lvwMAIN.Items.Count > 0 Then
             ' The session number is padded to three digits, e.g. Size 7 ends the key with "007".
             copiedRecordKey = ClassInfo.SubjectCode.ToString & ClassInfo.LevelCode & ClassInfo.StdSuffix & Format(Val(ClassInfo.Size), "000")
 
@@ -479,14 +479,14 @@ Partial Public Class MainForm
             fs2 = File.CreateText(s)
 
             With fs2
-                For nIndex As Integer = 0 To lvwScanData.Items.Count - 1
+                For nIndex As Integer = 0 To lvwMAIN.Items.Count - 1
                     rowread = ""
 
-                    If lvwScanData.Items(nIndex).Selected Then
+                    If lvwMAIN.Items(nIndex).Selected Then
                         ' Starts at column 3, which skips the item text, S/No. and Form No. Each
                         ' value is trimmed and ends with a tab, so a pasted row splits into cells.
-                        For nIdx As Integer = 3 To lvwScanData.Columns.Count - 1
-                            rowread = rowread + lvwScanData.Items(nIndex).SubItems(nIdx).Text.Trim + vbTab
+                        For nIdx As Integer = 3 To lvwMAIN.Columns.Count - 1
+                            rowread = rowread + lvwMAIN.Items(nIndex).SubItems(nIdx).Text.Trim + vbTab
 
                         Next
 

@@ -27,7 +27,7 @@ Partial Public Class MainForm
             ' (Size 7 gives "007"). A match with copiedRecordKey blocks the paste.
             If copiedRecordKey = ClassInfo.SubjectCode.ToString + ClassInfo.LevelCode + ClassInfo.StdSuffix + Format(ClassInfo.Size, "000") Then
                 MsgBox("Paste Failed - Data Cannot Be Pasted Within The Same Session !!!", MsgBoxStyle.Exclamation)
-                LogMsg("MB:-PasteFromClipboard: Paste Failed - Data Cannot Be Pasted Within The Same Session !!!")
+                LogMessage("MB:-PasteFromClipboard: Paste Failed - Data Cannot Be Pasted Within The Same Session !!!")
                 Exit Sub
             Else
                 If Clipboard.GetText().Trim() <> "" Then
@@ -55,10 +55,10 @@ Partial Public Class MainForm
                             For ctr As Int16 = 1 To 2
                                 strClipScannedFilenames(ctr) = ""
                                 ' Every non-empty image cell advances
-                                ' Settings.TotalNewlyScannedImages, even when the four-character
+                                ' Settings.Ticks, even when the four-character
                                 ' branch does not use it, so generated names stay distinct.
                                 If strClipContentCols(ctr + 123).Trim <> "" Then
-                                    Settings.TotalNewlyScannedImages += 1
+                                    Settings.Ticks += 1
                                     If strClipContentCols(ctr + 123).Trim.Split("-").Length > 1 Then
                                         ' A name whose first "-" segment is exactly four
                                         ' characters keeps its name, with "-Copy-" and the student
@@ -77,10 +77,10 @@ Partial Public Class MainForm
                                             ' give "007" + "0000000042" + "P1" =
                                             ' "0070000000042P1". The generated name carries no
                                             ' extension.
-                                            strClipScannedFilenames(ctr) = Format(Val(ClassInfo.Size), "000") + Format(Settings.TotalNewlyScannedImages, "0000000000") + Microsoft.VisualBasic.Right(strClipContentCols(ctr + 123), 2).Trim
+                                            strClipScannedFilenames(ctr) = Format(Val(ClassInfo.Size), "000") + Format(Settings.Ticks, "0000000000") + Microsoft.VisualBasic.Right(strClipContentCols(ctr + 123), 2).Trim
                                         End If
                                     Else
-                                        strClipScannedFilenames(ctr) = Format(Val(ClassInfo.Size), "000") + Format(Settings.TotalNewlyScannedImages, "0000000000") + Microsoft.VisualBasic.Right(strClipContentCols(ctr + 123), 2).Trim
+                                        strClipScannedFilenames(ctr) = Format(Val(ClassInfo.Size), "000") + Format(Settings.Ticks, "0000000000") + Microsoft.VisualBasic.Right(strClipContentCols(ctr + 123), 2).Trim
                                     End If
                                 End If
                             Next
@@ -140,12 +140,12 @@ Partial Public Class MainForm
                                     ' message, while the inserted row still names the new file. An
                                     ' existing target is overwritten.
                                     If strClipContentCols(indx + 123).Trim.IndexOf(".") > 0 Then
-                                        If System.IO.File.Exists(Settings.ImageDiskPath & strClipContentCols(indx + 123).Trim) Then
-                                            System.IO.File.Copy(Settings.ImageDiskPath & strClipContentCols(indx + 123).Trim, Settings.ImageDiskPath & strClipScannedFilenames(indx).Trim, True)
+                                        If System.IO.File.Exists(Settings.ImageFolder & strClipContentCols(indx + 123).Trim) Then
+                                            System.IO.File.Copy(Settings.ImageFolder & strClipContentCols(indx + 123).Trim, Settings.ImageFolder & strClipScannedFilenames(indx).Trim, True)
                                         End If
                                     Else
-                                        If System.IO.File.Exists(Settings.ImageDiskPath & strClipContentCols(indx + 123).Trim & ".jpg") Then
-                                            System.IO.File.Copy(Settings.ImageDiskPath & strClipContentCols(indx + 123).Trim & ".jpg", Settings.ImageDiskPath & strClipScannedFilenames(indx).Trim & ".jpg", True)
+                                        If System.IO.File.Exists(Settings.ImageFolder & strClipContentCols(indx + 123).Trim & ".jpg") Then
+                                            System.IO.File.Copy(Settings.ImageFolder & strClipContentCols(indx + 123).Trim & ".jpg", Settings.ImageFolder & strClipScannedFilenames(indx).Trim & ".jpg", True)
                                         End If
                                     End If
 
@@ -157,11 +157,11 @@ Partial Public Class MainForm
                         If ClassInfo.LevelCode = "V" Then
                             ' Needs a selected tree node. If there is none, this throws after all
                             ' rows are already inserted.
-                            tvClass.SelectedNode.ImageIndex = 2
+                            tvwMAIN.SelectedNode.ImageIndex = 2
                         ElseIf ClassInfo.LevelCode = "S" Then
-                            tvClass.SelectedNode.ImageIndex = 9
+                            tvwMAIN.SelectedNode.ImageIndex = 9
                         Else
-                            tvClass.SelectedNode.ImageIndex = 7
+                            tvwMAIN.SelectedNode.ImageIndex = 7
                         End If
 
                         LoadLVData()
@@ -176,7 +176,7 @@ Partial Public Class MainForm
                         ' The copy state is reset on a mismatch too, so the user must copy again
                         ' before retrying.
                         MsgBox("Paste Failed - Data In The Clipboard Are Of Different Format !!!", MsgBoxStyle.Exclamation)
-                        LogMsg("MB:-PasteFromClipboard: Paste Failed - Data In The Clipboard Are Of Different Format !!!")
+                        LogMessage("MB:-PasteFromClipboard: Paste Failed - Data In The Clipboard Are Of Different Format !!!")
                         hasCopyData = False
                         copiedRecordKey = ""
                         copiedLength = 0
@@ -188,15 +188,15 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub DeleteRecord()
-        ' Every module other than "Class" goes to AnswerKeyManager, whether or not it is
+        ' Every module other than "Class" goes to currentSession, whether or not it is
         ' "Session".
-        If Settings.CurrentModule = "Class" Then
-            ClassRecordHandler.deleteRecord(Me)
+        If Settings.ModuleType = "Class" Then
+            treeController.deleteRecord(Me)
         Else
-            If Settings.CurrentModule = "Session" Then
-                AnswerKeyManager.deleteRecord(Me)
+            If Settings.ModuleType = "Session" Then
+                currentSession.deleteRecord(Me)
             Else
-                AnswerKeyManager.deleteRecord(Me)
+                currentSession.deleteRecord(Me)
             End If
         End If
     End Sub
@@ -209,16 +209,16 @@ Partial Public Class MainForm
         Try
             ' pButton.Tag holds the toolbarid string set in LoadMenuToolbarButton. Val turns a
             ' non-numeric tag such as "Exit" into 0.
-            strSQL = "SELECT toolbarid,mnuitemname,visible FROM PMNUDROPDOWN WHERE moduleid = '" & Replace(Settings.ModuleId, "'", "''") & "' AND toolbarid = " & Val(pButton.Tag.ToString.Trim) & " ORDER BY orderindex "
+            strSQL = "SELECT toolbarid,mnuitemname,visible FROM PMNUDROPDOWN WHERE moduleid = '" & Replace(Settings.ModuleCode, "'", "''") & "' AND toolbarid = " & Val(pButton.Tag.ToString.Trim) & " ORDER BY orderindex "
             If RunConfigQuery(DMenuRs, strSQL) Then
                 Do While Not DMenuRs.EOF
-                    ' For this item only Enabled changes: it is off when MarkGradeLogin is 0. Its
+                    ' For this item only Enabled changes: it is off when Pages is 0. Its
                     ' Visible flag is never touched.
-                    If DMenuRs.Fields("mnuitemname").Value.ToString.Trim = AnswerKeyManager.strBGLName Then
-                        If Questions.MarkGradeLogin = 0 Then
-                            pButton.DropDownMenu.MenuItems(AnswerKeyManager.strBGLName).Enabled = False
+                    If DMenuRs.Fields("mnuitemname").Value.ToString.Trim = currentSession.ModifyMenuTag Then
+                        If Questions.Pages = 0 Then
+                            pButton.DropDownMenu.MenuItems(currentSession.ModifyMenuTag).Enabled = False
                         Else
-                            pButton.DropDownMenu.MenuItems(AnswerKeyManager.strBGLName).Enabled = True
+                            pButton.DropDownMenu.MenuItems(currentSession.ModifyMenuTag).Enabled = True
                         End If
                     Else
                         ' Non-admin users never see mnuChangePwd, whatever the table says.
@@ -237,7 +237,7 @@ Partial Public Class MainForm
 
         Catch e As Exception
             WriteSupportLog("Menu items.." & e.Message)
-            WriteLogEntry("Menu items..", e, True)
+            LogMessage("Menu items..", e, True)
         End Try
     End Sub
     Private Sub FormResize()
@@ -255,42 +255,42 @@ Partial Public Class MainForm
                     End If
                 End If
 
-                ToolBar1.Width = Width - ScrollMargin
-                With lvFilter
-                    ' This Top is overridden below when radNEASEIDB is checked.
-                    .Top = statusBar.Top - 115
+                tbrMAIN.Width = Width - ScrollMargin
+                With lvwSUBMAIN
+                    ' This Top is overridden below when radANSKEYSHOW is checked.
+                    .Top = stbMAIN.Top - 115
                     .Width = Me.Width - .Left - 8
                 End With
 
-                With lvwClassData
-                    If radNEASEIDB.Checked = True Then
+                With lvwMAIN
+                    If radANSKEYSHOW.Checked = True Then
                         'set listview positions
-                        _currentIndex = Settings.ScreenResolutionWidth
+                        _currentIndex = Settings.Retries
 
-                        ' Offset by Settings.ScreenResolutionWidth: below 101 gives 115, 101 to
+                        ' Offset by Settings.Retries: below 101 gives 115, 101 to
                         ' 139 gives 105, 140 to 154 gives 95, and 155 or more gives 85.
                         If _currentIndex >= 101 And _currentIndex < 140 Then
-                            lvFilter.Top = statusBar.Top - 105
+                            lvwSUBMAIN.Top = stbMAIN.Top - 105
                         ElseIf _currentIndex >= 140 And _currentIndex < 155 Then
-                            lvFilter.Top = statusBar.Top - 95
+                            lvwSUBMAIN.Top = stbMAIN.Top - 95
                         ElseIf _currentIndex >= 155 Then
-                            lvFilter.Top = statusBar.Top - 85
+                            lvwSUBMAIN.Top = stbMAIN.Top - 85
                         Else
-                            lvFilter.Top = statusBar.Top - 115
+                            lvwSUBMAIN.Top = stbMAIN.Top - 115
                         End If
 
-                        If Settings.ModuleId = "12" Then
-                            ' Example: Height 800, statusBar height 22 and Top 100 give 800 - 22 -
+                        If Settings.ModuleCode = "12" Then
+                            ' Example: Height 800, stbMAIN height 22 and Top 100 give 800 - 22 -
                             ' 100 - 41 = 637. Other modules subtract 147 instead of 41.
-                            lvwClassData.Height = Me.Height - statusBar.Height - lvwClassData.Top - 35 - 6
+                            lvwMAIN.Height = Me.Height - stbMAIN.Height - lvwMAIN.Top - 35 - 6
                             'set session name label in NEASEI mode
                             lblClassName.Location = New Point(Me.Width - 210, 28)
                         Else
-                            lvwClassData.Height = Me.Height - statusBar.Height - lvwClassData.Top - 35 - 112
+                            lvwMAIN.Height = Me.Height - stbMAIN.Height - lvwMAIN.Top - 35 - 112
                         End If
                     Else
-                        If radPrintClaimForm.Checked Then
-                            .Height = statusBar.Top - 124
+                        If radANSKEYHIDE.Checked Then
+                            .Height = stbMAIN.Top - 124
                         End If
 
                     End If
@@ -302,20 +302,20 @@ Partial Public Class MainForm
                 ' NotesTextBox takes the list's position because RefreshDisplay shows one or the
                 ' other in the same spot.
                 With NotesTextBox
-                    .Left = lvwClassData.Left
-                    .Top = lvwClassData.Top
-                    .Height = statusBar.Top - 124
+                    .Left = lvwMAIN.Left
+                    .Top = lvwMAIN.Top
+                    .Height = stbMAIN.Top - 124
                     .Width = Me.Width - .Left - 8
                 End With
 
-                If Settings.ModuleId = "12" Then 'The NEASEI mode
-                    tvClass.Height = statusBar.Top - 105
+                If Settings.ModuleCode = "12" Then 'The NEASEI mode
+                    tvwMAIN.Height = stbMAIN.Top - 105
                 Else
-                    tvClass.Height = statusBar.Top - 240
+                    tvwMAIN.Height = stbMAIN.Top - 240
                 End If
 
                 'Set Quick Guide's properties
-                RowHeightLabel.Top = tvClass.Bottom + 3
+                RowHeightLabel.Top = tvwMAIN.Bottom + 3
                 RowHeightLabel.Height = 109
 
                 pctGuide.Width = Me.Width - pctSchoolLogo.Width - 16
@@ -327,14 +327,14 @@ Partial Public Class MainForm
                 picLogout.Left = Me.Width - 150
 
                 'Position ResponseOption or VirtualPackOption Button
-                ModePanel.Top = ImageFeaturePanel.Top
+                ModePanel.Top = Panel7.Top
                 ' The panel sits right of the sum of these widths, so resizing any of those
                 ' controls shifts it.
-                ModePanel.Left = ImageFeaturePanel.Left + btnColImageFeature.Width + MergeButton.Width + HelpShowCheck.Width + ShowStudentNameCheck.Left + ShowStudentNameCheck.Width + 55 + RoundPanel.Width
+                ModePanel.Left = Panel7.Left + btnMARKALL.Width + MergeButton.Width + HelpShowCheck.Width + ShowStudentNameCheck.Left + ShowStudentNameCheck.Width + 55 + RoundPanel.Width
             End If
         Catch er As Exception
             WriteSupportLog("frmMain FormResize, " & er.Message & ".." & er.StackTrace.ToString)
-            WriteLogEntry("frmMain FormResize, ", er, True)
+            LogMessage("frmMain FormResize, ", er, True)
         End Try
 
     End Sub
@@ -342,17 +342,17 @@ Partial Public Class MainForm
     Public Sub RefreshDisplay()
         Try
             With ClassInfo
-                If Settings.CurrentModule = "Class" Then
-                    ClassRecordHandler.refreshStatusBar(statusBar)
+                If Settings.ModuleType = "Class" Then
+                    treeController.refreshStatusBar(stbMAIN)
                 Else
-                    If Settings.CurrentModule = "Session" Then
-                        AnswerKeyManager.refreshStatusBar(statusBar)
+                    If Settings.ModuleType = "Session" Then
+                        currentSession.refreshStatusBar(stbMAIN)
                     Else
-                        AnswerKeyManager.refreshStatusBar(statusBar)
+                        currentSession.refreshStatusBar(stbMAIN)
                     End If
                 End If
 
-                btnClassData.Enabled = True
+                btnSSEXPORT.Enabled = True
                 SsImportButton.Enabled = True
 
                 ' Merge is enabled only for ClassType "C" with Flag neither 0 nor 8. A "C" with
@@ -361,12 +361,12 @@ Partial Public Class MainForm
                     MergeButton.Enabled = True
                     MergeButton.Font = New Drawing.Font("Arial", 8, FontStyle.Bold)
                     NotesTextBox.Visible = False
-                    lvwClassData.Visible = True
-                    lvFilter.Visible = True
+                    lvwMAIN.Visible = True
+                    lvwSUBMAIN.Visible = True
                 ElseIf .ClassType = "S" Then
                     MergeButton.Enabled = False
                     MergeButton.Font = New Drawing.Font("Arial", 8, FontStyle.Regular)
-                    btnClassData.Enabled = False
+                    btnSSEXPORT.Enabled = False
                     SsImportButton.Enabled = False
                     If .Flag = 0 Then
                         If HelpShowCheck.Checked Then
@@ -391,17 +391,17 @@ Partial Public Class MainForm
 
                             NotesTextBox.Visible = True
                             NotesTextBox.ReadOnly = True
-                            lvwClassData.Visible = False
-                            lvFilter.Visible = False
+                            lvwMAIN.Visible = False
+                            lvwSUBMAIN.Visible = False
                         Else
                             NotesTextBox.Visible = False
-                            lvwClassData.Visible = True
-                            lvFilter.Visible = True
+                            lvwMAIN.Visible = True
+                            lvwSUBMAIN.Visible = True
                         End If
                     Else
                         NotesTextBox.Visible = False
-                        lvwClassData.Visible = True
-                        lvFilter.Visible = True
+                        lvwMAIN.Visible = True
+                        lvwSUBMAIN.Visible = True
                     End If
 
                 Else
@@ -434,17 +434,17 @@ Partial Public Class MainForm
                             End If
                             NotesTextBox.Visible = True
                             NotesTextBox.ReadOnly = True
-                            lvwClassData.Visible = False
-                            lvFilter.Visible = False
+                            lvwMAIN.Visible = False
+                            lvwSUBMAIN.Visible = False
                         Else
                             NotesTextBox.Visible = False
-                            lvwClassData.Visible = True
-                            lvFilter.Visible = True
+                            lvwMAIN.Visible = True
+                            lvwSUBMAIN.Visible = True
                         End If
                     Else
                         NotesTextBox.Visible = False
-                        lvwClassData.Visible = True
-                        lvFilter.Visible = True
+                        lvwMAIN.Visible = True
+                        lvwSUBMAIN.Visible = True
                     End If
                     MergeButton.Enabled = False
                     MergeButton.Font = New Drawing.Font("Arial", 8, FontStyle.Regular)
@@ -458,25 +458,25 @@ Partial Public Class MainForm
 
         Catch ex As Exception
             WriteSupportLog("frmMain RefreshDisplay, " + ex.Message + ".." + ex.StackTrace.ToString)
-            WriteLogEntry("frmMain RefreshDisplay, ", ex, True)
+            LogMessage("frmMain RefreshDisplay, ", ex, True)
         End Try
     End Sub
 
 
     Private Sub SetGuide()
         Try
-            If Settings.CurrentModule = "Class" Then
-                ClassRecordHandler.setGuideLabel(tvClass, RowHeightLabel)
+            If Settings.ModuleType = "Class" Then
+                treeController.setGuideLabel(tvwMAIN, RowHeightLabel)
             Else
-                If Settings.CurrentModule = "Session" Then
-                    AnswerKeyManager.setGuideLabel(tvClass, RowHeightLabel)
+                If Settings.ModuleType = "Session" Then
+                    currentSession.setGuideLabel(tvwMAIN, RowHeightLabel)
                 Else
-                    AnswerKeyManager.setGuideLabel(tvClass, RowHeightLabel)
+                    currentSession.setGuideLabel(tvwMAIN, RowHeightLabel)
                 End If
             End If
         Catch ex As Exception
             WriteSupportLog("frmMain SetGuide, " + ex.Message + ".." + ex.StackTrace.ToString)
-            WriteLogEntry("frmMain SetGuide, ", ex, True)
+            LogMessage("frmMain SetGuide, ", ex, True)
         End Try
     End Sub
 
@@ -485,7 +485,7 @@ Partial Public Class MainForm
         Dim intItemIdx As Integer
 
         Try
-            With lvwClassData
+            With lvwMAIN
                 If .Items.Count > 0 Then
                     ' FocusedItem is Nothing when no row has focus. The resulting exception is
                     ' caught and logged.
@@ -507,7 +507,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
             WriteSupportLog("frmMain SetClipImagesToPointer, " + ex.Message + ".." + ex.StackTrace.ToString)
-            WriteLogEntry("frmMain SetClipImagesToPointer, ", ex, True)
+            LogMessage("frmMain SetClipImagesToPointer, ", ex, True)
         End Try
     End Sub
 
@@ -517,7 +517,7 @@ Partial Public Class MainForm
         Dim intItemIdx As Integer
 
         Try
-            With lvwClassData
+            With lvwMAIN
                 If .Items.Count > 0 Then
                     liItem = .FocusedItem
                     ' Same as SetClipImagesToPointer, but with both offsets one column earlier.
@@ -536,14 +536,14 @@ Partial Public Class MainForm
 
         Catch ex As Exception
             WriteSupportLog("frmMain SetClipImagesToPointer, " + ex.Message + ".." + ex.StackTrace.ToString)
-            WriteLogEntry("frmMain SetClipImagesToPointer, ", ex, True)
+            LogMessage("frmMain SetClipImagesToPointer, ", ex, True)
         End Try
     End Sub
 
     Private Sub SetClipImagesToPointerSCAF()
         Dim liItem As ListViewItem
         Dim idx As Int16
-        With lvwClassData
+        With lvwMAIN
             If .Items.Count > 0 Then
                 liItem = .FocusedItem
                 idx = 36
@@ -564,47 +564,47 @@ Partial Public Class MainForm
         Try
             intImgColIdx1 = ScanControl.setColIdxOffSet(127)
             intImgColIdx2 = ScanControl.setColIdxOffSet(128)
-            With lvwClassData.Columns
+            With lvwMAIN.Columns
 
                 If ReadIni("SCANNER", "Model") = "iNSIGHT 20" Or ReadIni("SCANNER", "Model") = "iNSIGHT 4ES" Then
-                    btnImageFeature.Enabled = True
+                    btnPAGEVIEW.Enabled = True
                     ShowImageMenuItem.Enabled = True
 
                     ' In debug mode a column the user switched off stays at width 0. Otherwise the
                     ' default width is restored and the column is marked enabled.
-                    If IsDebugMode = True And Answers.ImgColumnEnabledList(intImgColIdx1) = False Then
+                    If IsDebugMode = True And Answers.IsMarked(intImgColIdx1) = False Then
                         .Item(intImgColIdx1).Width = 0
                     Else
-                        .Item(intImgColIdx1).Width = Answers.ListViewDefaultSettings(intImgColIdx1)
-                        Answers.ImgColumnEnabledList(intImgColIdx1) = True
+                        .Item(intImgColIdx1).Width = Answers.Codes(intImgColIdx1)
+                        Answers.IsMarked(intImgColIdx1) = True
                     End If
 
-                    If IsDebugMode = True And Answers.ImgColumnEnabledList(intImgColIdx2) = False Then
+                    If IsDebugMode = True And Answers.IsMarked(intImgColIdx2) = False Then
                         .Item(intImgColIdx2).Width = 0
                     Else
-                        .Item(intImgColIdx2).Width = Answers.ListViewDefaultSettings(intImgColIdx2)
-                        Answers.ImgColumnEnabledList(intImgColIdx2) = True
+                        .Item(intImgColIdx2).Width = Answers.Codes(intImgColIdx2)
+                        Answers.IsMarked(intImgColIdx2) = True
                     End If
                 Else
                     .Item(intImgColIdx1).Width = 0
                     .Item(intImgColIdx2).Width = 0
-                    Answers.ImgColumnEnabledList(ScanControl.setColIdxOffSet(125)) = False
-                    Answers.ImgColumnEnabledList(ScanControl.setColIdxOffSet(126)) = False
+                    Answers.IsMarked(ScanControl.setColIdxOffSet(125)) = False
+                    Answers.IsMarked(ScanControl.setColIdxOffSet(126)) = False
 
                     ' Document models keep the image button enabled even though both image columns
                     ' are hidden.
                     If ReadIni("SCANNER", "Model") = "Document - Import" Or ReadIni("SCANNER", "Model") = "Document - Scan" Then
-                        btnImageFeature.Enabled = True
+                        btnPAGEVIEW.Enabled = True
                         ShowImageMenuItem.Enabled = True
                     Else
-                        btnImageFeature.Enabled = False
+                        btnPAGEVIEW.Enabled = False
                         ShowImageMenuItem.Enabled = False
                     End If
                 End If
             End With
         Catch ex As Exception
             WriteSupportLog("frmMain SetImageFeature, " + ex.Message + ".." + ex.StackTrace.ToString)
-            WriteLogEntry("frmMain SetImageFeature, ", ex, True)
+            LogMessage("frmMain SetImageFeature, ", ex, True)
         End Try
     End Sub
 
@@ -620,7 +620,7 @@ Partial Public Class MainForm
         Try
 
             'Loading tbrMAIN buttons
-            strSQL = "SELECT * FROM PTOOLBAR WHERE moduleid in ('" & Replace(Settings.ModuleId, "'", "''") & "') ORDER BY orderindex,grouporderindex "
+            strSQL = "SELECT * FROM PTOOLBAR WHERE moduleid in ('" & Replace(Settings.ModuleCode, "'", "''") & "') ORDER BY orderindex,grouporderindex "
             ' Buttons are appended, not replaced, and the ButtonClick handler is added on every
             ' call. A second call duplicates the buttons and the click events.
             If RunConfigQuery(DManagerRs, strSQL) Then
@@ -639,7 +639,7 @@ Partial Public Class MainForm
 
                     If currentTbButton.Style = ToolBarButtonStyle.DropDownButton Then
                         toolbarid = Val(DManagerRs.Fields("toolbarid").Value.ToString)
-                        strSQL = "SELECT * FROM PMNUDROPDOWN WHERE moduleid = '" & Replace(Settings.ModuleId, "'", "''") & "' AND toolbarid = " & toolbarid & " ORDER BY orderindex "
+                        strSQL = "SELECT * FROM PMNUDROPDOWN WHERE moduleid = '" & Replace(Settings.ModuleCode, "'", "''") & "' AND toolbarid = " & toolbarid & " ORDER BY orderindex "
                         DMenuRs = New Recordset
                         ' Each drop-down button gets a fresh menu, so one button's items never
                         ' land in another's.
@@ -699,7 +699,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
             WriteSupportLog("frmMain LoadMenuToolbarButton, " + ex.Message + ".." + ex.StackTrace.ToString)
-            WriteLogEntry("frmMain LoadMenuToolbarButton, ", ex, True)
+            LogMessage("frmMain LoadMenuToolbarButton, ", ex, True)
         End Try
 
     End Sub

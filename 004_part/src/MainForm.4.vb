@@ -18,17 +18,17 @@ Partial Public Class MainForm
             ' the Catch below restores defaults.
             arr_theme = Split(ReadIni("MAIN", "ColorScheme"), "|", -1, CompareMethod.Text)
 
-            SetColor(pnlTree, arr_theme(0))
-            SetColor(dgrpnl1, arr_theme(1))
-            SetColor(pnl2, arr_theme(2))
-            SetColor(pnlQns, arr_theme(3))
+            SetColor(btnCOLORBG, arr_theme(0))
+            SetColor(btnCOLORPANEL, arr_theme(1))
+            SetColor(btnCOLORTOP, arr_theme(2))
+            SetColor(btnCOLORBOTTOM, arr_theme(3))
 
             SetColorView()
 
         Catch ex As Exception
             ' Defaults are written straight back so the next start reads a complete four-part
             ' scheme instead of failing again.
-            Call LOGERROR("SetStartupColor", ex, True)
+            Call LogMessage("SetStartupColor", ex, True)
             Call ColorReset()
             Call SaveColorScheme()
         End Try
@@ -45,13 +45,13 @@ Partial Public Class MainForm
 
         ' The picker opens on the current colour, and the control changes only on OK with a
         ' non-blank result.
-        FRM.pickColor.bgw = pOBJECT.BackColor
+        FRM.pColor.Color = pOBJECT.BackColor
 
         Call FRM.ShowDialog()
 
-        If FRM.DLG_OK Then
-            If FRM.pickColor.bgw.ToString.Trim <> "" Then
-                pOBJECT.BackColor = FRM.pickColor.bgw
+        If FRM.IsAccepted Then
+            If FRM.pColor.Color.ToString.Trim <> "" Then
+                pOBJECT.BackColor = FRM.pColor.Color
                 Call SetColorView()
             End If
         End If
@@ -74,30 +74,30 @@ Partial Public Class MainForm
 
         Dim NotDefined As Boolean = False
 
-        ' The form follows pnlTree and the tree follows dgrpnl1, so the panel colours must already
+        ' The form follows btnCOLORBG and the tree follows btnCOLORPANEL, so the swatch colours must already
         ' be set before this runs.
-        Me.BackColor = pnlTree.BackColor
-        tvw.BackColor = dgrpnl1.BackColor
+        Me.BackColor = btnCOLORBG.BackColor
+        tvwMAIN.BackColor = btnCOLORPANEL.BackColor
 
         Dim i As Integer
         Dim k As Short
         Dim listViewLVI As System.Windows.Forms.ListView.ListViewItemCollection
-        listViewLVI = lvw.Items
+        listViewLVI = lvwMAIN.Items
 
         For i = 0 To listViewLVI.Count - 1
-            ' Rows take pnl2's colour when ParityMask is non-zero and pnlQns's colour otherwise,
-            ' so those two panels only act as colour holders for the list rows.
+            ' Rows take btnCOLORTOP's colour when ParityMask is non-zero and btnCOLORBOTTOM's colour otherwise,
+            ' so those two swatches only act as colour holders for the list rows.
             If ParityMask(i) <> 0 Then
-                listViewLVI.Item(i).BackColor = pnl2.BackColor
+                listViewLVI.Item(i).BackColor = btnCOLORTOP.BackColor
             Else
-                listViewLVI.Item(i).BackColor = pnlQns.BackColor
+                listViewLVI.Item(i).BackColor = btnCOLORBOTTOM.BackColor
             End If
         Next
 
         listViewLVI = Nothing
 
         For k = 0 To arrColor.GetUpperBound(0)
-            If GetColorName(tvw.BackColor.ToString) = arrColor(k) Then
+            If GetColorName(tvwMAIN.BackColor.ToString) = arrColor(k) Then
                 NotDefined = True
                 Exit For
             End If
@@ -105,10 +105,10 @@ Partial Public Class MainForm
 
         If NotDefined = True Then
             Dim col As Color = Color.FromName("Black")
-            tvw.ForeColor = col
+            tvwMAIN.ForeColor = col
         Else
             Dim col As Color = Color.FromName("White")
-            tvw.ForeColor = col
+            tvwMAIN.ForeColor = col
         End If
 
     End Sub
@@ -131,11 +131,11 @@ Partial Public Class MainForm
 
     Private Sub ColorReset()
         Me.BackColor = Color.WhiteSmoke
-        pnlTree.BackColor = Color.WhiteSmoke
-        dgrpnl1.BackColor = Color.White
+        btnCOLORBG.BackColor = Color.WhiteSmoke
+        btnCOLORPANEL.BackColor = Color.White
 
-        pnl2.BackColor = Color.WhiteSmoke
-        pnlQns.BackColor = Color.WhiteSmoke
+        btnCOLORTOP.BackColor = Color.WhiteSmoke
+        btnCOLORBOTTOM.BackColor = Color.WhiteSmoke
 
         Call SetColorView()
     End Sub
@@ -143,17 +143,17 @@ Partial Public Class MainForm
     Private Sub SaveColorScheme()
         ' The order must match the indexes in SetStartupColor, e.g.
         ' "WhiteSmoke|White|WhiteSmoke|WhiteSmoke|" before the trailing "|" is dropped.
-        Dim str As String = GetColorName(pnlTree.BackColor.ToString) & "|" & GetColorName(dgrpnl1.BackColor.ToString) & "|" & GetColorName(pnl2.BackColor.ToString) & "|" & GetColorName(pnlQns.BackColor.ToString) & "|"
+        Dim str As String = GetColorName(btnCOLORBG.BackColor.ToString) & "|" & GetColorName(btnCOLORPANEL.BackColor.ToString) & "|" & GetColorName(btnCOLORTOP.BackColor.ToString) & "|" & GetColorName(btnCOLORBOTTOM.BackColor.ToString) & "|"
         Call WriteIni("MAIN", "ColorScheme", Strings.Left(str, Len(str) - 1))
     End Sub
 
 #End Region
 
-    Private Sub btnCollapse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCollapse.Click
+    Private Sub btnCollapse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CollapseButton.Click
         Call CollapseNodes()
     End Sub
 
-    Private Sub btnExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExpand.Click
+    Private Sub btnExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpandButton.Click
         Call ExpandNode()
     End Sub
 
@@ -162,32 +162,32 @@ Partial Public Class MainForm
         ' overflow past 32767 nodes on a level.
         Dim i, L As Int16
 
-        For L = 0 To tvw.Nodes.Count - 1
-            tvw.Nodes(L).Collapse()
+        For L = 0 To tvwMAIN.Nodes.Count - 1
+            tvwMAIN.Nodes(L).Collapse()
 
-            For i = 0 To tvw.Nodes(L).Nodes.Count - 1
-                tvw.Nodes(L).Nodes(i).Collapse()
+            For i = 0 To tvwMAIN.Nodes(L).Nodes.Count - 1
+                tvwMAIN.Nodes(L).Nodes(i).Collapse()
             Next
         Next
 
-        Call ScanControl.SetNode(tvw)
+        Call ScanControl.SetNode(tvwMAIN)
     End Sub
 
     Public Sub ExpandNode()
         Dim i, L As Int16
 
-        For L = 0 To tvw.Nodes.Count - 1
-            tvw.Nodes(L).Expand()
+        For L = 0 To tvwMAIN.Nodes.Count - 1
+            tvwMAIN.Nodes(L).Expand()
 
-            For i = 0 To tvw.Nodes(L).Nodes.Count - 1
-                tvw.Nodes(L).Nodes(i).Expand()
+            For i = 0 To tvwMAIN.Nodes(L).Nodes.Count - 1
+                tvwMAIN.Nodes(L).Nodes(i).Expand()
             Next
         Next
 
-        Call ScanControl.SetNode(tvw)
+        Call ScanControl.SetNode(tvwMAIN)
     End Sub
 
-    Private Sub mnuHELP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHELP.Click
+    Private Sub mnuHELP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenuItem.Click
     End Sub
 
     Private Sub mnuExRawData_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -222,7 +222,7 @@ Partial Public Class MainForm
             FRM = Nothing
         Catch ex As Exception
             Call WriteSupportLog("frmMain mnuExRawData_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
-            Call LOGERROR("frmMain mnuExRawData_Click, ", ex, True)
+            Call LogMessage("frmMain mnuExRawData_Click, ", ex, True)
         End Try
     End Sub
 
@@ -230,11 +230,11 @@ Partial Public Class MainForm
         Dim FRM As New SessionExporter
 
         Try
-            If ClassInfo.Size > 0 And lvw.Items.Count > 0 Then
+            If ClassInfo.Size > 0 And lvwMAIN.Items.Count > 0 Then
 
                 ' Scheme "11" uses the SCAF survey export and every other scheme uses the standard
                 ' one.
-                If Settings.SchemeId.Trim = "11" Then
+                If Settings.ModuleCode.Trim = "11" Then
                     Call FRM.ExportDataSurveySCAF()
                 Else
                     Call FRM.ExportDataSurvey()
@@ -245,7 +245,7 @@ Partial Public Class MainForm
             FRM = Nothing
         Catch ex As Exception
             Call WriteSupportLog("frmMain mnuExDataSurvey_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
-            Call LOGERROR("frmMain mnuExDataSurvey_Click, ", ex, True)
+            Call LogMessage("frmMain mnuExDataSurvey_Click, ", ex, True)
         End Try
     End Sub
 
@@ -255,13 +255,13 @@ Partial Public Class MainForm
 
         Try
             If ClassInfo.Size > 0 Then
-                Call FRM.dBExport(lvw)
+                Call FRM.dBExport(lvwMAIN)
             End If
 
             FRM = Nothing
         Catch ex As Exception
             Call WriteSupportLog("frmMain mnuExportSession_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
-            Call LOGERROR("frmMain mnuExportSession_Click, ", ex, True)
+            Call LogMessage("frmMain mnuExportSession_Click, ", ex, True)
         End Try
     End Sub
 
@@ -272,31 +272,31 @@ Partial Public Class MainForm
             ' A fresh sorter drops the previous column sort before the year list and tree are
             ' reloaded from the imported data.
             If FRM.dBImport Then
-                Call lvw.Items.Clear()
+                Call lvwMAIN.Items.Clear()
 
                 columnSorter = New ListViewColumnSorter()
-                Me.lvw.ListViewItemSorter = columnSorter
+                Me.lvwMAIN.ListViewItemSorter = columnSorter
 
-                Call ScanControl.LoadYearList(dgrYear)
+                Call ScanControl.LoadYearList(cboYEAR)
                 Call LoadTVWContent()
 
                 ' This is the same owner value that InitialiseDB sets after a reset.
                 ClassInfo.Owner = "1|0|-|-"
 
-                ScanControl.SetNode(tvw)
+                ScanControl.SetNode(tvwMAIN)
             End If
 
             FRM = Nothing
 
             If ClassInfo.Owner <> "" Then
-                ScanControl.SetNode(tvw)
+                ScanControl.SetNode(tvwMAIN)
             End If
 
             ' The tree collapses whether or not the import succeeded.
             Call CollapseNodes()
         Catch ex As Exception
             Call WriteSupportLog("frmMain mnuImportSession_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
-            Call LOGERROR("frmMain mnuImportSession_Click, ", ex, True)
+            Call LogMessage("frmMain mnuImportSession_Click, ", ex, True)
         End Try
     End Sub
 
@@ -312,42 +312,42 @@ Partial Public Class MainForm
 
                 ' An empty first status panel means no session has been chosen. The panel is
                 ' filled below once a key is loaded.
-                If statusMain.Panels(0).Text <> "" Then
+                If stbMAIN.Panels(0).Text <> "" Then
 
                     ' The answer key is chosen by the clicked menu item's Name.
-                    AnswerKeyManager.LoadAnswerKey(mnu.Name)
+                    currentSession.LoadAnswerKey(mnu.Name)
 
                     ScanControl.AssignSessionProperties()
                     ScanControl.dBAssignAnsKey()
 
                     ' Each ContainsKey check skips the enable step, rather than throwing, when the
                     ' button or menu entry is absent.
-                    If Toolbar1.Buttons.ContainsKey("SessionAnsKeys") AndAlso _
-                        Toolbar1.Buttons("SessionAnsKeys").DropDownMenu IsNot Nothing AndAlso _
-                        Toolbar1.Buttons("SessionAnsKeys").DropDownMenu.MenuItems.ContainsKey(AnswerKeyManager.pObject_Name) Then
-                        If Questions.maxQn = 0 Then
-                            Toolbar1.Buttons("SessionAnsKeys").DropDownMenu.MenuItems(AnswerKeyManager.pObject_Name).Enabled = False
+                    If tbrMAIN.Buttons.ContainsKey("SessionAnsKeys") AndAlso _
+                        tbrMAIN.Buttons("SessionAnsKeys").DropDownMenu IsNot Nothing AndAlso _
+                        tbrMAIN.Buttons("SessionAnsKeys").DropDownMenu.MenuItems.ContainsKey(currentSession.ModifyMenuTag) Then
+                        If Questions.Pages = 0 Then
+                            tbrMAIN.Buttons("SessionAnsKeys").DropDownMenu.MenuItems(currentSession.ModifyMenuTag).Enabled = False
                         Else
-                            Toolbar1.Buttons("SessionAnsKeys").DropDownMenu.MenuItems(AnswerKeyManager.pObject_Name).Enabled = True
+                            tbrMAIN.Buttons("SessionAnsKeys").DropDownMenu.MenuItems(currentSession.ModifyMenuTag).Enabled = True
                         End If
                     End If
 
 
                     ' With 40 questions, a score of 80 and PageCount 100, this reads "Max Qns : 40
                     ' | Max Score : 80 | Base Percentage : 100%".
-                    statusMain.Panels(0).Text = "Max Qns : " & Questions.maxQn & " | Max Score : " & _
-                                                Questions.maxScore & " | Base Percentage : " & ClassInfo.PageCount & "%"
+                    stbMAIN.Panels(0).Text = "Max Qns : " & Questions.Pages & " | Max Score : " & _
+                                                Questions.Average & " | Base Percentage : " & ClassInfo.PageCount & "%"
 
                     Call LoadLVData()
                 Else
                     MessageBox.Show("Please select a session at the left pane.", "Answer Key", MessageBoxButtons.OK)
-                    LOGERROR("MB:- mnuEDITWEIGHTAGE: Please select a session at the left pane.")
+                    LogMessage("MB:- mnuEDITWEIGHTAGE: Please select a session at the left pane.")
                 End If
 
             End If
         Catch ex As Exception
             WriteSupportLog("frmMain mnuEDITWEIGHTAGE_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
-            LOGERROR("frmMain mnuEDITWEIGHTAGE_Click, ", ex, True)
+            LogMessage("frmMain mnuEDITWEIGHTAGE_Click, ", ex, True)
         End Try
     End Sub
 
@@ -391,38 +391,38 @@ Partial Public Class MainForm
                     .Tag = ""
                 End With
 
-                tvw.Nodes.Clear()
-                lvw.Items.Clear()
+                tvwMAIN.Nodes.Clear()
+                lvwMAIN.Items.Clear()
 
                 columnSorter = New ListViewColumnSorter()
-                Me.lvw.ListViewItemSorter = columnSorter
+                Me.lvwMAIN.ListViewItemSorter = columnSorter
 
-                dgrYear.Items.Clear()
+                cboYEAR.Items.Clear()
                 Call LoadTVWContent()
                 Call RefreshDisplay()
             End If
         Catch ex As Exception
             WriteSupportLog("frmMain InitialiseDB, " & ex.Message & ".." & ex.StackTrace.ToString)
-            LOGERROR("frmMain InitialiseDB, ", ex, True)
+            LogMessage("frmMain InitialiseDB, ", ex, True)
         End Try
     End Sub
 
     Public Sub InitialiseDBNEASEI()
 
         If ReportEngineInstance.dBInit Then
-            lvw.Items.Clear()
+            lvwMAIN.Items.Clear()
 
             Call LoadTVWContent()
-            LoadLVHeaderNEASEI()
-            Call RefreshDisplayNEASEI()
+            Call LoadLVHeader()
+            Call RefreshDisplay()
         End If
     End Sub
 
     Public Sub InitialiseDBSCAF()
 
         If ExportEngineInstance.dBInit Then
-            tvw.Nodes.Clear()
-            lvw.Items.Clear()
+            tvwMAIN.Nodes.Clear()
+            lvwMAIN.Items.Clear()
 
             Call RefreshDisplaySCAF()
         End If
@@ -430,25 +430,25 @@ Partial Public Class MainForm
 #End Region
 
 #Region "ShowColumns"
-    Private Sub rbtHideShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtHideShow.CheckedChanged
+    Private Sub rbtHideShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HideShowRadio.CheckedChanged
         Call RefreshDisplay()
     End Sub
 
-    Private Sub rbtHelpShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtHelpShow.CheckedChanged
+    Private Sub rbtHelpShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpShowRadio.CheckedChanged
         Call RefreshDisplay()
     End Sub
 
-    Private Sub chkHelpShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkHelpShow.CheckedChanged
+    Private Sub chkHelpShow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpShowCheck.CheckedChanged
         Call RefreshDisplay()
     End Sub
 #End Region
 
     Private Sub radANSKEYSHOW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        pnlAnsKey.Top = statusMain.Top - 115
+        pnlAnsKey.Top = stbMAIN.Top - 115
         ' 35 + 112 = 147 px is kept clear below the list. The Single 35.0F makes the sum
         ' floating-point before it is stored back as a whole height. Example: form 768, status 22,
         ' list top 100 gives 768 - 22 - 100 - 147 = 499.
-        lvw.Height = (Me.Height - statusMain.Height - lvw.Top - 35.0F - 112)
+        lvwMAIN.Height = (Me.Height - stbMAIN.Height - lvwMAIN.Top - 35.0F - 112)
 
         ' The tab panel is repositioned only at exactly 1024x768.
         If My.Computer.Screen.Bounds.Width = 1024 And My.Computer.Screen.Bounds.Height = 768 Then
@@ -459,7 +459,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub radANSKEYHIDE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        lvw.Height = (statusMain.Top - 124)
+        lvwMAIN.Height = (stbMAIN.Top - 124)
 
         If My.Computer.Screen.Bounds.Width = 1024 And My.Computer.Screen.Bounds.Height = 768 Then
             tabPANELS.Left = 602
@@ -475,18 +475,18 @@ Partial Public Class MainForm
                 ' them.
                 If .Flag <> 0 And Not (.Flag = 8) Then
                     If ShowStudentNameCheck.Checked Then
-                        lvw.Columns(0).Width = 250
+                        lvwMAIN.Columns(0).Width = 250
                     Else
-                        lvw.Columns(0).Width = 0
+                        lvwMAIN.Columns(0).Width = 0
                     End If
                 End If
             ElseIf Settings.ExReportLayoutNo = 1 Then
                 'Student Detail Configuration--------------------
-                If lvw.Columns.Count > 0 Then
+                If lvwMAIN.Columns.Count > 0 Then
                     If ShowStudentNameCheck.Checked Then
-                        lvw.Columns(2).Width = 250
+                        lvwMAIN.Columns(2).Width = 250
                     Else
-                        lvw.Columns(2).Width = 0
+                        lvwMAIN.Columns(2).Width = 0
                     End If
                 End If
 
@@ -497,9 +497,9 @@ Partial Public Class MainForm
                     indxAdj = 1
                 End If
                 If ShowStudentNameCheck.Checked = True Then
-                    lvw.Columns(1 + indxAdj).Width = 250
+                    lvwMAIN.Columns(1 + indxAdj).Width = 250
                 Else
-                    lvw.Columns(1 + indxAdj).Width = 0
+                    lvwMAIN.Columns(1 + indxAdj).Width = 0
                 End If
             End If
 
@@ -592,14 +592,203 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub tvwMAIN_NodeMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
-        Dim thisNode As System.Windows.Forms.TreeNode = tvw.HitTest(e.X, e.Y).Node
+        Dim thisNode As System.Windows.Forms.TreeNode = tvwMAIN.HitTest(e.X, e.Y).Node
 
         ' Clearing and then re-setting the selection makes it change twice, so selection handlers
         ' run again even when the clicked node was already selected.
         If thisNode Is e.Node Then
-            tvw.SelectedNode = Nothing
-            tvw.SelectedNode = thisNode
+            tvwMAIN.SelectedNode = Nothing
+            tvwMAIN.SelectedNode = thisNode
         End If
+    End Sub
+
+    Private Sub tbrMAIN_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+        ' Push buttons are dispatched by their PTOOLBAR tbname; drop-down items go to menuItem_Click.
+        Select Case e.Button.Name
+            Case "ExitToolbarButton"
+                Me.Close()
+            Case "ClassMgmt"
+                ShowFormModal(New ClassManagementForm)
+                If IsFirstRun Then Call LoadTVWContent()
+            Case "StudentList"
+                If Settings.ModuleType.Trim = "Class" Then
+                    ShowFormModal(New StudentImportForm)
+                ElseIf ClassInfo.Size > 0 Then
+                    ShowFormModal(New ImportForm)
+                End If
+            Case "Session"
+                Select Case Settings.ModuleCode.Trim
+                    Case "11"
+                        ShowFormModal(New SessionForm3)
+                        If IsFirstRun Then Call LoadTVWContentSCAF()
+                    Case "12"
+                        mnuSESSIONSTA_Click(sender, e)
+                    Case Else
+                        currentSession.LoadFormSession(Me)
+                End Select
+            Case "AnswerKey"
+                Select Case Settings.ModuleCode.Trim
+                    Case "10"
+                        ShowFormModal(New AnswerKeyForm2)
+                    Case "12"
+                        mnuANSKEYSTA_Click(sender, e)
+                    Case Else
+                        ShowFormModal(New AnswerKeyForm)
+                End Select
+                If IsFirstRun And ClassInfo.Size > 0 Then Call LoadLVData()
+            Case "FormScan"
+                If Settings.ModuleCode.Trim = "12" Then
+                    mnuFORMSCANSTA_Click(sender, e)
+                ElseIf ClassInfo.Size > 0 Then
+                    ShowFormModal(ModuleScanForm())
+                    Call LoadLVData()
+                End If
+            Case "Report"
+                Select Case Settings.ModuleCode.Trim
+                    Case "11" : ShowFormModal(New GenerateReportForm)
+                    Case "12" : mnuREPORTSTA_Click(sender, e)
+                    Case Else : ShowFormModal(New ReportMenuForm)
+                End Select
+        End Select
+    End Sub
+
+    Private Function ModuleScanForm() As Form
+        ' The grid forms (with review and edit) serve the document models unless UseStdScan is 1.
+        Dim usePro As Boolean = Settings.UseStdScan <> "1" And Settings.ScannerModel.StartsWith("Document - ")
+        Select Case Settings.ModuleCode.Trim
+            Case "10" : Return New ScanForm2
+            Case "11" : Return New ScanForm4
+        End Select
+        If ClassInfo.ClassType = "S" Then
+            If usePro Then Return New ScanForm8
+            Return New StudentScanForm
+        End If
+        If usePro Then Return New ScanForm3
+        Return New ScanForm
+    End Function
+
+    Public Sub LoadTVWContent()
+        Select Case Settings.ModuleCode.Trim
+            Case "11" : Call LoadTVWContentSCAF()
+            Case "12" : Call LoadTVWContentSTA()
+            Case Else
+                If Settings.ModuleType.Trim = "Class" Then
+                    treeController.sYear = cboYEAR.Text
+                    treeController.loadTVForYear(tvwMAIN)
+                Else
+                    currentSession.sYear = cboYEAR.Text
+                    currentSession.loadTVForYear(tvwMAIN)
+                End If
+        End Select
+    End Sub
+
+    Private Sub LoadLVHeader()
+        If Settings.ModuleType.Trim = "Class" Then
+            treeController.loadLVHeaders(lvwMAIN, lvwSUBMAIN)
+        Else
+            currentSession.loadLVHeaders(lvwMAIN, lvwSUBMAIN)
+        End If
+    End Sub
+
+    Private Sub ShowSettingForm(ByVal pFORM As Form)
+        ShowFormModal(pFORM)
+        If IsFirstRun Then
+            Call LoadTVWContent()
+            If ClassInfo.Owner <> "" Then ScanControl.SetNode(Me.tvwMAIN)
+        End If
+        Call CollapseNodes()
+    End Sub
+
+    Private Sub mnuSETTING_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowSettingForm(New SettingsForm)
+    End Sub
+
+    Private Sub mnuSETTINGNEASEI_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowSettingForm(New SettingsForm2)
+    End Sub
+
+    Private Sub mnuSETTINGSCAF_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowSettingForm(New SettingsForm3)
+    End Sub
+
+    Private Sub mnuSETTINGSurvey_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowSettingForm(New SettingsForm5)
+    End Sub
+
+    Private Sub mnuScannerEngine_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The scanner engine's paths ([STPLink83]) are kept in the module's program settings.
+        Select Case Settings.ModuleCode.Trim
+            Case "1" : mnuSETTINGSurvey_Click(sender, e)
+            Case "10" : mnuSETTINGNEASEI_Click(sender, e)
+            Case "11" : mnuSETTINGSCAF_Click(sender, e)
+            Case "12" : mnuSETTINGSTA_Click(sender, e)
+            Case Else : mnuSETTING_Click(sender, e)
+        End Select
+    End Sub
+
+    Private Sub mnuARCHSETTING_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowFormModal(New ArchiveSettingsForm)
+    End Sub
+
+    Private Sub mnuCODEMAINT_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowFormModal(New CodeMaintenanceForm)
+    End Sub
+
+    Private Sub mnuFormReg_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowFormModal(New FormRegistration)
+    End Sub
+
+    Private Sub mnuCLASSLISTCONV_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowFormModal(New TgParamForm)
+    End Sub
+
+    Private Sub mnuSCANNERCFG_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowFormModal(New ScannerConfigForm)
+    End Sub
+
+    Private Sub mnuSCANNERDIAG_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call (New ScannerConfigMapper).ScannerDiagnose()
+    End Sub
+
+    Private Sub mnuCHANGEPWD_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowFormModal(New ChangePasswordForm)
+    End Sub
+
+    Private Sub mnuDELRECORD_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Settings.ModuleCode.Trim = "12" Then
+            Call DeleteRecordSTA()
+        Else
+            Call DeleteRecord()
+        End If
+    End Sub
+
+    Private Sub mnuDBINIT_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Select Case Settings.ModuleCode.Trim
+            Case "10" : Call InitialiseDBNEASEI()
+            Case "11" : Call InitialiseDBSCAF()
+            Case "12" : If PrintEngineInstance.dBInit Then Call LoadTVWContentSTA()
+            Case Else : Call InitialiseDB()
+        End Select
+    End Sub
+
+    Private Sub mnuAnsKeyScheme_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If ClassInfo.Size > 0 Then
+            ShowFormModal(New AnswerKeySchemeForm)
+            If IsFirstRun Then Call LoadLVData()
+        End If
+    End Sub
+
+    Private Sub mnuSchemeSectPp2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The Tag names the paper; the form keeps the sections in SCHEME (P4SCHEME for P4).
+        Dim FRM As New AnswerKeySectionForm2
+        FRM.Tag = "PAPER 2"
+        FRM.ShowDialog()
+    End Sub
+
+    Private Sub mnuSchemeSectP4Pp2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim FRM As New AnswerKeySectionForm2
+        FRM.Tag = "P4 - PAPER 2"
+        FRM.ShowDialog()
     End Sub
 
 

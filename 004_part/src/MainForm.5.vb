@@ -17,7 +17,7 @@ Partial Public Class MainForm
         Try
             ' Panel 0 is only filled when a session is loaded (Total > 0 in RefreshDisplaySTA), so
             ' no report runs without a session.
-            If Me.sbMAIN.Panels.Item(0).Text <> "" Then
+            If Me.stbMAIN.Panels.Item(0).Text <> "" Then
                 objReports = New ReportWriter
                 With objReports
                     Select Case intRptID
@@ -62,7 +62,7 @@ Partial Public Class MainForm
 
                 Else
                     If Settings.ModuleCode.Trim = "10" Then
-                        SetClipImagesToPointerTORRILIX()
+                        SetClipImagesToPointerNEASEI()
                     Else
                         SetClipImagesToPointer()
                     End If
@@ -96,7 +96,7 @@ Partial Public Class MainForm
                     End If
                     ClassInfo.ExtraKeys(0) = strPL
                     ClassInfo.ExtraKeys(1) = ""
-                    frmShowMarkedImages.ShowDialog(Me)
+                    My.Forms.PageViewerForm.ShowDialog(Me)
                 End If
 
             Catch exc As Exception
@@ -106,8 +106,8 @@ Partial Public Class MainForm
             Finally
                 ' This runs even when the dialog throws, so ExtraKeys and ImageFolder always go
                 ' back to their values from before the click.
-                frmShowMarkedImages.Dispose()
-                frmShowMarkedImages = Nothing
+                My.Forms.PageViewerForm.Dispose()
+                My.Forms.PageViewerForm = Nothing
 
                 ClassInfo.ExtraKeys(0) = ""
                 ClassInfo.ExtraKeys(1) = ""
@@ -124,8 +124,8 @@ Partial Public Class MainForm
         Dim strCurBmp As String = ClassInfo.Year
         Try
             If Not Me.lvwSubMain.SelectedItems Is Nothing Then
-                If Questions.ImgStr.Trim <> "" Then
-                    Dim fi As New IO.FileInfo(Questions.ImgStr)
+                If Questions.Remark.Trim <> "" Then
+                    Dim fi As New IO.FileInfo(Questions.Remark)
                     ' The dialog takes its image as ImageFolder plus ExtraKeys(0), so the full
                     ' path is split into a folder with a trailing slash and a file name. Year is
                     ' blanked for this view.
@@ -134,7 +134,7 @@ Partial Public Class MainForm
                     ClassInfo.ExtraKeys(0) = fi.Name     'file name
                     ClassInfo.ExtraKeys(1) = ""
                     fi = Nothing
-                    frmShowMarkedImages.ShowDialog(Me)
+                    My.Forms.PageViewerForm.ShowDialog(Me)
                 Else
                     MessageBox.Show("Image file path is blank.")
                     LogMessage("MB:-lvwSUBMAIN: Image file path is blank.")
@@ -146,8 +146,8 @@ Partial Public Class MainForm
             WriteSupportLog("frmMain lvwSUBMAIN_MouseDoubleClick, " & exc.Message & ".." & exc.StackTrace.ToString)
             LogMessage("MB: fM ", exc, True)
         Finally
-            frmShowMarkedImages.Dispose()
-            frmShowMarkedImages = Nothing
+            My.Forms.PageViewerForm.Dispose()
+            My.Forms.PageViewerForm = Nothing
             WriteDebugLog("+ frmMain lvwSUBMAIN_MouseDoubleClick++++")
             ClassInfo.Year = strCurBmp             'cur. image
 
@@ -166,7 +166,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub LoadFormSessionSTA()
         Call LogMessage("frmMain: LoadFormSessionSTA:~")
-        Dim frmSessionSTA As New SessionForm2
+        Dim frmSessionSTA As New SessionForm3
         frmSessionSTA.ShowDialog()
         ' The tree and list are rebuilt only when IsFirstRun is set after the dialog closes.
         If IsFirstRun Then
@@ -181,7 +181,7 @@ Partial Public Class MainForm
     Private Sub mnuANSKEYSTA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call LogMessage("frmMain: mnuANSKEYSTA_Click:~")
         If ClassInfo.Flag = 3 Then
-            Call ShowFormModal(frmAnsKey)
+            Call ShowFormModal(AnswerKeyForm3)
             If IsFirstRun Then
                 PrintEngineInstance.dBAssignAnsKey()
                 Call AdjustLVHeaderSTA()
@@ -197,7 +197,7 @@ Partial Public Class MainForm
         If ClassInfo.Total > 0 Then
             ' Scanning needs an answer key for the session. Format "000" shows session 7 as "007".
             If PrintEngineInstance.AnsKeyExist(Val(ClassInfo.Total)) Then
-                ShowFormModal(frmFormScan)
+                ShowFormModal(ScanForm6)
 
                 If IsFirstRun Then
                     Call LoadLVDataSTA()
@@ -214,7 +214,7 @@ Partial Public Class MainForm
     Private Sub mnuREPORTSTA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call LogMessage("frmMain: mnuREPORTSTA_Click:~")
         If Me.lvwMAIN.Items.Count > 0 Then
-            ShowFormModal(frmReport)
+            ShowFormModal(ReportMenuForm2)
         End If
 
         Call LogMessage("frmMain: mnuREPORTSTA_Click:X")
@@ -260,7 +260,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub mnuSETTINGSTA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call LogMessage("frmMain: mnuSETTINGSTA:~~~~~~~~~~~~")
-        ShowFormModal(frmSettings)
+        ShowFormModal(SettingsForm4)
         If IsFirstRun Then
             Call LoadTVWContent()
             If ClassInfo.Owner <> "" Then ScanControl.SetNode(Me.tvwMAIN)
@@ -366,11 +366,11 @@ Partial Public Class MainForm
         ' The list stays hidden while widths change. If an index is out of range, it stays hidden.
         Me.lvwMAIN.Visible = False
 
-        ' Only the first NumLegend question columns are shown. The rest get width 0, and all are
+        ' Only the first Pages question columns are shown. The rest get width 0, and all are
         ' hidden when there is no legend.
-        If Questions.NumLegend > 0 Then
+        If Questions.Pages > 0 Then
             For intIcd As Int16 = 1 To Settings.MaxQuestionsPerForm
-                If intIcd <= Questions.NumLegend Then
+                If intIcd <= Questions.Pages Then
                     ' Question numbers of 100 and up have three digits, so they get the wider
                     ' column.
                     If intIcd < 100 Then
@@ -441,14 +441,14 @@ Partial Public Class MainForm
                         Next
 
                         .SubItems.Add(sngScore)
-                        ' A zero score or a zero TotalScore both show "0", so there is never a
+                        ' A zero score or a zero Average both show "0", so there is never a
                         ' division by zero.
                         If sngScore > 0.0 Then
-                            If Questions.TotalScore > 0.0 Then
+                            If Questions.Average > 0.0 Then
                                 ' Format rounds to one decimal, then Fix truncates it. For
                                 ' example, 33 of 40 gives 82.5, so the cell shows 82. Also, 99.96
                                 ' becomes "100.0", so the cell shows 100.
-                                .SubItems.Add(Fix(Format(sngScore / Questions.TotalScore * 100, "###.0")) & "")
+                                .SubItems.Add(Fix(Format(sngScore / Questions.Average * 100, "###.0")) & "")
                             Else
                                 .SubItems.Add("0")
                             End If
@@ -529,14 +529,14 @@ Partial Public Class MainForm
                 End If
             End If
 
-            Me.sbMAIN.Panels.Item(0).Text = ""
+            Me.stbMAIN.Panels.Item(0).Text = ""
             If .Total > 0 Then
                 ' For example, Total 7 gives " 007-Location-Schedule  [ Paper 1 ]".
-                Me.sbMAIN.Panels.Item(0).Text = " " & Format(.Total, "000") & "-" & ClassInfo.Location & "-" & ClassInfo.Schedule & Space(2) & "[ " & strPaper & " ]"
+                Me.stbMAIN.Panels.Item(0).Text = " " & Format(.Total, "000") & "-" & ClassInfo.Location & "-" & ClassInfo.Schedule & Space(2) & "[ " & strPaper & " ]"
             End If
 
-            Me.sbMAIN.Panels.Item(1).Text = ""
-            Me.sbMAIN.Panels.Item(2).Text = "Record Count : 0"
+            Me.stbMAIN.Panels.Item(1).Text = ""
+            Me.stbMAIN.Panels.Item(2).Text = "Record Count : 0"
 
             If Me.lvwMAIN.Items.Count > 0 Then
                 ' These ClassInfo fields carry the focused row's values, as labeled on each line.
@@ -544,8 +544,8 @@ Partial Public Class MainForm
                 .Phone = Me.lvwMAIN.FocusedItem.SubItems.Item(2).Text      'Foreign No
                 .ClassName = Me.lvwMAIN.FocusedItem.Text                   'Record no
                 .Term = Me.lvwMAIN.FocusedItem.SubItems.Item(3).Text       'Form No
-                Me.sbMAIN.Panels.Item(1).Text = "Employee No. : " & .Email & "  |  Foreign No. : " & .Phone
-                Me.sbMAIN.Panels.Item(2).Text = "Record Count : " & CStr(Me.lvwMAIN.Items.Count())
+                Me.stbMAIN.Panels.Item(1).Text = "Employee No. : " & .Email & "  |  Foreign No. : " & .Phone
+                Me.stbMAIN.Panels.Item(2).Text = "Record Count : " & CStr(Me.lvwMAIN.Items.Count())
             End If
 
         End With
@@ -564,11 +564,11 @@ Partial Public Class MainForm
 
             If Settings.ModuleType.Trim = "Class" Then
 
-                ClassRecordHandler.initColumnWidth(Me)
+                treeController.initColumnWidth(Me)
 
             ElseIf Settings.ModuleType.Trim = "Session" Then
 
-                AnswerKeyManager.initColumnWidth(Me)
+                currentSession.initColumnWidth(Me)
 
             End If
 

@@ -283,7 +283,7 @@ Module MainModule
                         LogMessage(Environment.UserName, True)
                         ' Blocks until the main form closes, so the lines after it run at
                         ' shutdown.
-                        Application.Run(AppForms.Forms.ExportOptions)
+                        Application.Run(My.Forms.MainForm)
                         LogMessage("Application closed******************************************************************* " & vbCrLf)
                         delete_AQlogFile()
                     End If
@@ -1835,7 +1835,22 @@ Module MainModule
         Public Email As String
         Public Phone As String
         Public Columns() As String
+        Public ExamCode As String
+        Public PaperCode As String
+        Public Subject As String
+        Public ProjectCode As String
+        Public VersionString As String
+        Public COURSE_LOCN As String
+        Public COURSE_TMETABLE As String
     End Structure
+
+    ''' <summary>
+    ''' Where an answer key's classes come from; the values are ClassInfo.Flag's tree image indexes.
+    ''' </summary>
+    Public Enum SourceType
+        Database = 0
+        VirtualClass = 2
+    End Enum
 
     Public Structure ExamInfo
         Public Name As String
@@ -1864,6 +1879,8 @@ Module MainModule
         Public Remark As String
         Public ExamCode As String
         Public Rooms() As String
+        Public PrintText As String
+        Public StopScan As Boolean
     End Structure
 
     ''' <summary>
@@ -1957,6 +1974,29 @@ Module MainModule
         Public CustomField2 As String
         Public Retries As Integer
         Public SlogMode As String
+        Public UserCategory As String
+        Public IconPath As String
+        Public SchoolId As String
+        Public ArchiveDisabled As Boolean
+        Public AccessType As String
+        Public LVDataTally As Boolean
+        Public StudListExportLayoutNo As String
+        Public ExReportLayoutNo As Integer
+        Public ClassMode As Integer
+        Public EditMode As Integer
+        Public ShowEdited As Boolean
+        Public FormTypeCode As String
+        Public HeaderCount As Short
+        Public NoOfChoice As Integer
+        Public MasterSession As Boolean
+        Public DefWeightage As Boolean
+        Public StudListBy As String
+        Public SubjListBy As String
+        Public PrintStatus As Boolean
+        Public AutoReview As Boolean
+        Public ConfirmMode As Integer
+        Public CopyInput As String
+        Public AnswerAutoMarking As Integer
     End Structure
 
     Public Structure ItemStatistics

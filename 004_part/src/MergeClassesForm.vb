@@ -14,7 +14,7 @@ Public Class MergeClassesForm
         '****************************************************************************************************************************
         IsFirstRun = False
         Me.Text = Me.Text & ClassInfo.LevelCode & " ( " & ClassInfo.SubjectCode & " )"
-        Me.InfoLabel.Text = "The following classes has the same answer key as (Year : " & ClassInfo.SubjectCode & " " & Settings.Level & " " & ClassInfo.LevelCode & " Class " & ClassInfo.StdSuffix & ") " & ClassInfo.ClassSuffix
+        Me.InfoLabel.Text = "The following classes has the same answer key as (Year : " & ClassInfo.SubjectCode & " " & Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode & " Class " & ClassInfo.StdSuffix & ") " & ClassInfo.ClassSuffix
         MasterSSID = ""
     End Sub
 
@@ -30,7 +30,7 @@ Public Class MergeClassesForm
         '3)RETURN      : NONE
         '4)DATE        : 18 JULY 2012
         '****************************************************************************************************************************
-        Call AddScanLog("FM:btnSELECTALL~")
+        Call LogMessage("FM:btnSELECTALL~")
         Call SelectAll(True)
     End Sub
 
@@ -41,7 +41,7 @@ Public Class MergeClassesForm
         '3)RETURN      : NONE
         '4)DATE        : 18 JULY 2012
         '****************************************************************************************************************************
-        Call AddScanLog("FM:btnCLEAR~")
+        Call LogMessage("FM:btnCLEAR~")
         Call SelectAll(False)
     End Sub
 
@@ -52,7 +52,7 @@ Public Class MergeClassesForm
         '3)RETURN      : NONE
         '4)DATE        : 18 JULY 2012
         '****************************************************************************************************************************
-        Call AddScanLog("FM:btnMERGE~")
+        Call LogMessage("FM:btnMERGE~")
         Call MergeClasses()
     End Sub
 
@@ -63,7 +63,7 @@ Public Class MergeClassesForm
         '3)RETURN      : NONE
         '4)DATE        : 18 JULY 2012
         '****************************************************************************************************************************
-        Call AddScanLog("FM:btnCLOSE~")
+        Call LogMessage("FM:btnCLOSE~")
         Me.Close()
     End Sub
 
@@ -103,7 +103,7 @@ Public Class MergeClassesForm
                         If SameAnskey(llONLINESSID, .Fields("StudClass").Value) = True Then
                             ' Items are added already ticked. Their text is parsed back in
                             ' MergeClasses, so keep the "(prefix class) SSID-..." layout.
-                            ClassList.Items.Add("(" & Settings.MasterNoOfElem & " " & .Fields("StudClass").Value & ") " & Format(llONLINESSID, "000") & "-" & ScanControl.CodeName(1, CInt(.Fields("Subject").Value)) & "-" & ScanControl.CodeName(2, CInt(.Fields("Test").Value)), True)
+                            ClassList.Items.Add("(" & Settings.SchoolClassPrefix & " " & .Fields("StudClass").Value & ") " & Format(llONLINESSID, "000") & "-" & ScanControl.CodeName(1, CInt(.Fields("Subject").Value)) & "-" & ScanControl.CodeName(2, CInt(.Fields("Test").Value)), True)
                         End If
                     End If
                     .MoveNext()
@@ -141,7 +141,7 @@ Public Class MergeClassesForm
         If Me.ClassNameBox.Text.Trim <> "" Then
             If HasNoInvalidFileChars(Me.ClassNameBox.Text.Trim) = False Then
                 MessageBox.Show("Special characters -<>?[]:|*""/\.'? for New Virtual Class Name is not allowed.")
-                Call AddScanLog("MB:- FM:MergeClasses: Special characters -<>?[]:|*""/\.'? for New Virtual Class Name is not allowed.")
+                Call LogMessage("MB:- FM:MergeClasses: Special characters -<>?[]:|*""/\.'? for New Virtual Class Name is not allowed.")
                 Exit Sub
             End If
             If ClassList.CheckedItems.Count > 0 Then
@@ -153,27 +153,27 @@ Public Class MergeClassesForm
                     ' too.
                     If ClassList.GetItemCheckState(llCOUNTER) <> CheckState.Unchecked Then
                         ' The class is read back from the item text built in LoadClassList.
-                        ' Everything up to the first ")" is kept, then the "(" plus MasterNoOfElem
+                        ' Everything up to the first ")" is kept, then the "(" plus SchoolClassPrefix
                         ' prefix is removed, ignoring case. For "(X 4A) 012-..." this leaves
                         ' "4A)", and the next line drops the last character. Any change to the
                         ' item format must be matched here.
-                        lmCLASSBAND = Replace(Microsoft.VisualBasic.Left(CStr(ClassList.Items.Item(llCOUNTER)), InStr(CStr(ClassList.Items.Item(llCOUNTER)), ")", 1)), "(" & Settings.MasterNoOfElem, "", 1, -1, 1).Trim
+                        lmCLASSBAND = Replace(Microsoft.VisualBasic.Left(CStr(ClassList.Items.Item(llCOUNTER)), InStr(CStr(ClassList.Items.Item(llCOUNTER)), ")", CompareMethod.Text)), "(" & Settings.SchoolClassPrefix, "", 1, -1, 1).Trim
                         lmCLASSBAND = Microsoft.VisualBasic.Left(lmCLASSBAND, lmCLASSBAND.Length - 1)
                         ' The three characters after the first ")" are the source SSID that
                         ' LoadClassList wrote with Format "000", so Val turns "012" into 12. Only
                         ' that fixed width separates the SSID from the code names that follow it.
-                        lmANSWERKEY = Microsoft.VisualBasic.Left(Mid(CStr(ClassList.Items.Item(llCOUNTER)), InStr(CStr(ClassList.Items.Item(llCOUNTER)), ")", 1) + 1).Trim, 3) & vbCrLf
+                        lmANSWERKEY = Microsoft.VisualBasic.Left(Mid(CStr(ClassList.Items.Item(llCOUNTER)), InStr(CStr(ClassList.Items.Item(llCOUNTER)), ")", CompareMethod.Text) + 1).Trim, 3) & vbCrLf
                         Call AppendRecords(lmNEWSSID, lmCLASSBAND, Val(lmANSWERKEY))
                     End If
                 Next llCOUNTER
 
                 'INSERT LISTED SCORING KEYS TO ANSWERKEY FILE
-                For lmCOUNTER = 1 To Questions.TotQuestionNo
+                For lmCOUNTER = 1 To Questions.Pages
                     ' The virtual key is written from the key loaded in Questions, one row per
                     ' question from 1 to TotQuestionNo. These rows have ClassType and StudLevel
                     ' 'V' and an empty StudClass. The source classes' ANSWERKEY rows are not
                     ' copied.
-                    MainDb.Execute("INSERT INTO ANSWERKEY (SECID,SECName,SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,DateScanned) VALUES ('" & SqlText(Questions.KEYS_SECID(lmCOUNTER)) & "','" & SqlText(Questions.KEYS_SECNAME(lmCOUNTER)) & "'," & lmNEWSSID & ",'V'," & ClassInfo.SubjectCode & ",'V',''," & CStr(Questions.KEYS_ITEMS(lmCOUNTER)) & ",'" & SqlText(Questions.KEYS_ALPHA(lmCOUNTER)) & "'," & Questions.KEYS_SCORE(lmCOUNTER) & "," & Questions.KEYS_WRONG(lmCOUNTER) & "," & Questions.KEYS_CHOICE(lmCOUNTER) & "," & Questions.KEYS_BLANK(lmCOUNTER) & ",#" & Now & "#)")
+                    MainDb.Execute("INSERT INTO ANSWERKEY (SECID,SECName,SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,DateScanned) VALUES ('" & SqlText(Questions.Keys(lmCOUNTER)) & "','" & SqlText(Questions.Notes(lmCOUNTER)) & "'," & lmNEWSSID & ",'V'," & ClassInfo.SubjectCode & ",'V',''," & CStr(Questions.Ids(lmCOUNTER)) & ",'" & SqlText(Questions.LabelList(lmCOUNTER)) & "'," & Questions.ScoreA(lmCOUNTER) & "," & Questions.ScoreB(lmCOUNTER) & "," & Questions.ScoreC(lmCOUNTER) & "," & Questions.ScoreD(lmCOUNTER) & ",#" & Now & "#)")
                 Next lmCOUNTER
 
                 Dim lmSECNO As String = ""
@@ -190,16 +190,16 @@ Public Class MergeClassesForm
                 MainDb.Execute("INSERT INTO TSESSION(SECID,SECName,Yr,SSID,VirtualClassName,ClassType) VALUES ('" & SqlText(lmSECNO) & "','" & SqlText(lmSECNAME) & "'," & ClassInfo.SubjectCode & "," & lmNEWSSID & ",'" & Replace(Me.ClassNameBox.Text, "'", "''") & "','V')")
 
                 MsgBox("MB:-FM:MergeClasses: Data Successfully Merged Into Virtual Class ( " & Format(lmNEWSSID, "000") & "-" & Me.ClassNameBox.Text & " )", MsgBoxStyle.Information)
-                Call AddScanLog("Data Successfully Merged Into Virtual Class ( " & Format(lmNEWSSID, "000") & "-" & Me.ClassNameBox.Text & " )")
+                Call LogMessage("Data Successfully Merged Into Virtual Class ( " & Format(lmNEWSSID, "000") & "-" & Me.ClassNameBox.Text & " )")
                 IsFirstRun = True
                 Me.Close()
             Else
                 MsgBox("No Class Selected !!!", MsgBoxStyle.Exclamation)
-                Call AddScanLog("MB:-FM:MergeClasses:  No Class Selected !!!")
+                Call LogMessage("MB:-FM:MergeClasses:  No Class Selected !!!")
             End If
         Else
             MsgBox("Virtual Class Name Not Specified !!!", MsgBoxStyle.Exclamation)
-            Call AddScanLog("MB:-FM:MergeClasses: Virtual Class Name Not Specified !!!")
+            Call LogMessage("MB:-FM:MergeClasses: Virtual Class Name Not Specified !!!")
         End If
         Me.ClassNameBox.Focus()
     End Sub
@@ -226,21 +226,21 @@ Public Class MergeClassesForm
                     Dim lmFORMPG2 As String = ""
 
                     If .Fields("FormPg1").Value <> "" Then
-                        Settings.UniqueID += 1
+                        Settings.Ticks += 1
                         ' Each copied page gets a new name made of the new SSID in three digits,
-                        ' the next UniqueID in ten digits, and the last two characters of the old
-                        ' name. With SSID 8 and UniqueID 123 it starts "0080000000123".
-                        ' Incrementing UniqueID for every page keeps the names distinct.
-                        lmFORMPG1 = Format(pNEWSSID, "000") & Format(Settings.UniqueID, "0000000000") & Microsoft.VisualBasic.Right(.Fields("FormPg1").Value, 2).Trim
+                        ' the next Ticks in ten digits, and the last two characters of the old
+                        ' name. With SSID 8 and Ticks 123 it starts "0080000000123".
+                        ' Incrementing Ticks for every page keeps the names distinct.
+                        lmFORMPG1 = Format(pNEWSSID, "000") & Format(Settings.Ticks, "0000000000") & Microsoft.VisualBasic.Right(.Fields("FormPg1").Value, 2).Trim
                         ' The new name is written to SCANFORM even when the source image is
                         ' missing. The copy overwrites any file already at the new name.
-                        If System.IO.File.Exists(Settings.CurrImageFolder & .Fields("FormPg1").Value & ".jpg") = True Then System.IO.File.Copy(Settings.CurrImageFolder & .Fields("FormPg1").Value & ".jpg", Settings.CurrImageFolder & lmFORMPG1 & ".jpg", True)
+                        If System.IO.File.Exists(Settings.ImageFolder & .Fields("FormPg1").Value & ".jpg") = True Then System.IO.File.Copy(Settings.ImageFolder & .Fields("FormPg1").Value & ".jpg", Settings.ImageFolder & lmFORMPG1 & ".jpg", True)
                     End If
 
                     If .Fields("FormPg2").Value <> "" Then
-                        Settings.UniqueID += 1
-                        lmFORMPG2 = Format(pNEWSSID, "000") & Format(Settings.UniqueID, "0000000000") & Microsoft.VisualBasic.Right(.Fields("FormPg2").Value, 2).Trim
-                        If System.IO.File.Exists(Settings.CurrImageFolder & .Fields("FormPg2").Value & ".jpg") = True Then System.IO.File.Copy(Settings.CurrImageFolder & .Fields("FormPg2").Value & ".jpg", Settings.CurrImageFolder & lmFORMPG2 & ".jpg", True)
+                        Settings.Ticks += 1
+                        lmFORMPG2 = Format(pNEWSSID, "000") & Format(Settings.Ticks, "0000000000") & Microsoft.VisualBasic.Right(.Fields("FormPg2").Value, 2).Trim
+                        If System.IO.File.Exists(Settings.ImageFolder & .Fields("FormPg2").Value & ".jpg") = True Then System.IO.File.Copy(Settings.ImageFolder & .Fields("FormPg2").Value & ".jpg", Settings.ImageFolder & lmFORMPG2 & ".jpg", True)
                     End If
 
                     'COPY RECORDS FROM SCANFORM TO VIRTUAL CLASS BAND
@@ -291,35 +291,35 @@ Public Class MergeClassesForm
                     ' Each stored row is matched against the loaded key by its QuestionNo. The
                     ' first difference in answer, section or any of the four scores rejects the
                     ' class. A null SECID or SECName is not compared.
-                    If .Fields("Answer").Value <> Questions.KEYS_ALPHA(.Fields("QuestionNo").Value) Then
+                    If .Fields("Answer").Value <> Questions.LabelList(.Fields("QuestionNo").Value) Then
                         lbSAMEKEY = False
                         Exit Do
                     End If
                     If IsDBNull(.Fields("SECID").Value) = False Then
-                        If .Fields("SECID").Value <> Questions.KEYS_SECID(.Fields("QuestionNo").Value) Then
+                        If .Fields("SECID").Value <> Questions.Keys(.Fields("QuestionNo").Value) Then
                             lbSAMEKEY = False
                             Exit Do
                         End If
                     End If
                     If IsDBNull(.Fields("SECName").Value) = False Then
-                        If .Fields("SECName").Value <> Questions.KEYS_SECNAME(.Fields("QuestionNo").Value) Then
+                        If .Fields("SECName").Value <> Questions.Notes(.Fields("QuestionNo").Value) Then
                             lbSAMEKEY = False
                             Exit Do
                         End If
                     End If
-                    If .Fields("CorrectScore").Value.ToString <> Questions.KEYS_SCORE(.Fields("QuestionNo").Value).ToString Then
+                    If .Fields("CorrectScore").Value.ToString <> Questions.ScoreA(.Fields("QuestionNo").Value).ToString Then
                         lbSAMEKEY = False
                         Exit Do
                     End If
-                    If .Fields("WrongScore").Value.ToString <> Questions.KEYS_WRONG(.Fields("QuestionNo").Value).ToString Then
+                    If .Fields("WrongScore").Value.ToString <> Questions.ScoreB(.Fields("QuestionNo").Value).ToString Then
                         lbSAMEKEY = False
                         Exit Do
                     End If
-                    If .Fields("MultipleScore").Value.ToString <> Questions.KEYS_CHOICE(.Fields("QuestionNo").Value).ToString Then
+                    If .Fields("MultipleScore").Value.ToString <> Questions.ScoreC(.Fields("QuestionNo").Value).ToString Then
                         lbSAMEKEY = False
                         Exit Do
                     End If
-                    If .Fields("BlankScore").Value.ToString <> Questions.KEYS_BLANK(.Fields("QuestionNo").Value).ToString Then
+                    If .Fields("BlankScore").Value.ToString <> Questions.ScoreD(.Fields("QuestionNo").Value).ToString Then
                         lbSAMEKEY = False
                         Exit Do
                     End If
@@ -327,13 +327,13 @@ Public Class MergeClassesForm
                 Loop
 
                 ' The row check alone would pass a class whose key holds only some of the
-                ' questions, so the row count must also equal TotQuestionNo.
+                ' questions, so the row count must also equal Pages.
                 If lbSAMEKEY = True Then
                     .Close()
                     lrsCLASS = New ADODB.Recordset
                     Call RunQuery(lrsCLASS, "SELECT COUNT(*) FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(pCLASS) & "' AND SSID = " & pSSID & " AND ClassType = 'C'")
                     If IsDBNull(lrsCLASS.Fields(0).Value) = False Then
-                        If lrsCLASS.Fields(0).Value.ToString <> Questions.TotQuestionNo.ToString Then
+                        If lrsCLASS.Fields(0).Value.ToString <> Questions.Pages.ToString Then
                             lbSAMEKEY = False
                         End If
                     End If

@@ -28,8 +28,8 @@ Partial Class MergeIndividualReportForm
         Me.ReportDataSet = New ReportScheduleDataSet()
         Me.IndividualBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.TitleBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.TitleTableAdapter = New TitleTableAdapter()
-        Me.MergeIndividualTableAdapter = New PTitleTableAdapter()
+        Me.TitleTableAdapter = New rptSchDataSetTableAdapters.PIndividualTableAdapter()
+        Me.MergeIndividualTableAdapter = New rptSchDataSetTableAdapters.PTitleTableAdapter()
         CType(Me.IndividualBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ReportDataSet, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TitleBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -101,6 +101,6 @@ Partial Class MergeIndividualReportForm
     Private WithEvents ReportViewer1 As Microsoft.Reporting.WinForms.ReportViewer
     Friend WithEvents IndividualBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents TitleBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents TitleTableAdapter As TitleTableAdapter
-    Friend WithEvents MergeIndividualTableAdapter As PTitleTableAdapter
+    Friend WithEvents TitleTableAdapter As rptSchDataSetTableAdapters.PIndividualTableAdapter
+    Friend WithEvents MergeIndividualTableAdapter As rptSchDataSetTableAdapters.PTitleTableAdapter
 End Class

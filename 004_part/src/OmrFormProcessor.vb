@@ -105,7 +105,7 @@ Public Class OmrFormProcessor
                 ' For class type "V" with a question count set, the student number is not read
                 ' from the sheet. Grade is a running counter instead: a Grade of "4" becomes 5,
                 ' and 5 becomes YearText.
-                If ClassInfo.ClassType = "V" And ClassInfo.QuestionCount > 0 Then
+                If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Then
                     ExamDetails.Grade = Val(ExamDetails.Grade) + 1
                     ExamDetails.YearText = ExamDetails.Grade
                 Else
@@ -190,7 +190,7 @@ Public Class OmrFormProcessor
 
         With ExamDetails
 
-            If ClassInfo.ClassType = "V" And ClassInfo.QuestionCount > 0 Then
+            If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Then
                 ExamDetails.Grade = Val(ExamDetails.Grade) + 1
                 ExamDetails.YearText = ExamDetails.Grade
             Else
@@ -240,8 +240,8 @@ Public Class OmrFormProcessor
         ' sub-group, from characters 41 to 51, then the session group. Otherwise Coordinator is
         ' blank.
         If Settings.SubGroupCellColumn.Trim <> "" Then
-            strGroupNo = objSession.GetStudSubGroup(ClassInfo.SessionNumber, Mid(strNCS, 41, 11))
-            If strGroupNo.Trim = "" Then strGroupNo = objSession.GetSessionGroup(ClassInfo.SessionNumber)
+            strGroupNo = objSession.GetStudSubGroup(ClassInfo.Size, Mid(strNCS, 41, 11))
+            If strGroupNo.Trim = "" Then strGroupNo = objSession.GetSessionGroup(ClassInfo.Size)
             objSession = Nothing
         End If
 
@@ -350,7 +350,7 @@ Public Class OmrFormProcessor
 
 
         With ExamDetails
-            If ClassInfo.ClassType = "V" And ClassInfo.QuestionCount > 0 Then
+            If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Then
                 ExamDetails.Grade = Val(ExamDetails.Grade) + 1
                 ExamDetails.YearText = ExamDetails.Grade
             Else
@@ -659,7 +659,7 @@ Public Class OmrFormProcessor
         Dim strMsg As String = ""
         Try
             With ExamDetails
-                If Val(.ExamCode) = ClassInfo.PaperNo Then
+                If Val(.ExamCode) = ClassInfo.Code Then
                     If IsBlank(.Note.Trim) And IsBlank(.Remark.Trim) Then
                         strMsg &= "- Employee No. and Foreign ID/Passport No. Not Shaded" & vbNewLine
                     Else
@@ -750,7 +750,7 @@ Public Class OmrFormProcessor
 
         Try
             If pFNAME.Trim <> "" Then
-                strImageFName = Format(ClassInfo.SessionId, "000") & Format(Val(pFORMNO), "00000000") & Right(pFNAME, 2)
+                strImageFName = Format(ClassInfo.Size, "000") & Format(Val(pFORMNO), "00000000") & Right(pFNAME, 2)
                 ' MoveTo throws when the target already exists. The catch then makes the function
                 ' return Nothing. A blank pFNAME returns an empty string without touching the
                 ' disk.
@@ -794,7 +794,7 @@ Public Class OmrFormProcessor
                         Next iFileCnt
                         sSQL = "INSERT INTO SCANDATA " & _
                             "(SSID,EmployeeNo,ForeignNo,FormNo,Responses,FormPg1,FormPg2,DateScanned) VALUES (" & _
-                            Val(ClassInfo.SessionId) & ",'" & _
+                            Val(ClassInfo.Size) & ",'" & _
                             SqlText(lvwData(iRowIdx).Text) & "','" & _
                             SqlText(lvwData(iRowIdx).SubItems(1).Text) & "'," & _
                             Val(lvwData(iRowIdx).SubItems(3).Text) & ",'" & _
@@ -907,9 +907,9 @@ Public Class OmrFormProcessor
                 ' class. Other types replace the key for the whole year and session.
                 strSQL = "DELETE * FROM ANSWERKEY WHERE " & _
                     "SSID = " & pSSID & " AND " & _
-                    "Yr = " & Val(ClassInfo.AcademicYear) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+                    "Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
                 If ClassInfo.ClassType = "C" Or ClassInfo.ClassType = "S" Then
-                    strSQL &= "AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' AND StudClass = '" & SqlText(ClassInfo.StudClass) & "'"
+                    strSQL &= "AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "'"
                 End If
                 iRecCnt = 0
                 MainDb.Execute(strSQL, iRecCnt)
@@ -918,7 +918,7 @@ Public Class OmrFormProcessor
                 ' new key has a blank Subject.
                 If Questions.Subject IsNot Nothing And iRecCnt > 0 Then
                     If Questions.Subject.Trim = "" Then
-                        Call DeleteAnsKeyImage(pSSID, ClassInfo.ClassType, ClassInfo.StudLevel, ClassInfo.StudClass) 'Delete AnsKey Attachment
+                        Call DeleteAnsKeyImage(pSSID, ClassInfo.ClassType, ClassInfo.LevelCode, ClassInfo.StdSuffix) 'Delete AnsKey Attachment
                     End If
                 End If
             End If
@@ -940,9 +940,9 @@ Public Class OmrFormProcessor
                                     "(SECID,SECName,SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,DateScanned,FormPg1) VALUES ('" & _
                                     SqlText(strStudNo) & "','" & SqlText(strSecID) & "'," & pSSID & ",'" & _
                                     SqlText(ClassInfo.ClassType) & "'," & _
-                                    Val(ClassInfo.AcademicYear) & ",'" & _
-                                    SqlText(ClassInfo.StudLevel) & "','" & _
-                                    SqlText(ClassInfo.StudClass) & "'," & _
+                                    Val(ClassInfo.SubjectCode) & ",'" & _
+                                    SqlText(ClassInfo.LevelCode) & "','" & _
+                                    SqlText(ClassInfo.StdSuffix) & "'," & _
                                     iQnNo & ",'" & SqlText(strSecName) & "'," & nCorrectScore & "," & nWrongScore & "," & nMultipleScore & "," & _
                                     nBlankScore & ",#" & _
                                     dtDate & "#,'" & SqlText(strAnskeyPg1Img) & "')")
@@ -977,7 +977,7 @@ Public Class OmrFormProcessor
             If lvwData.Count > 0 Then
                 ' Replaces the key for the whole session, with no year or class filter, and then
                 ' stores the pass mark on the session row.
-                MainDb.Execute("DELETE * FROM ANSWERKEY WHERE SSID = " & ClassInfo.SessionId)
+                MainDb.Execute("DELETE * FROM ANSWERKEY WHERE SSID = " & ClassInfo.Size)
 
                 For iIdx As Short = 0 To lvwData.Count - 1
                     strStudNo = ""
@@ -990,9 +990,9 @@ Public Class OmrFormProcessor
 
                     MainDb.Execute("INSERT INTO ANSWERKEY " & _
                                         "(SSID,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,FormPg1) VALUES (" & _
-                                        ClassInfo.SessionId & "," & iQnNo & ",'" & SqlText(strStudNo) & "'," & nCorrectScore & "," & nWrongScore & "," & nMultipleScore & "," & nBlankScore & ",'" & SqlText(strAnskeyPg1Img) & "')")
+                                        ClassInfo.Size & "," & iQnNo & ",'" & SqlText(strStudNo) & "'," & nCorrectScore & "," & nWrongScore & "," & nMultipleScore & "," & nBlankScore & ",'" & SqlText(strAnskeyPg1Img) & "')")
                 Next
-                MainDb.Execute("UPDATE TSESSION SET PassMark = " & pPASSMARK & " WHERE SSID = " & ClassInfo.SessionId)
+                MainDb.Execute("UPDATE TSESSION SET PassMark = " & pPASSMARK & " WHERE SSID = " & ClassInfo.Size)
 
                 If pPrompt Then
                     MessageBox.Show(" Answer Key Saved.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -1026,7 +1026,7 @@ Public Class OmrFormProcessor
             End If
             Dim lvwData As System.Windows.Forms.ListView.ListViewItemCollection = pFORM.AnswerList.Items
             If lvwData.Count > 0 Then
-                MainDb.Execute("DELETE * FROM ANSWERKEY WHERE SSID = " & ClassInfo.SessionId)
+                MainDb.Execute("DELETE * FROM ANSWERKEY WHERE SSID = " & ClassInfo.Size)
                 For iIdx As Short = 0 To lvwData.Count - 1
                     strStudNo = ""
                     iQnNo = Val(lvwData(iIdx).Text)
@@ -1037,7 +1037,7 @@ Public Class OmrFormProcessor
                     nBlankScore = lvwData(iIdx).SubItems(5).Text
                     MainDb.Execute("INSERT INTO ANSWERKEY " & _
                         "(SSID,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore) VALUES (" & _
-                        ClassInfo.SessionId & "," & _
+                        ClassInfo.Size & "," & _
                         iQnNo & ",'" & _
                         SqlText(strStudNo) & "'," & _
                         nCorrectScore & "," & _
@@ -1045,10 +1045,10 @@ Public Class OmrFormProcessor
                         nMultipleScore & "," & _
                         nBlankScore & ")")
                 Next
-                ' ClassInfo.PaperNo is updated too, because ValidateDocSTA compares each sheet's
+                ' ClassInfo.Code is updated too, because ValidateDocSTA compares each sheet's
                 ' paper number against it.
-                MainDb.Execute("UPDATE TSESSION SET PaperNo = " & iPaperNo & " WHERE SSID = " & ClassInfo.SessionId)
-                ClassInfo.PaperNo = iPaperNo
+                MainDb.Execute("UPDATE TSESSION SET PaperNo = " & iPaperNo & " WHERE SSID = " & ClassInfo.Size)
+                ClassInfo.Code = iPaperNo
                 If pPrompt Then
                     MessageBox.Show(" Answer Key Saved.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Call LogMessage("MB: clsOMRForm: SaveAnskeySTA:function: Answer Key Saved")
@@ -1069,7 +1069,7 @@ Public Class OmrFormProcessor
     Public Sub SaveRecord(ByVal pFORM As ScanForm)
 
         Dim sSQL As String : Dim strResponses As String : Dim strFormNo As String : Dim strStudNo As String
-        Dim strClear As String = Left(ScanMainForm.ClearTextBox.Text, 1)
+        Dim strClear As String = Left(pFORM.KeyComboBox.Text, 1)
         Dim strFormPgs(2) As String
         Dim strScanDate As String
         Dim blnDupCheck As Boolean = False
@@ -1083,11 +1083,11 @@ Public Class OmrFormProcessor
             ' The delete queries below quote the value only in the text case.
             If Settings.YearKeyField.Trim = "txtAcademicYr" Then
                 strImgYrSec = "AcademicYr"
-                strImgAcadYrSec = ClassInfo.AcademicYearText.Trim
+                strImgAcadYrSec = ClassInfo.Room.Trim
                 blnYrSec = False
             Else
                 strImgYrSec = "Yr"
-                strImgAcadYrSec = ClassInfo.AcademicYear.Trim
+                strImgAcadYrSec = ClassInfo.SubjectCode.Trim
             End If
 
 
@@ -1101,7 +1101,7 @@ Public Class OmrFormProcessor
 
                     strGroupNo = lvwData(iRowIdx).Text
                     strStudNo = lvwData(iRowIdx).SubItems(1).Text
-                    If ClassInfo.ClassType = "V" And ClassInfo.QuestionCount > 0 Then
+                    If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Then
                         strSNo = lvwData(iRowIdx).SubItems(1).Text
                     End If
                     strFormNo = lvwData(iRowIdx).SubItems(3).Text
@@ -1161,17 +1161,17 @@ Public Class OmrFormProcessor
                             DeleteImagesSession(strStudNo)
                             If Settings.OperatedByYear Then
                                 MainDb.Execute("DELETE FROM SCANFORM WHERE " & strImgYrSec & " = " & IIf(blnYrSec, Val(strImgAcadYrSec), "'" & SqlText(strImgAcadYrSec) & "'") & " " & _
-                                            "AND SSID = " & ClassInfo.SessionNumber & " " & _
+                                            "AND SSID = " & ClassInfo.Size & " " & _
                                             "AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                                             "AND StudentNo = '" & SqlText(strStudNo) & "'")
                             Else
-                                MainDb.Execute("DELETE FROM SCANFORM WHERE SSID = " & ClassInfo.SessionNumber & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(strStudNo) & "'")
+                                MainDb.Execute("DELETE FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(strStudNo) & "'")
 
                             End If
                         Else
                             DeleteImages(strStudNo)
-                            MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.AcademicYear) & " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' AND StudClass = '" & SqlText(ClassInfo.StudClass) & "' " & _
-                                   "AND SSID = " & ClassInfo.SessionNumber & " AND StudentNo = '" & SqlText(strStudNo) & "'")
+                            MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
+                                   "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(strStudNo) & "'")
                         End If
 
                     End If
@@ -1182,11 +1182,11 @@ Public Class OmrFormProcessor
                     ' "Do You Want To Replace" prompt in ValidateDoc agrees to.
                     sSQL = "INSERT INTO SCANFORM " & _
                             "(Yr,SSID,StudentNo,StudLevel,StudClass,StudentNoType,ClassType,Responses,FormPg1,FormPg2,FormNo,RecSourceRef,DateScanned,AcademicYr,GroupNo,SNo) VALUES (" & _
-                            Val(ClassInfo.AcademicYear) & "," & _
-                            Val(ClassInfo.SessionNumber) & ",'" & _
+                            Val(ClassInfo.SubjectCode) & "," & _
+                            Val(ClassInfo.Size) & ",'" & _
                             SqlText(strStudNo) & "','" & _
-                            SqlText(ClassInfo.StudLevel) & "','" & _
-                            SqlText(ClassInfo.StudClass) & "','" & _
+                            SqlText(ClassInfo.LevelCode) & "','" & _
+                            SqlText(ClassInfo.StdSuffix) & "','" & _
                             SqlText(strClear) & "','" & _
                             SqlText(ClassInfo.ClassType) & "','" & _
                             SqlText(strResponses) & "','" & _
@@ -1194,7 +1194,7 @@ Public Class OmrFormProcessor
                             SqlText(strFormPgs(2)) & "'," & _
                             Val(strFormNo) & ",'',#" & _
                             strScanDate & "#,'" & _
-                            SqlText(ClassInfo.AcademicYearText) & "','" & _
+                            SqlText(ClassInfo.Room) & "','" & _
                             SqlText(strGroupNo) & "'," & _
                             Val(strSNo) & ")"
 
@@ -1221,7 +1221,7 @@ Public Class OmrFormProcessor
     Public Sub SaveRecord1(ByVal pFORM As ScanForm3)
 
         Dim sSQL As String : Dim strResponses As String : Dim strFormNo As String : Dim strStudNo As String
-        Dim strClear As String = Left(ScanProMainForm.ClearTextBox.Text, 1)
+        Dim strClear As String = Left(pFORM.KeyComboBox.Text, 1)
         Dim strFormPgs(2) As String
         Dim strScanDate As String
         Dim blnDupCheck As Boolean = False
@@ -1230,7 +1230,7 @@ Public Class OmrFormProcessor
         ' The question count comes from the answer key's Pages. When Pages is 0,
         ' ClassInfo.QuestionCount is used instead.
         Dim iTotCount As Int32 = Questions.Pages
-        If iTotCount = 0 Then iTotCount = ClassInfo.QuestionCount
+        If iTotCount = 0 Then iTotCount = ClassInfo.Priority
         Dim iSubc As Int32 = iTotCount + 6
         Dim strImgYrSec As String = ""
         Dim strImgAcadYrSec As String = ""
@@ -1238,11 +1238,11 @@ Public Class OmrFormProcessor
         Try
             If Settings.YearKeyField.Trim = "txtAcademicYr" Then
                 strImgYrSec = "AcademicYr"
-                strImgAcadYrSec = ClassInfo.AcademicYearText.Trim
+                strImgAcadYrSec = ClassInfo.Room.Trim
                 blnYrSec = False
             Else
                 strImgYrSec = "Yr"
-                strImgAcadYrSec = ClassInfo.AcademicYear.Trim
+                strImgAcadYrSec = ClassInfo.SubjectCode.Trim
             End If
 
             Dim lvwData As System.Windows.Forms.DataGridView = pFORM.ScanGrid
@@ -1255,7 +1255,7 @@ Public Class OmrFormProcessor
 
                     strGroupNo = lvwData(0, iRowIdx).Value
                     strStudNo = lvwData(1, iRowIdx).Value
-                    If ClassInfo.ClassType = "V" And ClassInfo.QuestionCount > 0 Then
+                    If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Then
                         strSNo = lvwData(1, iRowIdx).Value
                     End If
                     strFormNo = lvwData(3, iRowIdx).Value
@@ -1306,28 +1306,28 @@ Public Class OmrFormProcessor
                             DeleteImagesSession(strStudNo)
                             If Settings.OperatedByYear Then
                                 MainDb.Execute("DELETE FROM SCANFORM WHERE " & strImgYrSec & " = " & IIf(blnYrSec, Val(strImgAcadYrSec), "'" & SqlText(strImgAcadYrSec) & "'") & " " & _
-                                            "AND SSID = " & ClassInfo.SessionNumber & " " & _
+                                            "AND SSID = " & ClassInfo.Size & " " & _
                                             "AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                                             "AND StudentNo = '" & SqlText(strStudNo) & "'")
                             Else
-                                MainDb.Execute("DELETE FROM SCANFORM WHERE SSID = " & ClassInfo.SessionNumber & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(strStudNo) & "'")
+                                MainDb.Execute("DELETE FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(strStudNo) & "'")
 
                             End If
                         Else
                             DeleteImages(strStudNo)
-                            MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.AcademicYear) & " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' AND StudClass = '" & SqlText(ClassInfo.StudClass) & "' " & _
-                                   "AND SSID = " & ClassInfo.SessionNumber & " AND StudentNo = '" & SqlText(strStudNo) & "'")
+                            MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
+                                   "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(strStudNo) & "'")
                         End If
 
                     End If
 
                     sSQL = "INSERT INTO SCANFORM " & _
                             "(Yr,SSID,StudentNo,StudLevel,StudClass,StudentNoType,ClassType,Responses,FormPg1,FormPg2,FormNo,RecSourceRef,DateScanned,AcademicYr,GroupNo,SNo) VALUES (" & _
-                            Val(ClassInfo.AcademicYear) & "," & _
-                            Val(ClassInfo.SessionNumber) & ",'" & _
+                            Val(ClassInfo.SubjectCode) & "," & _
+                            Val(ClassInfo.Size) & ",'" & _
                             SqlText(strStudNo) & "','" & _
-                            SqlText(ClassInfo.StudLevel) & "','" & _
-                            SqlText(ClassInfo.StudClass) & "','" & _
+                            SqlText(ClassInfo.LevelCode) & "','" & _
+                            SqlText(ClassInfo.StdSuffix) & "','" & _
                             SqlText(strClear) & "','" & _
                             SqlText(ClassInfo.ClassType) & "','" & _
                             SqlText(strResponses) & "','" & _
@@ -1335,7 +1335,7 @@ Public Class OmrFormProcessor
                             SqlText(strFormPgs(2)) & "'," & _
                             Val(strFormNo) & ",'',#" & _
                             strScanDate & "#,'" & _
-                            SqlText(ClassInfo.AcademicYearText) & "','" & _
+                            SqlText(ClassInfo.Room) & "','" & _
                             SqlText(strGroupNo) & "'," & _
                             Val(strSNo) & ")"
 
@@ -1415,9 +1415,9 @@ Public Class OmrFormProcessor
                     Next iIdx
                     sSQL = "INSERT INTO SCANFORM " & _
                     "(Yr,ClassType,SSID,StudentNo,Responses,FormPg1,FormPg2,ScannerType,DateScanned,StudentNoType,SNo) VALUES (" & _
-                    Val(ClassInfo.AcademicYear) & ",'" & _
+                    Val(ClassInfo.SubjectCode) & ",'" & _
                     SqlText(ClassInfo.ClassType) & "'," & _
-                    Val(ClassInfo.SessionNumber) & ",'" & _
+                    Val(ClassInfo.Size) & ",'" & _
                     SqlText(strStudNo) & "','" & _
                     SqlText(strResponses) & "','" & _
                     SqlText(strFormImgs(1)) & "','" & _
@@ -1488,7 +1488,7 @@ Public Class OmrFormProcessor
                     ' no scan time for this form.
                     sSQL = "INSERT INTO SCANDATA " & _
                            "(SSID,NRIC,FormNo,Responses,DateScanned,FormPg1,FormPg2) VALUES (" & _
-                           Val(ClassInfo.SessionId) & ",'" & _
+                           Val(ClassInfo.Size) & ",'" & _
                            SqlText(strNRIC) & "'," & _
                            Val(strFormNo) & ",'" & _
                            SqlText(strResponses) & "',#" & _
@@ -1564,8 +1564,8 @@ Public Class OmrFormProcessor
                     ' ScannerType is written as a quoted text value.
                     sSQL = "INSERT INTO SCANDATA " & _
                     "(Yr,SSID,SNo,FormNo,IndexNo,Responses,ScannerType,DateScanned) VALUES (" & _
-                    Val(ClassInfo.AcademicYear) & "," & _
-                    Val(ClassInfo.SessionNumber) & ",'" & _
+                    Val(ClassInfo.SubjectCode) & "," & _
+                    Val(ClassInfo.Size) & ",'" & _
                     SqlText(strSNo) & "','" & _
                     SqlText(strFormNo) & "','" & _
                     SqlText(strIndexNo) & "','" & _
@@ -1622,8 +1622,8 @@ Public Class OmrFormProcessor
                 End If
 
                 strResponses = ReadIni("REPORT", "Responses").Trim
-                iLitsPOs = Val(StringHelper.piece1(strResponses, strDelim))
-                iResLength = Val(StringHelper.piece1(strResponses, strDelim))
+                iLitsPOs = Val(ExportEngineInstance.piece1(strResponses, strDelim))
+                iResLength = Val(ExportEngineInstance.piece1(strResponses, strDelim))
                 strStudResp = Mid(pNCSData, iLitsPOs, iResLength).Trim
 
                 'QN Reading
@@ -1631,7 +1631,7 @@ Public Class OmrFormProcessor
                 Dim iIdx As Int32 = 0
                 ' Every question slot gets its section label from the QuestionNo setting.
                 For iIdx = 1 To Settings.MaxQuestionsPerForm
-                    .Sections(iIdx) = StringHelper.piece1(strQN, strDelim)
+                    .Sections(iIdx) = ExportEngineInstance.piece1(strQN, strDelim)
                 Next
 
 
@@ -1641,7 +1641,7 @@ Public Class OmrFormProcessor
                 Do Until strStudResp = ""
                     iIdx = iIdx + 1
                     If iIdx <= Settings.MaxQuestionsPerForm Then
-                        sChar = StringHelper.piece1(strStudResp, strDelim)
+                        sChar = ExportEngineInstance.piece1(strStudResp, strDelim)
                         If sChar.Trim = "" Then
                             .Subjects(iIdx) = ""
                         Else
@@ -1690,7 +1690,7 @@ Public Class OmrFormProcessor
                 Else
 
 
-                    If ExistInDatabaseSession(ExportOptions.ScanResultListView, ExamDetails.Status) Then strMsg &= "( Form No.: " & ExamDetails.Status & " ) Exist In Database." & vbNewLine
+                    If ExistInDatabaseSession(MainForm.lvwMAIN, ExamDetails.Status) Then strMsg &= "( Form No.: " & ExamDetails.Status & " ) Exist In Database." & vbNewLine
 
                 End If
             End If
@@ -1795,7 +1795,7 @@ Public Class OmrFormProcessor
         Dim strDTF As String = ""
         Dim rsValSCAF As New ADODB.Recordset
 
-        If RunQuery(rsValSCAF, "SELECT * FROM TSESSION WHERE SSID = " & ClassInfo.SessionNumber) Then
+        If RunQuery(rsValSCAF, "SELECT * FROM TSESSION WHERE SSID = " & ClassInfo.Size) Then
             If rsValSCAF.EOF = False Then
                 ' The date goes through dd-MMM-yyyy and back to give an 8-digit year-month-day
                 ' string. GetMonthNo knows only English month names, so another culture's
@@ -1924,7 +1924,7 @@ Public Class OmrFormProcessor
         Dim rs As New ADODB.Recordset
         Dim strSQL As String = ""
 
-        strSQL = "SELECT * FROM SCANDATA WHERE SSID = " & ClassInfo.SessionNumber & " AND FormNo = '" & SqlText(pFormNo) & "'"
+        strSQL = "SELECT * FROM SCANDATA WHERE SSID = " & ClassInfo.Size & " AND FormNo = '" & SqlText(pFormNo) & "'"
         If RunQuery(rs, strSQL) Then
             blnExistInDB = True
         End If
@@ -1946,7 +1946,7 @@ Public Class OmrFormProcessor
         If pFName.Trim <> "" Then
             ' Year 2024, session 5, pSNo 42 and "...A1" give "2024005000042A1". A blank pFName
             ' returns an empty string.
-            strImageFName = ClassInfo.AcademicYear & Format(ClassInfo.SessionNumber, "000") & Format(pSNo, "000000") & Right(pFName, 2)
+            strImageFName = ClassInfo.SubjectCode & Format(ClassInfo.Size, "000") & Format(pSNo, "000000") & Right(pFName, 2)
             If Mid(pFName, 1, 1) = "R" Then
                 RotateImage(Settings.ImagePath & Mid(pFName, 2, pFName.Length - 1) & ".jpg", Settings.ImagePath & strImageFName & ".jpg", pRotate)
             Else
@@ -2095,7 +2095,7 @@ Public Class OmrFormProcessor
             Settings.Ticks = Settings.Ticks + 1
 
             If pFNAME.Trim <> "" Then
-                strImageFName = Format(ClassInfo.SessionNumber, "000") & Format(Settings.Ticks, "0000000000") & Right(pFNAME, 2)
+                strImageFName = Format(ClassInfo.Size, "000") & Format(Settings.Ticks, "0000000000") & Right(pFNAME, 2)
 
                 If Mid(pFNAME, 1, 1) = "R" Then
                     RotateImage(Settings.ImagePath & Mid(pFNAME, 2, pFNAME.Length - 1) & ".jpg", Settings.ImagePath & strImageFName & ".jpg")
@@ -2128,7 +2128,7 @@ Public Class OmrFormProcessor
             If pFNAME.Trim <> "" Then
                 ' The name is the academic year, a time stamp to the millisecond and the session,
                 ' joined by hyphens. "hh" in the format is the 12-hour clock.
-                strImageFName = ClassInfo.AcademicYear & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.SessionNumber, "000")
+                strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.Size, "000")
 
                 If Mid(pFNAME, 1, 1) = "R" Then
                     RotateImage(Settings.ImagePath & Mid(pFNAME, 2, pFNAME.Length - 1) & pFNAMEExt, Settings.ImagePath & strImageFName & pFNAMEExt)
@@ -2163,7 +2163,7 @@ Public Class OmrFormProcessor
                 strStudNo = pStudType.Trim & pStudNo.Trim
                 If pStudType.Trim = "N" Then strStudNo = "N" & Right(pStudNo.Trim, 4)
 
-                strImageFName = ClassInfo.AcademicYear & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.SessionNumber, "000") & "-" & strStudNo
+                strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.Size, "000") & "-" & strStudNo
 
                 If Not HasNoAsterisk(strImageFName) Then
                     WriteSupportLog("Image file rename..Invalid filename characters for " & strImageFName)
@@ -2172,7 +2172,7 @@ Public Class OmrFormProcessor
                     ' "*" and ends in "Error", so "A12*45" becomes "A12Error". Substring throws if
                     ' the "*" is not in strStudNo, and that ends in the catch.
                     strStudNo = strStudNo.Substring(0, strStudNo.IndexOf("*")) & "Error"
-                    strImageFName = ClassInfo.AcademicYear & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.SessionNumber, "000") & "-" & strStudNo
+                    strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.Size, "000") & "-" & strStudNo
                 End If
 
                 If Mid(pFNAME, 1, 1) = "R" Then
@@ -2221,18 +2221,18 @@ Public Class OmrFormProcessor
                     If Not pFORM.SkipCheckBox.Checked Then
                         For iIdx As Integer = 0 To pFORM.ScanListView.Items.Count - 1
                             If pFORM.ScanListView.Items(iIdx).SubItems(1).Text = .YearText Then
-                                strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Current Scan Session" & vbNewLine
+                                strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Current Scan Session" & vbNewLine
                                 Exit For
                             End If
                         Next
                         If strMsg = "" Then
                             If ScanControl.StudentNoExist(.YearText) Then
-                                LogMessage(Format(Date.Now, "dd_MM_yyyy hh:mm:ss") & "  OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
+                                LogMessage(Format(Date.Now, "dd_MM_yyyy hh:mm:ss") & "  OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
                                 ' Answering Yes lets the sheet through. SaveRecord then deletes
                                 ' the stored record and its images before inserting the new one.
-                                If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
+                                If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
                                     LogMessage("MB:->>No")
-                                    strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
+                                    strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                 Else
                                     LogMessage("MB:->>Yes")
 
@@ -2319,7 +2319,7 @@ Public Class OmrFormProcessor
                         For iIdx As Integer = 0 To pFORM.ScanGrid.Rows.Count - 1
                             If pFORM.ScanGrid(1, iIdx).Value = .YearText Then
 
-                                strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Current Scan Session" & vbNewLine
+                                strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Current Scan Session" & vbNewLine
                                 Exit For
                             End If
                         Next
@@ -2329,10 +2329,10 @@ Public Class OmrFormProcessor
                                 ' Otherwise the two document scanner models report the duplicate
                                 ' with no prompt, and other models ask.
                                 If Settings.AnswerAutoMarking = 1 Then
-                                    LogMessage(Format(Date.Now, "dd_MM_yyyy hh:mm:ss") & "  OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
-                                    If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
+                                    LogMessage(Format(Date.Now, "dd_MM_yyyy hh:mm:ss") & "  OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
+                                    If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
                                         LogMessage("MB:->>No")
-                                        strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
+                                        strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                     Else
                                         LogMessage("MB:->>Yes")
                                     End If
@@ -2340,12 +2340,12 @@ Public Class OmrFormProcessor
                                 Else
 
                                     If Settings.ScannerModel.Trim = "Document - Scan" Or Settings.ScannerModel.Trim = "Document - Import" Then
-                                        strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
+                                        strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                     Else
-                                        LogMessage("OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
-                                        If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
+                                        LogMessage("OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
+                                        If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
                                             LogMessage("MB:->>No")
-                                            strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StudClass) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
+                                            strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                         Else
                                             LogMessage("MB:->>Yes")
 
@@ -2412,7 +2412,7 @@ Public Class OmrFormProcessor
     Public Function ValidateDoc(ByVal pFORM As ScanSurveyForm) As String
         Dim strMsg As String = ""
         Try
-            For iIdx As Int16 = 1 To ClassInfo.QuestionCount
+            For iIdx As Int16 = 1 To ClassInfo.Priority
                 If Not pFORM.MultipleCheckBox.Checked Then
                     If ExamDetails.Subjects(iIdx) <> "" Then
                         If ContainsStarChar(ExamDetails.Subjects(iIdx)) Then
@@ -2566,8 +2566,8 @@ Public Class OmrFormProcessor
         Try
             ' Uses the same filter as the non-session delete in SaveRecord, so the files removed
             ' match the rows about to be deleted.
-            If RunQuery(rs, "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.AcademicYear) & " AND StudLevel = '" & SqlText(ClassInfo.StudLevel) & "' AND StudClass = '" & SqlText(ClassInfo.StudClass) & "' " & _
-                                    "AND SSID = " & ClassInfo.SessionNumber & " AND StudentNo = '" & SqlText(pSTUDNO) & "'") Then
+            If RunQuery(rs, "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
+                                    "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(pSTUDNO) & "'") Then
                 While rs.EOF = False
                     If rs.Fields("FormPg1").Value <> "" Then
                         ' A stored name with an extension is used as is. Without one, ".jpg" is
@@ -2621,20 +2621,20 @@ Public Class OmrFormProcessor
         Try
             If Settings.YearKeyField.Trim = "txtAcademicYr" Then
                 strField = "AcademicYr"
-                strValue = ClassInfo.AcademicYearText.Trim
+                strValue = ClassInfo.Room.Trim
                 blnYrSec = False
             Else
                 strField = "Yr"
-                strValue = ClassInfo.AcademicYear.Trim
+                strValue = ClassInfo.SubjectCode.Trim
             End If
 
             If Settings.OperatedByYear Then
                 strSQL = "SELECT * FROM SCANFORM WHERE " & strField & " = " & IIf(blnYrSec, Val(strValue), "'" & SqlText(strValue) & "'") & " " & _
-                         "AND SSID = " & ClassInfo.SessionNumber & " " & _
+                         "AND SSID = " & ClassInfo.Size & " " & _
                          "AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                          "AND StudentNo = '" & SqlText(pSTUDNO) & "' "
             Else
-                strSQL = "SELECT * FROM SCANFORM WHERE SSID = " & ClassInfo.SessionNumber & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(pSTUDNO) & "' "
+                strSQL = "SELECT * FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(pSTUDNO) & "' "
             End If
 
             If RunQuery(rs, strSQL) Then
@@ -2702,7 +2702,7 @@ Public Class OmrFormProcessor
     Public Sub DeleteAnsKeyImage(ByVal intSSID As Integer, ByVal strClassType As String, ByVal strStudLevel As String, ByVal strStudClass As String)
         Dim rs As New ADODB.Recordset
         Try
-            Dim strSQL As String = "SELECT DISTINCT FormPg1 FROM ANSWERKEY WHERE SSID = " & intSSID & " AND Yr = " & Val(ClassInfo.AcademicYear) & " AND ClassType = '" & SqlText(strClassType) & "' "
+            Dim strSQL As String = "SELECT DISTINCT FormPg1 FROM ANSWERKEY WHERE SSID = " & intSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(strClassType) & "' "
             ' For type "S" only StudLevel narrows the query. For "C" StudClass is added too.
             If strClassType = "C" Or strClassType = "S" Then
                 strSQL = strSQL & "AND StudLevel = '" & SqlText(strStudLevel) & "' "
@@ -2773,16 +2773,16 @@ Public Class OmrFormProcessor
                     .Ids(iQnIdx) = iQnIdx
                     .LabelList(iQnIdx) = ""
                     .LabelList(iQnIdx) = Mid(strData, pStartPos + iQnIdx, 1)
-                    ' With Grade "A", each question's score comes from ScoreData.QuestionWeights.
+                    ' With Grade "A", each question's score comes from ScoreData.Weights.
                     ' Otherwise it is 1.
-                    .ScoreA(iQnIdx) = IIf(Questions.Grade = "A", ScoreData.QuestionWeights(iQnIdx), 1)
+                    .ScoreA(iQnIdx) = IIf(Questions.Grade = "A", ScoreData.Weights(iQnIdx), 1)
                     .ScoreB(iQnIdx) = 0
                     .ScoreC(iQnIdx) = 0
                     .ScoreD(iQnIdx) = 0
                     .Keys(iQnIdx) = 0
                 Next iQnIdx
 
-                ' With Grade "A", Rows is ScoreData.TotalQuestions rather than the last shaded
+                ' With Grade "A", Rows is ScoreData.Pages rather than the last shaded
                 ' question.
                 .Rows = GetQnShadedScheme()
             End With
@@ -2798,7 +2798,7 @@ Public Class OmrFormProcessor
         Try
             With Questions
                 If .Grade = "A" Then
-                    iQnShaded = ScoreData.TotalQuestions
+                    iQnShaded = ScoreData.Count
                 Else
                     For iQnIdx = 60 To 1 Step -1
                         If .LabelList(iQnIdx).ToString.Trim <> "" Then

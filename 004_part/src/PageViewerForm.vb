@@ -100,11 +100,11 @@ Public Class PageViewerForm
         ' Clears the previous page first, so a missing or failed file leaves the viewer empty.
         ImageViewer.Image = Nothing
         Dim ext As String = ""
-        If MainModule.Settings.DocumentType.Trim <> "Document - Scan" And MainModule.Settings.DocumentType.Trim <> "Document - Import" Then
-            If MainModule.Settings.ImageExtension.Trim = "" Then
+        If MainModule.Settings.ScannerModel.Trim <> "Document - Scan" And MainModule.Settings.ScannerModel.Trim <> "Document - Import" Then
+            If MainModule.Settings.DefaultImage.Trim = "" Then
                 ext = ".jpg"
             Else
-                ext = "." & MainModule.Settings.ImageExtension.Trim
+                ext = "." & MainModule.Settings.DefaultImage.Trim
             End If
         End If
         Try
@@ -116,7 +116,7 @@ Public Class PageViewerForm
                         If .ExtraKeys(Index - 1).IndexOf(".") > 0 Then
                             ext = ""
                         Else
-                            ext = "." & MainModule.Settings.ImageExtension.Trim
+                            ext = "." & MainModule.Settings.DefaultImage.Trim
                         End If
 
                         ' ImageFolder is joined by plain concatenation, so it must already end

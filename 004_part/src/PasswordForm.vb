@@ -14,7 +14,7 @@ Public Class PasswordForm
     Private Sub frmLoginPassword_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ReportMessage = PasswordTextBox.Text
         If ReportMessage = "0407" Then
-            frmGradeSetting.Show()
+            TgParamForm.Show()
         End If
     End Sub
 End Class

@@ -18,7 +18,7 @@ Public Class PdfConverter
                 Exit Sub
             End If
 
-            If Directory.Exists(MainModule.Settings.ImportFolder) = False Then
+            If Directory.Exists(MainModule.Settings.ImportPath) = False Then
                 MsgBox("frmScanPro: ImportPath not found ")
                 MainModule.LogMessage("frmscanPro: PDF_FILE: Importpath not found ")
                 Exit Sub
@@ -30,13 +30,13 @@ Public Class PdfConverter
                 Exit Sub
             End If
 
-            totalPDFfiles = oBf.getTotalFiles(MainModule.Settings.ImportFolder, ".pdf")
-            totaljpgfiles = oBf.getTotalFiles(MainModule.Settings.ImportFolder, ".jpg")
-            totaljpgfiles = totaljpgfiles + oBf.getTotalFiles(MainModule.Settings.ImportFolder, ".jpeg")
+            totalPDFfiles = oBf.getTotalFiles(MainModule.Settings.ImportPath, ".pdf")
+            totaljpgfiles = oBf.getTotalFiles(MainModule.Settings.ImportPath, ".jpg")
+            totaljpgfiles = totaljpgfiles + oBf.getTotalFiles(MainModule.Settings.ImportPath, ".jpeg")
             ReDim filelist(totalPDFfiles + 1)
 
             Dim s As Integer = 1
-            For Each foundfile As String In Directory.GetFiles(MainModule.Settings.ImportFolder)
+            For Each foundfile As String In Directory.GetFiles(MainModule.Settings.ImportPath)
                 Dim fil As New FileInfo(foundfile.ToString)
                 If fil.Extension.Trim.ToLower = ".pdf" Then
                     filelist(s) = foundfile.ToString
@@ -47,7 +47,7 @@ Public Class PdfConverter
             For k As Integer = 1 To totalPDFfiles
                 runapp = Application.StartupPath.Substring(0, Application.StartupPath.IndexOf(":") + 1)
                 runapp = runapp & vbCrLf & "cd " & Application.StartupPath
-                runapp = runapp & vbCrLf & "pdfutilities " & QuoteBatchArgument(filelist(k)) & " ### " & MainModule.Settings.ImportFolder
+                runapp = runapp & vbCrLf & "pdfutilities " & QuoteBatchArgument(filelist(k)) & " ### " & MainModule.Settings.ImportPath
                 EXE_FILE(runapp)
 
                 File.Delete(filelist(k))

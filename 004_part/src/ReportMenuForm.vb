@@ -7,9 +7,9 @@ Public Class ReportMenuForm
 
     Private Sub frmRptMenu_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        MainModule.WriteDebugLog("FR~ " & MainModule.ClassInfo.gRPTCAPTION & " L" & MainModule.ClassInfo.gRPTLAYOUT & " Class:" & MainModule.ClassInfo.gclassname & " " & MainModule.ClassInfo.gsubjname & "   ~")
+        MainModule.WriteDebugLog("FR~ " & MainModule.ClassInfo.SubjectCode & " L" & MainModule.ClassInfo.LevelCode & " Class:" & MainModule.ClassInfo.StdSuffix & " " & MainModule.ClassInfo.ClassSuffix & "   ~")
         LoadGVRptTitles()
-        ClassNo = MainModule.Settings.gPSNo
+        ClassNo = MainModule.Settings.Retries
 
         If ClassNo >= 101 And ClassNo < 140 Then
             SectionGrid.Font = New System.Drawing.Font("Calibri", 12.0)
@@ -100,7 +100,7 @@ Public Class ReportMenuForm
                 End If
             Next
 
-            If MainModule.Settings.gSession.Trim = "Session" Then
+            If MainModule.Settings.ModuleType.Trim = "Session" Then
                 For Row As Integer = 0 To SectionGrid.RowCount - 1
                     If SectionGrid.Item(0, Row).Value = True Then
                         strRptTitle = SectionGrid.Item(3, Row).Value
@@ -143,7 +143,7 @@ Public Class ReportMenuForm
                     Do While Not rs_RPTCTRL.EOF
 
                         If rs_RPTCTRL.Fields("RptName").Value = "Section Score Report" Then
-                            If MainModule.ScanControl.GetTotSection(MainModule.ClassInfo.gactivesession, Val(MainModule.ClassInfo.gRPTCAPTION), MainModule.ClassInfo.gRPTLAYOUT, MainModule.ClassInfo.gclassname, Val(MainModule.ClassInfo.gmp1), Val(MainModule.ClassInfo.gmp2), MainModule.ClassInfo.gLOADTYPE) = 0 Then
+                            If MainModule.ScanControl.GetTotSection(MainModule.ClassInfo.Size, Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, MainModule.ClassInfo.StdSuffix, Val(MainModule.ClassInfo.KeyOne), Val(MainModule.ClassInfo.KeyTwo), MainModule.ClassInfo.ClassType) = 0 Then
                                 rs_RPTCTRL.MoveNext()
                             Else
                                 .Add(rs_RPTCTRL.Fields("RptName").Value & "")
@@ -182,7 +182,7 @@ Public Class ReportMenuForm
 
         MainModule.LogMessage("FR:btnOpenFolder~")
         MainModule.BackupRoot = "OpenFolder explorer"
-        System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.gFILESDIR)
+        System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.ReportFolder)
 
     End Sub
 
@@ -198,7 +198,7 @@ Public Class ReportMenuForm
             rs_RPTCTRL = New ADODB.Recordset
 
             strSQL = "SELECT A.* FROM RPTCTRL A INNER JOIN PMODULERPT B ON A.RPTPROCNAME=B.RPTPROCNAME "
-            strSQL = strSQL & "WHERE B.MODULEID='" & Replace(MainModule.Settings.gModuleid, "'", "''") & "' "
+            strSQL = strSQL & "WHERE B.MODULEID='" & Replace(MainModule.Settings.ModuleCode, "'", "''") & "' "
             strSQL = strSQL & "ORDER BY DisplayOrder "
 
             If MainModule.RunConfigQuery(rs_RPTCTRL, strSQL) Then
@@ -206,7 +206,7 @@ Public Class ReportMenuForm
                     .Clear()
                     Row = .Add()
 
-                    If MainModule.ClassInfo.gLOADTYPE = "V" And MainModule.ClassInfo.gsubjid > 0 Then
+                    If MainModule.ClassInfo.ClassType = "V" And MainModule.ClassInfo.KeyOne > 0 Then
                         Do While Not rs_RPTCTRL.EOF()
                             If rs_RPTCTRL.Fields("RptName").Value = "Item Analysis Report" Or rs_RPTCTRL.Fields("RptName").Value = "Item Analysis Percentage Report" Or rs_RPTCTRL.Fields("RptName").Value = "Scan Data Report" Then
                                 Row = .Add()
@@ -221,7 +221,7 @@ Public Class ReportMenuForm
                     Else
                         Do While Not rs_RPTCTRL.EOF
                             If rs_RPTCTRL.Fields("RptName").Value = "Section Score Report" Then
-                                If MainModule.ScanControl.GetTotSection(MainModule.ClassInfo.gactivesession, Val(MainModule.ClassInfo.gRPTCAPTION), MainModule.ClassInfo.gRPTLAYOUT, MainModule.ClassInfo.gclassname, Val(MainModule.ClassInfo.gmp1), Val(MainModule.ClassInfo.gmp2), MainModule.ClassInfo.gLOADTYPE) = 0 Then
+                                If MainModule.ScanControl.GetTotSection(MainModule.ClassInfo.Size, Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, MainModule.ClassInfo.StdSuffix, Val(MainModule.ClassInfo.KeyOne), Val(MainModule.ClassInfo.KeyTwo), MainModule.ClassInfo.ClassType) = 0 Then
                                     rs_RPTCTRL.MoveNext()
                                 Else
                                     Row = .Add()
@@ -231,7 +231,7 @@ Public Class ReportMenuForm
                                     rs_RPTCTRL.MoveNext()
                                 End If
                             ElseIf rs_RPTCTRL.Fields("RptName").Value = "Item Analysis By Level Report" Or rs_RPTCTRL.Fields("RptName").Value = "Class Report By Level" Then
-                                If MainModule.ClassInfo.gLOADTYPE = "C" Then
+                                If MainModule.ClassInfo.ClassType = "C" Then
                                     If ClassReport.LoadClassList() = 1 Then
                                         rs_RPTCTRL.MoveNext()
                                     Else

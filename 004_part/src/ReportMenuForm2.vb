@@ -1,7 +1,7 @@
 Imports AppForms.Forms
 
 ''' <summary>
-''' Exports the ticked reports to Excel from ExportOptions.LV_REPORT; the image report needs at
+''' Exports the ticked reports to Excel from MainForm.lvwMAIN; the image report needs at
 ''' least one student ticked.
 ''' </summary>
 Public Class ReportMenuForm2
@@ -30,10 +30,10 @@ Public Class ReportMenuForm2
                 Else
                     With rptANALY
                         ' Reports run in a fixed order: class, item analysis, individual, then
-                        ' image, all from the same ExportOptions.LV_REPORT list.
-                        If ClassReportCheckBox.Checked Then .PrintClassRpt(ExportOptions.LV_REPORT)
-                        If ItemAnalysisCheckBox.Checked Then .PrintIAReport(ExportOptions.LV_REPORT)
-                        If IndividualReportCheckBox.Checked Then .PrintINDVRpt(ExportOptions.LV_REPORT)
+                        ' image, all from the same MainForm.lvwMAIN list.
+                        If ClassReportCheckBox.Checked Then .PrintClassRpt(MainForm.lvwMAIN)
+                        If ItemAnalysisCheckBox.Checked Then .PrintIAReport(MainForm.lvwMAIN)
+                        If IndividualReportCheckBox.Checked Then .PrintINDVRpt(MainForm.lvwMAIN)
                         If IndividualImageCheckBox.Checked = True Then
                             With ReportCheckedList
                                 For n As Int32 = 0 To .Items.Count - 1
@@ -48,7 +48,7 @@ Public Class ReportMenuForm2
                             ' With no student ticked the image report is skipped, yet "Report
                             ' Generated." still shows.
                             If MainModule.ActiveClasses.Count > 0 Then
-                                .PrintINDIVImgRpt(ExportOptions.LV_REPORT)
+                                .PrintINDIVImgRpt(MainForm.lvwMAIN)
                             End If
                         End If
                     End With
@@ -75,9 +75,9 @@ Public Class ReportMenuForm2
         ReportCheckedList.Enabled = False
         ' A new collection on each load keeps ticks from an earlier opening from carrying over.
         MainModule.ActiveClasses = New Collection
-        With ExportOptions.LV_REPORT
+        With MainForm.lvwMAIN
             ReportCheckedList.Items.Clear()
-            For intLV As Integer = 0 To ExportOptions.LV_REPORT.Items.Count - 1
+            For intLV As Integer = 0 To MainForm.lvwMAIN.Items.Count - 1
                 ' One entry per row, so list index n stays row n; column 1 is shown, or column 2
                 ' when it is blank.
                 If Not (.Items(intLV).SubItems(1).Text.Trim = "") Then
@@ -119,6 +119,6 @@ Public Class ReportMenuForm2
 
 
     Private Sub btnFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FolderButton.Click
-        Process.Start("explorer.exe", MainModule.Settings.LastPath)
+        Process.Start("explorer.exe", MainModule.Settings.ReportFolder)
     End Sub
 End Class

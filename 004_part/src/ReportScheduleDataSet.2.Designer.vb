@@ -370,8 +370,8 @@ Partial Public Class ReportScheduleDataSet
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "15.0.0.0")>  _
         Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowDeleted(e)
-            If (Not (Me.individualRowDeletedHandlerEvent) Is Nothing) Then
-                RaiseEvent individualRowDeletedHandler(Me, New PIndividualRowChangeEvent(CType(e.Row,PIndividualRow), e.Action))
+            If (Not (Me.PIndividualRowDeletedEvent) Is Nothing) Then
+                RaiseEvent PIndividualRowDeleted(Me, New PIndividualRowChangeEvent(CType(e.Row,PIndividualRow), e.Action))
             End If
         End Sub
         
@@ -379,8 +379,8 @@ Partial Public Class ReportScheduleDataSet
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "15.0.0.0")>  _
         Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowDeleting(e)
-            If (Not (Me.individualRowDeletingHandlerEvent) Is Nothing) Then
-                RaiseEvent individualRowDeletingHandler(Me, New PIndividualRowChangeEvent(CType(e.Row,PIndividualRow), e.Action))
+            If (Not (Me.PIndividualRowDeletingEvent) Is Nothing) Then
+                RaiseEvent PIndividualRowDeleting(Me, New PIndividualRowChangeEvent(CType(e.Row,PIndividualRow), e.Action))
             End If
         End Sub
         

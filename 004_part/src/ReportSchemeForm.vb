@@ -158,9 +158,9 @@ Public Class ReportSchemeForm
                         pReport = Nothing : Exit Sub
                     End If
                 End If
-                If IndividualStudentRadio.Checked = True Then pReport.PrintIndividualStudReport(Me, AppForms.Forms.ExportOptions.OutputFolder, ClassComboBox.Text)
-                If MergeIndividualStudentRadio.Checked = True Then pReport.PrintMergeIndividualStudReport(Me, AppForms.Forms.ExportOptions.OutputFolder, ClassComboBox.Text, SelectedSessionComboBox.Text, MergePaperTextBox.Text)
-                If IndividualDataRadio.Checked = True Then pReport.PrintIndividualReport(Me, AppForms.Forms.ExportOptions.OutputFolder, ClassComboBox.Text)
+                If IndividualStudentRadio.Checked = True Then pReport.PrintIndividualStudReport(Me, Settings.ReportFolder, ClassComboBox.Text)
+                If MergeIndividualStudentRadio.Checked = True Then pReport.PrintMergeIndividualStudReport(Me, Settings.ReportFolder, ClassComboBox.Text, SelectedSessionComboBox.Text, MergePaperTextBox.Text)
+                If IndividualDataRadio.Checked = True Then pReport.PrintIndividualReport(Me, Settings.ReportFolder, ClassComboBox.Text)
             Else
                 MessageBox.Show("Student Class Not Selected !!!") : MainModule.LogMessage("MB:-FRS:PR: Student Class Not Selected !!!")
             End If

@@ -2,9 +2,9 @@ Imports System.IO
 
 ''' <summary>
 ''' Builds the Excel and text reports from the scanned-results ListView. Each Excel report starts
-''' its own instance in PendingState, fills a template from Settings.TemplateDir, saves the result
+''' its own instance in PendingState, fills a template from Settings.ReportTemplatePath, saves the result
 ''' under Settings.DataDir and releases the instance. ListView column positions differ between
-''' reports and with Settings.SourceType and SubGroupField, so each method sets its own indexes.
+''' reports and with Settings.SourceType and SubGroupCellColumn, so each method sets its own indexes.
 ''' </summary>
 Public Class ReportWriter
     ' Printing Reports Libraries
@@ -52,9 +52,9 @@ Public Class ReportWriter
         '
         '************************************************************
         Call PrintSummaryRpt(pLVW)
-        MsgBox("Report Generated" & vbCrLf & vbCrLf & "File Located In " & Settings.DataDir, MsgBoxStyle.Information)
+        MsgBox("Report Generated" & vbCrLf & vbCrLf & "File Located In " & Settings.DataFolder, MsgBoxStyle.Information)
 
-        Call LogMessage("MB:-Report Generated. File Located In " & Settings.DataDir)
+        Call LogMessage("MB:-Report Generated. File Located In " & Settings.DataFolder)
 
     End Sub
 
@@ -70,7 +70,7 @@ Public Class ReportWriter
         Dim clsX As New ExcelHelper
         Dim fExcel As New StatusForm
 
-        Dim strRptTemplate As String = Settings.TemplateDir & "\RptDATA.xls"            '- Report Template file
+        Dim strRptTemplate As String = Settings.ReportTemplatePath & "\RptDATA.xls"            '- Report Template file
         ' DataDir is joined to the file name without a separator, so it must end with a backslash.
         ' Example: Total 5 and title "Math" give "DATA - 005-Math" plus the helper's extension.
         Dim strRptFile As String                                                        '- Report destination file
@@ -82,7 +82,7 @@ Public Class ReportWriter
         Dim strData As String = ""
 
         ' Construct the save file name 
-        strRptFile = Settings.DataDir & "DATA - " & Format(ClassInfo.Total, "000") & "-" & ClassInfo.Title & clsX.FileExtension
+        strRptFile = Settings.DataFolder & "DATA - " & Format(ClassInfo.Total, "000") & "-" & ClassInfo.Title & clsX.FileExtension
 
         ' The old file is deleted before Excel starts, so a file locked by an open workbook stops
         ' the report here with nothing to clean up.
@@ -212,14 +212,14 @@ Public Class ReportWriter
         Dim clsX As New ExcelHelper
         Dim fExcel As New StatusForm
 
-        Dim strRptTemplate As String = Settings.TemplateDir & "\RptSUMM.xls"            '- Report Template file
+        Dim strRptTemplate As String = Settings.ReportTemplatePath & "\RptSUMM.xls"            '- Report Template file
         Dim strRptFile As String                                                        '- Report destination file
         Dim iCnt As Integer
         Dim iPass As Integer = 0
         Dim iFail As Integer = 0
 
         ' DataDir must end with a backslash here as well.
-        strRptFile = Settings.DataDir & "SUMM - " & Format(ClassInfo.Total, "000") & "-" & ClassInfo.Title & clsX.FileExtension
+        strRptFile = Settings.DataFolder & "SUMM - " & Format(ClassInfo.Total, "000") & "-" & ClassInfo.Title & clsX.FileExtension
 
         Try
             If File.Exists(strRptFile) Then
@@ -331,7 +331,7 @@ Public Class ReportWriter
         Dim clsX As New ExcelHelper
         Dim fExcel As StatusForm = Nothing
         Dim strRptFile As String = ""                                           '- Report destination file
-        Dim strRptTemplate As String = Settings.TemplateDir & "\Summary.xls"    '- Report Template file
+        Dim strRptTemplate As String = Settings.ReportTemplatePath & "\Summary.xls"    '- Report Template file
         Dim strLine As String = ""
         Dim sngAveSc As Single = 0
         Dim sngAveNt As Single = 0
@@ -340,7 +340,7 @@ Public Class ReportWriter
         Dim strModCode As String = ""
         Dim strModuleName As String = ClassInfo.SubjectCode.Trim
 
-        If Settings.ReportType.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strModuleName = ClassInfo.Room.Trim
         End If
 
@@ -359,7 +359,7 @@ Public Class ReportWriter
             ' A failure while deleting the old report is reported as an open Excel file. No Excel
             ' instance has been started yet, so there is nothing to close.
             Try
-                strRptFile = Settings.DataDir & "Summary Report_" & strModCode & clsX.FileExtension
+                strRptFile = Settings.DataFolder & "Summary Report_" & strModCode & clsX.FileExtension
 
                 If File.Exists(strRptFile) Then
                     File.Delete(strRptFile)
@@ -479,7 +479,7 @@ Public Class ReportWriter
                 LogMessage("MB:-Summary Report Generated.")
             End If
 
-            My.Forms.ExportOptions.RefreshDisplay()
+            My.Forms.MainForm.RefreshDisplay()
 
         Catch ex As Exception
             WriteSupportLog("Error in printSummRpt(): " & ex.Message)
@@ -515,7 +515,7 @@ Public Class ReportWriter
         Dim fExcel As StatusForm = Nothing
         Dim strRptFile As String = Nothing
         Dim clsX As New ExcelHelper
-        Dim strRptTemplate As String = Settings.TemplateDir & _
+        Dim strRptTemplate As String = Settings.ReportTemplatePath & _
                                         "\Summary.xls"
         Dim strData As String = ""
         Dim intTotalScore As Integer = 0
@@ -558,10 +558,10 @@ Public Class ReportWriter
                 ' A non-empty AccessType adds ClassInfo.Invigilator to both the file name and the
                 ' sheet titles.
                 If Settings.AccessType.Trim <> "" Then
-                    strRptFile = Settings.DataDir & ClassInfo.SubjectCode & "-" & _
+                    strRptFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-" & ClassInfo.Invigilator & "-Summary" & clsX.FileExtension
                 Else
-                    strRptFile = Settings.DataDir & ClassInfo.SubjectCode & "-" & _
+                    strRptFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-Summary" & clsX.FileExtension
                 End If
 
@@ -584,7 +584,7 @@ Public Class ReportWriter
             ' With a sub-group field, column 0 holds the group code and the id, score and percent
             ' sit at 2, 4 and 5. Without one, they sit at 3, 5 and 6. intRespIndx is also the base
             ' for answers, so question 1 is read from column 6 or 7.
-            If Settings.SubGroupField.Trim <> "" Then
+            If Settings.SubGroupCellColumn.Trim <> "" Then
                 intStartGrp = 0
                 intSubIndx = 2
                 intGrpIndx = 1
@@ -640,14 +640,14 @@ Public Class ReportWriter
                 " WHERE SSID = " & Val(ClassInfo.Size) & " GROUP BY GroupNo ") Then
                 ' The group sheets are copied from "Summary" before anything is written to it, so
                 ' each copy starts as an empty template.
-                Dim objWorkBook As ExcelWorkbook = CType(clsX.ExcelGetWorkBook(), ExcelWorkbook)
-                Dim objWorkSheet As ExcelSheetObject = CType(PendingState.Sheets(ArchiveRoot), ExcelSheetObject)
+                Dim objWorkBook As Excel.Workbook = CType(clsX.ExcelGetWorkBook(), Excel.Workbook)
+                Dim objWorkSheet As Excel.Worksheet = CType(PendingState.Sheets(ArchiveRoot), Excel.Worksheet)
                 Do While Not rst.EOF
                     objWorkBook.Sheets(ArchiveRoot).Copy(After:=objWorkSheet)
                     ' Each copy is placed after the previous one. Taking the last worksheet as the
                     ' new copy therefore relies on the Summary sheet being the last sheet in the
                     ' template.
-                    objWorkSheet = CType(objWorkBook.Worksheets(objWorkBook.Worksheets.Count), ExcelSheetObject)
+                    objWorkSheet = CType(objWorkBook.Worksheets(objWorkBook.Worksheets.Count), Excel.Worksheet)
                     If IsDBNull(rst.Fields("GroupNo").Value) Then
                         ' A NULL GroupNo names the sheet "Group-". Its group code after the dash
                         ' is empty, so it takes the students whose group code is empty.
@@ -754,7 +754,7 @@ NextSheet:
                     iSubGrpInd = iSubGrpInd + 1
                 End If
 
-                If Settings.SubGroupField.Trim <> "" Then
+                If Settings.SubGroupCellColumn.Trim <> "" Then
                     strGrpCode = lvwcol(iCnt).SubItems(intStartGrp).Text
                 Else
                     strGrpCode = ""
@@ -904,7 +904,7 @@ NextSheet:
 
             'Calculate Average
             For iCnt2 As Integer = 0 To lvwList.Items.Count - 1
-                If Settings.SubGroupField.Trim <> "" Then
+                If Settings.SubGroupCellColumn.Trim <> "" Then
                     strGrpCode = lvwList.Items(iCnt2).SubItems(intStartGrp).Text
                 Else
                     strGrpCode = ""
@@ -970,7 +970,7 @@ NextSheet:
                 LogMessage("MB:-Summary Report Generated.")
             End If
 
-            My.Forms.ExportOptions.RefreshDisplay()
+            My.Forms.MainForm.RefreshDisplay()
 
         Catch ex As Exception
             WriteSupportLog("Error in printSummRpt(): " & ex.Message)
@@ -1041,7 +1041,7 @@ NextSheet:
             ' then one answer per question from ListView column 4. Joining DataDir with an extra
             ' backslash and then collapsing "\\" gives one separator whether or not DataDir
             ' already ends with one.
-            strDirName = Settings.DataDir & "\" & CStr(ClassInfo.Size) & "-" & _
+            strDirName = Settings.DataFolder & "\" & CStr(ClassInfo.Size) & "-" & _
                         ClassInfo.LevelCode & "-Rawdata.dif"
 
             strDirName = strDirName.Replace("\\", "\")
@@ -1114,7 +1114,7 @@ NextSheet:
 
         ' "txtAcademicYr" switches the three heading labels to course wording. The class and
         ' analysis reports use the same switch.
-        If Settings.ReportType.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             lModule = "Course Code"
             lTitle = "Course Name"
             lAssmt = "Type"
@@ -1130,9 +1130,9 @@ NextSheet:
                 With ClassInfo
                     ' Only report id 10 puts ClassInfo.Year in the file name.
                     If pRptID = 10 Then
-                        strRptFile = Settings.DataDir & "\" & CStr(.Size) & "-" & .LevelCode & "-" & .Year.Trim & "-Individual Report" & clsX.FileExtension
+                        strRptFile = Settings.DataFolder & "\" & CStr(.Size) & "-" & .LevelCode & "-" & .Year.Trim & "-Individual Report" & clsX.FileExtension
                     Else
-                        strRptFile = Settings.DataDir & "\" & CStr(.Size) & "-" & .LevelCode & "-Individual Report" & clsX.FileExtension
+                        strRptFile = Settings.DataFolder & "\" & CStr(.Size) & "-" & .LevelCode & "-Individual Report" & clsX.FileExtension
                     End If
                 End With
 
@@ -1173,7 +1173,7 @@ NextSheet:
                     j = pLVW.Items.Count - 1
                 End If
 
-                clsX.ExcelOpenWorkBook(Settings.TemplateDir & "\IndvRpt.xls")
+                clsX.ExcelOpenWorkBook(Settings.ReportTemplatePath & "\IndvRpt.xls")
 
                 ' The first student's header uses rows 2 to 10, and its questions start on row 12.
                 For iCnt = i To j
@@ -1265,7 +1265,7 @@ NextSheet:
                 Next
 
                 clsX.ExcelSaveWorkBook(strRptFile)
-                clsX.ExcelCloseWorkBookNoSave(Settings.TemplateDir & "\IndvRpt.xls")
+                clsX.ExcelCloseWorkBookNoSave(Settings.ReportTemplatePath & "\IndvRpt.xls")
 
                 PendingState.Workbooks.Close()
                 PendingState.Quit()
@@ -1353,7 +1353,7 @@ NextSheet:
         Dim lTitle As String = "Module Title"
         Dim lAssmt As String = "Assessment Name"
 
-        If Settings.ReportType.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             lModule = "Course Code"
             lTitle = "Course Name"
             lAssmt = "Type"
@@ -1386,7 +1386,7 @@ NextSheet:
                     'Delete Report File If Exists
                     Dim strNRICIDStr As String
                     With ClassInfo
-                        strClsRptFile = Settings.DataDir & "\" & CStr(.Size) & "-" & .LevelCode & _
+                        strClsRptFile = Settings.DataFolder & "\" & CStr(.Size) & "-" & .LevelCode & _
                                          "-Class Report" & clsX.FileExtension
                     End With
                     strClsRptFile = strClsRptFile.Replace("\\", "\")
@@ -1397,7 +1397,7 @@ NextSheet:
                     PendingState = CreateObject("Excel.Application")
 
                     With clsX
-                        .ExcelOpenWorkBook(Settings.TemplateDir & "\ClassRpt.xls")
+                        .ExcelOpenWorkBook(Settings.ReportTemplatePath & "\ClassRpt.xls")
                         PendingState.Sheets("Report").Select()
                         .WriteCell("A2", lTitle & " : " & ClassInfo.KeyOne)
                         .WriteCell("D2", "Date : " & Now.ToString("dd/MM/yyyy"))
@@ -1534,7 +1534,7 @@ NextSheet:
                     PendingState.Range("A1").Select()
 
                     clsX.ExcelSaveWorkBook(strClsRptFile)
-                    clsX.ExcelCloseWorkBook(Settings.TemplateDir & "\ClassRpt.xls")
+                    clsX.ExcelCloseWorkBook(Settings.ReportTemplatePath & "\ClassRpt.xls")
 
                     PendingState.Workbooks.Close()
                     PendingState.Quit()
@@ -1632,7 +1632,7 @@ NextSheet:
 
         LogMessage("+ clsReport: PrintIAReport: ~")
 
-        If Settings.ReportType.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             lModule = "Course Code"
             lTitle = "Course Name"
             lAssmt = "Type"
@@ -1647,7 +1647,7 @@ NextSheet:
             If strDupData = "" Then
                 System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-                strIASavePath = Settings.DataDir & "\" & CStr(ClassInfo.Size) & "-" & _
+                strIASavePath = Settings.DataFolder & "\" & CStr(ClassInfo.Size) & "-" & _
                                 ClassInfo.LevelCode & "-Analysis Report" & clsX.FileExtension
                 strIASavePath = strIASavePath.Replace("\\", "\")
                 If FileIO.FileSystem.FileExists(strIASavePath) Then
@@ -1666,7 +1666,7 @@ NextSheet:
                 WriteDebugLog("+ clsReport: PrintIAReport:3 ")
                 Dim strTemp As String
                 With clsX
-                    .ExcelOpenWorkBook(Settings.TemplateDir & "\IARpt.xls")
+                    .ExcelOpenWorkBook(Settings.ReportTemplatePath & "\IARpt.xls")
                     .WriteCell("A2", lTitle & " : " & ClassInfo.KeyOne)
                     .WriteCell("K2", "Date : " & Now.ToString("dd/MM/yyyy"))
                     .WriteCell("K3", "Time : " & Now.ToString("hh:mm:ss tt"))
@@ -1828,7 +1828,7 @@ NextSheet:
 
                 PendingState.Range("A1").Select()
                 clsX.ExcelSaveWorkBook(strIASavePath)
-                clsX.ExcelCloseWorkBook(Settings.TemplateDir & "\IARpt.xls")
+                clsX.ExcelCloseWorkBook(Settings.ReportTemplatePath & "\IARpt.xls")
 
                 PendingState.Workbooks.Close()
                 PendingState.Quit()
@@ -1893,7 +1893,7 @@ NextSheet:
         ' students, and one copied sheet covers each GroupNo found in SCANFORM.
         Dim strRptFile As String = Nothing
         Dim clsX As New ExcelHelper
-        Dim strRptTemplate As String = Settings.TemplateDir & "\Analysis.xls"
+        Dim strRptTemplate As String = Settings.ReportTemplatePath & "\Analysis.xls"
         Dim strData As String = ""
         Dim sFmtTmp As String = ""
         Dim lngTotalNoResp As Long
@@ -1919,18 +1919,18 @@ NextSheet:
                 strModCode = ClassInfo.ClassSuffix
             End If
 
-            Dim objWorkBook As ExcelWorkbook
-            Dim objWorkSheet As ExcelSheetObject
+            Dim objWorkBook As Excel.Workbook
+            Dim objWorkSheet As Excel.Worksheet
             Dim rst As ADODB.Recordset
             Dim iSheetNo As Short
             Dim strNextSheet As String
 
             Try
                 If Settings.AccessType.Trim <> "" Then
-                    strRptFile = Settings.DataDir & ClassInfo.SubjectCode & "-" & _
+                    strRptFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-" & ClassInfo.Invigilator & "-Analysis" & clsX.FileExtension
                 Else
-                    strRptFile = Settings.DataDir & ClassInfo.SubjectCode & "-" & _
+                    strRptFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-Analysis" & clsX.FileExtension
                 End If
 
@@ -1970,8 +1970,8 @@ NextSheet:
                 " WHERE SSID = " & Val(ClassInfo.Size) & " GROUP BY GroupNo ") Then
                 ' As in the summary report, the group sheets are copied before "Analysis" is
                 ' filled, so each starts as the empty template.
-                objWorkBook = CType(clsX.ExcelGetWorkBook(), ExcelWorkbook)
-                objWorkSheet = CType(PendingState.Sheets(ArchiveRoot), ExcelSheetObject)
+                objWorkBook = CType(clsX.ExcelGetWorkBook(), Excel.Workbook)
+                objWorkSheet = CType(PendingState.Sheets(ArchiveRoot), Excel.Worksheet)
                 Do While Not rst.EOF
                     fExcel.MessageLabel.Text = "Generating Item Analysis Report, Please Wait.... "
                     fExcel.MessageLabel.Refresh()
@@ -1979,7 +1979,7 @@ NextSheet:
                     objWorkBook.Sheets(ArchiveRoot).Copy(After:=objWorkSheet)
                     ' The new copy is taken as the last worksheet, which relies on "Analysis"
                     ' being the template's last sheet.
-                    objWorkSheet = CType(objWorkBook.Worksheets(objWorkBook.Worksheets.Count), ExcelSheetObject)
+                    objWorkSheet = CType(objWorkBook.Worksheets(objWorkBook.Worksheets.Count), Excel.Worksheet)
                     If IsDBNull(rst.Fields("GroupNo").Value) Then
                         objWorkSheet.Name = "Group-"
                     Else
@@ -2069,7 +2069,7 @@ NextSheet:
                             End If
                             itmCol.Add(itmNew)
                             With itmCol(itmCol.Count - 1)
-                                If Settings.SubGroupField.Trim <> "" Then
+                                If Settings.SubGroupCellColumn.Trim <> "" Then
                                     .SubItems(0).Text = strGrpCode1
                                     .SubItems(1).Text = clsDB.GetStudentName(rsTemp.Fields("StudIndexNo").Value.ToString, _
                                                         "I", ClassInfo.SubjectCode & "|" & ClassInfo.ClassType) & ""
@@ -2124,7 +2124,7 @@ NextSheet:
                             End If
                             itmCol.Add(itmNew)
                             With itmCol(itmCol.Count - 1)
-                                If Settings.SubGroupField.Trim <> "" Then
+                                If Settings.SubGroupCellColumn.Trim <> "" Then
                                     .SubItems(0).Text = strGrpCode1
                                     .SubItems(1).Text = clsDB.GetStudentName(rsTemp.Fields("StudIndexNo").Value.ToString, _
                                                         "I", ClassInfo.SubjectCode & "|" & ClassInfo.ClassType) & ""
@@ -2184,7 +2184,7 @@ NextSheet:
 
             ' Answers start at column 6 with a sub-group field and at column 7 without one;
             ' question n is read at n + iColStud. The group code is column 0.
-            If Settings.SubGroupField.Trim <> "" Then
+            If Settings.SubGroupCellColumn.Trim <> "" Then
                 iColStud = 5
                 iColGrp = 0
             Else
@@ -2233,7 +2233,7 @@ NextSheet:
                                     iTotalStud(6) += 1
                                 End If
                             End With
-                        ElseIf Settings.SubGroupField.Trim <> "" Then
+                        ElseIf Settings.SubGroupCellColumn.Trim <> "" Then
                             ' Group sheets count only rows whose column-0 group code equals the
                             ' sheet's group code.
                             If ArchiveRoot.Split("-"c).GetValue(1).ToString = _
@@ -2447,7 +2447,7 @@ NextSheet:
         Try
             Dim iAlloCnt As Integer
             Dim iIndx As Integer = 0
-            If Settings.SourceType.Trim = "Session" Then
+            If Settings.ModuleType.Trim = "Session" Then
                 iIndx = 4
             Else
                 iIndx = 5
@@ -2500,10 +2500,10 @@ NextSheet:
             End If
             Try
                 If Settings.AccessType.Trim <> "" Then
-                    strFile = Settings.DataDir & ClassInfo.SubjectCode & "-" & _
+                    strFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-" & ClassInfo.Invigilator & "-Score.txt"
                 Else
-                    strFile = Settings.DataDir & ClassInfo.SubjectCode & "-" & _
+                    strFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-Score.txt"
                 End If
 
@@ -2573,8 +2573,8 @@ NextSheet:
                 Do While iCnt < .Items.Count
                     fExcel.MessageLabel.Text = "Exporting Student Score, Please Wait.... "
                     fExcel.MessageLabel.Refresh()
-                    If Settings.SourceType.Trim = "Session" Then
-                        If Settings.SubGroupField.Trim <> "" Then
+                    If Settings.ModuleType.Trim = "Session" Then
+                        If Settings.SubGroupCellColumn.Trim <> "" Then
                             strSubgName = New ExamDatabase4().GetStudSubGroup(CStr(ClassInfo.Size), .Items(iCnt).SubItems(2).Text.Trim)
                             strData = .Items(iCnt).SubItems(2).Text.Trim & strDel & _
                             .Items(iCnt).SubItems(4).Text.Trim & strDel & strSubgName
@@ -2600,7 +2600,7 @@ NextSheet:
                                      " AND StudIndexNo NOT IN (SELECT StudentNo FROM SCANFORM WHERE SSID = " & _
                                      Val(ClassInfo.Size) & ") ORDER BY StudIndexNo ") Then
                         Do While Not rsExpo.EOF
-                            If Settings.SubGroupField.Trim <> "" Then
+                            If Settings.SubGroupCellColumn.Trim <> "" Then
                                 strData = rsExpo.Fields("StudIndexNo").Value.Trim & strDel & _
                                 "ABS" & strDel & _
                                 rsExpo.Fields("SubGroupCode").Value.Trim
@@ -2624,7 +2624,7 @@ NextSheet:
             MessageBox.Show("Student Score Export Completed.", "Report Generation", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             LogMessage("Student Score Export Completed.")
-            My.Forms.ExportOptions.RefreshDisplay()
+            My.Forms.MainForm.RefreshDisplay()
 
         Catch ex As Exception
             WriteSupportLog("Error in exportScore(): " & ex.Message)
@@ -2678,7 +2678,7 @@ NextSheet:
         ' Column layout depends on the source. A "Session" list holds the student id at 2, the
         ' score at 4 and question 1's answer at 6. Other sources are shifted one column to the
         ' right.
-        If Settings.SourceType.Trim = "Session" Then
+        If Settings.ModuleType.Trim = "Session" Then
             iScoreInd = 4
             iMarkKeyInd = 6
             iStudIDInd = 2
@@ -2798,7 +2798,7 @@ NextSheet:
         Dim lngLoc As Long
         Dim iScoreInd As Integer = 0
         Dim iPctInd As Integer = 0
-        If Settings.SourceType.Trim = "Session" Then
+        If Settings.ModuleType.Trim = "Session" Then
             iScoreInd = 4
             iPctInd = 5
         Else
@@ -2867,7 +2867,7 @@ NextSheet:
         Dim indx As Integer = -1
         Try
             Dim intIndex As Integer = 0
-            If Settings.SourceType.Trim = "Session" Then
+            If Settings.ModuleType.Trim = "Session" Then
                 intIndex = 2
             Else
                 intIndex = 3

@@ -17,18 +17,18 @@ Public Class ScanAnsKeyForm
 
     Private Sub frmScanAnsKey_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        LogEntry("V_A~ _" & ClassInfo.UserId & ":S-" & ClassInfo.SessionName & ":T-" & ClassInfo.TestId)
+        LogMessage("V_A~ _" & Settings.LoginUser & ":S-" & ClassInfo.ClassSuffix & ":T-" & ClassInfo.KeyTwo)
 
         ScanMgr = New ScanToolsPlusLink.ScanningManager
         myScanner = New ScannerConfigMapper
         ValAns = New OmrFormProcessor
-        ScanMgr.License = Settings.LicenseNumber
+        ScanMgr.License = Settings.ProductKey
         isChange = False
         ' A stored base percentage of 0 is shown as 100.
-        If ClassInfo.BasePercent = 0 Then
+        If ClassInfo.PageCount = 0 Then
             Me.BasePercentBox.Text = "100"
         Else
-            Me.BasePercentBox.Text = ClassInfo.BasePercent
+            Me.BasePercentBox.Text = ClassInfo.PageCount
         End If
 
         ' The key must be loaded before the checkbox handlers run, because when a box is unchecked
@@ -71,7 +71,7 @@ Public Class ScanAnsKeyForm
         tempNo = Val(Me.FromQuestionBox.Text)
         If tempNo > Me.AnswerKeyList.Items.Count Or tempNo = 0 Then
             MessageBox.Show("Question No. Does Not Exist In The List !!!", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            LogEntry("From kn. Does Not Exist In The List !!!")
+            LogMessage("From kn. Does Not Exist In The List !!!")
             If Me.AnswerKeyList.Items.Count > 0 Then
                 Me.FromQuestionBox.Text = Me.AnswerKeyList.FocusedItem.Text
             Else
@@ -85,7 +85,7 @@ Public Class ScanAnsKeyForm
         tempNo = Val(Me.ToQuestionBox.Text)
         If tempNo > Me.AnswerKeyList.Items.Count Or tempNo = 0 Then
             MessageBox.Show("Question No. Does Not Exist In The List !!!", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            LogEntry("To kn. Does Not Exist In The List !!!")
+            LogMessage("To kn. Does Not Exist In The List !!!")
             If Me.AnswerKeyList.Items.Count > 0 Then
                 Me.ToQuestionBox.Text = Me.AnswerKeyList.FocusedItem.Text
             Else
@@ -155,7 +155,7 @@ Public Class ScanAnsKeyForm
         If isChange = True Then
             If Not Session.IsDBTableEmpty("AnswerKey") Then
                 Dim tempStr As Windows.Forms.DialogResult = MessageBox.Show("There Are Changes Made To The Answer Key, " & vbCrLf & "Do You Want To <SAVE> Before Exit?", "Close", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                LogEntry("There Are Changes Made To The A, Do You Want To <SAVE> Before Exit? ")
+                LogMessage("There Are Changes Made To The A, Do You Want To <SAVE> Before Exit? ")
                 If tempStr = DialogResult.Yes Then
                     Session.SaveSessionAnsKey(Me)
                     isChange = False
@@ -174,9 +174,9 @@ Public Class ScanAnsKeyForm
             Me.Close()
             Me.Dispose()
         End If
-        LogEntry("V_Ax: Y:" & ClassInfo.UserId & ":S" & ClassInfo.SessionName & ":T" & ClassInfo.TestId & "Changes : " & If(IsFirstRun, "Yes", "No"))
+        LogMessage("V_Ax: Y:" & Settings.LoginUser & ":S" & ClassInfo.ClassSuffix & ":T" & ClassInfo.KeyTwo & "Changes : " & If(IsFirstRun, "Yes", "No"))
         ' The export options form opens after every close, whether or not the key was saved.
-        My.Forms.ExportOptions.Show()
+        My.Forms.MainForm.Show()
     End Sub
 
     ''' <summary>
@@ -398,7 +398,7 @@ Public Class ScanAnsKeyForm
             End With
             If Questions.Subject <> "" Then
                 MessageBox.Show(Questions.Subject & vbCrLf & "Form Rejected !!!", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                LogEntry(Questions.Subject & ": Form Rejected !!!")
+                LogMessage(Questions.Subject & ": Form Rejected !!!")
                 Me.ScanButton.Enabled = True
                 Me.SaveButton.Enabled = False
                 Me.CloseButton.Enabled = True
@@ -466,7 +466,7 @@ Public Class ScanAnsKeyForm
             Me.AnswerKeyList.Focus()
 
         Catch ex As Exception
-            LogEntry("myScanMgr_DocComplete:", ex, True)
+            LogMessage("myScanMgr_DocComplete:", ex, True)
             IsLicensed = False
             IsInitialised = False
         End Try
@@ -563,7 +563,7 @@ Public Class ScanAnsKeyForm
         With Questions
             Dim MaxQN As Integer
             Dim jn As Integer
-            For jn = Settings.QuestionCount To 1 Step -1
+            For jn = Settings.MaxQuestionsPerForm To 1 Step -1
                 If .LabelList(jn).Trim <> "" Then
                     MaxQN = jn
                     Exit For

@@ -59,18 +59,18 @@ Public Class ScanErrorForm
         Dim wrkFNAME As String
         Dim wrkJPGimage As FileStream
         ' Document types get no extension appended; other types default to ".jpg".
-        If Settings.ESTYPE.Trim <> "Document - Scan" And Settings.ESTYPE.Trim <> "Document - Import" Then
-            If Settings.EIMAGE.Trim = "" Then
+        If Settings.ScannerModel.Trim <> "Document - Scan" And Settings.ScannerModel.Trim <> "Document - Import" Then
+            If Settings.DefaultImage.Trim = "" Then
                 wrkEXT = ".jpg"
             Else
-                wrkEXT = "." & Settings.EIMAGE.Trim
+                wrkEXT = "." & Settings.DefaultImage.Trim
             End If
         End If
 
         With Me.MessageBox ' size the textbox 
             ' For these types the message sits below the image; at the designer size its height is
             ' 693 - 450 - 45 = 198.
-            If Settings.ESTYPE = "iNSIGHT 20" Or Settings.ESTYPE = "iNSIGHT 4ES" Or Settings.ESTYPE.Trim = "Document - Import" Or Settings.ESTYPE.Trim = "Document - Scan" Then
+            If Settings.ScannerModel = "iNSIGHT 20" Or Settings.ScannerModel = "iNSIGHT 4ES" Or Settings.ScannerModel.Trim = "Document - Import" Or Settings.ScannerModel.Trim = "Document - Scan" Then
                 .Top = Me.PagePanel.Bottom + 2
                 .Height = Me.Height - Me.PagePanel.Height - 45
             Else
@@ -93,7 +93,7 @@ Public Class ScanErrorForm
                 If .Teachers(pPAGENO).IndexOf(".") > 0 Then
                     wrkEXT = ""
                 End If
-                wrkFNAME = Settings.BASEPATH & .Teachers(pPAGENO) & wrkEXT
+                wrkFNAME = Settings.ImageFolder & .Teachers(pPAGENO) & wrkEXT
                 If File.Exists(wrkFNAME) Then
                     wrkJPGimage = New FileStream(wrkFNAME, FileMode.Open, FileAccess.Read)
                     Me.ZoomViewer.Image = System.Drawing.Image.FromStream(wrkJPGimage)

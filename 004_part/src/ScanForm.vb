@@ -103,7 +103,7 @@ Public Class ScanForm
                         ' Reads the first row of the export list. An empty list throws, and the
                         ' Catch then skips the rest of Load, including the column headers.
                         Dim colIndex As Integer = MainModule.ScanControl.setColIdxOffSet(130)
-                        studNoType = AppForms.Forms.ExportOptions.ClassListView.Items(0).SubItems(colIndex).Text.Trim
+                        studNoType = My.Forms.MainForm.lvwMAIN.Items(0).SubItems(colIndex).Text.Trim
                         TitleLabel.Text = "Test Title :"
                     Else
                         studNoType = MainModule.Settings.DefaultStudNoType
@@ -171,12 +171,12 @@ Public Class ScanForm
                 usePrinter = False
             End If
             MainModule.WriteDebugLog("+ frmScan:  Load: X")
-            MainModule.WriteLog("FS~ ClassType: " & MainModule.ClassInfo.ClassType & "_Year: " & MainModule.ClassInfo.SubjectCode & "_Level: " & MainModule.ClassInfo.LevelCode & "_Class: " & MainModule.ClassInfo.StdSuffix & "_" & MainModule.ClassInfo.ClassSuffix & "_  studnoType---  " & studNoType)
+            MainModule.LogMessage("FS~ ClassType: " & MainModule.ClassInfo.ClassType & "_Year: " & MainModule.ClassInfo.SubjectCode & "_Level: " & MainModule.ClassInfo.LevelCode & "_Class: " & MainModule.ClassInfo.StdSuffix & "_" & MainModule.ClassInfo.ClassSuffix & "_  studnoType---  " & studNoType)
 
 
         Catch ex As Exception
-            MainModule.WriteLog("-@- frmScan: Load: ExERROR: ")
-            MainModule.WriteLog("", ex, True)
+            MainModule.LogMessage("-@- frmScan: Load: ExERROR: ")
+            MainModule.LogMessage("", ex, True)
         End Try
     End Sub
 
@@ -191,8 +191,8 @@ Public Class ScanForm
             formProcessor = Nothing
             MyBase.Dispose()
         Catch ex As Exception
-            MainModule.WriteLog("-@- frmScan: FormClosed: ExERROR: ")
-            MainModule.WriteLog("", ex, True)
+            MainModule.LogMessage("-@- frmScan: FormClosed: ExERROR: ")
+            MainModule.LogMessage("", ex, True)
         End Try
     End Sub
 
@@ -214,8 +214,8 @@ Public Class ScanForm
                 End If
             End With
         Catch ex As Exception
-            MainModule.WriteLog("-@- frmScan: lblSKIPSTUDNOTYPE_Click: ExERROR: ")
-            MainModule.WriteLog("", ex, True)
+            MainModule.LogMessage("-@- frmScan: lblSKIPSTUDNOTYPE_Click: ExERROR: ")
+            MainModule.LogMessage("", ex, True)
 
         End Try
     End Sub
@@ -319,30 +319,30 @@ Public Class ScanForm
             ' An empty message means no duplicates. Answering No stops the scan and points the
             ' user to the Student List.
             If message.Trim <> "" Then
-                MainModule.WriteLog(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:- frmScan: The current " & MainModule.Settings.ModuleType.Trim & " that you have selected to scan has inconsistent or duplicated student particulars.  " & message & "  Suggest you proceed to amend the error in the Student List section first.However you may still proceed to scan from here, but the report may not be consistent. Do You Want To Proceed?", False)
+                MainModule.LogMessage(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:- frmScan: The current " & MainModule.Settings.ModuleType.Trim & " that you have selected to scan has inconsistent or duplicated student particulars.  " & message & "  Suggest you proceed to amend the error in the Student List section first.However you may still proceed to scan from here, but the report may not be consistent. Do You Want To Proceed?", False)
                 If MsgBox("The current " & MainModule.Settings.ModuleType.Trim & " that you have selected to scan has inconsistent or duplicated student particulars." & vbCrLf & vbCrLf & message & vbCrLf & "Suggest you proceed to amend the error in the Student List section first." & vbCrLf & "However you may still proceed to scan from here, but the report may not be consistent." & vbCrLf & "Do You Want To Proceed?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                    MainModule.WriteLog("MB:->>No")
-                    AppForms.Forms.ExportOptions.StatusLabel.Text = "Select <Student List> menu to correct the student particulars now."
+                    MainModule.LogMessage("MB:->>No")
+                    My.Forms.MainForm.StatusLabel.Text = "Select <Student List> menu to correct the student particulars now."
                     proceed = False
                 End If
             Else
                 ' Reached only when no duplicates were found. No prompt is shown here.
-                MainModule.WriteLog("MB:->>Yes")
+                MainModule.LogMessage("MB:->>Yes")
             End If
             If proceed Then
                 ScanNow()
             End If
             MainModule.WriteDebugLog("+ frmScan: btnScan_click:X")
         Catch ex As Exception
-            MainModule.WriteLog("-@- frmScan: btnScan_click: ExERROR: ")
-            MainModule.WriteLog("", ex, True)
+            MainModule.LogMessage("-@- frmScan: btnScan_click: ExERROR: ")
+            MainModule.LogMessage("", ex, True)
         End Try
     End Sub
     Private Sub btnDELETE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
         DeleteRecord()
     End Sub
     Private Sub btnSAVE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveButton.Click
-        MainModule.WriteLog("btnSAVE~~")
+        MainModule.LogMessage("btnSAVE~~")
         formProcessor.SaveRecord(Me) 'Save Result
     End Sub
     Private Sub btnCLOSE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CloseButton.Click
@@ -350,9 +350,9 @@ Public Class ScanForm
         If ScanListView.Items.Count > 0 Then
             formProcessor.SaveRecord(Me) 'Save Result
             MainModule.IsFirstRun = True
-            MainModule.WriteLog("btnCLOSE~. Changes Yes")
+            MainModule.LogMessage("btnCLOSE~. Changes Yes")
         Else
-            MainModule.WriteLog("btnCLOSE~, Any Changes No")
+            MainModule.LogMessage("btnCLOSE~, Any Changes No")
         End If
         Me.Close()
     End Sub
@@ -389,7 +389,7 @@ Public Class ScanForm
                     End If
                     ' Questions beyond QuestionCount get width 0. For class type V with Priority >
                     ' 0 every question column is shown.
-                    If q + 1 <= MainModule.Questions.QuestionCount Or (MainModule.ClassInfo.ClassType = "V" And MainModule.ClassInfo.Priority > 0) Then
+                    If q + 1 <= MainModule.Questions.Pages Or (MainModule.ClassInfo.ClassType = "V" And MainModule.ClassInfo.Priority > 0) Then
                         .Add("Q" & CStr(q + 1), colWidth, HorizontalAlignment.Center)
                     Else
                         .Add("Q" & CStr(q + 1), 0, HorizontalAlignment.Center)
@@ -401,8 +401,8 @@ Public Class ScanForm
             End With
             MainModule.WriteDebugLog("+ frmScan: LoadLVHeader: X")
         Catch ex As Exception
-            MainModule.WriteLog("-@- frmScan: LoadLVHeader: ExERROR: ")
-            MainModule.WriteLog("", ex, True)
+            MainModule.LogMessage("-@- frmScan: LoadLVHeader: ExERROR: ")
+            MainModule.LogMessage("", ex, True)
         End Try
     End Sub
     ''' <summary>
@@ -419,9 +419,9 @@ Public Class ScanForm
             With ScanListView
                 If .Items.Count > 0 Then
                     If .SelectedItems.Count > 0 Then
-                        MainModule.WriteLog(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:frmScan: DeleteRecord: Are You Sure You Want To Delete The Selected Record(s) ? ", False)
+                        MainModule.LogMessage(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:frmScan: DeleteRecord: Are You Sure You Want To Delete The Selected Record(s) ? ", False)
                         If MessageBox.Show("Are You Sure You Want To Delete The Selected Record(s) ?", "Delete Record", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                            MainModule.WriteLog("MB:->>Yes")
+                            MainModule.LogMessage("MB:->>Yes")
                             firstCol = MainModule.ScanControl.setColIdxOffSet(124)
                             lastCol = MainModule.ScanControl.setColIdxOffSet(125)
 
@@ -455,18 +455,18 @@ Public Class ScanForm
                                 KeyComboBox.Enabled = True
                             End If
                         Else
-                            MainModule.WriteLog("MB:->>NO")
+                            MainModule.LogMessage("MB:->>NO")
                         End If
                     Else
                         MsgBox("No Record(s) Selected !!!", MsgBoxStyle.Exclamation)
-                        MainModule.WriteLog("MB:-frmScan: DeleteRecord: No Record(s) Selected !!!")
+                        MainModule.LogMessage("MB:-frmScan: DeleteRecord: No Record(s) Selected !!!")
                     End If
                 End If
             End With
             MainModule.WriteDebugLog("+ frmScan:  DeleteRecord: X")
         Catch ex As Exception
-            MainModule.WriteLog("-@- frmScan: DeleteRecord: ExERROR: ")
-            MainModule.WriteLog("", ex, True)
+            MainModule.LogMessage("-@- frmScan: DeleteRecord: ExERROR: ")
+            MainModule.LogMessage("", ex, True)
         End Try
     End Sub
     ''' <summary>
@@ -524,7 +524,7 @@ Public Class ScanForm
                             lines = formImporter.readCSVFileForms(MainModule.Settings.OutputPath & "\" & MainModule.Settings.ReportLanguage)
                             If lines.Length > 0 Then
                                 MessageBox.Show("Form import processed successfully.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                MainModule.WriteLog("MB:-frmScan: Form import processed successfully.")
+                                MainModule.LogMessage("MB:-frmScan: Form import processed successfully.")
                                 Dim imgDir As String = ""
                                 Dim imgInfo As System.IO.FileInfo = Nothing
                                 Dim imgName As String = ""
@@ -578,7 +578,7 @@ Public Class ScanForm
                                             End If
                                         Catch ex As Exception
                                             MainModule.WriteSupportLog("-@- Importing.." & ex.Message)
-                                            MainModule.WriteLog("-@- frmScan: Importing..", ex, True)
+                                            MainModule.LogMessage("-@- frmScan: Importing..", ex, True)
                                             MessageBox.Show("frmScan: ScanNow : " & ex.Message)
                                         Finally
                                             imgInfo = Nothing
@@ -598,7 +598,7 @@ Public Class ScanForm
                                 End While
                                 If totalFiles <> lines.Length Then
                                     MessageBox.Show("Form import completed with some forms rejected." & vbCrLf & "Current import " & ((totalFiles) - (lines.Length)).ToString & " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                    MainModule.WriteLog("MB:-Form import completed with some forms rejected." & vbCrLf & "Current import " & ((totalFiles) - (lines.Length)).ToString & " forms rejected.")
+                                    MainModule.LogMessage("MB:-Form import completed with some forms rejected." & vbCrLf & "Current import " & ((totalFiles) - (lines.Length)).ToString & " forms rejected.")
                                 End If
                                 ' Uses the cumulative total, so the label covers all runs in this
                                 ' form. The message above covers only this run (totalFiles -
@@ -606,30 +606,30 @@ Public Class ScanForm
                                 RejectCountLabel.Text = (totalFormCount - Val(AcceptCountLabel.Text.Trim)).ToString
                             Else
                                 MessageBox.Show("Form import completed with no form captured.." & vbCrLf & "Current import " & (processor.getTotalFiles(MainModule.Settings.ImportPath, "")).ToString & " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                MainModule.WriteLog("MB:-Form import completed with no form captured.." & vbCrLf & "Current import " & (processor.getTotalFiles(MainModule.Settings.ImportPath, "")).ToString & " forms rejected.")
+                                MainModule.LogMessage("MB:-Form import completed with no form captured.." & vbCrLf & "Current import " & (processor.getTotalFiles(MainModule.Settings.ImportPath, "")).ToString & " forms rejected.")
                                 RejectCountLabel.Text = (totalFormCount - Val(AcceptCountLabel.Text.Trim)).ToString
                             End If
                         Else
                             If validation.Trim = "001" Then
                                 MessageBox.Show("Form import completed with no file output.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                MainModule.WriteLog("MB:-Form import completed with no file output.")
+                                MainModule.LogMessage("MB:-Form import completed with no file output.")
                             Else
                                 MessageBox.Show("Form import completed with no form captured." & vbCrLf & "Current import " & (processor.getTotalFiles(MainModule.Settings.ImportPath, "")).ToString & " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                MainModule.WriteLog("MB:-Form import completed with no form captured." & vbCrLf & "Current import " & (processor.getTotalFiles(MainModule.Settings.ImportPath, "")).ToString & " forms rejected.")
+                                MainModule.LogMessage("MB:-Form import completed with no form captured." & vbCrLf & "Current import " & (processor.getTotalFiles(MainModule.Settings.ImportPath, "")).ToString & " forms rejected.")
                             End If
                             RejectCountLabel.Text = (totalFormCount - Val(AcceptCountLabel.Text.Trim)).ToString
                             MainModule.WriteSupportLog("File validation.." & validation)
-                            MainModule.WriteLog("File validation.." & validation)
+                            MainModule.LogMessage("File validation.." & validation)
                         End If
                     Else
                         MessageBox.Show("Form import processed with error.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                        MainModule.WriteLog("MB:-Form import processed with error.")
+                        MainModule.LogMessage("MB:-Form import processed with error.")
                     End If
                     SetButton(True)
                     Cursor.Current = Cursors.Default
                 Else
                     MessageBox.Show("The form import path is blank. Please set it at Scanner Configuration.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    MainModule.WriteLog("MB:-The form import path is blank. Please set it at Scanner Configuration.")
+                    MainModule.LogMessage("MB:-The form import path is blank. Please set it at Scanner Configuration.")
                 End If
             ElseIf MainModule.Settings.ScannerModel.Trim = "Document - Scan" Then
                 If MainModule.Settings.ScanOutputPath.Trim <> "" Then
@@ -660,7 +660,7 @@ Public Class ScanForm
                             lines = formImporter.readCSVFileForms(MainModule.Settings.ScanOutputPath & "\" & MainModule.Settings.BackupPath)
                             If lines.Length > 0 Then
                                 MessageBox.Show("Form scan processed successfully.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                MainModule.WriteLog("MB:-Form scan processed successfully.")
+                                MainModule.LogMessage("MB:-Form scan processed successfully.")
                                 totalFormCount = totalFormCount + processor.getTotalFiles((filesPath), "")
                                 Dim imgPath As String = ""
                                 Dim imgFile As System.IO.FileInfo = Nothing
@@ -707,35 +707,35 @@ Public Class ScanForm
                                 End While
                                 If totalFiles <> lines.Length Then
                                     MessageBox.Show("Form scan completed with some forms rejected." & vbCrLf & "Current scan " & ((totalFiles) - (lines.Length)).ToString & " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                    MainModule.WriteLog("MB:-Form scan completed with some forms rejected." & vbCrLf & "Current scan " & ((totalFiles) - (lines.Length)).ToString & " forms rejected.")
+                                    MainModule.LogMessage("MB:-Form scan completed with some forms rejected." & vbCrLf & "Current scan " & ((totalFiles) - (lines.Length)).ToString & " forms rejected.")
                                 End If
                                 RejectCountLabel.Text = (totalFormCount - Val(AcceptCountLabel.Text.Trim)).ToString
                             Else
                                 MessageBox.Show("Form scan completed with no form captured.." & vbCrLf & "Current scan " & (processor.getTotalFiles(filesPath, "")).ToString & " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                MainModule.WriteLog("MB:-Form scan completed with no form captured.." & vbCrLf & "Current scan " & (processor.getTotalFiles(filesPath, "")).ToString & " forms rejected.")
+                                MainModule.LogMessage("MB:-Form scan completed with no form captured.." & vbCrLf & "Current scan " & (processor.getTotalFiles(filesPath, "")).ToString & " forms rejected.")
                                 RejectCountLabel.Text = (totalFormCount - Val(AcceptCountLabel.Text.Trim)).ToString
                             End If
                         Else
                             If scanValidation.Trim = "001" Then
                                 MessageBox.Show("Form scan completed with no file output.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                MainModule.WriteLog("MB:-Form scan completed with no file output.")
+                                MainModule.LogMessage("MB:-Form scan completed with no file output.")
                             Else
                                 MessageBox.Show("Form scan completed with no form captured." & vbCrLf & "Current scan " & (processor.getTotalFiles(filesPath, "")).ToString & " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                MainModule.WriteLog("MB:-Form scan completed with no form captured." & vbCrLf & "Current scan " & (processor.getTotalFiles(filesPath, "")).ToString & " forms rejected.")
+                                MainModule.LogMessage("MB:-Form scan completed with no form captured." & vbCrLf & "Current scan " & (processor.getTotalFiles(filesPath, "")).ToString & " forms rejected.")
                             End If
                             RejectCountLabel.Text = (totalFormCount - Val(AcceptCountLabel.Text.Trim)).ToString
                             MainModule.WriteSupportLog("File validation.." & scanValidation)
-                            MainModule.WriteLog("File validation.." & scanValidation)
+                            MainModule.LogMessage("File validation.." & scanValidation)
                         End If
                     Else
                         MessageBox.Show("Form scan processed with error.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                        MainModule.WriteLog("MB:-Form scan processed with error.")
+                        MainModule.LogMessage("MB:-Form scan processed with error.")
                     End If
                     SetButton(True)
                     Cursor.Current = Cursors.Default
                 Else
                     MessageBox.Show("The form output path is blank. Please set it at Scanner Configuration.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    MainModule.WriteLog("MB:-The form output path is blank. Please set it at Scanner Configuration.")
+                    MainModule.LogMessage("MB:-The form output path is blank. Please set it at Scanner Configuration.")
                 End If
             Else
                 MainModule.WriteDebugLog("+ frmScan: ScanNow: W8 Part:~")
@@ -747,7 +747,7 @@ Public Class ScanForm
                 Else
                     MessageBox.Show("Missing the Path " & MainModule.Settings.ImagePath)
                     MainModule.WriteSupportLog("frmScan_ScanNow(), Missing the Path " & MainModule.Settings.ImagePath & " , Form Scan Failed.")
-                    MainModule.WriteLog("MB:-frmScan_ScanNow(),Missing the Path " & MainModule.Settings.ImagePath & " , Form Scan Failed.")
+                    MainModule.LogMessage("MB:-frmScan_ScanNow(),Missing the Path " & MainModule.Settings.ImagePath & " , Form Scan Failed.")
 
                     ' Exit Try still runs the Finally block, which only restores the cursor.
                     Exit Try
@@ -785,8 +785,8 @@ Public Class ScanForm
             ' Err.Description carries the same message as ex here.
             MessageBox.Show("Scan Error" + vbCrLf + Err.Description, "Scan Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             MainModule.WriteSupportLog("-@- Scan Error" & vbCrLf & Err.Description & vbCrLf & ex.Message)
-            MainModule.WriteLog("MB:-@- frmScan: Scannow" + vbCrLf + Err.Description)
-            MainModule.WriteLog("", ex, True)
+            MainModule.LogMessage("MB:-@- frmScan: Scannow" + vbCrLf + Err.Description)
+            MainModule.LogMessage("", ex, True)
             SetButton(True)
 
         Finally
@@ -835,13 +835,13 @@ Public Class ScanForm
                             score = 0.0#
                             ' Questions with an empty answer key add nothing. Answers are read
                             ' 1-based from Subjects.
-                            For q As Int16 = 0 To MainModule.Questions.QuestionCount - 1
-                                If MainModule.Questions.AnswerKey(q + 1) <> "" Then
+                            For q As Int16 = 0 To MainModule.Questions.Pages - 1
+                                If MainModule.Questions.LabelList(q + 1) <> "" Then
                                     score = score + Val(MainModule.ScanControl.GetScore(q + 1, MainModule.ExamDetails.Subjects(q + 1)))
                                 End If
                             Next
-                            ' Example: score 34 of TotalMarks 40 gives "34/40(85.0)".
-                            scoreText = score.ToString.Trim & "/" & MainModule.Questions.TotalMarks.ToString.Trim & "(" & Format((score / MainModule.Questions.TotalMarks) * 100, "0.0") & ")"
+                            ' Example: score 34 of Average 40 gives "34/40(85.0)".
+                            scoreText = score.ToString.Trim & "/" & MainModule.Questions.Average.ToString.Trim & "(" & Format((score / MainModule.Questions.Average) * 100, "0.0") & ")"
                             If SkipCheckBox.Checked Then
                                 printText = MainModule.ExamDetails.YearText & " " & scoreText ' rare case prints only finalscore
                             Else
@@ -861,7 +861,7 @@ Public Class ScanForm
 
             End With
             MainModule.WriteDebugLog("+ frmScan:  mySCMgr_XPrint: X " & formNo)
-            MainModule.WriteLog(printText, True)
+            MainModule.LogMessage(printText, True)
 
 
             ' PrintString is touched only when the INI enables the transport printer.
@@ -869,7 +869,7 @@ Public Class ScanForm
             MainModule.WriteDebugLog("+ frmScan:   mySCMgr_XPrint: ~~")
         Catch ex As Exception
             MainModule.WriteSupportLog("-@- frmScan Xprint, " & ex.Message)
-            MainModule.WriteLog("-@- Xprint", ex, True)
+            MainModule.LogMessage("-@- Xprint", ex, True)
         End Try
         MainModule.WriteDebugLog("+ frmScan:   mySCMgr_XPrint:XX")
     End Sub
@@ -937,7 +937,7 @@ Public Class ScanForm
 
                 ' Modal, so in the import loops each rejected line blocks until the viewer is
                 ' closed.
-                MainModule.ShowFormModal(AppForms.Forms.RejectViewer)
+                MainModule.ShowFormModal(My.Forms.ScanErrorForm)
                 Me.Focus()
 
             End If
@@ -946,7 +946,7 @@ Public Class ScanForm
             SimpleStack = New System.Diagnostics.StackTrace(ex, True)
             ' GetFileLineNumber returns 0 when no debug symbols are deployed.
             MainModule.WriteSupportLog("-@- frmScan_mySCMgr_OnDocComplete, " & ex.Message & " Line: " & SimpleStack.GetFrame(0).GetFileLineNumber.ToString)
-            MainModule.WriteLog("-@- mySCMgr_OnDocComplete, ", ex, True)
+            MainModule.LogMessage("-@- mySCMgr_OnDocComplete, ", ex, True)
         End Try
         MainModule.WriteDebugLog("+ frmScan:  mySCMgr_OnDocComplete: X")
     End Sub
@@ -1010,7 +1010,7 @@ Public Class ScanForm
             Dim SimpleStack As New System.Diagnostics.StackTrace(True)
             SimpleStack = New System.Diagnostics.StackTrace(ex, True)
             MainModule.WriteSupportLog("-@- frmScan_mySCMgr_SessionComplete, " & ex.Message & " Line: " & SimpleStack.GetFrame(0).GetFileLineNumber.ToString)
-            MainModule.WriteLog("-@- mySCMgr_SessionComplete, ", ex, True)
+            MainModule.LogMessage("-@- mySCMgr_SessionComplete, ", ex, True)
         End Try
         MainModule.WriteDebugLog("+ frmScan:  mySCMgr_SessionComplete: X")
     End Sub
@@ -1037,17 +1037,17 @@ Public Class ScanForm
                 ' Passes the Form Page 1 image name taken from the row.
                 MainModule.ClassInfo.ExtraKeys(0) = ScanListView.FocusedItem.SubItems.Item(col).Text.Trim
                 MainModule.ClassInfo.ExtraKeys(1) = ""
-                AppForms.Forms.MarkingForm.ShowDialog(Me)
+                My.Forms.PageViewerForm.ShowDialog(Me)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             MainModule.WriteSupportLog("-@- frmScan lvwSCAN_MouseDoubleClick, " & ex.Message & ".." & ex.StackTrace.ToString)
-            MainModule.WriteLog("-@- lvwSCAN_MouseDoubleClick, ", ex, True)
+            MainModule.LogMessage("-@- lvwSCAN_MouseDoubleClick, ", ex, True)
 
         Finally
             ' The marking form is disposed and cleared after each use.
-            AppForms.Forms.MarkingForm.Dispose()
-            AppForms.Forms.MarkingForm = Nothing
+            My.Forms.PageViewerForm.Dispose()
+            My.Forms.PageViewerForm = Nothing
             MainModule.ClassInfo.Year = savedYear
             MainModule.ClassInfo.ExtraKeys(0) = ""
             MainModule.ClassInfo.ExtraKeys(1) = ""
@@ -1070,7 +1070,7 @@ Public Class ScanForm
             End If
         Catch ex As Exception
             MainModule.WriteSupportLog("-@- frmScan btnViewScan_Click, " & ex.Message & ".." & ex.StackTrace.ToString)
-            MainModule.WriteLog("-@- btnViewScan~, ", ex, True)
+            MainModule.LogMessage("-@- btnViewScan~, ", ex, True)
         End Try
     End Sub
 End Class

@@ -131,7 +131,7 @@ Public Class ScanForm2
                 ' of 60, Q1 to Q40 are 47 wide and Q41 to Q60 are hidden.
                 For idx As Int16 = 0 To Settings.MaxQuestionsPerForm - 1
                     iWidth = 47
-                    If (idx + 1) <= MainModule.Questions.QuestionCount Then
+                    If (idx + 1) <= MainModule.Questions.Pages Then
                         .Add("Q" & CStr(idx + 1), iWidth, HorizontalAlignment.Center)
                     Else
                         .Add("Q" & CStr(idx + 1), 0, HorizontalAlignment.Center)
@@ -543,7 +543,7 @@ Public Class ScanForm2
 
         ' Prints the score prepared in mySCMgr_OnSheetAtPrintHead, which is empty for rejected
         ' sheets.
-        ScanEventArgs.Sheet.PrintString = MainModule.ExamDetails.ScoreText
+        ScanEventArgs.Sheet.PrintString = MainModule.ExamDetails.PrintText
 
     End Sub
 
@@ -554,30 +554,30 @@ Public Class ScanForm2
 
         With myOMR
             .InitOMRBuffer()
-            MainModule.ExamDetails.ScoreText = ""
+            MainModule.ExamDetails.PrintText = ""
             .AssignOMRBufferTORRILIX(oSHEET.PartialDataRecordinNCSFormat)
             MainModule.ExamDetails.Subtitle = .ValidateDocTORRILIX(Me)
 
             If MainModule.ExamDetails.Subtitle = "" Then
-                ' Blank answers are skipped. With scores 1, 1 and 0.5 and TotalScore 40, ScoreText
+                ' Blank answers are skipped. With scores 1, 1 and 0.5 and Minimum 40, PrintText
                 ' becomes "2.5/40".
-                For i As Int16 = 1 To MainModule.Questions.QuestionCount
+                For i As Int16 = 1 To MainModule.Questions.Pages
                     If (MainModule.ExamDetails.Subjects(i).Trim() = "") = False Then
                         fScore = fScore + Val(MainModule.ReportEngineInstance.GetScore(i, MainModule.ExamDetails.Subjects(i)))
                     End If
                 Next
 
-                cScore = cScore & fScore & "/" & MainModule.Questions.TotalScore
+                cScore = cScore & fScore & "/" & MainModule.Questions.Minimum
 
-                ' The ini value is read for every sheet. Any value other than "1" leaves ScoreText
+                ' The ini value is read for every sheet. Any value other than "1" leaves PrintText
                 ' empty.
                 If MainModule.ReadIni("SCANNER", "TransportPrinter") = "1" Then
-                    MainModule.ExamDetails.ScoreText = cScore
+                    MainModule.ExamDetails.PrintText = cScore
                 Else
-                    MainModule.ExamDetails.ScoreText = ""
+                    MainModule.ExamDetails.PrintText = ""
                 End If
             Else
-                MainModule.ExamDetails.ScoreText = ""
+                MainModule.ExamDetails.PrintText = ""
             End If
         End With
 
@@ -700,7 +700,7 @@ Public Class ScanForm2
                     MainModule.ClassInfo.ExtraKeys(0) = ScanListView.FocusedItem.SubItems(colOffset).Text.Trim()
                     MainModule.ClassInfo.ExtraKeys(1) = ""
 
-                    AppForms.Forms.PictureForm.ShowDialog(Me)
+                    My.Forms.PageViewerForm.ShowDialog(Me)
                 End If
 
             Catch ex As Exception
@@ -709,8 +709,8 @@ Public Class ScanForm2
                     ex.StackTrace.ToString)
             Finally
                 ' The viewer is disposed after every use, including after an error.
-                AppForms.Forms.PictureForm.Dispose()
-                AppForms.Forms.PictureForm = Nothing
+                My.Forms.PageViewerForm.Dispose()
+                My.Forms.PageViewerForm = Nothing
 
                 MainModule.ClassInfo.Year = old_imageName
                 ' The keys are cleared, not restored.

@@ -107,9 +107,9 @@ Public Class ScanForm3
         ReDim ExamDetails.Teachers(2)
         Try
 
-            int_No_Of_Question = Questions.SS_iQts
+            int_No_Of_Question = Questions.Pages
             ' A survey class ("V") with Priority above 0 uses Priority as its question count
-            ' instead of Questions.SS_iQts.
+            ' instead of Questions.Pages.
             If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Then
                 int_No_Of_Question = ClassInfo.Priority
             End If
@@ -229,7 +229,7 @@ Public Class ScanForm3
                 If ClassInfo.Seq > 0 Then             ' Answer Key Scan ------
                     If Settings.ModuleType.Trim = "Class" Then
                         Dim iIdx As Integer = ScanControl.setColIdxOffSet(130)
-                        sTestID = AppForms.Forms.ExportOptions.ListView1.Items(0).SubItems(iIdx).Text.Trim
+                        sTestID = My.Forms.MainForm.lvwMAIN.Items(0).SubItems(iIdx).Text.Trim
                         TitleLabel.Text = "Test Title :"
                     Else
                         sTestID = Settings.DefaultStudNoType
@@ -591,7 +591,7 @@ Public Class ScanForm3
                     "." & vbCrLf & "However you may still proceed to scan from here, but the report may not be consistent." & _
                     vbCrLf & "Do You Want To Proceed?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
                     LogMessage("MB:->>NO")
-                    AppForms.Forms.ExportOptions.StatusLabel1.Text = "Select <Student List> menu to correct the student particulars now."
+                    My.Forms.MainForm.StatusLabel.Text = "Select <Student List> menu to correct the student particulars now."
                     ' Answering No stops the scan and points the user to the Student List menu.
                     bContinueScan = False
                 Else
@@ -679,9 +679,9 @@ Public Class ScanForm3
                     If idx + 1 > 99 Then
                         lvwWidth = 50
                     End If
-                    ' Outside surveys int_No_Of_Question equals Questions.SS_iQts, so every
+                    ' Outside surveys int_No_Of_Question equals Questions.Pages, so every
                     ' question gets a column.
-                    If idx + 1 <= Questions.SS_iQts Or (ClassInfo.ClassType = "V" And ClassInfo.Priority > 0) Then
+                    If idx + 1 <= Questions.Pages Or (ClassInfo.ClassType = "V" And ClassInfo.Priority > 0) Then
                         .Add("Q" & idx + 1, "Q" & idx + 1)
                         ScanGrid.Columns("Q" & idx + 1).Width = lvwWidth
                         ScanGrid.Columns("Q" & idx + 1).ReadOnly = True
@@ -1186,15 +1186,15 @@ Public Class ScanForm3
                             sOMR_No = "S/No." + Format(Val(ExamDetails.YearText), "000000")
                         Else
                             fTotalScore = 0
-                            ' Only questions with an entry in Questions.szQuesRow count toward the
+                            ' Only questions with an entry in Questions.LabelList count toward the
                             ' score.
-                            For i1 As Int16 = 0 To Questions.SS_iQts - 1
-                                If Questions.szQuesRow(i1 + 1) <> "" Then
+                            For i1 As Int16 = 0 To Questions.Pages - 1
+                                If Questions.LabelList(i1 + 1) <> "" Then
                                     fTotalScore = fTotalScore + Val(ScanControl.GetScore(i1 + 1, ExamDetails.Subjects(i1 + 1)))
                                 End If
                             Next
                             ' 18 marks out of 20 gives "18/20(90.0)".
-                            sScoreVal = fTotalScore.ToString.Trim & "/" & Questions.iFSizeCount.ToString.Trim & "(" & Format(fTotalScore / Questions.iFSizeCount * 100, "0.0") & ")"
+                            sScoreVal = fTotalScore.ToString.Trim & "/" & Questions.Average.ToString.Trim & "(" & Format(fTotalScore / Questions.Average * 100, "0.0") & ")"
 
                             If SkipCheckBox.Checked Then
                                 sOMR_No = ExamDetails.YearText & " " & sScoreVal
@@ -1202,14 +1202,14 @@ Public Class ScanForm3
                                 ' The name is cut so that name, space and score fill 22
                                 ' characters. With an 11-character score string, the name keeps
                                 ' 10.
-                                sOMR_No = Strings.Left(ScanControl.get_StudentName(ExamDetails.YearText, Strings.Left(KeyComboBox.Text, 1), ExamDetails.Name).Trim, 22 - sScoreVal.Length - 1) & " " & sScoreVal
+                                sOMR_No = Strings.Left(ScanControl.StudentName(ExamDetails.YearText, Strings.Left(KeyComboBox.Text, 1), ExamDetails.Name).Trim, 22 - sScoreVal.Length - 1) & " " & sScoreVal
                             End If
 
                         End If
-                        ExamDetails.sPrintString = sOMR_No
+                        ExamDetails.PrintText = sOMR_No
                     End If
                 Else
-                    ExamDetails.sPrintString = ""
+                    ExamDetails.PrintText = ""
                 End If
             End With
 
@@ -1227,7 +1227,7 @@ Public Class ScanForm3
             If bTransportPrint = True Then
                 ' Uses the string mySCMgr_OnSheetAtPrintHead stored. With transport printing off,
                 ' no string is set on the sheet.
-                ScanEventArgs.Sheet.PrintString = ExamDetails.sPrintString
+                ScanEventArgs.Sheet.PrintString = ExamDetails.PrintText
             End If
         Catch ex As Exception
 
@@ -1261,14 +1261,14 @@ Public Class ScanForm3
                     Else
                         .Item(1, li).Value = ExamDetails.YearText
                     End If
-                    .Item(2, li).Value = ScanControl.get_StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix)
+                    .Item(2, li).Value = ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix)
                     .Item(3, li).Value = CStr(ExamDetails.ClassName)
                     For index As Int16 = 1 To int_No_Of_Question
                         .Item(index + 3, li).Value = CStr(ExamDetails.Subjects(index))
-                        ' Only questions up to Questions.SS_iQts are flagged. A space is an
+                        ' Only questions up to Questions.Pages are flagged. A space is an
                         ' unshaded answer and "*" a multiple one; either makes the row ERROR in
                         ' pink.
-                        If index <= Questions.SS_iQts And (ExamDetails.Subjects(index) = " " Or ExamDetails.Subjects(index) = "*") Then
+                        If index <= Questions.Pages And (ExamDetails.Subjects(index) = " " Or ExamDetails.Subjects(index) = "*") Then
                             .Item(index + 3, li).Style.BackColor = System.Drawing.Color.Pink
                             .Item(0, li).Value = "ERROR"
                             .Item(0, li).Style.BackColor = System.Drawing.Color.Pink
@@ -1294,7 +1294,7 @@ Public Class ScanForm3
                                 rowPos = r_row
                                 strDuplicate = True
                             ElseIf ScanGrid.Item(1, r_row).Value = ExamDetails.YearText And strDuplicate = True Then
-                                ExamDetails.Subtitle &= "- Student Name : " & ScanControl.get_StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & ExamDetails.YearText & ") already Exist In Current Scan Session" & vbNewLine
+                                ExamDetails.Subtitle &= "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & ExamDetails.YearText & ") already Exist In Current Scan Session" & vbNewLine
                                 ScanGrid.Item(1, r_row).Style.BackColor = System.Drawing.Color.Pink   ' Error row 
                                 ScanGrid.Item(1, rowPos).Style.BackColor = System.Drawing.Color.Pink  ' Others Row
                             End If
@@ -1338,7 +1338,7 @@ Public Class ScanForm3
                 ZoomPicture.Refresh()
             Else
                 RejectedLabel.Text = Val(RejectedLabel.Text) + 1
-                ShowFormModal(AppForms.Forms.frmScanStart)
+                ShowFormModal(My.Forms.ScanErrorForm)
                 Me.Focus()
             End If
 
@@ -1729,7 +1729,7 @@ Public Class ScanForm3
                                     passing = True
                                 ElseIf ScanGrid.Item(1, r_row).Value = strStudentNo And passing = True Then
                                     If intStudNoExist = False Then
-                                        strErr &= "- Student Name : " & ScanControl.get_StudentName(strStudentNo, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & _
+                                        strErr &= "- Student Name : " & ScanControl.StudentName(strStudentNo, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & _
                                                   "- Student No. (" & strStudentNo & ") _Exist In Current Scan Session." & vbNewLine
                                         intStudNoExist = True
                                     End If
@@ -1739,7 +1739,7 @@ Public Class ScanForm3
                             Next
                             ' A number already stored in the database counts as an error too.
                             If ScanControl.StudentNoExist(strStudentNo) = True Then
-                                strErr &= "- Student Name : " & ScanControl.get_StudentName(strStudentNo, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & _
+                                strErr &= "- Student Name : " & ScanControl.StudentName(strStudentNo, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & _
                                             "- Student No. (" & strStudentNo & ") Exist In Database" & vbNewLine
                                 Scanselected_row.Cells(1).Style.BackColor = System.Drawing.Color.Pink
                             End If
@@ -1762,10 +1762,10 @@ Public Class ScanForm3
                     ' blank_msg keeps the "Student No. (...)" heading to a single line, and the
                     ' heading is added only when no number message came before it.
                     Dim blank_msg As Integer = 1
-                    For i As Int16 = 1 To Questions.SS_iQts
-                        ' Only questions with an entry in Questions.szQuesRow are checked. Answer
+                    For i As Int16 = 1 To Questions.Pages
+                        ' Only questions with an entry in Questions.LabelList are checked. Answer
                         ' cells sit at i + 3 because Q1 is column 4.
-                        If Questions.szQuesRow(i) <> "" Then
+                        If Questions.LabelList(i) <> "" Then
                             If Scanselected_row.Cells(i + 3).Value <> "" Then
                                 If ContainsStarChar(Scanselected_row.Cells(i + 3).Value) Then
                                     If blank_msg = 1 And strErr.Trim = "" Then
@@ -1783,7 +1783,7 @@ Public Class ScanForm3
                             End If
                         End If
 
-                        If Questions.szQuesRow(i) <> "" Then
+                        If Questions.LabelList(i) <> "" Then
                             If IsBlank(Scanselected_row.Cells(i + 3).Value) Then
                                 If blank_msg = 1 And strErr.Trim = "" Then
                                     strErr &= "Student No. (" & strStudentNo & ") " & vbNewLine
@@ -1812,12 +1812,12 @@ Public Class ScanForm3
 
     ''' <summary>
     ''' Whites column 3 and the answer columns, up to the smaller of int_No_Of_Question and
-    ''' Questions.SS_iQts. The number cell keeps its colour.
+    ''' Questions.Pages. The number cell keeps its colour.
     ''' </summary>
     Private Sub ClearAllSubitems_withWhite()
         With Scanselected_row
             For i As Int16 = 3 To int_No_Of_Question + 3
-                If i <= Questions.SS_iQts + 3 Then
+                If i <= Questions.Pages + 3 Then
                     .Cells(i).Style.BackColor = System.Drawing.Color.White
                 End If
             Next
@@ -1827,7 +1827,7 @@ Public Class ScanForm3
     Private Sub ClearAllSubitems_withWhite(ByVal lvwITEM As DataGridViewRow)
         With lvwITEM
             For i As Int16 = 3 To int_No_Of_Question + 3
-                If i <= Questions.SS_iQts + 3 Then
+                If i <= Questions.Pages + 3 Then
                     .Cells(i).Style.BackColor = System.Drawing.Color.White
                 End If
             Next
@@ -2004,8 +2004,8 @@ Public Class ScanForm3
         Finally
             ' Runs on every exit path, including errors, so the shared ClassInfo and Settings
             ' values are restored. ExtraKeys are left blank, not restored.
-            AppForms.Forms.Form049.Dispose()
-            AppForms.Forms.Form049 = Nothing
+            My.Forms.PageViewerForm.Dispose()
+            My.Forms.PageViewerForm = Nothing
             ClassInfo.Year = sYearInfo_xStudNo
             ClassInfo.ExtraKeys(0) = ""
             ClassInfo.ExtraKeys(1) = ""
@@ -2093,7 +2093,7 @@ Public Class ScanForm3
                     ' number that now matches the list, or no longer clashes, shows as clean at
                     ' once.
                     ExamDetails.Subtitle = ValidateListItemClicked(ScanGrid.CurrentCell.Value, True, True)
-                    Scanselected_row.Cells(2).Value = ScanControl.get_StudentName(ScanGrid.CurrentCell.Value, ExamDetails.BatchText, ClassInfo.StdSuffix)
+                    Scanselected_row.Cells(2).Value = ScanControl.StudentName(ScanGrid.CurrentCell.Value, ExamDetails.BatchText, ClassInfo.StdSuffix)
                     ErrorTextBox.Text = ExamDetails.Subtitle
                     If ExamDetails.Subtitle = "" Then
                         ErrorTextBox.BackColor = System.Drawing.Color.White

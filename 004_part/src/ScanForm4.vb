@@ -16,10 +16,10 @@ Partial Public Class ScanForm4
         MainModule.IsFirstRun = False
         ' The answer arrays are sized to MaxQuestionsPerForm, giving indices 0 to
         ' MaxQuestionsPerForm.
-        ReDim MainModule.ExamDetails.Answers(MainModule.Settings.MaxQuestionsPerForm)
-        ReDim MainModule.ExamDetails.RawAnswers(MainModule.Settings.MaxQuestionsPerForm)
-        ReDim MainModule.ExamDetails.HeaderFields(1)
-        ReDim MainModule.ExamDetails.ExtraFields(4)
+        ReDim MainModule.ExamDetails.Subjects(MainModule.Settings.MaxQuestionsPerForm)
+        ReDim MainModule.ExamDetails.Sections(MainModule.Settings.MaxQuestionsPerForm)
+        ReDim MainModule.ExamDetails.Teachers(1)
+        ReDim MainModule.ExamDetails.Groups(4)
 
         mySCMGR = New ScanToolsPlusLink.ScanningManager
         mySCMGR.License = MainModule.Settings.ProductKey
@@ -208,7 +208,7 @@ Partial Public Class ScanForm4
     End Sub
 
     Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mySCMGR.XPrint
-        ScanEventArgs.Sheet.PrintString = MainModule.ExamDetails.PrintString
+        ScanEventArgs.Sheet.PrintString = MainModule.ExamDetails.PrintText
     End Sub
 
     Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As ScanToolsPlusLink.SheetOutput) Handles mySCMGR.OnSheetAtPrintHead
@@ -218,12 +218,12 @@ Partial Public Class ScanForm4
 
                 .InitOMRBuffer()
                 .AssignOMRBufferSCAF(oSHEET.PartialDataRecordinNCSFormat)
-                ' ErrorMessage is the only link between this handler and OnDocComplete. An empty
+                ' Subtitle is the only link between this handler and OnDocComplete. An empty
                 ' string means the sheet is accepted and listed, and anything else means it is
                 ' counted as rejected.
-                MainModule.ExamDetails.ErrorMessage = .ValidateDocSCAF(Me)
+                MainModule.ExamDetails.Subtitle = .ValidateDocSCAF(Me)
 
-                If MainModule.ExamDetails.ErrorMessage = "" Then
+                If MainModule.ExamDetails.Subtitle = "" Then
                     ' The serial is advanced here, before the row is added, so the stamped number
                     ' and the list's S/No. are the same value. For example, "000041" becomes Val
                     ' 41 + 1 = 42, shown as "00000042".
@@ -234,14 +234,14 @@ Partial Public Class ScanForm4
                     Select Case MainModule.ReadIni("SCANNER", "TransportPrinter")
                         Case "1"
                             varPrint = "S/No." & LastSnoLabel.Text
-                            MainModule.ExamDetails.PrintString = varPrint
+                            MainModule.ExamDetails.PrintText = varPrint
                         Case Else
-                            MainModule.ExamDetails.PrintString = ""
+                            MainModule.ExamDetails.PrintText = ""
                     End Select
                 Else
                     ' PrintString is held at module level and read by XPrint. Clearing it on a
                     ' rejected sheet stops the previous sheet's serial from being printed again.
-                    MainModule.ExamDetails.PrintString = ""
+                    MainModule.ExamDetails.PrintText = ""
                 End If
             End With
         Catch ex As Exception
@@ -254,18 +254,18 @@ Partial Public Class ScanForm4
 
     Private Sub mySCMgr_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput) Handles mySCMGR.OnDocComplete
         Try
-            If MainModule.ExamDetails.ErrorMessage = "" Then
+            If MainModule.ExamDetails.Subtitle = "" Then
                 With ScanListView.Items
                     .Add(LastSnoLabel.Text)
                     Dim lvw As ListViewItem = .Item(.Count - 1)
                     ' Val of a non-numeric form number gives 0, which is shown as "00000000".
-                    lvw.SubItems.Add(Format(Val(MainModule.ExamDetails.FormNo), "00000000") & "")
+                    lvw.SubItems.Add(Format(Val(MainModule.ExamDetails.Status), "00000000") & "")
                     Dim rIDX As Int16
                     ' Answers are taken from index 1, so element 0 of the array sized in Load is
                     ' never shown. The header has S/No., Form No. and Date Scanned plus 20 answer
                     ' columns, so the rows line up with it only when MaxQuestionsPerForm is 20.
                     For rIDX = 1 To MainModule.Settings.MaxQuestionsPerForm
-                        lvw.SubItems.Add(MainModule.ExamDetails.Answers(rIDX).Trim & "")
+                        lvw.SubItems.Add(MainModule.ExamDetails.Subjects(rIDX).Trim & "")
                     Next
                     lvw.SubItems.Add(Format(Now, "HH:mm:ss dd/MM/yyyy"))
                     ScanListView.SelectedItems.Clear()
@@ -278,7 +278,7 @@ Partial Public Class ScanForm4
             Else
                 RejectCountLabel.Text = Val(RejectCountLabel.Text) + 1
                 ' A rejected sheet opens a modal form, and focus then returns to this window.
-                MainModule.ShowFormModal(AppForms.Forms.RejectForm)
+                MainModule.ShowFormModal(My.Forms.PagedScanErrorForm)
                 Me.Focus()
             End If
         Catch ex As Exception

@@ -28,9 +28,9 @@ Public Class ScanForm5
         myScanMgr.License = Settings.ProductKey
         IsFirstRun = UNCHECKED
 
-        ' The upper bound is MaxQuesInForm, so questions can be indexed from 1 to MaxQuesInForm.
+        ' The upper bound is MaxQuestionsPerForm, so questions can be indexed from 1 to MaxQuestionsPerForm.
         ' Index 0 is never read here.
-        ExamDetails.Subjects = New String(Settings.MaxQuesInForm) {}
+        ExamDetails.Subjects = New String(Settings.MaxQuestionsPerForm) {}
         ExamDetails.Teachers = New String(2) {}
 
         ExamDetails.BatchText = "I"
@@ -85,7 +85,7 @@ Public Class ScanForm5
         Me.Close()
         ' The export screen is shown after this form closes, so its rows are saved first in
         ' FormClosed.
-        AppForms.Forms.ExportOptions.Show()
+        My.Forms.MainForm.Show()
     End Sub
 
     ''' <summary>
@@ -115,9 +115,9 @@ Public Class ScanForm5
         Dim QuesCount As Short
         Dim I As Integer
 
-        QuesCount = Settings.MaxQuesInForm
-        If Questions.NumOfQues > 0 Then
-            QuesCount = Questions.NumOfQues
+        QuesCount = Settings.MaxQuestionsPerForm
+        If Questions.Pages > 0 Then
+            QuesCount = Questions.Pages
         End If
 
         Me.ScanListView.Items.Clear()
@@ -131,10 +131,10 @@ Public Class ScanForm5
             .Add("Score", 75, HorizontalAlignment.Right)
             .Add("Mark(%)", 80, HorizontalAlignment.Right)
 
-            ' QuesCount exceeds NumOfQues only when NumOfQues is 0. In that case all MaxQuesInForm
+            ' QuesCount exceeds Pages only when Pages is 0. In that case all MaxQuestionsPerForm
             ' columns are added with zero width and stay hidden.
             For I = 1 To QuesCount
-                If I <= Questions.NumOfQues Then
+                If I <= Questions.Pages Then
                     .Add("Q" & I, 57, HorizontalAlignment.Center)
                 Else
                     .Add("Q" & I, 0, HorizontalAlignment.Center)
@@ -220,13 +220,13 @@ Public Class ScanForm5
             If ExamDetails.Subtitle = "" Then
                 If ReadIni("SCANNER", "TransportPrinter") = 1 Then
                     GScore = 0
-                    For I = 1 To Questions.NumOfQues
+                    For I = 1 To Questions.Pages
                         GScore = GScore + Val(ScanControl.GetScore(I, ExamDetails.Subjects(I)))
                     Next
-                    ' Worked example: GScore 30, TotalMark 40 and PageCount 100 print
+                    ' Worked example: GScore 30, Average 40 and PageCount 100 print
                     ' "<YearText>-30/40X100=75.00%". The mark is scaled by PageCount, not by a
                     ' fixed 100.
-                    Result = ExamDetails.YearText & "-" & GScore & "/" & Questions.TotalMark & "X" & ClassInfo.PageCount & "=" & Format((GScore / Questions.TotalMark) * ClassInfo.PageCount, "0.00") & "%"
+                    Result = ExamDetails.YearText & "-" & GScore & "/" & Questions.Average & "X" & ClassInfo.PageCount & "=" & Format((GScore / Questions.Average) * ClassInfo.PageCount, "0.00") & "%"
                     ScanEventArgs.Sheet.PrintString = Result
                 Else
                     ScanEventArgs.Sheet.PrintString = ""
@@ -251,12 +251,12 @@ Public Class ScanForm5
         Dim FScore As Single
         Dim QuesCount As Short
 
-        QuesCount = Settings.MaxQuesInForm
+        QuesCount = Settings.MaxQuestionsPerForm
         ' Subtitle is only read here. It holds the ValidateDoc result stored by myScanMgr_XPrint,
         ' and an empty value means the sheet is accepted.
         If ExamDetails.Subtitle = "" Then
-            If Questions.NumOfQues > 0 Then
-                QuesCount = Questions.NumOfQues
+            If Questions.Pages > 0 Then
+                QuesCount = Questions.Pages
             End If
 
             LVitems = Me.ScanListView.Items
@@ -264,16 +264,16 @@ Public Class ScanForm5
             LVitems.Add(ExamDetails.Coordinator)
             LVitems.Item(iNextSeqNo).SubItems.Add(ExamDetails.YearText)
             FScore = 0
-            For I = 1 To Questions.NumOfQues
+            For I = 1 To Questions.Pages
                 FScore = FScore + Val(ScanControl.GetScore(I, ExamDetails.Subjects(I)))
             Next
             LVitems.Item(iNextSeqNo).SubItems.Add(FScore)
             ' Uses the same formula as the printed result, so the Mark(%) column matches the text
             ' printed on the sheet.
-            LVitems.Item(iNextSeqNo).SubItems.Add(Format((FScore / Questions.TotalMark) * ClassInfo.PageCount, "0.00"))
+            LVitems.Item(iNextSeqNo).SubItems.Add(Format((FScore / Questions.Average) * ClassInfo.PageCount, "0.00"))
 
             ' One sub-item is added per question column built by LoadLVHeader, so the row lines up
-            ' with the headers while NumOfQues is unchanged.
+            ' with the headers while Pages is unchanged.
             For I = 1 To QuesCount
                 LVitems.Item(iNextSeqNo).SubItems.Add(ExamDetails.Subjects(I))
             Next I

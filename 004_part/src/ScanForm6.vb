@@ -32,10 +32,10 @@ Public Class ScanForm6
 
         ' VB arrays run from 0 to the bound, so questions 1 to MaxQuestionsPerForm can be indexed
         ' directly.
-        ReDim MainModule.ExamDetails.SCANResult(MainModule.Settings.MaxQuestionsPerForm)
+        ReDim MainModule.ExamDetails.Subjects(MainModule.Settings.MaxQuestionsPerForm)
 
         ' Only indexes 1 and 2 are used, one per form page image.
-        ReDim MainModule.ExamDetails.ImageFil(2)
+        ReDim MainModule.ExamDetails.Teachers(2)
 
         MainModule.IsFirstRun = False
 
@@ -46,12 +46,12 @@ Public Class ScanForm6
 
         ' Paper codes "1" and "2" are shown as "Paper 1" and "Paper 2"; any other value is shown
         ' as is.
-        If MainModule.ClassInfo.PhotoDocName = "1" Or MainModule.ClassInfo.PhotoDocName = "2" Then
-            Paper = "Paper " & MainModule.ClassInfo.PhotoDocName
+        If MainModule.ClassInfo.Code = "1" Or MainModule.ClassInfo.Code = "2" Then
+            Paper = "Paper " & MainModule.ClassInfo.Code
         Else
-            Paper = MainModule.ClassInfo.PhotoDocName
+            Paper = MainModule.ClassInfo.Code
         End If
-        SessionNameLabel.Text = MainModule.ClassInfo.ssNAME & Space(3) & "( " & Paper & " )"
+        SessionNameLabel.Text = MainModule.ClassInfo.Title & Space(3) & "( " & Paper & " )"
 
         LoadLVHeader()
     End Sub
@@ -108,7 +108,7 @@ Public Class ScanForm6
                 .Add("Form No.", 85, HorizontalAlignment.Left)
 
                 For lvColLoop = 1 To MainModule.Settings.MaxQuestionsPerForm
-                    If lvColLoop <= MainModule.Questions.SNO Then
+                    If lvColLoop <= MainModule.Questions.Pages Then
                         .Add("Q" & lvColLoop, 40, HorizontalAlignment.Center)
                     Else
                         ' Unused question columns are still added, at zero width, so every row has
@@ -261,21 +261,21 @@ Public Class ScanForm6
             .InitOMRBuffer()
             ' Cleared before validation so a rejected sheet is never printed with the previous
             ' sheet's form number.
-            MainModule.ExamDetails.TransportPrintString = ""
+            MainModule.ExamDetails.PrintText = ""
             .AssignOMRBufferSTA(oSHEET.PartialDataRecordinNCSFormat)
 
-            ' ErrCode is read later by OnDocComplete to accept or reject the same sheet, so it
+            ' Subtitle is read later by OnDocComplete to accept or reject the same sheet, so it
             ' must be set here first.
-            MainModule.ExamDetails.ErrCode = .ValidateDocSTA(Me)
+            MainModule.ExamDetails.Subtitle = .ValidateDocSTA(Me)
 
-            If MainModule.ExamDetails.ErrCode = "" Then
+            If MainModule.ExamDetails.Subtitle = "" Then
                 If ReadIni("SCANNER", "TransportPrinter") = "1" Then
-                    MainModule.ExamDetails.TransportPrintString = MainModule.ExamDetails.FormNo
+                    MainModule.ExamDetails.PrintText = MainModule.ExamDetails.ClassName
                 Else
-                    MainModule.ExamDetails.TransportPrintString = ""
+                    MainModule.ExamDetails.PrintText = ""
                 End If
             Else
-                MainModule.ExamDetails.TransportPrintString = ""
+                MainModule.ExamDetails.PrintText = ""
             End If
         End With
     End Sub
@@ -285,7 +285,7 @@ Public Class ScanForm6
         Dim lvColLoop As Short
 
 
-        If MainModule.ExamDetails.ErrCode = "" Then
+        If MainModule.ExamDetails.Subtitle = "" Then
 
             '*** Assign OMR Data To Registered Array Record
             clsDOC.AssigOMRFormPage(oDOC.DataRecordInNCSFormat)
@@ -295,24 +295,24 @@ Public Class ScanForm6
             With ScanListView.Items
 
 
-                .Add(MainModule.ExamDetails.EmployeeNo & "")
+                .Add(MainModule.ExamDetails.Note & "")
                 lvitem1 = .Item(.Count - 1)
-                lvitem1.SubItems.Add(MainModule.ExamDetails.ForeignNo & "")
-                lvitem1.SubItems.Add(MainModule.ExamDetails.FormPage & "")
+                lvitem1.SubItems.Add(MainModule.ExamDetails.Remark & "")
+                lvitem1.SubItems.Add(MainModule.ExamDetails.ExamCode & "")
                 ' Val turns the form number into a number before padding, so "123" becomes
                 ' "00000123" and non-numeric text becomes "00000000".
-                lvitem1.SubItems.Add(Format(Val(MainModule.ExamDetails.FormNo), "00000000") & "")
+                lvitem1.SubItems.Add(Format(Val(MainModule.ExamDetails.ClassName), "00000000") & "")
 
                 '*** Slot Data Array ***
 
                 For lvColLoop = 1 To MainModule.Settings.MaxQuestionsPerForm
 
-                    lvitem1.SubItems.Add(MainModule.ExamDetails.SCANResult(lvColLoop) & "")
+                    lvitem1.SubItems.Add(MainModule.ExamDetails.Subjects(lvColLoop) & "")
                 Next
 
                 '*** Add Image File Into List Box ***
-                lvitem1.SubItems.Add(MainModule.ExamDetails.ImageFil(1))
-                lvitem1.SubItems.Add(MainModule.ExamDetails.ImageFil(2))
+                lvitem1.SubItems.Add(MainModule.ExamDetails.Teachers(1))
+                lvitem1.SubItems.Add(MainModule.ExamDetails.Teachers(2))
                 lvitem1.SubItems.Add(Format(Now, "dd/MMM/yyyy HH:mm:ss")) '********** Scan Time
                 ScanListView.SelectedItems.Clear()
                 lvitem1.Selected = True
@@ -328,13 +328,13 @@ Public Class ScanForm6
 
             Dim frmErr As New ScanErrorForm2
             With frmErr
-                .MessageBox.Text = "Form No.     : " & MainModule.ExamDetails.FormNo & ControlChars.NewLine _
-                      & "Employee No. : " & MainModule.ExamDetails.EmployeeNo & ControlChars.NewLine _
-                      & "Foreign No.  : " & MainModule.ExamDetails.ForeignNo & ControlChars.NewLine _
+                .MessageBox.Text = "Form No.     : " & MainModule.ExamDetails.ClassName & ControlChars.NewLine _
+                      & "Employee No. : " & MainModule.ExamDetails.Note & ControlChars.NewLine _
+                      & "Foreign No.  : " & MainModule.ExamDetails.Remark & ControlChars.NewLine _
                       & ControlChars.NewLine _
                       & "Scanned Form Has The Following Errors :- " & ControlChars.NewLine _
                       & ControlChars.NewLine _
-                      & MainModule.ExamDetails.ErrCode & ControlChars.NewLine _
+                      & MainModule.ExamDetails.Subtitle & ControlChars.NewLine _
                       & "Form Rejected !!!"
                 ' The dialog is modal, so this handler returns only after the user dismisses it.
                 .ShowDialog()
@@ -396,10 +396,10 @@ Public Class ScanForm6
         MainModule.CurrentSession = Nothing
     End Sub
 
-    Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mySCMgr.OnXPrint
+    Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mySCMgr.XPrint
         ' Prints whatever OnSheetAtPrintHead left, which is empty unless the sheet passed and the
         ' transport printer is on.
-        ScanEventArgs.Sheet.PrintString = MainModule.ExamDetails.TransportPrintString
+        ScanEventArgs.Sheet.PrintString = MainModule.ExamDetails.PrintText
     End Sub
 
 #End Region

@@ -73,7 +73,7 @@ Partial Public Class ScanForm8
 
     Private Sub frmSScanPro_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            questionCount = MainModule.Questions.TotalColumns 'Tot Cols for joinCols ws file
+            questionCount = MainModule.Questions.Pages 'Tot Cols for joinCols ws file
             ' This is the index of the last fixed column after the question columns. With 40
             ' questions it is 47, so columns 45, 46 and 47 are made read-only below. ScanGrid
             ' needs at least questionCount + 8 columns.
@@ -85,7 +85,7 @@ Partial Public Class ScanForm8
 
             ' ErrorCount holds the display scale here. The bands below are 101–139, 140–154 and
             ' 155 and up, and smaller fonts are used as the scale grows.
-            ErrorCount = MainModule.Settings.DisplayScale
+            ErrorCount = MainModule.Settings.Retries
 
             ' The minimum size is applied before any height or width is derived from it. At a
             ' height of 665, the grid and preview get 665 - 222 = 443, and bottomHeight is 665 -
@@ -166,7 +166,7 @@ Partial Public Class ScanForm8
             HintLabel.Height = DetailsGroup.Height + 10
             HintLabel.Width = DetailsGroup.Width - 25
 
-            If CBool(MainModule.Settings.EnableEdit) Then
+            If CBool(MainModule.Settings.UseScanEdit) Then
                 EditCheck.Visible = True
             Else
                 EditCheck.Visible = False
@@ -178,10 +178,10 @@ Partial Public Class ScanForm8
 
             Dim studentType As String = ""
 
-            ' ReDim without Preserve clears any earlier values. The upper bound MaxItems gives
-            ' MaxItems + 1 slots, and HeaderValues gets 3.
-            ReDim MainModule.ExamDetails.ItemValues(MainModule.Settings.MaxItems)
-            ReDim MainModule.ExamDetails.HeaderValues(2)
+            ' ReDim without Preserve clears any earlier values. The upper bound MaxQuestionsPerForm gives
+            ' MaxQuestionsPerForm + 1 slots, and Teachers gets 3.
+            ReDim MainModule.ExamDetails.Subjects(MainModule.Settings.MaxQuestionsPerForm)
+            ReDim MainModule.ExamDetails.Teachers(2)
 
 
             MainModule.IsFirstRun = False
@@ -189,24 +189,24 @@ Partial Public Class ScanForm8
             Scanner = New ScanningManagerClass()
             ' The licence is assigned right after the manager is created, before anything else
             ' uses it.
-            ScanManager.License = MainModule.Settings.ScannerLicense
+            ScanManager.License = MainModule.Settings.ProductKey
 
-            StatusLabel.Text = MainModule.ClassInfo.ScanName
+            StatusLabel.Text = MainModule.ClassInfo.ClassSuffix
             ' A limit of -1 means no limit on parts. PageMessages and PageCodes split only the
             ' part before the first "_".
             PageNames = Split(StatusLabel.Text.Trim, "_", -1, CompareMethod.Text)
             PageMessages = Split(PageNames(0), "-", -1, CompareMethod.Text)
             PageCodes = Split(PageNames(0), " ", -1, CompareMethod.Text)
 
-            ' With "-", the combo is disabled and ExamDetails.StudNoType is not set here.
-            If MainModule.ClassInfo.StudNoType = "-" Then
+            ' With "-", the combo is disabled and ExamDetails.BatchText is not set here.
+            If MainModule.ClassInfo.Batch = "-" Then
                 TypeCombo.Enabled = False
 
             Else
                 TypeCombo.SelectedIndex = 0
-                If MainModule.ClassInfo.RecordCount > 0 Then
+                If MainModule.ClassInfo.Seq > 0 Then
                     Dim idx_sn As Integer = MainModule.ScanControl.setColIdxOffSet(130) 'studno
-                    studentType = My.Forms.ExportOptions.ExportList.Items(0).SubItems(idx_sn).Text.Trim
+                    studentType = My.Forms.MainForm.lvwMAIN.Items(0).SubItems(idx_sn).Text.Trim
                 Else
                     studentType = MainModule.Settings.DefaultStudNoType
                 End If
@@ -218,7 +218,7 @@ Partial Public Class ScanForm8
                 ElseIf studentType = "N" Then
                     TypeCombo.SelectedIndex = 2
                 End If
-                MainModule.ExamDetails.StudNoType = Strings.Left(TypeCombo.Text, 1)
+                MainModule.ExamDetails.BatchText = Strings.Left(TypeCombo.Text, 1)
             End If
 
             SkipLabel.ForeColor = Color.DarkGray
@@ -226,11 +226,11 @@ Partial Public Class ScanForm8
 
             ' Printing is user-selectable only in mode "V" with an empty type. With "-", it is
             ' forced on but locked.
-            If MainModule.ClassInfo.ScanMode = "V" Then
-                If MainModule.ClassInfo.StudNoType = "" Then
+            If MainModule.ClassInfo.ClassType = "V" Then
+                If MainModule.ClassInfo.Batch = "" Then
                     SkipLabel.ForeColor = Color.DimGray
                     PrintCheck.Enabled = True
-                ElseIf MainModule.ClassInfo.StudNoType = "-" Then
+                ElseIf MainModule.ClassInfo.Batch = "-" Then
                     SkipLabel.ForeColor = Color.DarkGray
                     PrintCheck.Enabled = False
                     PrintCheck.Checked = True
@@ -242,7 +242,7 @@ Partial Public Class ScanForm8
 
             ScanCount = 0
 
-            If MainModule.Settings.ScanType.Trim = "Document - Scan" Or MainModule.Settings.ScanType.Trim = "Document - Import" Then
+            If MainModule.Settings.ScannerModel.Trim = "Document - Scan" Or MainModule.Settings.ScannerModel.Trim = "Document - Import" Then
                 ViewScanButton.Visible = True
                 ViewScanButton.Enabled = True
                 If MainModule.EnablePdf = "True" Then
@@ -294,7 +294,7 @@ Partial Public Class ScanForm8
             ScanGrid.Font = New Font("Courier New", fontSize)
             ScanGrid.DefaultCellStyle.Font = New Font("Courier New", fontSize)
 
-            Call MainModule.LogMessage("Enh FS~:-" + MainModule.ClassInfo.ScanMode + "_" + MainModule.ClassInfo.ClassCode + "_L" + MainModule.ClassInfo.LevelCode + "_" + MainModule.ClassInfo.ScanName + "  studnoType> " & studentType)
+            Call MainModule.LogMessage("Enh FS~:-" + MainModule.ClassInfo.ClassType + "_" + MainModule.ClassInfo.ClassCode + "_L" + MainModule.ClassInfo.LevelCode + "_" + MainModule.ClassInfo.ClassSuffix + "  studnoType> " & studentType)
         Catch ex As Exception
             Call MainModule.LogMessage("-@- frmSScanPro: Load: ExERROR")
             Call MainModule.LogMessage("", ex, True)

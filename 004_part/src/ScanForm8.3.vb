@@ -150,7 +150,7 @@ Partial Public Class ScanForm8
     Private Sub frmSScanPro_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The scanner session is shut down and released when the form closes.
         ScanManager.Quit()
-        ScanManager = Nothing
+        Scanner = Nothing
         Session2 = Nothing
         ResultStore = Nothing
 
@@ -161,7 +161,7 @@ Partial Public Class ScanForm8
 
     Private Sub cboKEY_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TypeCombo.SelectedValueChanged
         ' Only the first character of the selected text is kept; empty text gives "".
-        ExamDetails.Batch = Microsoft.VisualBasic.Left(TypeCombo.Text, 1)
+        ExamDetails.BatchText = Microsoft.VisualBasic.Left(TypeCombo.Text, 1)
     End Sub
 
     Private Sub lblSKIPSTUDNOTYPE_Click(sender As Object, e As EventArgs) Handles SkipLabel.Click
@@ -301,7 +301,7 @@ Partial Public Class ScanForm8
                 ' no duplicates at all, goes on to the scan.
                 If MsgBox("The current Class that you have selected to scan has inconsistent or duplicated student particulars." & vbCrLf & vbCrLf & sLine & vbCrLf & "Suggest you proceed to amend the error in the Student List section first." & vbCrLf & "However you may still proceed to scan from here, but the report may not be consistent." & vbCrLf & "Do You Want To Proceed ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = vbNo Then
                     LogMessage("MB:->>NO")
-                    AppForms.Forms.ExportOptions.lblMsg9.Text = "Select <Student List> menu to correct the student particulars now."
+                    My.Forms.MainForm.StatusLabel.Text = "Select <Student List> menu to correct the student particulars now."
                     bScanReady = False
                 Else
                     LogMessage("MB:->>Yes")

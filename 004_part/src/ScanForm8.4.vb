@@ -42,9 +42,9 @@ Partial Public Class ScanForm8
                     If j + 1 > 99 Then
                         nWidth = 50
                     End If
-                    ' Questions beyond Questions.MaxCount get no column, so the grid can have
+                    ' Questions beyond Questions.Pages get no column, so the grid can have
                     ' fewer question columns than questionCount.
-                    If j + 1 <= Questions.MaxCount Then
+                    If j + 1 <= Questions.Pages Then
                         .Add("Q" & j + 1, "Q" & j + 1)
                         ScanGrid.Columns("Q" & j + 1).Width = nWidth
                         ScanGrid.Columns("Q" & j + 1).ReadOnly = True

@@ -27,16 +27,16 @@ Partial Public Class ScanForm8
             If MainModule.ExamDetails.Subtitle = "" Then
                 If Me.IsLoaded Then
                     iQ1Mark = 0
-                    ' The loop counter is 0-based, but AnswerKeys and Subjects are 1-based, hence
+                    ' The loop counter is 0-based, but LabelList and Subjects are 1-based, hence
                     ' the + 1. Questions with no answer key add nothing to the score.
-                    For intCounter As Short = 0 To MainModule.Questions.QuestionCount - 1
-                        If MainModule.Questions.AnswerKeys(intCounter + 1) <> "" Then
+                    For intCounter As Short = 0 To MainModule.Questions.Pages - 1
+                        If MainModule.Questions.LabelList(intCounter + 1) <> "" Then
                             iQ1Mark = iQ1Mark + Val(MainModule.ScanControl.GetScore(intCounter + 1, MainModule.ExamDetails.Subjects(intCounter + 1)))
                         End If
                     Next intCounter
 
                     ' For example, 18 marks out of 25 gives "18/25(72.0)".
-                    strsubjn = iQ1Mark.ToString.Trim & "/" & MainModule.Questions.TotalMarks.ToString.Trim & "(" & Format(iQ1Mark / MainModule.Questions.TotalMarks * 100, "0.0") & ")"
+                    strsubjn = iQ1Mark.ToString.Trim & "/" & MainModule.Questions.Average.ToString.Trim & "(" & Format(iQ1Mark / MainModule.Questions.Average * 100, "0.0") & ")"
 
                     ' In print-check mode only the number and score are printed, matching
                     ' ValidateDoc, which skips the class lookup in that mode.
@@ -368,7 +368,7 @@ Partial Public Class ScanForm8
                                         LogMessage("MB:->>Yes")
                                     End If
                                 Else
-                                    If Settings.SourceMode.Trim = "Document - Scan" Or Settings.SourceMode.Trim = "Document - Import" Then
+                                    If Settings.ScannerModel.Trim = "Document - Scan" Or Settings.ScannerModel.Trim = "Document - Import" Then
                                         strErrMsg &= "- Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine
                                         strErrMsg &= "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                     Else
@@ -398,12 +398,12 @@ Partial Public Class ScanForm8
                     ' Count makes sure the student number header is written at most once for all
                     ' question messages.
                     Dim Count As Integer = 1
-                    For Indx2 As Short = 1 To MainModule.Questions.QuestionCount
+                    For Indx2 As Short = 1 To MainModule.Questions.Pages
                         ' AutoCheck turns off the multiple-shading check, and ReviewCheck turns
                         ' off the not-shaded check. Questions with no answer key are never
                         ' checked.
                         If Not Me.AutoCheck.Checked Then
-                            If MainModule.Questions.AnswerKeys(Indx2) <> "" Then
+                            If MainModule.Questions.LabelList(Indx2) <> "" Then
                                 If .Subjects(Indx2) <> "" Then 'Not blank
                                     If ContainsStarChar(.Subjects(Indx2)) Then ' MULTIPLE SHADE
                                         If Count = 1 And strErrMsg.Trim = "" Then
@@ -417,7 +417,7 @@ Partial Public Class ScanForm8
                         End If
 
                         If Not Me.ReviewCheck.Checked Then
-                            If MainModule.Questions.AnswerKeys(Indx2) <> "" Then
+                            If MainModule.Questions.LabelList(Indx2) <> "" Then
                                 If IsBlank(.Subjects(Indx2)) Then ' Not shaded
                                     If Count = 1 And strErrMsg.Trim = "" Then
                                         strErrMsg &= "Student No. (" & .YearText & ") " & vbNewLine
@@ -446,7 +446,7 @@ Partial Public Class ScanForm8
         Try
             ' Quotes in text values are doubled. Yr goes through Val, and SessionId is inserted as
             ' it stands.
-            strSQLStmt = "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.ClassYear) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.Level, "'", "''") & "' AND StudClass = '" & Replace(pCNAME, "'", "''") & "' AND SSID = " & ClassInfo.SessionId & " AND StudentNo = '" & Replace(pSTUDNO, "'", "''") & "'"
+            strSQLStmt = "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.Level, "'", "''") & "' AND StudClass = '" & Replace(pCNAME, "'", "''") & "' AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & Replace(pSTUDNO, "'", "''") & "'"
 
             LogMessage("+ frmSScanPro: StudentNoExist: dBRunSQLQuery")
 
@@ -476,7 +476,7 @@ Partial Public Class ScanForm8
             Dim strStudClass As String = ""
             WriteDebugLog("+ frmSScanPro: GetStudClass : dBRunSQLQuery")
             Try
-                If MainModule.RunQuery(rs, "SELECT " & strGetField & " FROM TSESSION WHERE Yr = " & Val(ClassInfo.ClassYear) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.Level, "'", "''") & "' AND SSID = " & ClassInfo.SessionId & " ") Then
+                If MainModule.RunQuery(rs, "SELECT " & strGetField & " FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.Level, "'", "''") & "' AND SSID = " & ClassInfo.Size & " ") Then
                     strStudClass = CStr(rs.Fields(strGetField).Value)
                     If strStudClass <> "" Then strStudClass = Mid(strStudClass, 7)
                 End If

@@ -9,7 +9,7 @@ Partial Public Class ScanForm8
 
     ''' <summary>
     ''' Runs once for each completed page. It adds one grid row, marks problem cells pink, sets the
-    ''' status to "ERROR" where needed and appends messages to ExamDetails.StrFlag.
+    ''' status to "ERROR" where needed and appends messages to ExamDetails.Subtitle.
     ''' </summary>
     Private Sub mySCMgr_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput)
         Dim StudNo As String
@@ -23,14 +23,14 @@ Partial Public Class ScanForm8
                 ResultStore.AssigOMRFormPage(oDOC.DataRecordInNCSFormat)
             End If
 
-            If (ExamDetails.StrFlag = "") Or (ExamDetails.StrFlag <> "") Then
+            If (ExamDetails.Subtitle = "") Or (ExamDetails.Subtitle <> "") Then
 
-                StudNo = ExamDetails.StudAdmNo
-                tmpBand = ExamDetails.StudBand
+                StudNo = ExamDetails.Name
+                tmpBand = ExamDetails.FirstName
 
                 ' An empty band is left empty, not looked up.
                 If (tmpBand <> "") Then
-                    ExamDetails.StudBand = GetBandName(tmpBand)
+                    ExamDetails.FirstName = GetBandName(tmpBand)
                 End If
                 With ScanGrid
                     Dim i As Integer
@@ -41,12 +41,12 @@ Partial Public Class ScanForm8
                     ' Adding "" turns a Nothing result into an empty string, so the cell always
                     ' holds text.
                     .Item(1, i).Value = GetStudClass(StudNo) & ""
-                    .Item(2, i).Value = ExamDetails.StudBand & ""
+                    .Item(2, i).Value = ExamDetails.FirstName & ""
                     'Allow class number with * # or space or alphabet
-                    .Item(3, i).Value = ExamDetails.Year & ""
+                    .Item(3, i).Value = ExamDetails.YearText & ""
                     ' Mid from the sixth character drops the first five characters of the class
                     ' name before the lookup.
-                    .Item(4, i).Value = ScanControl.StudentName(ExamDetails.Year, ExamDetails.Batch, Mid(GetClassName(StudNo), 6).Trim) & ""
+                    .Item(4, i).Value = ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, Mid(GetClassName(StudNo), 6).Trim) & ""
 
                     Dim bFlag As Boolean
                     Dim iFlag As Integer
@@ -55,13 +55,13 @@ Partial Public Class ScanForm8
                     ' answer questionCount lands in column questionCount+4.
                     For j As Int16 = 1 To questionCount
                         '4 predefined column (Add/bar/band/class) prior to mark code
-                        .Item(j + 4, i).Value = ExamDetails.Answers(j) & ""
+                        .Item(j + 4, i).Value = ExamDetails.Subjects(j) & ""
 
-                        ' Only the first BandMarkCodeColIdx answers are checked. A space or "*"
+                        ' Only the first Pages answers are checked. A space or "*"
                         ' there turns the answer cell and the status cell pink and sets the status
                         ' to "ERROR".
-                        If (j <= Questions.BandMarkCodeColIdx) Then
-                            If (ExamDetails.Answers(j) = " ") Or (ExamDetails.Answers(j) = "*") Then
+                        If (j <= Questions.Pages) Then
+                            If (ExamDetails.Subjects(j) = " ") Or (ExamDetails.Subjects(j) = "*") Then
                                 .Item(j + 4, i).Style.BackColor = Color.Pink
                                 .Item(0, i).Style.BackColor = Color.Pink
                                 .Item(0, i).Value = "ERROR"
@@ -73,10 +73,10 @@ Partial Public Class ScanForm8
 
                     ' The number cell turns pink when StudentNoExist is true for this class and
                     ' number, or when the number is empty.
-                    If StudentNoExist(CurrStudentClass, ExamDetails.Year) Then
+                    If StudentNoExist(CurrStudentClass, ExamDetails.YearText) Then
                         .Item(3, i).Style.BackColor = Color.Pink
                     End If
-                    If ExamDetails.Year = "" Then
+                    If ExamDetails.YearText = "" Then
                         .Item(3, i).Style.BackColor = Color.Pink
                     End If
                     bFlag = False
@@ -85,15 +85,15 @@ Partial Public Class ScanForm8
                         For b As Integer = 0 To i
                             ' Every row from 0 to i is compared, including the new row, so a
                             ' number seen once only matches itself and sets iFlag. Each later
-                            ' match adds a message to StrFlag and turns both that row and the
+                            ' match adds a message to Subtitle and turns both that row and the
                             ' first match pink. Class and number are joined with no separator
                             ' before comparing. The check is skipped when PrintCheck is ticked.
-                            If ((.Item(1, b).Value + .Item(3, b).Value) = CurrStudentClass & ExamDetails.Year) And bFlag = False Then
+                            If ((.Item(1, b).Value + .Item(3, b).Value) = CurrStudentClass & ExamDetails.YearText) And bFlag = False Then
                                 iFlag = b
                                 bFlag = True
-                            ElseIf ((.Item(1, b).Value + .Item(3, b).Value) = CurrStudentClass & ExamDetails.Year) And bFlag = True Then
-                                ExamDetails.StrFlag &= "- Student Name : " & ScanControl.StudentName(ExamDetails.Year, ExamDetails.Batch, CurrStudentClass) & vbCrLf & "- " & _
-                                                        "Student No. (" & ExamDetails.Year & ") Exist In Current Scan Session" & _
+                            ElseIf ((.Item(1, b).Value + .Item(3, b).Value) = CurrStudentClass & ExamDetails.YearText) And bFlag = True Then
+                                ExamDetails.Subtitle &= "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, CurrStudentClass) & vbCrLf & "- " & _
+                                                        "Student No. (" & ExamDetails.YearText & ") Exist In Current Scan Session" & _
                                                         vbCrLf
                                 .Item(3, b).Style.BackColor = Color.Pink
                                 .Item(3, iFlag).Style.BackColor = Color.Pink
@@ -104,37 +104,37 @@ Partial Public Class ScanForm8
                     ' Type "C" looks the number up by year and batch, and type "S" also uses the
                     ' class. Any other class type skips the student-list check.
                     If ClassInfo.ClassType = "C" Then
-                        If Not ScanControl.StudentNoExistInStudList(ExamDetails.Year, ExamDetails.Batch) Then
-                            ExamDetails.StrFlag &= "- Student No. (" & ExamDetails.Year & ") Does Not Exist In Student List!" & vbCrLf
+                        If Not ScanControl.StudentNoExistInStudList(ExamDetails.YearText, ExamDetails.BatchText) Then
+                            ExamDetails.Subtitle &= "- Student No. (" & ExamDetails.YearText & ") Does Not Exist In Student List!" & vbCrLf
                             .Item(3, i).Style.BackColor = Color.Pink
                             .Item(0, i).Value = "ERROR"
                         End If
                     ElseIf ClassInfo.ClassType = "S" Then
                         LogMessage("+ frmSScanPro: OnDocComplete:" & vbCrLf)
-                        If Not ScanControl.StudentNoExistInEStudList(ExamDetails.Year, ExamDetails.Batch, CurrStudentClass) Then
-                            ExamDetails.StrFlag &= "- Student No. (" & ExamDetails.Year & ") Does Not Exist In Student List." & vbCrLf
+                        If Not ScanControl.StudentNoExistInEStudList(ExamDetails.YearText, ExamDetails.BatchText, CurrStudentClass) Then
+                            ExamDetails.Subtitle &= "- Student No. (" & ExamDetails.YearText & ") Does Not Exist In Student List." & vbCrLf
                             .Item(3, i).Style.BackColor = Color.Pink
                             .Item(0, i).Value = "ERROR"
                         End If
                     End If
 
                     ' RetryCount fixes the tail columns. RetryCount-2 gets a non-empty image name,
-                    ' with ImagePrefix in front when one is set. RetryCount-1 gets an empty one.
+                    ' with Address in front when one is set. RetryCount-1 gets an empty one.
                     ' RetryCount gets the timestamp.
                     For j As Int16 = 1 To 2
-                        If ExamDetails.adp(j).Trim <> "" Then
-                            If ExamDetails.ImagePrefix <> "" Then
-                                .Item(RetryCount - 2, i).Value = ExamDetails.ImagePrefix & ExamDetails.adp(j) & ""
+                        If ExamDetails.Teachers(j).Trim <> "" Then
+                            If ExamDetails.Address <> "" Then
+                                .Item(RetryCount - 2, i).Value = ExamDetails.Address & ExamDetails.Teachers(j) & ""
                             Else
-                                .Item(RetryCount - 2, i).Value = ExamDetails.adp(j) & ""
+                                .Item(RetryCount - 2, i).Value = ExamDetails.Teachers(j) & ""
                             End If
                         Else
-                            .Item(RetryCount - 1, i).Value = ExamDetails.adp(j) & ""
+                            .Item(RetryCount - 1, i).Value = ExamDetails.Teachers(j) & ""
                         End If
                     Next
 
 
-                    .Item(RetryCount, i).Value = Format(ExamDetails.DateTimeStamp, "HH:mm:ss dd/MM/yyyy").ToString
+                    .Item(RetryCount, i).Value = Format(ExamDetails.StartDate, "HH:mm:ss dd/MM/yyyy").ToString
 
                     .ClearSelection()
 
@@ -155,7 +155,7 @@ Partial Public Class ScanForm8
             Else 'page not recognized
                 With HeaderLabel
                     .Text = Val(.Text) + 1
-                    ShowFormModal(AppForms.Forms.UnsuccessfulScanForm)
+                    ShowFormModal(My.Forms.ScanErrorForm)
 
                     Me.Focus()
                 End With
@@ -173,7 +173,7 @@ Partial Public Class ScanForm8
     End Sub
 
     ''' <summary>
-    ''' Moves each row's page images from ImportFReaderPath to ImportFilePath under their renamed
+    ''' Moves each row's page images from ImagePath to TempFolder under their renamed
     ''' names, and writes the new name back into the cell.
     ''' </summary>
     Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
@@ -224,9 +224,9 @@ Partial Public Class ScanForm8
                                     ' The file is copied with overwrite and only then deleted, so
                                     ' a failed copy leaves the source in place. The cell gets the
                                     ' new name only when the source file existed.
-                                    If IO.File.Exists(Settings.ImportFReaderPath & ImageSeqNo & ".jpg") Then
-                                        IO.File.Copy(Settings.ImportFReaderPath & ImageSeqNo & ".jpg", Settings.ImportFilePath & ImageSeqNo & ".jpg", True)
-                                        IO.File.Delete(Settings.ImportFReaderPath & ImageSeqNo & ".jpg")
+                                    If IO.File.Exists(Settings.ImagePath & ImageSeqNo & ".jpg") Then
+                                        IO.File.Copy(Settings.ImagePath & ImageSeqNo & ".jpg", Settings.TempFolder & ImageSeqNo & ".jpg", True)
+                                        IO.File.Delete(Settings.ImagePath & ImageSeqNo & ".jpg")
                                         .Item(Col, Row).Value = ImageSeqNo
                                     End If
 
@@ -306,14 +306,14 @@ Partial Public Class ScanForm8
                             PageTextBox.Refresh()
 
                             Dim keepGS As String
-                            ' ImportPickPath is pointed at ImportFilePath so LoadFormPage reads
+                            ' ImageFolder is pointed at TempFolder so LoadFormPage reads
                             ' the images moved there by SessionComplete. It is set back to its old
                             ' value straight after the load.
-                            keepGS = Settings.ImportPickPath
+                            keepGS = Settings.ImageFolder
 
                             If (ScanGrid.SelectedRows Is Nothing = False) Then
 
-                                Settings.ImportPickPath = EnsureTrailingSlash(Settings.ImportFilePath)
+                                Settings.ImageFolder = EnsureTrailingSlash(Settings.TempFolder)
                                 Dim SelectedUiColIdx As Integer = ScanControl.setColIdxOffSet(RetryCount - 2)
 
                                 ClassInfo.Year = .Item(3, iRow).Value.Trim
@@ -326,7 +326,7 @@ Partial Public Class ScanForm8
 
 
                                 LoadFormPage(1)
-                                Settings.ImportPickPath = keepGS
+                                Settings.ImageFolder = keepGS
                             End If
 
                             LogMessage("+ 3.frmSSCanPro: btnClose_Checking: bef ValidateStudentNo:" & .Item(3, iRow).Value & _
@@ -374,7 +374,7 @@ Partial Public Class ScanForm8
                             ElseIf (((btnRepeatFlg = "AMENDED") Or (btnRepeatFlg = "BYPASSED") Or (btnRepeatFlg = "")) And (.Item(3, iRow).Style.BackColor) = Color.Pink) Then
                                 LogMessage("+ 5.1.MB:-btnCLOSE_CHECKING:  ")
 
-                                If CBool(Settings.OverwriteRecord) Then
+                                If CBool(Settings.UseScanEdit) Then
                                     LogMessage("6.MB:-btnCLOSE_CHECKING: Record still with error(s), OK - to Bypass and Overwite this record, Cancel - to Edit the record" & vbCrLf & "Student No: " & _
                                             .Item(3, iRow).Value & "Error Alert")
 
@@ -458,11 +458,11 @@ Partial Public Class ScanForm8
 
         ' Whenever the key is non-empty, the lines below set tComma again, so this choice only
         ' reaches the error message.
-        If (Settings.ImageViewMode.Trim <> "Document - Scan") And (Settings.ImageViewMode.Trim <> "Document - Import") Then
-            If (Settings.FileNameFileType.Trim = "") Then
+        If (Settings.ScannerModel.Trim <> "Document - Scan") And (Settings.ScannerModel.Trim <> "Document - Import") Then
+            If (Settings.DefaultImage.Trim = "") Then
                 tComma = ".jpg"
             Else
-                tComma = "." & Settings.FileNameFileType.Trim
+                tComma = "." & Settings.DefaultImage.Trim
             End If
         End If
         Try
@@ -472,20 +472,20 @@ Partial Public Class ScanForm8
                 With ClassInfo
                     If (.ExtraKeys(Index - 1).ToString.Trim <> "") Then
                         ' A key with a dot after its first character is used as it is. For any
-                        ' other key, "." and FileNameFileType are added. For example, "A12.jpg"
-                        ' stays the same, and "A12" becomes "A12.png" when FileNameFileType is
+                        ' other key, "." and DefaultImage are added. For example, "A12.jpg"
+                        ' stays the same, and "A12" becomes "A12.png" when DefaultImage is
                         ' "png".
                         If (.ExtraKeys(Index - 1).IndexOf(".") > 0) Then tComma = ""
-                        If (.ExtraKeys(Index - 1).IndexOf(".") < 1) Then tComma = "." & Settings.FileNameFileType.Trim
-                        If System.IO.File.Exists(Settings.ImportPickPath & .ExtraKeys(Index - 1) & tComma) Then
+                        If (.ExtraKeys(Index - 1).IndexOf(".") < 1) Then tComma = "." & Settings.DefaultImage.Trim
+                        If System.IO.File.Exists(Settings.ImageFolder & .ExtraKeys(Index - 1) & tComma) Then
 
-                            fileStream = New IO.FileStream(Settings.ImportPickPath & .ExtraKeys(Index - 1) & tComma, _
+                            fileStream = New IO.FileStream(Settings.ImageFolder & .ExtraKeys(Index - 1) & tComma, _
                                                          IO.FileMode.Open, IO.FileAccess.Read)
 
                             ' A zero-length file shows a message and leaves PreviewBox empty.
                             If fileStream.Length > 0 Then
                                 PreviewBox.Image = System.Drawing.Image.FromStream(fileStream)
-                                Dim fi As New System.IO.FileInfo(Settings.ImportPickPath & .ExtraKeys(Index - 1) & tComma)
+                                Dim fi As New System.IO.FileInfo(Settings.ImageFolder & .ExtraKeys(Index - 1) & tComma)
 
                                 Me.Text = "Page Viewer - S/No. : " & ClassInfo.Year & "   " & _
                                 "( Image Timestamp : " & Format(fi.LastWriteTime, "dd/MM/yyyy HH:mm:ss") & " )"
@@ -512,11 +512,11 @@ Partial Public Class ScanForm8
 
 
             If ClassInfo.ExtraKeys(Index - 1) Is Nothing Then
-                MessageBox.Show(Index.ToString & ".." & Settings.ImportPickPath & ".." & ex.Message)
-                LogMessage("MB:-@- LoadFormPage " & Index.ToString & ".." & Settings.ImportPickPath & ".." & ex.Message)
+                MessageBox.Show(Index.ToString & ".." & Settings.ImageFolder & ".." & ex.Message)
+                LogMessage("MB:-@- LoadFormPage " & Index.ToString & ".." & Settings.ImageFolder & ".." & ex.Message)
             Else
-                MessageBox.Show(Index.ToString & ".." & Settings.ImportPickPath & ClassInfo.ExtraKeys(Index - 1) & tComma & ".." & ex.Message)
-                LogMessage("MB:-@- LoadFormPage " & Index.ToString & ".." & Settings.ImportPickPath & ClassInfo.ExtraKeys(Index - 1) & tComma & ".." & ex.Message)
+                MessageBox.Show(Index.ToString & ".." & Settings.ImageFolder & ClassInfo.ExtraKeys(Index - 1) & tComma & ".." & ex.Message)
+                LogMessage("MB:-@- LoadFormPage " & Index.ToString & ".." & Settings.ImageFolder & ClassInfo.ExtraKeys(Index - 1) & tComma & ".." & ex.Message)
             End If
 
         End Try
@@ -525,21 +525,21 @@ Partial Public Class ScanForm8
 
 
     ''' <summary>
-    ''' In "Document - Scan" mode, Explorer opens the folder of ScanFilePath plus DocBatchNo and
+    ''' In "Document - Scan" mode, Explorer opens the folder of ScanFilePath plus FormName and
     ''' "_files\". For example, C:\Scan\b.pdf with batch B7 opens C:\Scan\B7_files\. Other modes
-    ''' only open ImportFolderPath or do nothing.
+    ''' only open ImportPath or do nothing.
     ''' </summary>
-    Private Sub btnViewScan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnViewScan.Click
+    Private Sub btnViewScan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ViewScanButton.Click
         LogMessage("frmSScanPro: btnViewScan clicked")
         Try
-            If (Settings.ImageViewMode.Trim = "Document - Scan") Then
+            If (Settings.ScannerModel.Trim = "Document - Scan") Then
                 Dim ifiSelectedImage As New IO.FileInfo(Settings.ScanFilePath)
                 Dim strViewPath As String
 
-                strViewPath = EnsureTrailingSlash(ifiSelectedImage.DirectoryName) & Settings.DocBatchNo.Trim & "_files\"
+                strViewPath = EnsureTrailingSlash(ifiSelectedImage.DirectoryName) & Settings.FormName.Trim & "_files\"
                 System.Diagnostics.Process.Start("explorer.exe", strViewPath)
-            ElseIf (Settings.ImageViewMode.Trim = "Document - Import") Then
-                System.Diagnostics.Process.Start("explorer.exe", Settings.ImportFolderPath)
+            ElseIf (Settings.ScannerModel.Trim = "Document - Import") Then
+                System.Diagnostics.Process.Start("explorer.exe", Settings.ImportPath)
             End If
 
         Catch ex As Exception

@@ -42,14 +42,14 @@ Partial Public Class ScanForm8
                 LogMessage("+ 4.frmSSCcanPro: ValidateStudentNo:   iFirstDup")
                 strERR &= "- Student No. (" & strStudentNo & ") Exist In Current Scan Session"
             End If
-            ' VersionCode "C" checks the plain student list and "S" the list filtered by class.
+            ' ClassType "C" checks the plain student list and "S" the list filtered by class.
             ' Any other code skips the roster check.
-            If ClassInfo.VersionCode = "C" Then
+            If ClassInfo.ClassType = "C" Then
                 If ScanControl.StudentNoExistInStudList(strStudentNo, strclasstype) = False Then
                     strERR &= "- Student Number. (" & strStudentNo & ") Does Not Exist In Student List" & vbNewLine
                 End If
             End If
-            If ClassInfo.VersionCode = "S" Then
+            If ClassInfo.ClassType = "S" Then
                 LogMessage("+ 5.frmSScanPro:  ValidateStudentNo:" & strStudentNo & "   " & strclasstype & "      " & vbNewLine & "correct one " & strClassname)
                 If ScanControl.StudentNoExistInEStudList(strStudentNo, strclasstype, strClassname) = False Then
                     strERR &= "- Student Num. (" & strStudentNo & ") Does Not Exist In Student List" & vbNewLine
@@ -121,13 +121,13 @@ Partial Public Class ScanForm8
                             currentRow.Cells(3).Style.BackColor = Color.Pink
                         End If
                     End If
-                    If ClassInfo.VersionCode = "C" Then
+                    If ClassInfo.ClassType = "C" Then
                         If ScanControl.StudentNoExistInStudList(strStudentNo, ExamDetails.BatchText) = False Then
                             strERR &= "- Student No. {" & strStudentNo & "} Does Not Exist In Student List." & vbNewLine
                             currentRow.Cells(3).Style.BackColor = Color.Pink
                         End If
                     End If
-                    If ClassInfo.VersionCode = "S" Then
+                    If ClassInfo.ClassType = "S" Then
                         LogMessage("+ 5.frmSScanPro:  ValidateListItemClicked:" & vbNewLine)
                         If ScanControl.StudentNoExistInEStudList(strStudentNo, ExamDetails.BatchText, strclass) = False Then
                             strERR &= "- Student No. [" & strStudentNo & "] Does Not Exist In Student List,." & vbNewLine
@@ -141,10 +141,10 @@ Partial Public Class ScanForm8
             LogMessage("+ 6.frmSScanPro: ValidateListItemClicked: " & CStr(bPart2Check))
             If bPart2Check = True Then
                 Dim icount As Int32 = 1
-                For iCnt As Int16 = 1 To Questions.TotalQuestions
+                For iCnt As Int16 = 1 To Questions.Pages
                     ' Questions with an empty answer key are skipped. Question n sits in column n
                     ' + 4, so question 1 is column 5.
-                    If Questions.CorrectAnswers(iCnt) <> "" Then
+                    If Questions.LabelList(iCnt) <> "" Then
                         If currentRow.Cells(iCnt + 4).Value <> "" AndAlso ContainsStarChar(currentRow.Cells(iCnt + 4).Value) = True Then
                             ' The student-number heading is added once, and only when no earlier
                             ' message already names the student.
@@ -184,9 +184,9 @@ Partial Public Class ScanForm8
     Private Sub ClearAllSubitems_withWhite()
         With currentRow
             ' Covers the answer columns only, capped at the real question count. For example,
-            ' questionCount 50 and TotalQuestions 40 give columns 5 to 44.
+            ' questionCount 50 and Pages 40 give columns 5 to 44.
             For iCntr As Int16 = 5 To questionCount + 4
-                If iCntr <= Questions.TotalQuestions + 4 Then
+                If iCntr <= Questions.Pages + 4 Then
                     .Cells(iCntr).Style.BackColor = Color.White
                 End If
             Next
@@ -196,7 +196,7 @@ Partial Public Class ScanForm8
     Private Sub ClearAllSubitems_withWhite(ByVal lvwITEM As DataGridViewRow)
         With lvwITEM
             For iCntr As Int16 = 5 To questionCount + 4
-                If iCntr <= Questions.TotalQuestions + 4 Then
+                If iCntr <= Questions.Pages + 4 Then
                     .Cells(iCntr).Style.BackColor = Color.White
                 End If
             Next
@@ -241,7 +241,7 @@ Partial Public Class ScanForm8
         End Try
     End Sub
 
-    Private Sub btnByPassBM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnByPassBM.Click
+    Private Sub btnByPassBM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BypassButton.Click
         Try
             If ScanGrid.Rows.Count > 0 Then
                 If ScanGrid.SelectedRows.Count > 0 Then
@@ -277,10 +277,10 @@ Partial Public Class ScanForm8
     End Sub
 
     Private Sub DGV_Select_Row()
-        ' ClassInfo.YearText and Settings.Workbook are switched to the selected row while the page
+        ' ClassInfo.Year and Settings.Workbook are switched to the selected row while the page
         ' loads. They are put back in the Finally block.
-        Dim sSaveglClassname As String = ClassInfo.YearText
-        Dim sSaveglworkbook As String = Settings.Workbook
+        Dim sSaveglClassname As String = ClassInfo.Year
+        Dim sSaveglworkbook As String = Settings.ImageFolder
         Try
             If ScanGrid.Rows.Count > 0 Then
                 currentRow = ScanGrid.SelectedRows(0)
@@ -290,12 +290,12 @@ Partial Public Class ScanForm8
                 End If
                 Dim selcolumnnumber As Int32
                 If ScanGrid.SelectedRows IsNot Nothing Then
-                    Settings.Workbook = EnsureTrailingSlash(Settings.Worksheet)
+                    Settings.ImageFolder = EnsureTrailingSlash(Settings.TempFolder)
                     ' The class-name column is found from an offset of RetryCount - 2.
                     selcolumnnumber = ScanControl.setColIdxOffSet(RetryCount - 2)
-                    ClassInfo.YearText = CStr(ScanGrid.SelectedRows(0).Cells(3).Value)
-                    ClassInfo.ClassNames(0) = CStr(ScanGrid.SelectedRows(0).Cells(selcolumnnumber).Value.Trim)
-                    ClassInfo.ClassNames(1) = ""
+                    ClassInfo.Year = CStr(ScanGrid.SelectedRows(0).Cells(3).Value)
+                    ClassInfo.ExtraKeys(0) = CStr(ScanGrid.SelectedRows(0).Cells(selcolumnnumber).Value.Trim)
+                    ClassInfo.ExtraKeys(1) = ""
                     ClassInfo.ClassCode = CStr(ScanGrid.SelectedRows(0).Cells(1).Value)
                     ClassInfo.ClassType = CStr(ScanGrid.SelectedRows(0).Cells(2).Value.Trim)
                     LoadFormPage(1)
@@ -351,12 +351,12 @@ Partial Public Class ScanForm8
         Finally
             ' This runs on every exit, including the early Exit Sub. The globals borrowed for
             ' LoadFormPage are restored or cleared here.
-            frmSScanSave.Dispose()
-            frmSScanSave = Nothing
-            ClassInfo.YearText = sSaveglClassname
-            ClassInfo.ClassNames(0) = ""
-            ClassInfo.ClassNames(1) = ""
-            Settings.Workbook = sSaveglworkbook
+            My.Forms.PageViewerForm.Dispose()
+            My.Forms.PageViewerForm = Nothing
+            ClassInfo.Year = sSaveglClassname
+            ClassInfo.ExtraKeys(0) = ""
+            ClassInfo.ExtraKeys(1) = ""
+            Settings.ImageFolder = sSaveglworkbook
         End Try
     End Sub
 End Class

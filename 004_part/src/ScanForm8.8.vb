@@ -75,7 +75,7 @@ Partial Public Class ScanForm8
                     ' class.
                     ClassInfo.ClassName = ScanGrid.CurrentCell.Value
 
-                    currentRow.Cells(4).Value = ScanControl.StudentName(currentRow.Cells(3).Value, ExamDetails.TestIdBeingScanned, ClassInfo.ClassName)
+                    currentRow.Cells(4).Value = ScanControl.StudentName(currentRow.Cells(3).Value, ExamDetails.BatchText, ClassInfo.ClassName)
 
                 ElseIf col = 2 Then
                     ' Codes 49 to 57 allow digits 1 to 9; an empty or space entry is also
@@ -114,14 +114,14 @@ Partial Public Class ScanForm8
                             LogMessage("MB:-tb_ListEdit_LostFocus: " + "Student No. has Multiple.")
                             Exit Sub
                         Else
-                            ' An empty ValidateResult means the row is valid; any other text is
+                            ' An empty Subtitle means the row is valid; any other text is
                             ' shown in PageTextBox on pink.
-                            ExamDetails.ValidateResult = ValidateListItemClicked(ClassInfo.ClassName, ScanGrid.CurrentCell.Value, True, False)
+                            ExamDetails.Subtitle = ValidateListItemClicked(ClassInfo.ClassName, ScanGrid.CurrentCell.Value, True, False)
 
-                            currentRow.Cells(4).Value = ScanControl.StudentName(ScanGrid.CurrentCell.Value, ExamDetails.TestIdBeingScanned, ClassInfo.ClassName)
-                            PageTextBox.Text = ExamDetails.ValidateResult
+                            currentRow.Cells(4).Value = ScanControl.StudentName(ScanGrid.CurrentCell.Value, ExamDetails.BatchText, ClassInfo.ClassName)
+                            PageTextBox.Text = ExamDetails.Subtitle
 
-                            If ExamDetails.ValidateResult = "" Then
+                            If ExamDetails.Subtitle = "" Then
                                 PageTextBox.BackColor = Color.White
                             Else
                                 PageTextBox.BackColor = Color.Pink
@@ -129,7 +129,7 @@ Partial Public Class ScanForm8
 
                             PageTextBox.Refresh()
 
-                            If ExamDetails.ValidateResult = "" Then
+                            If ExamDetails.Subtitle = "" Then
                                 ScanGrid.CurrentCell.Style.BackColor = Color.White
                             End If
 
@@ -140,12 +140,12 @@ Partial Public Class ScanForm8
                             MsgBox("Class Cannot be blank.", MsgBoxStyle.Exclamation)
                             Exit Sub
                         Else
-                            ExamDetails.ValidateResult = ValidateListItemClicked(currentRow.Cells(1).Value, currentRow.Cells(3).Value, True, False)
+                            ExamDetails.Subtitle = ValidateListItemClicked(currentRow.Cells(1).Value, currentRow.Cells(3).Value, True, False)
 
-                            currentRow.Cells(4).Value = ScanControl.StudentName(currentRow.Cells(3).Value, ExamDetails.TestIdBeingScanned, ClassInfo.ClassName)
-                            PageTextBox.Text = ExamDetails.ValidateResult
+                            currentRow.Cells(4).Value = ScanControl.StudentName(currentRow.Cells(3).Value, ExamDetails.BatchText, ClassInfo.ClassName)
+                            PageTextBox.Text = ExamDetails.Subtitle
 
-                            If ExamDetails.ValidateResult = "" Then
+                            If ExamDetails.Subtitle = "" Then
                                 PageTextBox.BackColor = Color.White
                             Else
                                 PageTextBox.BackColor = Color.Pink
@@ -155,11 +155,11 @@ Partial Public Class ScanForm8
                         End If
 
                     ElseIf col = 2 Then
-                        ExamDetails.ValidateResult = ValidateListItemClicked(currentRow.Cells(1).Value, currentRow.Cells(3).Value, True, False)
+                        ExamDetails.Subtitle = ValidateListItemClicked(currentRow.Cells(1).Value, currentRow.Cells(3).Value, True, False)
 
-                        PageTextBox.Text = ExamDetails.ValidateResult
+                        PageTextBox.Text = ExamDetails.Subtitle
 
-                        If ExamDetails.ValidateResult = "" Then
+                        If ExamDetails.Subtitle = "" Then
                             PageTextBox.BackColor = Color.White
                         Else
                             PageTextBox.BackColor = Color.Pink
@@ -169,11 +169,11 @@ Partial Public Class ScanForm8
                     Else
                         ' Answer columns pass False, True where the student, class and band
                         ' columns pass True, False.
-                        ExamDetails.ValidateResult = ValidateListItemClicked(currentRow.Cells(1).Value, currentRow.Cells(3).Value, False, True)
+                        ExamDetails.Subtitle = ValidateListItemClicked(currentRow.Cells(1).Value, currentRow.Cells(3).Value, False, True)
 
-                        PageTextBox.Text = ExamDetails.ValidateResult
+                        PageTextBox.Text = ExamDetails.Subtitle
 
-                        If ExamDetails.ValidateResult = "" Then
+                        If ExamDetails.Subtitle = "" Then
                             PageTextBox.BackColor = Color.White
                         Else
                             PageTextBox.BackColor = Color.Pink

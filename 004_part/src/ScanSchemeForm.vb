@@ -34,11 +34,11 @@ Partial Public Class ScanSchemeForm
         myDSAccL3 = New ScannerConfigMapper
         myOmrProcessor = New OmrFormProcessor
         myScanMgr = New ScanToolsPlusLink.ScanningManagerClass
-        myScanMgr.License = MainModule.Settings.LicenseKey
+        myScanMgr.License = MainModule.Settings.ProductKey
         MainModule.IsFirstRun = False
-        ' ReDim gives an inclusive upper bound, so questions are indexed 1 to iNumQuestion and
+        ' ReDim gives an inclusive upper bound, so questions are indexed 1 to MaxQuestionsPerForm and
         ' index 0 is not used.
-        ReDim MainModule.ExamDetails.Subjects(MainModule.Settings.iNumQuestion)
+        ReDim MainModule.ExamDetails.Subjects(MainModule.Settings.MaxQuestionsPerForm)
         ReDim MainModule.ExamDetails.Teachers(2)
         MainModule.ExamDetails.BatchText = "I"
 
@@ -99,7 +99,7 @@ Partial Public Class ScanSchemeForm
     Private Sub cmdBTNClose3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
 
         Me.Close()
-        ExportOptions.Show()
+        MainForm.Show()
 
     End Sub
 
@@ -139,10 +139,10 @@ Partial Public Class ScanSchemeForm
         Dim Ctr As Integer
         Dim NumQuestions As Short
 
-        NumQuestions = MainModule.Settings.iNumQuestion
+        NumQuestions = MainModule.Settings.MaxQuestionsPerForm
         ' A loaded question count takes priority over the configured one.
-        If MainModule.Questions.NumOfQuestion > 0 Then
-            NumQuestions = MainModule.Questions.NumOfQuestion
+        If MainModule.Questions.Pages > 0 Then
+            NumQuestions = MainModule.Questions.Pages
         End If
 
         ScanListView.Items.Clear()
@@ -152,7 +152,7 @@ Partial Public Class ScanSchemeForm
             For Ctr = 1 To NumQuestions
                 ' When no questions are loaded, the columns are added with zero width. This keeps
                 ' the subitems XPrint adds aligned with their headers while hiding them.
-                If Ctr <= MainModule.Questions.NumOfQuestion Then
+                If Ctr <= MainModule.Questions.Pages Then
                     .Add("Q" & Ctr, 57, HorizontalAlignment.Center)
                 Else
                     .Add("Q" & Ctr, 0, HorizontalAlignment.Center)
@@ -281,9 +281,9 @@ Partial Public Class ScanSchemeForm
                 .Subtitle = RecordStore.ValidateDoc(Me)
                 If MainModule.ExamDetails.Subtitle = "" Then
                     Dim MaxNumOfQuestion As Short
-                    MaxNumOfQuestion = MainModule.Settings.iNumQuestion
-                    If MainModule.Questions.NumOfQuestion > 0 Then
-                        MaxNumOfQuestion = MainModule.Questions.NumOfQuestion
+                    MaxNumOfQuestion = MainModule.Settings.MaxQuestionsPerForm
+                    If MainModule.Questions.Pages > 0 Then
+                        MaxNumOfQuestion = MainModule.Questions.Pages
                     End If
                     With ScanListView.Items
                         ' Count is read before Add, so it is the index of the row being added.
@@ -293,7 +293,7 @@ Partial Public Class ScanSchemeForm
                             For I = 1 To 7
                                 MyFormScore(I) = 0
                             Next I
-                            ' Subjects was sized to Settings.iNumQuestion at load, so the question
+                            ' Subjects was sized to Settings.MaxQuestionsPerForm at load, so the question
                             ' count must not exceed that.
                             For J = 1 To MaxNumOfQuestion
                                 .SubItems.Add(MainModule.ExamDetails.Subjects(J).ToString)
@@ -303,7 +303,7 @@ Partial Public Class ScanSchemeForm
                                     If MainModule.ClassInfo.Label = "B" Then
                                         MyFormScore(7) = MyFormScore(7) + myExamDatabase.GetScore(I, MainModule.ExamDetails.Subjects(I))
                                     ElseIf MainModule.ClassInfo.Label = "A" Then
-                                        MyFormScore(MainModule.Questions.Section(I)) = MyFormScore(MainModule.Questions.Section(I)) + myExamDatabase.GetScore(I, MainModule.ExamDetails.Subjects(I))
+                                        MyFormScore(MainModule.Questions.Keys(I)) = MyFormScore(MainModule.Questions.Keys(I)) + myExamDatabase.GetScore(I, MainModule.ExamDetails.Subjects(I))
                                     End If
                                 End If
                             Next I

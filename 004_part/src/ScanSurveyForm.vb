@@ -23,9 +23,9 @@ Public Class ScanSurveyForm
         IsFirstRun = False
 
         ' ReDim sets the upper bound, so Answers holds MaxQuestionsPerForm + 1 slots. Index 0 is
-        ' not read by the row-filling loop. PageNo likewise uses indices 1 and 2.
-        ReDim ExamDetails.Answers(Settings.MaxQuestionsPerForm)
-        ReDim ExamDetails.PageNo(2)
+        ' not read by the row-filling loop. Teachers likewise uses indices 1 and 2.
+        ReDim ExamDetails.Subjects(Settings.MaxQuestionsPerForm)
+        ReDim ExamDetails.Teachers(2)
 
         mySCMgr = New ScanToolsPlusLink.ScanningManager
 
@@ -283,9 +283,9 @@ Public Class ScanSurveyForm
             .InitOMRBuffer()
             .AssignOMRBufferSurvey(ScanEventArgs.Document.DataRecordInNCSFormat(), 40)
 
-            ExamDetails.onPrint = .ValidateDoc(Me)
+            ExamDetails.PrintText = .ValidateDoc(Me)
 
-            If (ExamDetails.onPrint = "") Then
+            If (ExamDetails.PrintText = "") Then
 
                 ' Only accepted sheets advance the serial, e.g. "000041" becomes "000042".
                 ' Rejected sheets never use up a number. OnDocComplete then reads this label as
@@ -317,9 +317,9 @@ Public Class ScanSurveyForm
 
         OBJREC.AssigOMRFormPage(oDOC.DataRecordInNCSFormat())
 
-        ' This relies on onPrint having been set by XPrint for the same document. An empty value
+        ' This relies on PrintText having been set by XPrint for the same document. An empty value
         ' means the sheet passed validation.
-        If (ExamDetails.onPrint = "") Then
+        If (ExamDetails.PrintText = "") Then
 
             With ScanListView.Items
                 .Add(LastSerialLabel.Text)
@@ -329,20 +329,20 @@ Public Class ScanSurveyForm
                     ' Subitem order must match LoadLVHeader: answers 1..MaxQuestionsPerForm, then
                     ' page 1, page 2, then the scan time.
                     For liCount = 1 To Settings.MaxQuestionsPerForm
-                        .SubItems.Add(ExamDetails.Answers(liCount) & "")
+                        .SubItems.Add(ExamDetails.Subjects(liCount) & "")
                     Next
 
                     For liCount = 1 To 2
 
-                        If ExamDetails.PageNo(liCount).Trim <> "" Then
-                            If ExamDetails.XtraHDR <> "" Then
-                                .SubItems.Add(ExamDetails.XtraHDR & ExamDetails.PageNo(liCount) & "")
+                        If ExamDetails.Teachers(liCount).Trim <> "" Then
+                            If ExamDetails.Address <> "" Then
+                                .SubItems.Add(ExamDetails.Address & ExamDetails.Teachers(liCount) & "")
                             Else
-                                .SubItems.Add(ExamDetails.PageNo(liCount) & "")
+                                .SubItems.Add(ExamDetails.Teachers(liCount) & "")
                             End If
 
                         Else
-                            .SubItems.Add(ExamDetails.PageNo(liCount) & "")
+                            .SubItems.Add(ExamDetails.Teachers(liCount) & "")
                         End If
 
                     Next
@@ -366,7 +366,7 @@ Public Class ScanSurveyForm
             ' next sheet.
             Me.RejectCountLabel.Text = Val(Me.RejectCountLabel.Text) + 1
 
-            ShowFormModal(AppForms.Forms.ScanMessageForm)
+            ShowFormModal(My.Forms.ScanErrorForm)
             Me.Focus()
         End If
 

@@ -185,7 +185,7 @@ Public Class ScannerConfigForm
 
             ' The two extra models appear only on versions 8 and 10, and only when the trimmed,
             ' lower-cased status is "activated".
-            If MainModule.Settings.eVersion.Trim = "8" Or MainModule.Settings.eVersion.Trim = "10" Then
+            If MainModule.Settings.ModuleCode.Trim = "8" Or MainModule.Settings.ModuleCode.Trim = "10" Then
                 Dim clsMDS As New ActivationChecker
                 Cursor.Current = Cursors.WaitCursor
                 If clsMDS.getStatus.Trim.ToLower = "activated" Then
@@ -296,7 +296,7 @@ Public Class ScannerConfigForm
             .Add("600")
         End With
 
-        If MainModule.Settings.eVersion.Trim = "8" Or MainModule.Settings.eVersion.Trim = "10" Then
+        If MainModule.Settings.ModuleCode.Trim = "8" Or MainModule.Settings.ModuleCode.Trim = "10" Then
             Dim ofi As FileInfo
 
             Dim files As String() = Nothing
@@ -446,13 +446,13 @@ Public Class ScannerConfigForm
 
                 ' These values are read back from the ini just written, so the in-memory settings
                 ' match the file. Both the form name and the frm file get the form-type text.
-                MainModule.Settings.CurrentFormName = MainModule.ReadIni("SCANNER", "FormFilename").Trim
-                MainModule.Settings.CurrentFrmFile = MainModule.ReadIni("SCANNER", "FormFilename").Trim
-                MainModule.Settings.CurrentScanFilePath = MainModule.ReadIni("SCANNER", "ScanFilePath").Trim
-                MainModule.Settings.CurrentMarkThreshold = MainModule.ReadIni("SCANNER", "MarkReaderThreshold").Trim
-                MainModule.Settings.CurrentDPI = MainModule.ReadIni("SCANNER", "DPI").Trim
-                MainModule.Settings.CurrentNetCFGImportFilePath = MainModule.ReadIni("SCANNER", "ExPath").Trim
-                MainModule.Settings.CurrentScanImportFilePath = MainModule.ReadIni("SCANNER", "ScanExPath").Trim
+                MainModule.Settings.FormName = MainModule.ReadIni("SCANNER", "FormFilename").Trim
+                MainModule.Settings.FormFilename = MainModule.ReadIni("SCANNER", "FormFilename").Trim
+                MainModule.Settings.ScanFilePath = MainModule.ReadIni("SCANNER", "ScanFilePath").Trim
+                MainModule.Settings.MarkReaderThreshold = MainModule.ReadIni("SCANNER", "MarkReaderThreshold").Trim
+                MainModule.Settings.DPI = MainModule.ReadIni("SCANNER", "DPI").Trim
+                MainModule.Settings.ExPath = MainModule.ReadIni("SCANNER", "ExPath").Trim
+                MainModule.Settings.ScanExPath = MainModule.ReadIni("SCANNER", "ScanExPath").Trim
 
                 ' The .frm file is copied only when the form type differs from the stored one. The
                 ' copy overwrites any existing file in the OMR Form folder. A failure is reported,
@@ -460,10 +460,10 @@ Public Class ScannerConfigForm
                 If Me._isChgPath = True Then
                     Try
                         System.IO.Directory.CreateDirectory(MainModule.OmrFolder & "\Form")
-                        Dim fi As FileInfo = New FileInfo(MainModule.EnsureTrailingSlash(Application.StartupPath) & "MR\Form\" & MainModule.Settings.CurrentFormName & ".frm")
+                        Dim fi As FileInfo = New FileInfo(MainModule.EnsureTrailingSlash(Application.StartupPath) & "MR\Form\" & MainModule.Settings.FormName & ".frm")
 
                         If fi.Exists Then
-                            fi.CopyTo(MainModule.OmrFolder & "\Form\" & MainModule.Settings.CurrentFormName & ".frm", True)
+                            fi.CopyTo(MainModule.OmrFolder & "\Form\" & MainModule.Settings.FormName & ".frm", True)
                         Else
                             MessageBox.Show("Frm file is missing. Please contact your System Administrator.")
                             MainModule.WriteSupportLog("Scanner Config: Frm file is missing for copy to OMR directory.")

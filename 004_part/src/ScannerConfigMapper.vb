@@ -500,12 +500,12 @@ Public Class ScannerConfigMapper
 
         With pScanSession
             ' A Z-prefixed .StxAppDef file under AppPath takes precedence. Otherwise the
-            ' application is set from the numeric value of Applic, which Val turns into 0 when the
+            ' application is set from the numeric value of AppNumber, which Val turns into 0 when the
             ' text does not start with a number.
-            If System.IO.File.Exists(MainModule.Settings.AppPath & "z" & MainModule.Settings.Applic & ".StxAppDef") Then
-                .Application = "Z" & MainModule.Settings.Applic & ".StxAppDef"
+            If System.IO.File.Exists(MainModule.Settings.AppPath & "z" & MainModule.Settings.AppNumber & ".StxAppDef") Then
+                .Application = "Z" & MainModule.Settings.AppNumber & ".StxAppDef"
             Else
-                .Application = Val(MainModule.Settings.Applic)
+                .Application = Val(MainModule.Settings.AppNumber)
             End If
 
             If ReadIni("SCANNER", "UsePrimaryInd").Trim = "0" Then
@@ -519,8 +519,8 @@ Public Class ScannerConfigMapper
             .LightSource = LightSource(ReadIni("SCANNER", "LightSource"))
 
             .ApplicationDirectory = MainModule.Settings.AppPath
-            .ProfileDirectory = MainModule.Settings.ProfPath
-            .DataDirectory = MainModule.Settings.DatPath
+            .ProfileDirectory = MainModule.Settings.ProfilesPath
+            .DataDirectory = MainModule.Settings.DataFilesPath
         End With
 
 
@@ -568,15 +568,15 @@ Public Class ScannerConfigMapper
         Dim ERRDESC As String = ""
 
         ' The licence is set before any other call on the manager.
-        pSCMgr.License = MainModule.Settings.License 'License string from UTILITY.ini file
+        pSCMgr.License = MainModule.Settings.ProductKey 'License string from UTILITY.ini file
         pmess.MessageLabel.Text = "Polling For Scanner, Please Wait ....."
         pmess.Show()
         Try
             MainModule.CurrentSession = New ScanToolsPlusLink.SessionInfoClass
 
             With MainModule.CurrentSession
-                If System.IO.File.Exists(MainModule.Settings.AppPath & "z" & MainModule.Settings.Applic & ".StxAppDef") Then
-                    .Application = "Z" & MainModule.Settings.Applic & ".StxAppDef"
+                If System.IO.File.Exists(MainModule.Settings.AppPath & "z" & MainModule.Settings.AppNumber & ".StxAppDef") Then
+                    .Application = "Z" & MainModule.Settings.AppNumber & ".StxAppDef"
                 Else
                     ' Unlike ScanInitialise, the fallback application comes from the STPAppNum
                     ' entry in the STPLink83 section.

@@ -211,9 +211,9 @@ Public Class SessionController
     Public Sub TVAfterSelectEvent(ByVal sender As Object, ByVal e As TreeViewEventArgs) Implements IClassUi.TVAfterSelectEvent
 
         ' View Student Group Report
-        If Not (Settings.AppId.Trim = "10" _
-                Or Settings.AppId.Trim = "11" _
-                Or Settings.AppId.Trim = "12") Then
+        If Not (Settings.ModuleCode.Trim = "10" _
+                Or Settings.ModuleCode.Trim = "11" _
+                Or Settings.ModuleCode.Trim = "12") Then
 
             ' sender must be a TreeView on a MainForm or the casts throw. When FindForm returns
             ' Nothing, all work is skipped.
@@ -247,9 +247,9 @@ Public Class SessionController
                             ' Get SSID and ClassType
                             .Size = CType(e.Node.Text.Substring(0, 3), Integer)
                             .ClassType = Me.ClassType
-                            ' SubjectCode receives MAIN_CODE and is later used as the numeric year
-                            ' in loadLVData and in the save methods.
-                            .SubjectCode = MAIN_CODE
+                            ' SubjectCode receives the year, as in ClassTreeController, and is later
+                            ' used as the numeric year in loadLVData and in the save methods.
+                            .SubjectCode = Me.sYear
                             Call ScanControl.LoadStudentList()
                             Call ScanControl.AssignSessionProperties()
 
@@ -266,7 +266,7 @@ Public Class SessionController
                                     If tbMain.Buttons("SessionAnsKeys").DropDownMenu.MenuItems.ContainsKey(WeightageMnuName) Then
                                         ' Weightage editing is enabled only once the loaded key
                                         ' has questions.
-                                        If Questions.MaxQn = 0 Then
+                                        If Questions.Pages = 0 Then
                                             tbMain.Buttons("SessionAnsKeys").DropDownMenu.MenuItems(WeightageMnuName).Enabled = False
                                         Else
                                             tbMain.Buttons("SessionAnsKeys").DropDownMenu.MenuItems(WeightageMnuName).Enabled = True
@@ -281,8 +281,8 @@ Public Class SessionController
                                                         & "-" & .Remarks & " (" & .SubjectCode & ") - " _
                                                         & .KeyOne
                             Else
-                                stbMain.Panels(0).Text = "Max Qns : " & Questions.MaxQn _
-                                                        & " | Max Score : " & Questions.MaxScore _
+                                stbMain.Panels(0).Text = "Max Qns : " & Questions.Pages _
+                                                        & " | Max Score : " & Questions.Average _
                                                         & " | Base Percentage : " & ClassInfo.PageCount & "%"
                             End If
                             ' Load Student List
@@ -373,12 +373,12 @@ Public Class SessionController
 
         ' Get Class Type
         If Me.ClassType.Trim = "" Then
-            Call LoadModuleConfig(Settings.AppId)
+            Call LoadModuleConfig(Settings.ModuleCode)
             Me.ClassType = ClassInfo.ClassType
         End If
 
         ' Get the selected year
-        If Settings.YearFieldName.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             ' "txtAcademicYr" selects the text AcademicYr column, quoted and escaped, with the
             ' value from ClassInfo.Room. Otherwise Yr is filtered numerically through Val, which
             ' turns non-numeric text into 0.
@@ -404,14 +404,14 @@ Public Class SessionController
             strSQL = "SELECT " & strFldName _
                        & " FROM TSESSION WHERE ClassType = '" & SqlText(Me.ClassType) & "' "
 
-            If Settings.MultipleYears Then
+            If Settings.OperatedByYear Then
                 ' IIf evaluates both branches before choosing one; neither has side effects here.
                 strSQL = strSQL & "AND " & strCriteria & " = " & IIf(booIsNumeric, Val(strSortBy), "'" & SqlText(strSortBy) & "'") & " "
             End If
 
             With tvwMAIN.Nodes
 
-                tvwMAIN.ImageList = fMain.imlTree
+                tvwMAIN.ImageList = fMain.ImageList2
 
                 .Clear()
                 ' GROUP BY yields one parent node per distinct year value, and each node's
@@ -454,7 +454,7 @@ Public Class SessionController
             strSQL = "SELECT SSID,SessionName" _
                    & " FROM TSESSION WHERE ClassType = '" & SqlText(Me.ClassType) & "' "
 
-            If Settings.MultipleYears Then
+            If Settings.OperatedByYear Then
                 strSQL = strSQL & "AND " & strCriteria & " = " & IIf(booIsNumeric, Val(strSortBy), "'" & SqlText(strSortBy) & "'") & " "
             End If
 
@@ -485,7 +485,7 @@ Public Class SessionController
             With tvwMAIN
 
                 ' Display high resolution table
-                .ImageList = fMain.imlTree
+                .ImageList = fMain.ImageList2
 
                 ' Create only 1 root node when record found
                 .Nodes.Clear()
@@ -516,7 +516,7 @@ Public Class SessionController
             rs = Nothing
         End If
 
-        fMain.tbrNavigate.Tag = CShort(5)
+        fMain.tbrMAIN.Tag = CShort(5)
 
     End Sub
 
@@ -665,7 +665,7 @@ Public Class SessionController
             ' The column order here must match the order loadLVData adds cells. A width of 0 hides
             ' a column but keeps its index.
             hdrListCollection.Add("RecNo.", 0, HorizontalAlignment.Left)
-            If Settings.GroupFieldName.Trim = "" Then
+            If Settings.SubGroupCellColumn.Trim = "" Then
                 ' The Group column is visible only when a group field is configured.
                 hdrListCollection.Add("Group", 0, HorizontalAlignment.Center)
             Else
@@ -681,7 +681,7 @@ Public Class SessionController
             If ClassInfo.Priority > 0 Then
                 hdrListCollection.Add("RecNo.", 0, HorizontalAlignment.Left)
             End If
-            If Settings.GroupFieldName.Trim = "" Then
+            If Settings.SubGroupCellColumn.Trim = "" Then
                 hdrListCollection.Add("Group", 0, HorizontalAlignment.Center)
             Else
                 hdrListCollection.Add("Group", 70, HorizontalAlignment.Center)
@@ -706,7 +706,7 @@ Public Class SessionController
 
             intQnColWidth = 33
 
-            sCol = Settings.MaxQuestionOnForm
+            sCol = Settings.MaxQuestionsPerForm
 
             For iQn = 1 To sCol
                 If iQn > 99 Then
@@ -728,7 +728,7 @@ Public Class SessionController
             hdrListCollection.Add("RecSRC", 0, HorizontalAlignment.Left)
         Else
             ' Add data header using Max No Qns only
-            For iCount = 1 To Questions.MaxQn
+            For iCount = 1 To Questions.Pages
                 hdrListCollection.Add("Q" & CStr(iCount), 40, HorizontalAlignment.Center)
             Next
             hdrListCollection.Add("Form Page 1", 0, HorizontalAlignment.Center)
@@ -778,7 +778,7 @@ Public Class SessionController
             hdrListCollectionIA.Add("Max Score", Answers.Codes(6) + Answers.Codes(6), HorizontalAlignment.Center)
             ' The loop adds MaxQuestionOnForm + 1 question columns and writes Codes up to index
             ' MaxQuestionOnForm + 7, so Codes must be at least that long.
-            For i As Short = 0 To Settings.MaxQuestionOnForm
+            For i As Short = 0 To Settings.MaxQuestionsPerForm
                 Answers.Codes(i + 6 + 1) = 40
                 hdrListCollectionIA.Add("Q" & (i + 1), Answers.Codes(i + 6 + 1), HorizontalAlignment.Center)
             Next
@@ -788,7 +788,7 @@ Public Class SessionController
             hdrListCollectionIA.Add("", Answers.Codes(2), HorizontalAlignment.Right)
             hdrListCollectionIA.Add("", Answers.Codes(4), HorizontalAlignment.Right)
             hdrListCollectionIA.Add("Max Score", Answers.Codes(4) + Answers.Codes(5), HorizontalAlignment.Center)
-            For i As Short = 0 To Settings.MaxQuestionOnForm
+            For i As Short = 0 To Settings.MaxQuestionsPerForm
                 Answers.Codes(i + 6 + 1) = 40
                 hdrListCollectionIA.Add("Q" & (i + 1), Answers.Codes(i + 6), HorizontalAlignment.Center)
             Next
@@ -818,7 +818,7 @@ Public Class SessionController
         ' Same year filter as loadTVForYear, except the numeric year comes from
         ' ClassInfo.SubjectCode instead of the year combo box. GenerateRptStd also passes
         ' SubjectCode as the report Year.
-        If Settings.YearFieldName.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strFldName = "AcademicYr"
             If Not ClassInfo.Room Is Nothing Then
                 strSortBy = ClassInfo.Room.Trim
@@ -836,13 +836,13 @@ Public Class SessionController
                & " AND ClassType = '" & SqlText(Me.ClassType) & "' "
 
         ' Multi year database
-        If Settings.MultipleYears Then
+        If Settings.OperatedByYear Then
             strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strSortBy), "'" & SqlText(strSortBy) & "'") & " "
         End If
 
         ' With rounds, only rows of the current round (ClassInfo.Pages) load. Without rounds, rows
         ' with round 1 or no round load. LoadFormSession resets Pages to 1.
-        If Settings.SessionHasRound Then
+        If Settings.RoundScan Then
             strSQL = strSQL & "AND RoundNo = " & Val(ClassInfo.Pages) & " "
         Else
             strSQL = strSQL & "AND (RoundNo = 1 OR RoundNo IS NULL) "
@@ -891,12 +891,12 @@ Public Class SessionController
                                 sngTotalScore = 0
                                 ' Responses holds one value per question, separated by "|". For
                                 ' example, "A|C||B" is four questions with the third blank. It
-                                ' needs at least MaxQn entries, or indexing throws.
+                                ' needs at least Pages entries, or indexing throws.
                                 arrReps = rs.Fields("Responses").Value.Split("|")
 
                                 ' Total score based on theoretical point
-                                bytColNo = Questions.MaxQn - 1
-                                ' With MaxQn 0 the upper bound is -1 and both loops do nothing, so
+                                bytColNo = Questions.Pages - 1
+                                ' With Pages 0 the upper bound is -1 and both loops do nothing, so
                                 ' the total is 0.00 and no question cells are added.
                                 For intCount = 0 To bytColNo
                                     sngTotalScore += Val(ScanControl.GetScore(intCount + 1, arrReps(intCount)))
@@ -907,8 +907,8 @@ Public Class SessionController
                                     .SubItems.Add(arrReps(intCount))
 
                                     ' Wrong answer in different color
-                                    If arrReps(intCount).Trim = Questions.Answer(intCount + 1).Trim Then
-                                        ' Question intCount + 1 sits at column intCount + 7 in
+                                    If arrReps(intCount).Trim = Questions.LabelList(intCount + 1).Trim Then
+                                        ' Question Pages + 1 sits at column Pages + 7 in
                                         ' this layout, after RecNo, Group, Name, Index No., Class,
                                         ' Date and Total Score. Both sides of the comparison are
                                         ' trimmed, so a blank response against a blank key counts
@@ -946,7 +946,7 @@ Public Class SessionController
                                 arrReps = rs.Fields("Responses").Value.Split("|")
 
                                 ' Total score based on theoretical point
-                                bytColNo = Questions.MaxQn - 1
+                                bytColNo = Questions.Pages - 1
                                 For intCount = 0 To bytColNo
                                     sngTotalScore += Val(ScanControl.GetScore(intCount + 1, arrReps(intCount)))
                                 Next
@@ -954,11 +954,11 @@ Public Class SessionController
                                 ' single-choice layout.
                                 .SubItems.Add(sngTotalScore)
                                 ' Prevent divide by zero error
-                                If Questions.MaxScore > 0 Then
+                                If Questions.Average > 0 Then
                                     ' The mark is the total scaled by the session's base
-                                    ' percentage. 18 out of MaxScore 25 gives 72.00 with PageCount
+                                    ' percentage. 18 out of Average 25 gives 72.00 with PageCount
                                     ' 100 and 36.00 with PageCount 50.
-                                    .SubItems.Add(Format((sngTotalScore / Questions.MaxScore) * ClassInfo.PageCount, "0.00"))
+                                    .SubItems.Add(Format((sngTotalScore / Questions.Average) * ClassInfo.PageCount, "0.00"))
                                 Else
                                     .SubItems.Add("0.00")
                                 End If
@@ -969,7 +969,7 @@ Public Class SessionController
                                     ' the response array show "-" so later columns stay aligned.
                                     ' Responses "A|B|C" with MaxQuestionOnForm 5 give A, B, C, -,
                                     ' -.
-                                    For intCount = 0 To Settings.MaxQuestionOnForm - 1
+                                    For intCount = 0 To Settings.MaxQuestionsPerForm - 1
                                         If intCount < arrReps.Length Then
                                             If arrReps(intCount).Trim <> "" Then
                                                 .SubItems.Add(arrReps(intCount).ToString)
@@ -1066,15 +1066,15 @@ Public Class SessionController
             With listItemCollection.Item(listItemCollection.Count - 1)
                 .SubItems.Add("Answer >")
                 .SubItems.Add(StrDup(20, Chr(143)))
-                .SubItems.Add(Questions.MaxScore)
-                ' Every key row has one cell per question on the form: empty past MaxQn, and "-"
+                .SubItems.Add(Questions.Average)
+                ' Every key row has one cell per question on the form: empty past Pages, and "-"
                 ' where the key has no answer.
-                For intCount = 1 To Settings.MaxQuestionOnForm
-                    If intCount > Questions.MaxQn Then
+                For intCount = 1 To Settings.MaxQuestionsPerForm
+                    If intCount > Questions.Pages Then
                         .SubItems.Add("")
                     Else
-                        If Questions.Answer(intCount).Trim <> "" Then
-                            .SubItems.Add(Questions.Answer(intCount))
+                        If Questions.LabelList(intCount).Trim <> "" Then
+                            .SubItems.Add(Questions.LabelList(intCount))
                         Else
                             .SubItems.Add("-")
                         End If
@@ -1088,12 +1088,12 @@ Public Class SessionController
                 .SubItems.Add("Weightage >")
                 .SubItems.Add(StrDup(20, Chr(143)))
                 .SubItems.Add("   Correct >")
-                For intCount = 1 To Settings.MaxQuestionOnForm
-                    If intCount > Questions.MaxQn Then
+                For intCount = 1 To Settings.MaxQuestionsPerForm
+                    If intCount > Questions.Pages Then
                         .SubItems.Add("")
                     Else
-                        If Questions.Answer(intCount).Trim <> "" Then
-                            .SubItems.Add(Questions.CorrectScore(intCount))
+                        If Questions.LabelList(intCount).Trim <> "" Then
+                            .SubItems.Add(Questions.ScoreA(intCount))
                         Else
                             .SubItems.Add("-")
                         End If
@@ -1107,12 +1107,12 @@ Public Class SessionController
                 .SubItems.Add(StrDup(25, Chr(143)))
                 .SubItems.Add(StrDup(20, Chr(143)))
                 .SubItems.Add("     Wrong >")
-                For intCount = 1 To Settings.MaxQuestionOnForm
-                    If intCount > Questions.MaxQn Then
+                For intCount = 1 To Settings.MaxQuestionsPerForm
+                    If intCount > Questions.Pages Then
                         .SubItems.Add("")
                     Else
-                        If Questions.Answer(intCount).Trim <> "" Then
-                            .SubItems.Add(Questions.WrongScore(intCount))
+                        If Questions.LabelList(intCount).Trim <> "" Then
+                            .SubItems.Add(Questions.ScoreB(intCount))
                         Else
                             .SubItems.Add("-")
                         End If
@@ -1126,12 +1126,12 @@ Public Class SessionController
                 .SubItems.Add(StrDup(25, Chr(143)))
                 .SubItems.Add(StrDup(20, Chr(143)))
                 .SubItems.Add("  Multiple >")
-                For intCount = 1 To Settings.MaxQuestionOnForm
-                    If intCount > Questions.MaxQn Then
+                For intCount = 1 To Settings.MaxQuestionsPerForm
+                    If intCount > Questions.Pages Then
                         .SubItems.Add("")
                     Else
-                        If Questions.Answer(intCount).Trim <> "" Then
-                            .SubItems.Add(Questions.MultipleScore(intCount))
+                        If Questions.LabelList(intCount).Trim <> "" Then
+                            .SubItems.Add(Questions.ScoreC(intCount))
                         Else
                             .SubItems.Add("-")
                         End If
@@ -1145,12 +1145,12 @@ Public Class SessionController
                 .SubItems.Add(StrDup(25, Chr(143)))
                 .SubItems.Add(StrDup(20, Chr(143)))
                 .SubItems.Add("     Blank >")
-                For intCount = 1 To Settings.MaxQuestionOnForm
-                    If intCount > Questions.MaxQn Then
+                For intCount = 1 To Settings.MaxQuestionsPerForm
+                    If intCount > Questions.Pages Then
                         .SubItems.Add("")
                     Else
-                        If Questions.Answer(intCount).Trim <> "" Then
-                            .SubItems.Add(Questions.BlankScore(intCount))
+                        If Questions.LabelList(intCount).Trim <> "" Then
+                            .SubItems.Add(Questions.ScoreD(intCount))
                         Else
                             .SubItems.Add("-")
                         End If
@@ -1169,12 +1169,12 @@ Public Class SessionController
                     .SubItems.Add(StrDup(25, Chr(143)))
                     .SubItems.Add(StrDup(20, Chr(143)))
                     .SubItems.Add("   Section >")
-                    For intCount = 1 To Settings.MaxQuestionOnForm
-                        If intCount > Questions.MaxQn Then
+                    For intCount = 1 To Settings.MaxQuestionsPerForm
+                        If intCount > Questions.Pages Then
                             .SubItems.Add("")
                         Else
-                            If Questions.Answer(intCount).Trim <> "" Then
-                                .SubItems.Add(Questions.SectionNo(intCount))
+                            If Questions.LabelList(intCount).Trim <> "" Then
+                                .SubItems.Add(Questions.Keys(intCount))
                             Else
                                 .SubItems.Add("-")
                             End If
@@ -1224,7 +1224,7 @@ Public Class SessionController
     ' Form Code - Session
     Public Sub LoadFormSession(ByVal frmMain As MainForm) Implements IClassUi.LoadFormSession
 
-        Dim oForm As New SessionForm
+        Dim oForm As New SurveySessionForm
 
         If Not frmMain Is Nothing Then
             ' The dialog blocks until it closes. IsFirstRun, which SaveSessionAnsKeyScheme and
@@ -1255,11 +1255,11 @@ Public Class SessionController
     End Sub
 
     ''' <summary>
-    ''' Same steps as LoadFormSession, using SessionLevelForm.
+    ''' Same steps as LoadFormSession.
     ''' </summary>
     Public Sub LoadFormSessionLevel(ByVal frmMain As MainForm) Implements IClassUi.LoadFormSessionLevel
 
-        Dim oForm As New SessionLevelForm
+        Dim oForm As New SurveySessionForm
 
         If Not frmMain Is Nothing Then
             oForm.ShowDialog(frmMain.lvwMain)
@@ -1512,7 +1512,7 @@ Public Class SessionController
         Dim strCriteria As String = ""
         Dim booIsNumeric As Boolean = True
 
-        If Settings.YearFieldName.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strFldName = "AcademicYr"
             If Not (ClassInfo.Room Is Nothing) Then
                 strCriteria = ClassInfo.Room.Trim
@@ -1534,7 +1534,7 @@ Public Class SessionController
                            & " WHERE SSID = " & ClassInfo.Size _
                            & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
-                    If Settings.MultipleYears = True Then
+                    If Settings.OperatedByYear = True Then
                         strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
                     End If
                     MainDb.Execute(strSQL)
@@ -1553,7 +1553,7 @@ Public Class SessionController
                     intBlank = CInt(.Item(i).SubItems(5).Text)
 
                     ' QnExist runs one query per row. New rows fill both Yr and AcademicYr, so
-                    ' they match whichever year filter Settings.YearFieldName selects.
+                    ' they match whichever year filter Settings.YearKeyField selects.
                     If QnExist(intQn) = True Then
                         strSQL = "UPDATE ANSWERKEY SET QuestionNo = " & intQn _
                                     & ",Answer = '" & SqlText(strQn) & "'" _
@@ -1566,7 +1566,7 @@ Public Class SessionController
                                     & " AND QuestionNo = " & intQn
 
                         ' Add Academic Year into update condition
-                        If Settings.MultipleYears = True Then
+                        If Settings.OperatedByYear = True Then
                             strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
                         End If
                         MainDb.Execute(strSQL)
@@ -1588,11 +1588,11 @@ Public Class SessionController
                     End If
                 Next
 
-                ' Val of an empty box gives 0, which is then stored as BasePercent.
+                ' Val of an empty box gives 0, which is then stored as PageCount.
                 strSQL = "UPDATE TSESSION SET BasePercent = " & Val(pForm.BasePercentBox.Text) _
                     & " WHERE SSID = " & ClassInfo.Size _
                     & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
-                If Settings.MultipleYears = True Then
+                If Settings.OperatedByYear = True Then
                     strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
                 End If
                 MainDb.Execute(strSQL)
@@ -1611,7 +1611,7 @@ Public Class SessionController
         Dim strCriteria As String = ""
         Dim booIsNumeric As Boolean = True
 
-        If Settings.YearFieldName.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strFldName = "AcademicYr"
             If Not ClassInfo.Room Is Nothing Then
                 strCriteria = ClassInfo.Room.Trim
@@ -1628,7 +1628,7 @@ Public Class SessionController
                & " AND ClassType = '" & SqlText(Me.ClassType) & "'" _
                & " AND QuestionNo = " & pintQn
 
-        If Settings.MultipleYears = True Then
+        If Settings.OperatedByYear = True Then
             strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
         End If
         ' A keyset cursor reports a real RecordCount. ADO returns -1 for forward-only cursors.
@@ -1710,7 +1710,7 @@ Public Class SessionController
                 End If
 
                 ' II. Student Response
-                For intErrNo = 1 To Questions.MaxQn
+                For intErrNo = 1 To Questions.Pages
 
                     ' A checked MultipleShadingBox accepts multiple shading; a checked BlankBox
                     ' accepts blank answers and blank values.
@@ -1756,7 +1756,7 @@ Public Class SessionController
             .YearText = ""
             .IsPublished = False
             .BatchText = "I"
-            For intErrNo = 1 To Settings.MaxQuestionOnForm
+            For intErrNo = 1 To Settings.MaxQuestionsPerForm
                 .Subjects(intErrNo) = ""
             Next
         End With
@@ -1778,7 +1778,7 @@ Public Class SessionController
         Dim strGrpNo As String = ""
 
         ' Get Year
-        If Settings.YearFieldName.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strFldName = "AcademicYr"
             If Not ClassInfo.Room Is Nothing Then
                 strCriteria = ClassInfo.Room.Trim
@@ -1794,11 +1794,11 @@ Public Class SessionController
         strSSID = CStr(ClassInfo.Size)
         ' Check the Max No of Qns from score setup
         ' if not then refer to the default max qn
-        Dim intMaxQn As Short = Settings.MaxQuestionOnForm
-        ' Responses are saved for MaxQn questions when a key is loaded, otherwise for every
+        Dim intMaxQn As Short = Settings.MaxQuestionsPerForm
+        ' Responses are saved for Pages questions when a key is loaded, otherwise for every
         ' question on the form. A 40-question key on a 60-question form stores 40 values per
         ' sheet.
-        If Questions.MaxQn > 0 Then intMaxQn = Questions.MaxQn
+        If Questions.Pages > 0 Then intMaxQn = Questions.Pages
 
         With pForm.ScanListView
             For i = 0 To (.Items.Count - 1)
@@ -1849,11 +1849,11 @@ Public Class SessionController
                            & " AND SSID = " & Val(ClassInfo.Size) _
                            & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
                     ' Add Academic Year into the update condition
-                    If Settings.MultipleYears = True Then
+                    If Settings.OperatedByYear = True Then
                         strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
                     End If
 
-                    If Settings.SessionHasRound Then
+                    If Settings.RoundScan Then
                         strSQL = strSQL & "AND RoundNo = " & Val(ClassInfo.Pages) & " "
                     End If
 
@@ -1937,14 +1937,14 @@ Public Class SessionController
 
                 ' Multi-class reports with Priority above 0 go to the report library. Every other
                 ' report needs panel 0 of the export form's status bar to hold text.
-                If ReportForm.Name.ToLower = AppForms.Forms.frmMultiClass.Name.ToLower _
+                If ReportForm.Name.ToLower = My.Forms.ReportMenuForm.Name.ToLower _
                         And ClassInfo.Priority > 0 Then
 
-                    GenerateRptStd(AppForms.Forms.ExportOptions.lvwMain, bRptPREVIEW, ReportForm)
+                    GenerateRptStd(My.Forms.MainForm.lvwMain, bRptPREVIEW, ReportForm)
 
                     ' Prevent errors when the report function is activated
                     '   but no data is selected.
-                ElseIf AppForms.Forms.ExportOptions.stbMain.Panels(0).Text <> "" Then
+                ElseIf My.Forms.MainForm.stbMain.Panels(0).Text <> "" Then
 
                     oForm = New ReportWriter
 
@@ -1962,8 +1962,8 @@ Public Class SessionController
                                 End If
                                 ' Only the individual report is skipped on an empty list; the
                                 ' other reports are called regardless.
-                                If AppForms.Forms.ExportOptions.lvwMain.Items.Count > 0 Then
-                                    Call .PrintIndvReport(AppForms.Forms.ExportOptions.lvwMain, iUDOPT)
+                                If My.Forms.MainForm.lvwMain.Items.Count > 0 Then
+                                    Call .PrintIndvReport(My.Forms.MainForm.lvwMain, iUDOPT)
                                 End If
 
                             Case ClassReportProc
@@ -1972,7 +1972,7 @@ Public Class SessionController
                                 Else
                                     iUDOPT = 15
                                 End If
-                                Call .PrintClassReport(AppForms.Forms.ExportOptions.lvwMain, iUDOPT, ReportForm)
+                                Call .PrintClassReport(My.Forms.MainForm.lvwMain, iUDOPT, ReportForm)
 
                             Case IAReportProc
                                 If bRptPREVIEW Then
@@ -1980,7 +1980,7 @@ Public Class SessionController
                                 Else
                                     iUDOPT = 16
                                 End If
-                                Call .PrintIAReport(AppForms.Forms.ExportOptions.lvwMain, iUDOPT)
+                                Call .PrintIAReport(My.Forms.MainForm.lvwMain, iUDOPT)
 
                             Case SummaryReportProc
                                 If bRptPREVIEW Then
@@ -1988,19 +1988,19 @@ Public Class SessionController
                                 Else
                                     iUDOPT = 17
                                 End If
-                                Call .printSummRpt(AppForms.Forms.ExportOptions.lvwMain, 0, iUDOPT)
+                                Call .printSummRpt(My.Forms.MainForm.lvwMain, 0, iUDOPT)
 
                             Case ExportRawDataProc
-                                Call .PrintRawDataReport(AppForms.Forms.ExportOptions.lvwMain)
+                                Call .PrintRawDataReport(My.Forms.MainForm.lvwMain)
 
                             Case ExportScoreProc
-                                Call .exportScore(AppForms.Forms.ExportOptions.lvwMain, 0, False)
+                                Call .exportScore(My.Forms.MainForm.lvwMain, 0, False)
 
                             Case IAGroupReportProc
-                                Call .PrintIAStudGrpReport(AppForms.Forms.ExportOptions.lvwMain, bRptPREVIEW, False)
+                                Call .PrintIAStudGrpReport(My.Forms.MainForm.lvwMain, bRptPREVIEW, False)
 
                             Case SummaryGroupReportProc
-                                Call .printSummStudGrpRpt(AppForms.Forms.ExportOptions.lvwMain, 0, False, bRptPREVIEW)
+                                Call .printSummStudGrpRpt(My.Forms.MainForm.lvwMain, 0, False, bRptPREVIEW)
 
                         End Select
                     End With
@@ -2062,12 +2062,12 @@ Public Class SessionController
                 End If
 
                 With oRptStd._udtPARAMS
-                    .INIFileName = Settings.IniFileName
-                    .DataBaseName = Settings.CurrentDatabase
-                    .AppID = Settings.CurrentAppId
-                    .AppTitle = Settings.AppName & " " & Application.ProductVersion
+                    .INIFileName = Settings.IniPath
+                    .DataBaseName = Settings.DatabasePath
+                    .AppID = Settings.ModuleCode
+                    .AppTitle = Settings.AppTitle & " " & Application.ProductVersion
                     .AppPath = Settings.AppPath & "\"
-                    .ReportPath = Settings.ReportPath
+                    .ReportPath = Settings.ReportFolder
                     .ImageStorePath = Settings.ImagePath
                     .Year = ClassInfo.SubjectCode
                     .SessionNo = ClassInfo.Size
@@ -2117,24 +2117,24 @@ Public Class SessionController
                     .oForm = oFormRpt
                     .oListView = pLVW
                     .TotalRecordCount = ClassInfo.Seq
-                    .AnswerKeyTimeStamp = Questions.TimeStamp
+                    .AnswerKeyTimeStamp = Questions.Title
 
-                    .SectionNo = Questions.SectionNo
-                    .SectionName = Questions.SectionName
+                    .SectionNo = Questions.Keys
+                    .SectionName = Questions.Notes
                     .TotSection = IntSection
                     .TotMergeClass = intTotMergeClass
                     .oGridView = oFormRpt.SectionGrid
 
                     ' Answer Key
-                    .Answer = Questions.Answer
-                    .Correct = Questions.CorrectScore
-                    .Wrong = Questions.WrongScore
-                    .Multiple = Questions.MultipleScore
-                    .Blank = Questions.BlankScore
+                    .Answer = Questions.LabelList
+                    .Correct = Questions.ScoreA
+                    .Wrong = Questions.ScoreB
+                    .Multiple = Questions.ScoreC
+                    .Blank = Questions.ScoreD
 
-                    .MaxNoOfQns = Questions.MaxQn
-                    .MaxActiveQns = Questions.MaxActiveQn
-                    .MaxMarks = Questions.MaxScore
+                    .MaxNoOfQns = Questions.Pages
+                    .MaxActiveQns = Questions.Columns
+                    .MaxMarks = Questions.Average
 
                     .FormImage = ClassInfo.ExtraKeys
 
@@ -2151,7 +2151,7 @@ Public Class SessionController
                         End If
                     End If
 
-                    .MaxQuestionOnForm = Settings.MaxQuestionOnForm
+                    .MaxQuestionOnForm = Settings.MaxQuestionsPerForm
 
                     oRptStd.Print()
                 End With
@@ -2290,7 +2290,7 @@ Public Class SessionController
 
                 ' QuestionNo indexes the Questions arrays directly, so every stored question
                 ' number must lie within their bounds.
-                If rs.Fields("Answer").Value <> Questions.Answer(CInt(rs.Fields("QuestionNo").Value)) Then
+                If rs.Fields("Answer").Value <> Questions.LabelList(CInt(rs.Fields("QuestionNo").Value)) Then
                     booReturn = False
                     Exit Do
                 End If
@@ -2299,14 +2299,14 @@ Public Class SessionController
                 If Not IsDBNull(rs.Fields("SECID").Value) Then
                     ' Null section fields are skipped, so keys without sections compare on answers
                     ' alone.
-                    If rs.Fields("SECID").Value <> Questions.SectionNo(CInt(rs.Fields("QuestionNo").Value)) Then
+                    If rs.Fields("SECID").Value <> Questions.Keys(CInt(rs.Fields("QuestionNo").Value)) Then
                         booReturn = False
                         Exit Do
                     End If
                 End If
 
                 If Not IsDBNull(rs.Fields("SECName").Value) Then
-                    If rs.Fields("SECName").Value <> Questions.SectionName(CInt(rs.Fields("QuestionNo").Value)) Then
+                    If rs.Fields("SECName").Value <> Questions.Notes(CInt(rs.Fields("QuestionNo").Value)) Then
                         booReturn = False
                         Exit Do
                     End If
@@ -2411,12 +2411,12 @@ Public Class SessionController
 
             ' Show selected qn only
             '   Include the SEQ NO display
-            For i = 1 To Settings.MaxQuestionOnForm
+            For i = 1 To Settings.MaxQuestionsPerForm
                 ' The bounds check keeps i + sDateScanned inside the column list when the form has
                 ' more questions than columns were built.
                 If (i + sDateScanned) < lvwMainListView.Columns.Count Then
-                    ' Question columns stay visible up to the larger of MaxQn and Priority.
-                    If i <= Questions.MaxQn _
+                    ' Question columns stay visible up to the larger of Pages and Priority.
+                    If i <= Questions.Pages _
                             Or i <= ClassInfo.Priority Then
 
                         ' Hide Columns
@@ -2466,9 +2466,9 @@ Public Class SessionController
         End If
 
         '   Answer
-        ' If MaxQn is 0 then consider Form Setup
-        If Questions.MaxQn > 0 Then
-            For i = 1 To Settings.MaxQuestionOnForm
+        ' If Pages is 0 then consider Form Setup
+        If Questions.Pages > 0 Then
+            For i = 1 To Settings.MaxQuestionsPerForm
                 If (i + sDateScanned) < lvwMainListView.Columns.Count Then
                     lvwSubListView.Columns(i + 3).Width = lvwMainListView.Columns(i + sDateScanned).Width
                 End If
@@ -2498,7 +2498,7 @@ Public Class SessionController
         Dim booIsNumeric As Boolean = True
         Dim intSECID As Integer
 
-        If Settings.YearFieldName.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strFldName = "AcademicYr"
             If Not (ClassInfo.Room Is Nothing) Then
                 strCriteria = ClassInfo.Room.Trim
@@ -2519,7 +2519,7 @@ Public Class SessionController
                         & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
                 ' Add Academic year into the query criteria for delete
-                If Settings.MultipleYears = True Then
+                If Settings.OperatedByYear = True Then
                     strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
                 End If
                 MainDb.Execute(strSQL)
@@ -2547,7 +2547,7 @@ Public Class SessionController
                                 & " AND QuestionNo = " & intQn
 
                         ' Add Academic Year into update condition
-                        If Settings.MultipleYears = True Then
+                        If Settings.OperatedByYear = True Then
                             strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
                         End If
                         MainDb.Execute(strSQL)
@@ -2578,7 +2578,7 @@ Public Class SessionController
                 ' The Scheme column is written only while the session has none, so an existing
                 ' scheme is kept.
                 If oUtil.GetScheme().Trim = "" Then
-                    strSQL = "UPDATE TSESSION SET Scheme = '" & SqlText(Questions.SchemeGrade) & "'" _
+                    strSQL = "UPDATE TSESSION SET Scheme = '" & SqlText(Questions.Grade) & "'" _
                     & " WHERE SSID = " & ClassInfo.Size _
                     & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
@@ -2590,7 +2590,7 @@ Public Class SessionController
                     & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
                 ' Add Academic Year into update condition
-                If Settings.MultipleYears = True Then
+                If Settings.OperatedByYear = True Then
                     strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
                 End If
                 MainDb.Execute(strSQL)
@@ -2624,7 +2624,7 @@ Public Class SessionController
         Dim strGroup As String = ""
 
         ' Get Year
-        If Settings.YearFieldName.Trim = "txtAcademicYr" Then
+        If Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strFldName = "AcademicYr"
             If Not ClassInfo.Room Is Nothing Then
                 strCriteria = ClassInfo.Room.Trim
@@ -2640,8 +2640,8 @@ Public Class SessionController
         strSSID = CStr(ClassInfo.Size)
         ' Check the Max No of Qns from score setup
         ' if not then refer to the default max qn
-        Dim intMaxQn As Short = Settings.MaxQuestionOnForm
-        If Questions.MaxQn > 0 Then intMaxQn = Questions.MaxQn
+        Dim intMaxQn As Short = Settings.MaxQuestionsPerForm
+        If Questions.Pages > 0 Then intMaxQn = Questions.Pages
 
         Dim oUtil As New ExamDatabase
 
@@ -2688,11 +2688,11 @@ Public Class SessionController
 
 
                     ' Add Academic Year into the update condition
-                    If Settings.MultipleYears = True Then
+                    If Settings.OperatedByYear = True Then
                         strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
                     End If
 
-                    If Settings.SessionHasRound Then
+                    If Settings.RoundScan Then
                         strSQL = strSQL & "AND RoundNo = " & Val(ClassInfo.Pages) & " "
                     End If
                 End If
@@ -2754,7 +2754,7 @@ Public Class SessionController
                 oUtil = Nothing
 
                 ' II. Student Response
-                For intErrNo = 1 To Questions.MaxQn
+                For intErrNo = 1 To Questions.Pages
 
                     If (Not pForm.MultipleCheckBox.Checked) Then
                         '   Check Multiple Shading

@@ -25,19 +25,19 @@ Public Class SessionExporter
         Dim strLINE As String = ""
         Dim strHEADER As String = ""
         Dim strRESULT As String = "P"
-        acc = Questions.QuestionCount '#103
+        acc = Questions.Pages '#103
         ' And binds tighter than Or, so this reads (V and Priority > 0) or acc = 0. A V class with
         ' 40 questions and Priority 50 exports 50 columns. With no questions, Priority is used
         ' even when it is 0.
         If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Or acc = 0 Then acc = ClassInfo.Priority
         With ClassInfo
             If .ClassType = "V" Or .ClassType = "S" Then ' [rev.V3.0.1.525]
-                strFILENAME = Settings.ExportFolder & Mode(pIndex) & .ClassSuffix & ".dif"
+                strFILENAME = Settings.DataFolder & Mode(pIndex) & .ClassSuffix & ".dif"
             Else
                 ' Mid from position 5 drops the first four characters of ClassSuffix. For
                 ' LevelCode "3", StdSuffix "2" and ClassSuffix "xxxxBlue", mode 0 gives "Student
                 ' Responses - L3-C2-Blue.dif".
-                strFILENAME = Settings.ExportFolder & Mode(pIndex) & "L" & .LevelCode & "-C" & .StdSuffix & "-" & Mid(.ClassSuffix, 5).Trim() & ".dif"
+                strFILENAME = Settings.DataFolder & Mode(pIndex) & "L" & .LevelCode & "-C" & .StdSuffix & "-" & Mid(.ClassSuffix, 5).Trim() & ".dif"
             End If
         End With
         Try
@@ -77,7 +77,7 @@ Public Class SessionExporter
                     stw.WriteLine(strHEADER)
                     strLINE = ""
                     For iX As Integer = 1 To acc
-                        strLINE = strLINE & Questions.Answer(iX) & vbTab
+                        strLINE = strLINE & Questions.LabelList(iX) & vbTab
                     Next
                     If ClassInfo.ClassType = "S" Then
                         ' Five leading tabs for "S" and three otherwise put each answer directly
@@ -179,7 +179,7 @@ Public Class SessionExporter
                     stw.WriteLine(strHEADER)
                     strLINE = ""
                     For iX As Integer = 1 To acc
-                        strLINE = strLINE & Questions.Answer(iX) & vbTab
+                        strLINE = strLINE & Questions.LabelList(iX) & vbTab
                     Next
                     If ClassInfo.ClassType = "S" Then
                         stw.WriteLine(vbTab & vbTab & vbTab & vbTab & vbTab & strLINE & vbCrLf)
@@ -248,9 +248,9 @@ Public Class SessionExporter
         Dim Line() As String
         With ClassInfo
             If .ClassType = "V" Or .ClassType = "S" Then ' [rev.V3.0.1.525]
-                strFILENAME = Settings.ExportFolder & "Student List - " & .ClassSuffix & ".dif"
+                strFILENAME = Settings.DataFolder & "Student List - " & .ClassSuffix & ".dif"
             Else
-                strFILENAME = Settings.ExportFolder & "Student List - L" & .LevelCode & "-C" & .StdSuffix & "-" & Mid(.ClassSuffix, 5).Trim() & ".dif"
+                strFILENAME = Settings.DataFolder & "Student List - L" & .LevelCode & "-C" & .StdSuffix & "-" & Mid(.ClassSuffix, 5).Trim() & ".dif"
             End If
         End With
         Try
@@ -304,13 +304,13 @@ Public Class SessionExporter
         Dim blnOK As Boolean = True
         Dim strFILENAME As String = ""
         Dim strLINE As String = ""
-        acc = Questions.QuestionCount '#103
+        acc = Questions.Pages '#103
         If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Or acc = 0 Then acc = ClassInfo.Priority '#103
         With ClassInfo
             If .ClassType = "V" Or .ClassType = "S" Then ' [rev.V3.0.1.525]
-                strFILENAME = Settings.ExportFolder & "Answer Key Sheet - " & .ClassSuffix & ".dif"
+                strFILENAME = Settings.DataFolder & "Answer Key Sheet - " & .ClassSuffix & ".dif"
             Else
-                strFILENAME = Settings.ExportFolder & "Answer Key Sheet - L" & .LevelCode & " -C" & .StdSuffix & "-" & Mid(.ClassSuffix, 5).Trim() & ".dif"
+                strFILENAME = Settings.DataFolder & "Answer Key Sheet - L" & .LevelCode & " -C" & .StdSuffix & "-" & Mid(.ClassSuffix, 5).Trim() & ".dif"
             End If
         End With
         Try
@@ -336,14 +336,14 @@ Public Class SessionExporter
                 stw.WriteLine("Question No." & vbTab & "Answer" & vbTab & "Correct" & vbTab & "Wrong" & vbTab & "Multiple" & vbTab & "Blank") ' [rev.V3.0.1.315]
                 For i As Short = 1 To acc
                     strLINE = ""
-                    strLINE = strLINE & i & vbTab & Questions.Answer(i) & vbTab & Questions.CorrectScore(i) & vbTab & Questions.WrongScore(i) & vbTab & Questions.MultipleScore(i) & vbTab & Questions.BlankScore(i) ' [rev.V3.0.1.315] #106
+                    strLINE = strLINE & i & vbTab & Questions.LabelList(i) & vbTab & Questions.ScoreA(i) & vbTab & Questions.ScoreB(i) & vbTab & Questions.ScoreC(i) & vbTab & Questions.ScoreD(i) ' [rev.V3.0.1.315] #106
                     stw.WriteLine(strLINE)
                 Next
             Else ' [rev.V3.0.1.315]
                 stw.WriteLine("Section No." & vbTab & "Question No." & vbTab & "Answer" & vbTab & "Correct" & vbTab & "Wrong" & vbTab & "Multiple" & vbTab & "Blank") ' [rev.V3.0.1.315]
                 For i As Short = 1 To acc
                     strLINE = ""
-                    strLINE = strLINE & Questions.SectionId(i) & vbTab & i & vbTab & Questions.Answer(i) & vbTab & Questions.CorrectScore(i) & vbTab & Questions.WrongScore(i) & vbTab & Questions.MultipleScore(i) & vbTab & Questions.BlankScore(i) ' [rev.V3.0.1.315] #106
+                    strLINE = strLINE & Questions.Keys(i) & vbTab & i & vbTab & Questions.LabelList(i) & vbTab & Questions.ScoreA(i) & vbTab & Questions.ScoreB(i) & vbTab & Questions.ScoreC(i) & vbTab & Questions.ScoreD(i) ' [rev.V3.0.1.315] #106
                     stw.WriteLine(strLINE)
                 Next
             End If
@@ -398,13 +398,13 @@ Public Class SessionExporter
         Dim strLINE As String
         Dim blnNUM As Boolean = False
         Dim strHEADER As String = vbTab & "1" & vbTab & "2" & vbTab & "3" & vbTab & "4" & vbTab & "-" & vbTab & "Omit()" & vbTab & "Multiple"
-        acc = Questions.QuestionCount '#103
+        acc = Questions.Pages '#103
         If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Or acc = 0 Then acc = ClassInfo.Priority '#103
         With ClassInfo
             If .ClassType = "V" Or .ClassType = "S" Then ' [rev.V3.0.1.525]
-                strFILENAME = Settings.ExportFolder & "Item Analysis-" & .ClassSuffix & ".dif"
+                strFILENAME = Settings.DataFolder & "Item Analysis-" & .ClassSuffix & ".dif"
             Else
-                strFILENAME = Settings.ExportFolder & "Item Analysis-L" & .LevelCode & "-C" & .StdSuffix & "-" & Mid(.ClassSuffix, 5).Trim() & ".dif"
+                strFILENAME = Settings.DataFolder & "Item Analysis-L" & .LevelCode & "-C" & .StdSuffix & "-" & Mid(.ClassSuffix, 5).Trim() & ".dif"
             End If
         End With
         Try
@@ -487,7 +487,7 @@ Public Class SessionExporter
         Dim S3 As String = ""
         Dim S4 As String = ""
         Dim S5 As String = ""
-        acc = Questions.QuestionCount '#103
+        acc = Questions.Pages '#103
         If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Or acc = 0 Then acc = ClassInfo.Priority '#103
         With ClassInfo
             If .ClassType = "C" Then
@@ -518,7 +518,7 @@ Public Class SessionExporter
             LogMessage("MB:->>Yes")
             ' Everything is written only after a folder is chosen. An empty pick writes nothing
             ' and shows no message.
-            strReourcesFiles = PickFolder(Settings.ExportFolder)
+            strReourcesFiles = PickFolder(Settings.DataFolder)
             If strReourcesFiles.Trim() <> "" Then
                 strDBFILENAME = EnsureTrailingSlash(strReourcesFiles) & strDBFILENAME
                 stw = File.CreateText(strDBFILENAME)
@@ -652,14 +652,14 @@ Public Class SessionExporter
                     ' Ten fields (upper bound 9). dBImport takes SECID and SECName only when the
                     ' upper bound is exactly 9, and substitutes the current time when fewer than 8
                     ' fields carry no date.
-                    strREC = strREC & i & vbTab & Questions.Answer(i) & vbTab & Questions.CorrectScore(i) & vbTab & Questions.WrongScore(i) & vbTab & Questions.MultipleScore(i) & vbTab & Questions.BlankScore(i) & vbTab & Questions.DateScanned & vbTab & Questions.SectionId(i) & vbTab & Questions.SectionName(i)
+                    strREC = strREC & i & vbTab & Questions.LabelList(i) & vbTab & Questions.ScoreA(i) & vbTab & Questions.ScoreB(i) & vbTab & Questions.ScoreC(i) & vbTab & Questions.ScoreD(i) & vbTab & Questions.Title & vbTab & Questions.Keys(i) & vbTab & Questions.Notes(i)
                     stw.WriteLine(strREC)
                 Next
                 For iX As Integer = 0 To pLVW.Items.Count - 1
                     strLINE = ""
-                    ' All Settings.MaxQuestions response columns go out, not just acc, so the
+                    ' All Settings.MaxQuestionsPerForm response columns go out, not just acc, so the
                     ' responses field has a fixed width whatever the question count.
-                    For i1 As Short = 1 To Settings.MaxQuestions
+                    For i1 As Short = 1 To Settings.MaxQuestionsPerForm
                         If pLVW.Items(iX).SubItems(i1 + 6).Text.Trim() = "" Then
                             ' A blank answer is written as a space so its slot survives. For
                             ' answers A, blank, C the field is "A| |C", not "A||C".
@@ -668,7 +668,7 @@ Public Class SessionExporter
                             strLINE = strLINE & pLVW.Items(iX).SubItems(i1 + 6).Text & "|"
                         End If
                     Next
-                    ' Removes the trailing "|". Settings.MaxQuestions must be at least 1, because
+                    ' Removes the trailing "|". Settings.MaxQuestionsPerForm must be at least 1, because
                     ' an empty strLINE would make the length -1 and Left throws on a negative
                     ' length.
                     strLINE = Left(strLINE, Len(strLINE) - 1)
@@ -731,7 +731,7 @@ Public Class SessionExporter
         Dim strRESPATH As String = ""
         Dim blnOK As Boolean = True
         Dim blnREPLACE_SL As Boolean = False
-        Dim strTXTFILENAME1 As String = PickExcelFile(Settings.ExportFolder, 0)
+        Dim strTXTFILENAME1 As String = PickExcelFile(Settings.DataFolder, 0)
         Dim strDATESCANNED As String = ""
         Dim ST11B As String = ""
         Dim ST12B As String = ""
@@ -1154,12 +1154,12 @@ Public Class SessionExporter
         Dim DLG As New StatusForm
         Dim stw As StreamWriter
         Dim strLINE As String = ""
-        stw = File.CreateText(Settings.ExportFolder & ClassInfo.ClassSuffix & ".dif") ' [rev.V3.0.1.525]
+        stw = File.CreateText(Settings.DataFolder & ClassInfo.ClassSuffix & ".dif") ' [rev.V3.0.1.525]
         With DLG
             .MessageLabel.Text = "Exporting Survey Data, Please Wait .... "
             .Show() : .Refresh()
         End With
-        With My.Forms.ExportOptions.lvwData.Items
+        With My.Forms.MainForm.lvwMAIN.Items
             For iX As Integer = 0 To .Count - 1
                 ' iX is the zero-based row index, so the first row shows as "Q0".
                 DLG.MessageLabel.Text = "Exporting Survey Data, Please Wait .... " & "Q" & iX
@@ -1176,20 +1176,20 @@ Public Class SessionExporter
         DLG.Close()
         DLG = Nothing
         stw = Nothing
-        MessageBox.Show("All Data Within This Session Was Exported To" & vbCrLf & vbCrLf & Settings.ExportFolder & ClassInfo.ClassSuffix & ".dif", "Data Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        LogMessage("All Data Within This Session Was Exported To" & Settings.ExportFolder & ClassInfo.ClassSuffix & ".dif") ' [rev.V3.0.1.525]
+        MessageBox.Show("All Data Within This Session Was Exported To" & vbCrLf & vbCrLf & Settings.DataFolder & ClassInfo.ClassSuffix & ".dif", "Data Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        LogMessage("All Data Within This Session Was Exported To" & Settings.DataFolder & ClassInfo.ClassSuffix & ".dif") ' [rev.V3.0.1.525]
     End Sub
 
     Public Sub ExportDataSurveySCAF()
         Dim DLG As New StatusForm
         Dim stw As StreamWriter
         Dim strLINE As String = ""
-        stw = File.CreateText(Settings.ExportFolder & ClassInfo.ClassSuffix & ".dif") ' [rev.V3.0.1.525]
+        stw = File.CreateText(Settings.DataFolder & ClassInfo.ClassSuffix & ".dif") ' [rev.V3.0.1.525]
         With DLG
             .MessageLabel.Text = "Exporting Survey Data, Please Wait .... "
             .Show() : .Refresh()
         End With
-        With My.Forms.ExportOptions.lvwData.Items
+        With My.Forms.MainForm.lvwMAIN.Items
             For iX As Integer = 0 To .Count - 1
                 DLG.MessageLabel.Text = "Exporting Survey Data, Please Wait .... " & "Q" & iX
                 DLG.MessageLabel.Refresh()
@@ -1206,7 +1206,7 @@ Public Class SessionExporter
         DLG.Close()
         DLG = Nothing
         stw = Nothing
-        MessageBox.Show("All Data Within This Session Was Exported To" & vbCrLf & vbCrLf & Settings.ExportFolder & ClassInfo.ClassSuffix & ".dif", "Data Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        LogMessage("All Data Within This Session Was Exported To" & Settings.ExportFolder & ClassInfo.ClassSuffix & ".dif") ' [rev.V3.0.1.525]
+        MessageBox.Show("All Data Within This Session Was Exported To" & vbCrLf & vbCrLf & Settings.DataFolder & ClassInfo.ClassSuffix & ".dif", "Data Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        LogMessage("All Data Within This Session Was Exported To" & Settings.DataFolder & ClassInfo.ClassSuffix & ".dif") ' [rev.V3.0.1.525]
     End Sub
 End Class

@@ -68,7 +68,7 @@ Partial Public Class SessionForm3
                 FormTypeComboBox.Text = .SubItems(7).Text & " - " & .SubItems(8).Text & " - " & GetFormTypeName(Val(.SubItems(7).Text), Val(.SubItems(8).Text))
                 ' Once scan data exists for the session, the project letter, project number and
                 ' settings group are locked.
-                If StringHelper.ScanDataExist(Val(SessionList.FocusedItem.SubItems(4).Text), Val(SessionNoValueLabel.Text)) Then
+                If ExportEngineInstance.ScanDataExist(Val(SessionList.FocusedItem.SubItems(4).Text), Val(SessionNoValueLabel.Text)) Then
                     SettingGroup.Enabled = False
                     ProjectComboBox.Enabled = False
                     ProjectNoTextBox.Enabled = False
@@ -122,7 +122,7 @@ Partial Public Class SessionForm3
                         MainDb.Execute("DELETE FROM TSESSION WHERE SSID = " & Val(ItemSelected(g).Text))
                         ' One log line is written per deleted session, holding the user, SSID,
                         ' Description and Location.
-                        WriteSupportLog(" : " & Settings.UserID & ", " & "Delete Session" & ", " & ItemSelected(g).Text & "-" & ItemSelected(g).SubItems(1).Text & "-" & ItemSelected(g).SubItems(3).Text)
+                        WriteSupportLog(" : " & Settings.LoginUser & ", " & "Delete Session" & ", " & ItemSelected(g).Text & "-" & ItemSelected(g).SubItems(1).Text & "-" & ItemSelected(g).SubItems(3).Text)
                     End If
                 Next
                 ' The year list is rebuilt because a deletion can remove the last session of a
@@ -151,19 +151,19 @@ Partial Public Class SessionForm3
             If SessionNoValueLabel.Text <> "" Then
                 ResponceType = 2
                 AppFormName = FormTypeComboBox.Text
-                FormNum = Val(StringHelper.piece1(AppFormName, FormSplit))
-                FormOrder = Val(StringHelper.piece1(AppFormName, FormSplit))
+                FormNum = Val(ExportEngineInstance.piece1(AppFormName, FormSplit))
+                FormOrder = Val(ExportEngineInstance.piece1(AppFormName, FormSplit))
                 ' Project letter and number are stored upper-cased in the Description column.
                 NameAppsNum = UCase(ProjectComboBox.Text & ProjectNoTextBox.Text.Trim())
                 NameLoc = UCase(LocationTextBox.Text.Trim())
                 ' A session is matched on SSID and year together. An existing match is updated;
                 ' otherwise a new row is inserted.
-                If StringHelper.SessionExist(Val(SessionNoValueLabel.Text), Val(YearValueLabel.Text)) Then
+                If ExportEngineInstance.SessionExist(Val(SessionNoValueLabel.Text), Val(YearValueLabel.Text)) Then
                     ' The update changes only Description, Location and DateStarted. MaxQNs,
                     ' ResponseType, STPAppsNum and FormOrder keep the values written at insert.
                     MainDb.Execute("UPDATE TSESSION SET Description = '" & Replace(NameAppsNum, "'", "''") & "',Location = '" & Replace(NameLoc, "'", "''") & "',DateStarted = #" & StartDatePicker.Value & "# WHERE Yr = " & Val(YearValueLabel.Text) & " AND SSID = " & Val(SessionNoValueLabel.Text))
                 Else
-                    MainDb.Execute("INSERT INTO TSESSION(SSID,Yr,Description,MaxQNs,ResponseType,STPAppsNum,FormOrder,UserID,Location,DateStarted) VALUES (" & Val(SessionNoValueLabel.Text) & "," & Val(YearValueLabel.Text) & ",'" & Replace(NameAppsNum, "'", "''") & "'," & Val(MaxQnTextBox.Text) & "," & ResponceType & "," & FormNum & "," & FormOrder & ",'" & Replace(Settings.UserID, "'", "''") & "','" & Replace(NameLoc, "'", "''") & "',#" & StartDatePicker.Value & "#)")
+                    MainDb.Execute("INSERT INTO TSESSION(SSID,Yr,Description,MaxQNs,ResponseType,STPAppsNum,FormOrder,UserID,Location,DateStarted) VALUES (" & Val(SessionNoValueLabel.Text) & "," & Val(YearValueLabel.Text) & ",'" & Replace(NameAppsNum, "'", "''") & "'," & Val(MaxQnTextBox.Text) & "," & ResponceType & "," & FormNum & "," & FormOrder & ",'" & Replace(Settings.LoginUser, "'", "''") & "','" & Replace(NameLoc, "'", "''") & "',#" & StartDatePicker.Value & "#)")
                 End If
             End If
             YearValueLabel.Text = ""
@@ -188,8 +188,8 @@ Partial Public Class SessionForm3
             SessionList.ListViewItemSorter = lvwSession_Sorter
             ' Access rights "A" and "S" list every session. Any other right lists only sessions
             ' whose UserID matches the signed-in user.
-            If Settings.UserAccessRight <> "A" And Settings.UserAccessRight <> "S" Then
-                SQL = "SELECT * FROM TSESSION WHERE UserID = '" & Replace(Settings.UserID, "'", "''") & "' ORDER BY SSID"
+            If Settings.UserCategory <> "A" And Settings.UserCategory <> "S" Then
+                SQL = "SELECT * FROM TSESSION WHERE UserID = '" & Replace(Settings.LoginUser, "'", "''") & "' ORDER BY SSID"
             Else
                 SQL = "SELECT * FROM TSESSION ORDER BY SSID"
             End If
@@ -299,16 +299,16 @@ Partial Public Class SessionForm3
         If Not objRSLocal.EOF Then
             Do While Not objRSLocal.EOF
                 ' Each scan row has two FormPg and four ClipPg columns. Each non-null value is a
-                ' file name under ScanDataDir with ".jpg" appended. Files already missing are
+                ' file name under ImageFolder with ".jpg" appended. Files already missing are
                 ' skipped.
                 For rr As Int16 = 1 To 2
                     If objRSLocal.Fields("FormPg" & rr.ToString().Trim()).Value IsNot System.DBNull.Value Then
-                        If File.Exists(Settings.ScanDataDir & objRSLocal.Fields("FormPg" & rr.ToString().Trim()).Value & ".jpg") Then File.Delete(Settings.ScanDataDir & objRSLocal.Fields("FormPg" & rr.ToString().Trim()).Value & ".jpg")
+                        If File.Exists(Settings.ImageFolder & objRSLocal.Fields("FormPg" & rr.ToString().Trim()).Value & ".jpg") Then File.Delete(Settings.ImageFolder & objRSLocal.Fields("FormPg" & rr.ToString().Trim()).Value & ".jpg")
                     End If
                 Next
                 For rr As Int16 = 1 To 4
                     If objRSLocal.Fields("ClipPg" & rr.ToString().Trim()).Value IsNot System.DBNull.Value Then
-                        If File.Exists(Settings.ScanDataDir & objRSLocal.Fields("ClipPg" & rr.ToString().Trim()).Value & ".jpg") Then File.Delete(Settings.ScanDataDir & objRSLocal.Fields("ClipPg" & rr.ToString().Trim()).Value & ".jpg")
+                        If File.Exists(Settings.ImageFolder & objRSLocal.Fields("ClipPg" & rr.ToString().Trim()).Value & ".jpg") Then File.Delete(Settings.ImageFolder & objRSLocal.Fields("ClipPg" & rr.ToString().Trim()).Value & ".jpg")
                     End If
                 Next
                 objRSLocal.MoveNext()

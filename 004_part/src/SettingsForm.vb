@@ -19,10 +19,10 @@ Partial Public Class SettingsForm
         '
         ' Set Answer Key Hide/Display
         '
-        If My.Forms.ExportOptions.AnsKeyShowRadio.Checked Then
+        If My.Forms.MainForm.radANSKEYSHOW.Checked Then
             AnsKeyShowRadio.Checked = True
         End If
-        If My.Forms.ExportOptions.AnsKeyHideRadio.Checked Then
+        If My.Forms.MainForm.radANSKEYHIDE.Checked Then
             AnsKeyHideRadio.Checked = True
         End If
 
@@ -41,11 +41,11 @@ Partial Public Class SettingsForm
         '
         ' Set Color Scheme
         '
-        ColorBackgroundButton.BackColor = My.Forms.ExportOptions.BackColor
-        ColorPanelButton.BackColor = My.Forms.ExportOptions.StudentNameLabel.BackColor
+        ColorBackgroundButton.BackColor = My.Forms.MainForm.BackColor
+        ColorPanelButton.BackColor = My.Forms.MainForm.tvwMAIN.BackColor
         Dim pRowBackColorCol As Boolean = False
         Dim pRowBackColorRow As Boolean = False
-        With My.Forms.ExportOptions.PaperListView.Items
+        With My.Forms.MainForm.lvwMAIN.Items
             For i As Integer = 0 To .Count - 1
                 ' Rows where ParityMask(i) is nonzero use the top colour and the others use the
                 ' bottom colour. SetColorView splits rows the same way, so change both together.
@@ -63,8 +63,8 @@ Partial Public Class SettingsForm
         '
         ' Set Default for Column Color Setting
         '
-        ColorTopButton.BackColor = My.Forms.ExportOptions.ColorTopButton.BackColor
-        ColorBottomButton.BackColor = My.Forms.ExportOptions.ColorBottomLabel.BackColor
+        ColorTopButton.BackColor = My.Forms.MainForm.btnCOLORTOP.BackColor
+        ColorBottomButton.BackColor = My.Forms.MainForm.btnCOLORBOTTOM.BackColor
     End Sub
 
     Private Sub frmSetting_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
@@ -303,10 +303,10 @@ Partial Public Class SettingsForm
             '
             ' SAVE COLUMN DISPLAY
             '
-            My.Forms.ExportOptions.ColorPanelButton.BackColor = ColorPanelButton.BackColor
-            My.Forms.ExportOptions.ColorBackgroundButton.BackColor = ColorBackgroundButton.BackColor
-            My.Forms.ExportOptions.ColorTopButton.BackColor = ColorTopButton.BackColor
-            My.Forms.ExportOptions.ColorBottomLabel.BackColor = ColorBottomButton.BackColor
+            My.Forms.MainForm.btnCOLORPANEL.BackColor = ColorPanelButton.BackColor
+            My.Forms.MainForm.btnCOLORBG.BackColor = ColorBackgroundButton.BackColor
+            My.Forms.MainForm.btnCOLORTOP.BackColor = ColorTopButton.BackColor
+            My.Forms.MainForm.btnCOLORBOTTOM.BackColor = ColorBottomButton.BackColor
             ' Load resets IsDebugMode to False, so this runs only if something sets it again while
             ' the dialog is open.
             If IsDebugMode Then
@@ -317,7 +317,7 @@ Partial Public Class SettingsForm
             ' INITIALISE DATABASE NOW IF "DATABASE INITIALISATION" IS CHECKED
             '
             If InitialiseDbCheckBox.Checked = True Then
-                My.Forms.ExportOptions.InitialiseDB()
+                My.Forms.MainForm.InitialiseDB()
             End If
             ' IsFirstRun is True only after a save that raised no exception; Load resets it.
             IsFirstRun = True
@@ -335,11 +335,11 @@ Partial Public Class SettingsForm
     Private Sub ShowColorPicker(ByVal pOBJECT As Object)
         Dim pColorPicker As New ColorPickerForm
         ' pOBJECT is late bound, so whatever is passed must expose a BackColor property.
-        pColorPicker.RTFColor.SelectedColor = pOBJECT.BackColor
+        pColorPicker.pColor.Color = pOBJECT.BackColor
         pColorPicker.ShowDialog()
         If pColorPicker.IsAccepted Then
-            If pColorPicker.RTFColor.SelectedColor.ToString.Trim <> "" Then
-                pOBJECT.BackColor = pColorPicker.RTFColor.SelectedColor
+            If pColorPicker.pColor.Color.ToString.Trim <> "" Then
+                pOBJECT.BackColor = pColorPicker.pColor.Color
             End If
         End If
         pColorPicker = Nothing
@@ -365,11 +365,11 @@ Partial Public Class SettingsForm
         '
         'Set Panel Backcolor
         '
-        My.Forms.ExportOptions.StudentNameLabel.BackColor = ColorPanelButton.BackColor
+        My.Forms.MainForm.tvwMAIN.BackColor = ColorPanelButton.BackColor
         '
         'Set Panel and List Back Color
         '
-        With My.Forms.ExportOptions.PaperListView.Items
+        With My.Forms.MainForm.lvwMAIN.Items
             For i As Integer = 0 To .Count - 1
                 If ParityMask(i) <> 0 Then
                     .Item(i).BackColor = ColorTopButton.BackColor
@@ -379,17 +379,17 @@ Partial Public Class SettingsForm
             Next
         End With
         For iJ = 0 To pLightColor.GetUpperBound(0)
-            If GetColorName(My.Forms.ExportOptions.StudentNameLabel.BackColor.ToString) = pLightColor(iJ) Then
+            If GetColorName(My.Forms.MainForm.tvwMAIN.BackColor.ToString) = pLightColor(iJ) Then
                 blnFound = True
                 Exit For
             End If
         Next
         If blnFound Then
             nFONTCOLOR = Color.FromName("Black")
-            My.Forms.ExportOptions.StudentNameLabel.ForeColor = nFONTCOLOR
+            My.Forms.MainForm.tvwMAIN.ForeColor = nFONTCOLOR
         Else
             nFONTCOLOR = Color.FromName("White")
-            My.Forms.ExportOptions.StudentNameLabel.ForeColor = nFONTCOLOR
+            My.Forms.MainForm.tvwMAIN.ForeColor = nFONTCOLOR
         End If
     End Sub
     ''' <summary>
@@ -447,7 +447,7 @@ Partial Public Class SettingsForm
         '
         Dim pTAB As New ColumnSelectForm
         ' The column dialog opens only when there is at least one subtest.
-        If Questions.SubtestCount > 0 Then
+        If Questions.Pages > 0 Then
             pTAB.ShowDialog()
         End If
         pTAB = Nothing
@@ -458,9 +458,9 @@ Partial Public Class SettingsForm
 
         With Answers
             For i As Short = 1 To Settings.MaxQuestionsPerForm
-                If i <= Questions.SubtestCount Then
+                If i <= Questions.Pages Then
                     ' Question i copies IsSkipped(i + 2) into IsMarked(i + 6); for example, i = 1
-                    ' maps IsSkipped(3) to IsMarked(7). Positions past SubtestCount are cleared.
+                    ' maps IsSkipped(3) to IsMarked(7). Positions past Pages are cleared.
                     ' IsMarked must hold index MaxQuestionsPerForm + 6 and also 129.
                     .IsMarked(i + 6) = .IsSkipped(i + 2)
                 Else
@@ -488,15 +488,15 @@ Partial Public Class SettingsForm
     ''' </summary>
     Private Sub radANSKEYSHOW_Click(sender As System.Object, e As System.EventArgs) Handles AnsKeyShowRadio.Click
         If AnsKeyShowRadio.Checked Then
-            My.Forms.ExportOptions.AnsKeyShowRadio.Checked = True
-            My.Forms.ExportOptions.AnsKeyHideRadio.Checked = False
+            My.Forms.MainForm.radANSKEYSHOW.Checked = True
+            My.Forms.MainForm.radANSKEYHIDE.Checked = False
         End If
     End Sub
 
     Private Sub radANSKEYHIDE_Click(sender As System.Object, e As System.EventArgs) Handles AnsKeyHideRadio.Click
         If AnsKeyHideRadio.Checked Then
-            My.Forms.ExportOptions.AnsKeyShowRadio.Checked = False
-            My.Forms.ExportOptions.AnsKeyHideRadio.Checked = True
+            My.Forms.MainForm.radANSKEYSHOW.Checked = False
+            My.Forms.MainForm.radANSKEYHIDE.Checked = True
         End If
     End Sub
 

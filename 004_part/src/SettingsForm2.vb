@@ -16,11 +16,11 @@ Public Class SettingsForm2
         ReadSetting()
 
         'answer key radio button view
-        If ExportOptions.AnsKeyShowRadio.Checked Then
+        If MainForm.radANSKEYSHOW.Checked Then
             AnsKeyShowRadio.Checked = True 'show ansket
         End If
 
-        If ExportOptions.AnsKeyHideRadio.Checked Then
+        If MainForm.radANSKEYHIDE.Checked Then
             AnsKeyHideRadio.Checked = True 'do not show ansket
         End If
 
@@ -36,14 +36,14 @@ Public Class SettingsForm2
         StpImagePathBox.Enabled = False
 
         'apply color scheme
-        BackgroundColorButton.BackColor = ExportOptions.BackColor
-        PanelColorButton.BackColor = ExportOptions.TagSelectPanel.BackColor
+        BackgroundColorButton.BackColor = MainForm.BackColor
+        PanelColorButton.BackColor = MainForm.tvwMAIN.BackColor
 
         Dim bTOP1 = False
         Dim BOTTOM1 = False
 
         Dim ltvPANEL As ListView.ListViewItemCollection
-        ltvPANEL = ExportOptions.PanelListView.Items
+        ltvPANEL = MainForm.lvwMAIN.Items
         For ITEMPOS As Integer = 0 To ltvPANEL.Count - 1
             If ParityMask(ITEMPOS) <> 0 Then
                 'set color from top 1
@@ -56,8 +56,8 @@ Public Class SettingsForm2
         ltvPANEL = Nothing
 
         'default color
-        TopColorButton.BackColor = ExportOptions.TopColorButton.BackColor
-        BottomColorButton.BackColor = ExportOptions.BottomColorButton.BackColor
+        TopColorButton.BackColor = MainForm.btnCOLORTOP.BackColor
+        BottomColorButton.BackColor = MainForm.btnCOLORBOTTOM.BackColor
 
     End Sub
     Private Sub frmSetting_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -87,7 +87,7 @@ Public Class SettingsForm2
     End Sub
 
     ''' <summary>
-    ''' Only this form's colour buttons are reset. ExportOptions and the INI file are left untouched
+    ''' Only this form's colour buttons are reset. MainForm and the INI file are left untouched
     ''' because nothing is saved.
     ''' </summary>
     Private Sub btnCANCEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
@@ -251,18 +251,18 @@ Public Class SettingsForm2
 
             'save new color scheme
             If bSaveColorScheme Then SaveColorScheme()
-            ' The colour buttons are copied to ExportOptions on every OK. The INI scheme is
+            ' The colour buttons are copied to MainForm on every OK. The INI scheme is
             ' written only if Save Scheme was pressed first.
-            ExportOptions.PanelColorButton.BackColor = PanelColorButton.BackColor
-            ExportOptions.BackgroundColorButton.BackColor = BackgroundColorButton.BackColor
-            ExportOptions.TopColorButton.BackColor = TopColorButton.BackColor
-            ExportOptions.BottomColorButton.BackColor = BottomColorButton.BackColor
+            MainForm.btnCOLORPANEL.BackColor = PanelColorButton.BackColor
+            MainForm.btnCOLORBG.BackColor = BackgroundColorButton.BackColor
+            MainForm.btnCOLORTOP.BackColor = TopColorButton.BackColor
+            MainForm.btnCOLORBOTTOM.BackColor = BottomColorButton.BackColor
 
             'save column display into as default column
             If IsDebugMode Then SaveColumnDisplay()
 
             'check initial database
-            If InitialiseDbCheckBox.Checked Then ExportOptions.InitialiseDB()
+            If InitialiseDbCheckBox.Checked Then MainForm.InitialiseDB()
 
             IsFirstRun = True
         Catch ex As Exception
@@ -280,10 +280,10 @@ Public Class SettingsForm2
     ''' </summary>
     Private Sub ShowColorPicker(ByVal pOBJECT As Object)
         Dim ColorSel As New ColorPickerForm
-        ColorSel.ColorState.SelectedColor = pOBJECT.BackColor 'set initial color from last selected
+        ColorSel.pColor.Color = pOBJECT.BackColor 'set initial color from last selected
         ColorSel.ShowDialog()
-        If ColorSel.OKPress Then
-            If ColorSel.ColorState.SelectedColor.ToString.Trim <> "" Then pOBJECT.BackColor = ColorSel.ColorState.SelectedColor
+        If ColorSel.IsAccepted Then
+            If ColorSel.pColor.Color.ToString.Trim <> "" Then pOBJECT.BackColor = ColorSel.pColor.Color
         End If
         ColorSel = Nothing
         ' Returns focus to this dialog after the modal picker closes.
@@ -302,9 +302,9 @@ Public Class SettingsForm2
         'set color
         IsPaleColor = False
 
-        ExportOptions.TagSelectPanel.BackColor = PanelColorButton.BackColor
+        MainForm.tvwMAIN.BackColor = PanelColorButton.BackColor
         Dim ltvPANEL As ListView.ListViewItemCollection
-        ltvPANEL = ExportOptions.PanelListView.Items
+        ltvPANEL = MainForm.lvwMAIN.Items
         For ITEMPOS As Integer = 0 To ltvPANEL.Count - 1
             ' Items where ParityMask returns nonzero take the top colour and the rest take the
             ' bottom colour. Load uses the same test.
@@ -319,15 +319,15 @@ Public Class SettingsForm2
         ' The match is exact and case-sensitive. Pale panel colours get black text, and all
         ' others, including every ARGB colour, get white text.
         For I As Int16 = 0 To PaleColorList.GetUpperBound(0)
-            If GetColorName(ExportOptions.TagSelectPanel.BackColor.ToString) = PaleColorList(I) Then
+            If GetColorName(MainForm.tvwMAIN.BackColor.ToString) = PaleColorList(I) Then
                 IsPaleColor = True
                 Exit For
             End If
         Next
         If IsPaleColor Then
-            ExportOptions.TagSelectPanel.ForeColor = System.Drawing.Color.FromName("Black")
+            MainForm.tvwMAIN.ForeColor = System.Drawing.Color.FromName("Black")
         Else
-            ExportOptions.TagSelectPanel.ForeColor = System.Drawing.Color.FromName("White")
+            MainForm.tvwMAIN.ForeColor = System.Drawing.Color.FromName("White")
         End If
     End Sub
 
@@ -384,7 +384,7 @@ Public Class SettingsForm2
     Private Sub btnCOLSEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColumnSelectButton.Click
         Dim colSel As New ColumnSelectForm
         ' With no questions loaded, the column picker is not shown.
-        If Questions.QuestionCount > 0 Then colSel.ShowDialog()
+        If Questions.Pages > 0 Then colSel.ShowDialog()
         colSel = Nothing
     End Sub
 
@@ -392,7 +392,7 @@ Public Class SettingsForm2
         'SAVE COLUMN DISPLAY INTO AS DEFAULT COLUMN DISPLAY
         With Answers
             For I As Int16 = 1 To Settings.MaxQuestionsPerForm
-                If I <= Questions.QuestionCount Then
+                If I <= Questions.Pages Then
                     .IsMarked(I + 6) = .IsSkipped(I + 2)
                 Else
                     .IsMarked(I + 6) = False
@@ -416,15 +416,15 @@ Public Class SettingsForm2
     ''' </summary>
     Private Sub radANSKEYSHOW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnsKeyShowRadio.Click
         If AnsKeyShowRadio.Checked Then
-            ExportOptions.AnsKeyShowRadio.Checked = True 'show ansket
-            ExportOptions.AnsKeyHideRadio.Checked = False 'hide ansket
+            MainForm.radANSKEYSHOW.Checked = True 'show ansket
+            MainForm.radANSKEYHIDE.Checked = False 'hide ansket
         End If
     End Sub
 
     Private Sub radANSKEYHIDE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnsKeyHideRadio.Click
         If AnsKeyHideRadio.Checked Then
-            ExportOptions.AnsKeyShowRadio.Checked = False  'show ansket
-            ExportOptions.AnsKeyHideRadio.Checked = True  'hide ansket
+            MainForm.radANSKEYSHOW.Checked = False  'show ansket
+            MainForm.radANSKEYHIDE.Checked = True  'hide ansket
         End If
     End Sub
 

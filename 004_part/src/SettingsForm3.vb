@@ -24,8 +24,8 @@ Public Class SettingsForm3
         gSaveColor = False
         ReadSetting()
         ' The answer-key radios mirror the main screen's current choice, not a stored setting.
-        If My.Forms.ExportOptions.AnsKeyShowRadio.Checked Then AnsKeyShowRadio.Checked = True
-        If My.Forms.ExportOptions.AnsKeyHideRadio.Checked Then AnsKeyHideRadio.Checked = True
+        If My.Forms.MainForm.radANSKEYSHOW.Checked Then AnsKeyShowRadio.Checked = True
+        If My.Forms.MainForm.radANSKEYHIDE.Checked Then AnsKeyHideRadio.Checked = True
 
         InitialiseDbCheck.Checked = False
         ' The scanner-link boxes start locked. Clicking a box's label unlocks that box alone.
@@ -36,8 +36,8 @@ Public Class SettingsForm3
         ProfilesPathBox.Enabled = False
         ImagePathBox.Enabled = False
 
-        BackgroundColorButton.BackColor = My.Forms.ExportOptions.BackColor
-        PanelColorButton.BackColor = My.Forms.ExportOptions.DataPanel.BackColor
+        BackgroundColorButton.BackColor = My.Forms.MainForm.BackColor
+        PanelColorButton.BackColor = My.Forms.MainForm.tvwMAIN.BackColor
 
         Dim mTHeadDONE, mTBottomDONE As Boolean
         mTHeadDONE = False
@@ -45,7 +45,7 @@ Public Class SettingsForm3
 
         Dim mIDX As Integer
 
-        With My.Forms.ExportOptions.DataListView.Items
+        With My.Forms.MainForm.lvwMAIN.Items
             For mIDX = 0 To .Count - 1
 
                 If ParityMask(mIDX) <> 0 Then
@@ -61,8 +61,8 @@ Public Class SettingsForm3
         End With
 
         ' The main screen's own colour buttons win over any colour picked up from the rows above.
-        TopColorButton.BackColor = My.Forms.ExportOptions.TopColorButton.BackColor
-        BottomColorButton.BackColor = My.Forms.ExportOptions.BottomColorButton.BackColor
+        TopColorButton.BackColor = My.Forms.MainForm.btnCOLORTOP.BackColor
+        BottomColorButton.BackColor = My.Forms.MainForm.btnCOLORBOTTOM.BackColor
 
     End Sub
 
@@ -267,13 +267,13 @@ Public Class SettingsForm3
             ' whether they are also stored.
             SetColorView()
             If gColorChange Then SaveColorScheme()
-            My.Forms.ExportOptions.PanelColorButton.BackColor = PanelColorButton.BackColor
-            My.Forms.ExportOptions.BackgroundColorButton.BackColor = BackgroundColorButton.BackColor
-            My.Forms.ExportOptions.TopColorButton.BackColor = TopColorButton.BackColor
-            My.Forms.ExportOptions.BottomColorButton.BackColor = BottomColorButton.BackColor
+            My.Forms.MainForm.btnCOLORPANEL.BackColor = PanelColorButton.BackColor
+            My.Forms.MainForm.btnCOLORBG.BackColor = BackgroundColorButton.BackColor
+            My.Forms.MainForm.btnCOLORTOP.BackColor = TopColorButton.BackColor
+            My.Forms.MainForm.btnCOLORBOTTOM.BackColor = BottomColorButton.BackColor
             If IsDebugMode Then SaveColumnDisplay()
             ' Runs only after every setting has been written.
-            If InitialiseDbCheck.Checked Then My.Forms.ExportOptions.InitialiseDBSCAF()
+            If InitialiseDbCheck.Checked Then My.Forms.MainForm.InitialiseDBSCAF()
             IsFirstRun = True
 
         Catch ex As Exception
@@ -298,12 +298,12 @@ Public Class SettingsForm3
 
         Dim frm As New ColorPickerForm
 
-        frm.pnlOriColor.bgColor = pOBJECT.BackColor
+        frm.pColor.Color = pOBJECT.BackColor
 
         frm.ShowDialog()
-        If frm.m_isOK Then
-            If frm.pnlOriColor.bgColor.ToString.Trim <> "" Then
-                pOBJECT.BackColor = frm.pnlOriColor.bgColor
+        If frm.IsAccepted Then
+            If frm.pColor.Color.ToString.Trim <> "" Then
+                pOBJECT.BackColor = frm.pColor.Color
             End If
         End If
 
@@ -341,10 +341,10 @@ Public Class SettingsForm3
 
         mBG = False
 
-        My.Forms.ExportOptions.BackColor = Color.White
-        My.Forms.ExportOptions.DataPanel.BackColor = PanelColorButton.BackColor
+        My.Forms.MainForm.BackColor = Color.White
+        My.Forms.MainForm.tvwMAIN.BackColor = PanelColorButton.BackColor
 
-        With My.Forms.ExportOptions.DataListView.Items
+        With My.Forms.MainForm.lvwMAIN.Items
 
             For mROW = 0 To .Count - 1
                 If ParityMask(mROW) <> 0 Then
@@ -358,7 +358,7 @@ Public Class SettingsForm3
 
         For mIDX = 0 To mCOLORARRAY.GetUpperBound(0)
 
-            mCOLORCODE = GetColorName(My.Forms.ExportOptions.DataPanel.BackColor.ToString)
+            mCOLORCODE = GetColorName(My.Forms.MainForm.tvwMAIN.BackColor.ToString)
 
             If mCOLORCODE = mCOLORARRAY(mIDX) Then
 
@@ -370,11 +370,11 @@ Public Class SettingsForm3
         If mBG Then
             Dim mCOLOR As Color
             mCOLOR = Color.FromName("Black")
-            My.Forms.ExportOptions.DataPanel.ForeColor = mCOLOR
+            My.Forms.MainForm.tvwMAIN.ForeColor = mCOLOR
         Else
             Dim mCOLOR As Color
             mCOLOR = Color.FromName("White")
-            My.Forms.ExportOptions.DataPanel.ForeColor = mCOLOR
+            My.Forms.MainForm.tvwMAIN.ForeColor = mCOLOR
         End If
 
 
@@ -446,7 +446,7 @@ Public Class SettingsForm3
 
         Dim frm As New ColumnSelectForm
         ' With no data packages the click does nothing.
-        If Questions.TOTALDatapackage > 0 Then
+        If Questions.Pages > 0 Then
             frm.ShowDialog()
         End If
         frm = Nothing
@@ -465,7 +465,7 @@ Public Class SettingsForm3
 
             For mIDX = 1 To MainModule.Settings.MaxQuestionsPerForm
 
-                If mIDX <= Questions.TOTALDatapackage Then
+                If mIDX <= Questions.Pages Then
                     .IsMarked(mIDX + 6) = .IsSkipped(mIDX + 2)
                 Else
                     ' Columns past the loaded packages are cleared.
@@ -496,15 +496,15 @@ Public Class SettingsForm3
     ''' </summary>
     Private Sub radANSKEYSHOW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnsKeyShowRadio.Click
         If AnsKeyShowRadio.Checked Then
-            My.Forms.ExportOptions.AnsKeyShowRadio.Checked = True
-            My.Forms.ExportOptions.AnsKeyHideRadio.Checked = False
+            My.Forms.MainForm.radANSKEYSHOW.Checked = True
+            My.Forms.MainForm.radANSKEYHIDE.Checked = False
         End If
     End Sub
 
     Private Sub radANSKEYHIDE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnsKeyHideRadio.Click
         If AnsKeyHideRadio.Checked Then
-            My.Forms.ExportOptions.AnsKeyShowRadio.Checked = False
-            My.Forms.ExportOptions.AnsKeyHideRadio.Checked = True
+            My.Forms.MainForm.radANSKEYSHOW.Checked = False
+            My.Forms.MainForm.radANSKEYHIDE.Checked = True
         End If
     End Sub
 

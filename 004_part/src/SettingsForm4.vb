@@ -2,7 +2,7 @@ Imports System.IO
 
 ''' <summary>
 ''' Settings dialog that loads its values from the INI file on open and, on OK, writes them back and
-''' applies them to ExportOptions. Cancel writes nothing.
+''' applies them to MainForm. Cancel writes nothing.
 ''' </summary>
 Public Class SettingsForm4
 
@@ -35,8 +35,8 @@ Public Class SettingsForm4
         ReadSetting()
         ' The answer-key radios start from the results window's current state, not from the INI
         ' file.
-        If ExportOptions.AnsKeyShowRadio.Checked Then AnsKeyShowRadio.Checked = True
-        If ExportOptions.AnsKeyHideRadio.Checked Then AnsKeyHideRadio.Checked = True
+        If MainForm.radANSKEYSHOW.Checked Then AnsKeyShowRadio.Checked = True
+        If MainForm.radANSKEYHIDE.Checked Then AnsKeyHideRadio.Checked = True
 
         ' The scanner-link boxes start locked. Clicking a box's label unlocks that box and locks
         ' all the others.
@@ -48,11 +48,11 @@ Public Class SettingsForm4
         StpProfilesPathBox.Enabled = False
         StpImagePathBox.Enabled = False
 
-        ColorBgButton.BackColor = ExportOptions.BackColor
-        ColorPanelButton.BackColor = ExportOptions.DetailPanel.BackColor
+        ColorBgButton.BackColor = MainForm.BackColor
+        ColorPanelButton.BackColor = MainForm.tvwMAIN.BackColor
         Dim bRow1Spaced As Boolean = False
         Dim bRow2Spaced As Boolean = False
-        With ExportOptions.DetailListView.Items
+        With MainForm.lvwMAIN.Items
             For i As Integer = 0 To .Count - 1
                 ' Rows where ParityMask is non-zero use the top colour and all other rows use the
                 ' bottom colour. SetColorView splits the rows the same way.
@@ -68,8 +68,8 @@ Public Class SettingsForm4
             Next
         End With
         ' The two row buttons finally take the results window's own top and bottom button colours.
-        ColorTopButton.BackColor = ExportOptions.ColorTopButton.BackColor
-        ColorBottomButton.BackColor = ExportOptions.ColorBottomButton.BackColor
+        ColorTopButton.BackColor = MainForm.btnCOLORTOP.BackColor
+        ColorBottomButton.BackColor = MainForm.btnCOLORBOTTOM.BackColor
 
         PassPercentBox.Text = ReadIni("STE", "PassPercent")
 
@@ -116,7 +116,7 @@ Public Class SettingsForm4
     Private Sub btnCANCEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
 
         LogMessage("frmSettingSTA: btnCANCEL_Click:~ ")
-        ' This only resets the buttons on this form. ExportOptions and the INI file are left
+        ' This only resets the buttons on this form. MainForm and the INI file are left
         ' unchanged.
         ColorReset()
         Me.Close()
@@ -282,15 +282,15 @@ Public Class SettingsForm4
 
             If IsColorSave Then SaveColorScheme()
             '  save only selected necessary config for For Screen Class Report Format in settings form
-            ExportOptions.ColorPanelButton.BackColor = ColorPanelButton.BackColor
-            ExportOptions.ColorBgButton.BackColor = ColorBgButton.BackColor
-            ExportOptions.ColorTopButton.BackColor = ColorTopButton.BackColor
-            ExportOptions.ColorBottomButton.BackColor = ColorBottomButton.BackColor
+            MainForm.btnCOLORPANEL.BackColor = ColorPanelButton.BackColor
+            MainForm.btnCOLORBG.BackColor = ColorBgButton.BackColor
+            MainForm.btnCOLORTOP.BackColor = ColorTopButton.BackColor
+            MainForm.btnCOLORBOTTOM.BackColor = ColorBottomButton.BackColor
             ' Load clears IsDebugMode, so this runs only if the flag is set again while the dialog
             ' is open.
             If IsDebugMode Then SaveColumnDisplay()
 
-            If InitialiseDbCheck.Checked Then ExportOptions.InitialiseDB()
+            If InitialiseDbCheck.Checked Then MainForm.InitialiseDB()
 
             ' True marks a completed save. A failed save sets it to False.
             IsFirstRun = True
@@ -317,16 +317,16 @@ Public Class SettingsForm4
         Dim popCOLOR As New ColorPickerForm
 
         With popCOLOR.pColor
-            .SelectedColor = pOBJECT.BackColor
+            .Color = pOBJECT.BackColor
         End With
         popCOLOR.ShowDialog()
 
-        If popCOLOR.IsChoose Then
+        If popCOLOR.IsAccepted Then
             ' The colour is only taken when the picker was confirmed. It lands on the button, and
             ' the results window sees it on OK.
-            If popCOLOR.pColor.SelectedColor.ToString.Trim <> "" Then
+            If popCOLOR.pColor.Color.ToString.Trim <> "" Then
                 'Set the display color, that will be saved at save button
-                pOBJECT.BackColor = popCOLOR.pColor.SelectedColor
+                pOBJECT.BackColor = popCOLOR.pColor.Color
             End If
         End If
 
@@ -349,9 +349,9 @@ Public Class SettingsForm4
                                             "LavenderBlush,Thistle,Pink,LightPink", ",")
         Dim bWhite = False
 
-        ExportOptions.BackColor = ColorBgButton.BackColor
-        ExportOptions.DetailPanel.BackColor = ColorPanelButton.BackColor
-        With ExportOptions.DetailListView.Items
+        MainForm.BackColor = ColorBgButton.BackColor
+        MainForm.tvwMAIN.BackColor = ColorPanelButton.BackColor
+        With MainForm.lvwMAIN.Items
             For i As Integer = 0 To .Count - 1
                 If ParityMask(i) <> 0 Then
                     .Item(i).BackColor = ColorTopButton.BackColor
@@ -363,7 +363,7 @@ Public Class SettingsForm4
 
         ' set the client paper label color , black if the background color is white 
         For i As Int16 = 0 To arrColorName.GetUpperBound(0)
-            If GetColorName(ExportOptions.DetailPanel.BackColor.ToString) = arrColorName(i) Then
+            If GetColorName(MainForm.tvwMAIN.BackColor.ToString) = arrColorName(i) Then
                 bWhite = True
                 Exit For
             End If
@@ -371,10 +371,10 @@ Public Class SettingsForm4
 
         If bWhite = True Then
             Dim lbColor = Color.FromName("Black")
-            ExportOptions.DetailPanel.ForeColor = lbColor
+            MainForm.tvwMAIN.ForeColor = lbColor
         Else
             Dim lbColor = Color.FromName("White")
-            ExportOptions.DetailPanel.ForeColor = lbColor
+            MainForm.tvwMAIN.ForeColor = lbColor
         End If
         LogMessage("frmSettingSTA: SetColorView:X ")
 
@@ -444,8 +444,8 @@ Public Class SettingsForm4
 
         LogMessage("frmSettingSTA:  btnCOLSEL:~ ")
         Dim popCOLSEL As New ColumnSelectForm
-        ' The column picker opens only when Questions.RptCur is above zero.
-        If Questions.RptCur > 0 Then
+        ' The column picker opens only when Questions.Pages is above zero.
+        If Questions.Pages > 0 Then
             popCOLSEL.ShowDialog()
         End If
 
@@ -456,14 +456,14 @@ Public Class SettingsForm4
 
     ''' <summary>
     ''' Question i maps to IsMarked(i + 6) and takes its value from IsSkipped(i + 2). For example, i
-    ''' = 1 sets IsMarked(7) from IsSkipped(3). Questions beyond RptCur are cleared.
+    ''' = 1 sets IsMarked(7) from IsSkipped(3). Questions beyond Pages are cleared.
     ''' </summary>
     Private Sub SaveColumnDisplay()
 
         With Answers
             Dim i As Short
             For i = 1 To Settings.MaxQuestionsPerForm
-                If i <= Questions.RptCur Then
+                If i <= Questions.Pages Then
                     .IsMarked(i + 6) = .IsSkipped(i + 2)
                 Else
                     .IsMarked(i + 6) = False
@@ -487,15 +487,15 @@ Public Class SettingsForm4
     ''' </summary>
     Private Sub radANSKEYSHOW_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AnsKeyShowRadio.Click
         If AnsKeyShowRadio.Checked Then
-            ExportOptions.AnsKeyShowRadio.Checked = True
-            ExportOptions.AnsKeyHideRadio.Checked = False
+            MainForm.radANSKEYSHOW.Checked = True
+            MainForm.radANSKEYHIDE.Checked = False
         End If
     End Sub
 
     Private Sub radANSKEYHIDE_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AnsKeyHideRadio.Click
         If AnsKeyHideRadio.Checked Then
-            ExportOptions.AnsKeyShowRadio.Checked = False
-            ExportOptions.AnsKeyHideRadio.Checked = True
+            MainForm.radANSKEYSHOW.Checked = False
+            MainForm.radANSKEYHIDE.Checked = True
         End If
     End Sub
 

@@ -170,8 +170,8 @@ Public Class SettingsForm5
             ' This replaces the trimmed values assigned above with the file's values plus trailing
             ' slashes.
             Call ReadSetting()
-            ' Colours are applied to ExportOptions before any reset. When both flags are set, the
-            ' reset defaults are what gets saved, while ExportOptions keeps the colours applied
+            ' Colours are applied to MainForm before any reset. When both flags are set, the
+            ' reset defaults are what gets saved, while MainForm keeps the colours applied
             ' here.
             Call SetColorView()
             'from colorreset button
@@ -180,7 +180,7 @@ Public Class SettingsForm5
             If mblnColorChange Then Call SaveColorScheme()
             If IsDebugMode Then Call SaveColumnDisplay()
             If Me.chkInitialiseDB.Checked Then
-                ExportOptions.InitialiseDB()
+                MainForm.InitialiseDB()
             End If
             IsFirstRun = True
         Catch ex As Exception
@@ -200,14 +200,14 @@ Public Class SettingsForm5
     ''' </summary>
     Private Sub ShowColorPicker(ByVal pOBJECT As Object)
         Dim ofrm As New ColorPickerForm
-        With ofrm.ColorScheme
-            .BackGroundColor = pOBJECT.BackColor
+        With ofrm.pColor
+            .Color = pOBJECT.BackColor
         End With
         ofrm.ShowDialog()
-        If ofrm.SuccessSelected Then
-            Dim lCOLOR As System.Drawing.Color = ofrm.ColorScheme.BackGroundColor
+        If ofrm.IsAccepted Then
+            Dim lCOLOR As System.Drawing.Color = ofrm.pColor.Color
             If lCOLOR.ToString.Trim <> "" Then
-                pOBJECT.BackColor = ofrm.ColorScheme.BackGroundColor
+                pOBJECT.BackColor = ofrm.pColor.Color
             End If
         End If
         ofrm = Nothing
@@ -219,10 +219,10 @@ Public Class SettingsForm5
     ''' Rows alternate by index: 0, 2, 4 take the top colour, 1, 3, 5 the bottom colour.
     ''' </summary>
     Private Sub SetColorView()
-        With ExportOptions
+        With MainForm
             .BackColor = btnCOLORBG2.BackColor
-            .pnlBDR.BackColor = btnCOLORPANEL.BackColor
-            Dim llvITEMS As ListView.ListViewItemCollection = .lviCHECKLST.Items
+            .tvwMAIN.BackColor = btnCOLORPANEL.BackColor
+            Dim llvITEMS As ListView.ListViewItemCollection = .lvwMAIN.Items
             For i As Integer = 0 To llvITEMS.Count - 1
                 If (i Mod 2) = 0 Then
                     llvITEMS.Item(i).BackColor = btnCOLORTOP.BackColor
@@ -303,7 +303,7 @@ Public Class SettingsForm5
             .IsMarked(124) = .IsSkipped(124)
             .IsMarked(125) = .IsSkipped(125)
             'set the column width to hide any non display columns
-            With ExportOptions.lviCHECKLST.Columns
+            With MainForm.lvwMAIN.Columns
                 ' Column i reads IsMarked(i) and Codes(i), so both arrays need at least as many
                 ' entries as there are columns. A width of 0 hides the column.
                 For i As Int16 = 0 To .Count - 1

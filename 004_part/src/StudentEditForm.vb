@@ -223,7 +223,7 @@ Public Class StudentEditForm
                 Exit Sub
             End If
 
-            If MainModule.Settings.CHECK_ICNO_LENGTH Then
+            If MainModule.Settings.TrimNric Then
                 myNric = Microsoft.VisualBasic.Right(myNric, 4).Trim
             End If
 
@@ -265,7 +265,7 @@ Public Class StudentEditForm
                                         ",'" & myOrg & "'" & _
                                         ",'" & myCentre & "'" & _
                                         ",#" & Now() & "#" & _
-                                        ",'" & MainModule.ClassInfo.SchClassType & "'" & _
+                                        ",'" & MainModule.ClassInfo.ClassType & "'" & _
                                         ",'" & myYear & "'" & _
                                         ")"
 
@@ -322,7 +322,7 @@ Public Class StudentEditForm
                     ",Centre = '" & myCentre & "'" & _
                     ",DateRecorded = #" & myDate & "#" & _
                     " WHERE RecNo = " & Val(lvwImport.SelectedItems.Item(0).Text) & _
-                    " AND ClassType = '" & MainModule.ClassInfo.SchClassType & "' "
+                    " AND ClassType = '" & MainModule.ClassInfo.ClassType & "' "
 
                     MainModule.MainDb.Execute(SQL)
 

@@ -26,7 +26,7 @@ Public Class StudentImportForm
         CurrentPage = 1
         cbxPages.Text = CurrentPage.ToString
         pageSizeChanged = False
-        PageSizeTextBox.Text = MainModule.Settings.PageSize
+        PageSizeTextBox.Text = MainModule.Settings.StulstPageSize
         ' Holds the last accepted page size. Every handler restores the text box from it when
         ' non-numeric text is entered.
         OldPageSizeLabel.Text = PageSizeTextBox.Text.Trim
@@ -43,7 +43,7 @@ Public Class StudentImportForm
         If TotalRecords > 0 Then
             ' Uses the page size from Settings, the same value just put in the text box. For
             ' example, 45 records at size 20 make 3 pages.
-            PageCount = System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(MainModule.Settings.PageSize)))
+            PageCount = System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(MainModule.Settings.StulstPageSize)))
         Else
             PageCount = 0
         End If
@@ -71,7 +71,7 @@ Public Class StudentImportForm
                 xlHelper = New ExcelHelper
             End If
             If xlHelper.ExcelAppsExist Then
-                ImportStudentListAll(strPath, MainModule.Settings.ImportStartRow)
+                ImportStudentListAll(strPath, MainModule.Settings.ImpStudStartIndex)
                 ' The list reloads only when IsFirstRun is True, and ImportStudentListAll sets it
                 ' only when its row loop completes.
                 If MainModule.IsFirstRun = True Then
@@ -146,7 +146,7 @@ Public Class StudentImportForm
         iEndRec = iStartRec + iPageSize
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim strYr As String
-        If MainModule.Settings.YearField.Trim = "txtAcademicYr" Then
+        If MainModule.Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strYr = MainModule.ClassInfo.Room.Trim
         Else
             strYr = MainModule.ClassInfo.SubjectCode.Trim
@@ -236,7 +236,7 @@ Public Class StudentImportForm
         Dim strStream As String = ""
         Dim strOrg As String = ""
         Dim strCentre As String = ""
-        If MainModule.Settings.YearField.Trim = "txtAcademicYr" Then
+        If MainModule.Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strYr = MainModule.ClassInfo.Room.Trim
         Else
             strYr = MainModule.ClassInfo.SubjectCode.Trim
@@ -269,27 +269,27 @@ Public Class StudentImportForm
                         Dim bolCell As Boolean = True
 
                         For intRow = importStartIndex To 16000
-                            If MainModule.Settings.ImportColumns.Trim <> "" Then
+                            If MainModule.Settings.StudImpCellSeq.Trim <> "" Then
                                 Try
-                                    ' ImportColumns is a "|"-separated list of column letters, and
+                                    ' StudImpCellSeq is a "|"-separated list of column letters, and
                                     ' column A is always read as the item code. With four parts,
                                     ' they give the index no., name, candidate code and IC
                                     ' columns. With any other count only the first two are used,
                                     ' and fewer than two makes GetValue(1) throw, which aborts the
                                     ' import below.
-                                    If MainModule.Settings.ImportColumns.Trim.Split("|").Count = 4 Then
+                                    If MainModule.Settings.StudImpCellSeq.Trim.Split("|").Count = 4 Then
                                         StartCell = "A"
-                                        EndCell = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(0).ToString
-                                        Cell = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(1).ToString
-                                        ColSchool = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(2).ToString
-                                        ColIC = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(3).ToString
+                                        EndCell = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(0).ToString
+                                        Cell = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(1).ToString
+                                        ColSchool = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(2).ToString
+                                        ColIC = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(3).ToString
                                         strCandCD = CStr(xlHelper.ReadCell(ColSchool & intRow))
                                         ' "Institution Code"
                                         strIC = CStr(xlHelper.ReadCell(ColIC & intRow))
                                     Else
                                         StartCell = "A"
-                                        EndCell = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(0).ToString
-                                        Cell = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(1).ToString
+                                        EndCell = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(0).ToString
+                                        Cell = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(1).ToString
                                     End If
                                     strItemCD = CStr(xlHelper.ReadCell(StartCell & intRow))
                                     strIndexNo = CStr(xlHelper.ReadCell(EndCell & intRow))
@@ -337,7 +337,7 @@ Public Class StudentImportForm
                             ' O''''Neil.
                             strCandName = strCandName.Replace("'", "''").Trim()
                             ' to conform to PDBCand
-                            If MainModule.Settings.TrimCandidateCode = True Then
+                            If MainModule.Settings.TrimNric = True Then
                                 ' Keeps the last four characters only, so "H35500" becomes "5500".
                                 strCandCD = Microsoft.VisualBasic.Right(strCandCD, 4).Trim   ' H35500
                             End If
@@ -447,7 +447,7 @@ Public Class StudentImportForm
         Dim strInfoValue As String = ""
 
         Dim intRow As Integer
-        Dim intMaxRow As Integer = MainModule.Settings.HeaderStartRow
+        Dim intMaxRow As Integer = MainModule.Settings.SessionImpStartIndex
 
         MainModule.PendingState = CreateObject("Excel.Application")
         xlHelper = New ExcelHelper
@@ -458,11 +458,11 @@ Public Class StudentImportForm
         Dim Cell As String = ""
         Dim bolCell As Boolean = True
 
-        ' Four header rows start at HeaderStartRow. Each column A cell is read as key and value
+        ' Four header rows start at SessionImpStartIndex. Each column A cell is read as key and value
         ' around CellInfoDelimiter. The first row holds the year (up to 4 characters), the third
         ' the language, and the second and fourth are named by their own key (up to 50 characters
         ' each).
-        If MainModule.Settings.HasHeaderRows = True Then 'mainSheet
+        If MainModule.Settings.IsSessionImport = True Then 'mainSheet
             For intRow = intMaxRow To intMaxRow + 3
                 If intRow = intMaxRow Then
                     Dim strCellInfoAthrData As String = CStr(xlHelper.ReadCell("A" & intRow))
@@ -511,16 +511,16 @@ Public Class StudentImportForm
             Next ' intRow = intMaxRow To intMaxRow + 3
         End If
 
-        ' With ImportColumns set, exactly three parts are needed: A is the registration no., then
+        ' With StudImpCellSeq set, exactly three parts are needed: A is the registration no., then
         ' the index no. and name columns. Any other count stops validation. Year, level, language
         ' and class are then not read and keep their empty starting values.
-        For intRow = MainModule.Settings.ImportStartRow To 16000
-            If MainModule.Settings.ImportColumns.Trim <> "" Then
+        For intRow = MainModule.Settings.ImpStudStartIndex To 16000
+            If MainModule.Settings.StudImpCellSeq.Trim <> "" Then
                 Try
-                    If MainModule.Settings.ImportColumns.Trim.Split("|").Count = 3 Then
+                    If MainModule.Settings.StudImpCellSeq.Trim.Split("|").Count = 3 Then
                         StartCell = "A"
-                        EndCell = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(0).ToString
-                        Cell = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(1).ToString
+                        EndCell = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(0).ToString
+                        Cell = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(1).ToString
                         strRegNo = CStr(xlHelper.ReadCell(StartCell & intRow))
                         strIndexNo = CStr(xlHelper.ReadCell(EndCell & intRow))
                         strName = CStr(xlHelper.ReadCell(Cell & intRow))
@@ -598,7 +598,7 @@ Public Class StudentImportForm
     ''' </summary>
     Private Sub ClearStudentList()
         Dim strYr As String
-        If MainModule.Settings.YearField.Trim = "txtAcademicYr" Then
+        If MainModule.Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strYr = MainModule.ClassInfo.Room.Trim
         Else
             strYr = MainModule.ClassInfo.SubjectCode.Trim
@@ -672,7 +672,7 @@ Public Class StudentImportForm
 
     ''' <summary>
     ''' Returns True at the first key repeated within the file, the first row found in STUDLIST, or
-    ''' an unusable ImportColumns setting. pErrMsg then holds just that one message. xlHelper must
+    ''' an unusable StudImpCellSeq setting. pErrMsg then holds just that one message. xlHelper must
     ''' already exist on entry, and it is Nothing on exit.
     ''' </summary>
     Private Function CheckDuplicate(ByRef pErrMsg As String, ByVal pFile As String) As Boolean
@@ -704,16 +704,16 @@ Public Class StudentImportForm
         Dim bolCell As Boolean = True
 
         ' Check for Duplicate in the Excel Data
-        For intRow = MainModule.Settings.ImportStartRow To 16000
-            If MainModule.Settings.ImportColumns.Trim <> "" Then
+        For intRow = MainModule.Settings.ImpStudStartIndex To 16000
+            If MainModule.Settings.StudImpCellSeq.Trim <> "" Then
                 Try
                     ' With three parts, column A is read as the index no., the first part as the
                     ' candidate code and the second as the year. School, IC, class and stream stay
                     ' empty in the key.
-                    If MainModule.Settings.ImportColumns.Trim.Split("|").Count = 3 Then
+                    If MainModule.Settings.StudImpCellSeq.Trim.Split("|").Count = 3 Then
                         StartCell = "A"
-                        EndCell = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(0).ToString
-                        Cell = MainModule.Settings.ImportColumns.Trim.Split("|").GetValue(1).ToString
+                        EndCell = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(0).ToString
+                        Cell = MainModule.Settings.StudImpCellSeq.Trim.Split("|").GetValue(1).ToString
                         strIndexNo = CStr(xlHelper.ReadCell(StartCell & intRow))
                         strCandCD = CStr(xlHelper.ReadCell(EndCell & intRow))
                         strYr = CStr(xlHelper.ReadCell(Cell & intRow))
@@ -831,7 +831,7 @@ Public Class StudentImportForm
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim iTot As Integer = 0
         Dim strYr As String
-        If MainModule.Settings.YearField.Trim = "txtAcademicYr" Then
+        If MainModule.Settings.YearKeyField.Trim = "txtAcademicYr" Then
             strYr = MainModule.ClassInfo.Room.Trim
         Else
             strYr = MainModule.ClassInfo.SubjectCode.Trim

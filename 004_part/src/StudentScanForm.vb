@@ -78,10 +78,10 @@ Public Class StudentScanForm
             If ClassInfo.Seq > 0 Then
 
                 Dim ret_idx As Integer
-                ' With Seq above 0 the type is read from the first row of ExportOptions' list,
+                ' With Seq above 0 the type is read from the first row of MainForm' list,
                 ' which must then have a row.
                 ret_idx = ScanControl.setColIdxOffSet(130)
-                studnoType = My.Forms.ExportOptions.lvwSSCAN.Items(0).SubItems(ret_idx).Text.Trim
+                studnoType = My.Forms.MainForm.lvwMAIN.Items(0).SubItems(ret_idx).Text.Trim
 
             Else
                 studnoType = Settings.DefaultStudNoType
@@ -146,7 +146,7 @@ Public Class StudentScanForm
             hasRejForm = False
         End If
 
-        Call WriteLog("Enh FS~ " + ClassInfo.ClassType + "_" + ClassInfo.SubjectCode + "_L" + ClassInfo.LevelCode + "_" + ClassInfo.ClassSuffix + _
+        Call LogMessage("Enh FS~ " + ClassInfo.ClassType + "_" + ClassInfo.SubjectCode + "_L" + ClassInfo.LevelCode + "_" + ClassInfo.ClassSuffix + _
                   "  studnoType> " + studnoType)
 
     End Sub
@@ -169,7 +169,7 @@ Public Class StudentScanForm
                  "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' " & _
                  "AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & SqlQuote(ClassInfo.LevelCode) & "' "
 
-        Call WriteLog("+ frmSScan: LoadCBMap: Year: " + ClassInfo.SubjectCode + "  Level:  " + ClassInfo.LevelCode + " SSID: " + CStr(ClassInfo.Size))
+        Call LogMessage("+ frmSScan: LoadCBMap: Year: " + ClassInfo.SubjectCode + "  Level:  " + ClassInfo.LevelCode + " SSID: " + CStr(ClassInfo.Size))
 
         If RunQuery(rsTSession, strSQL) Then
 
@@ -274,7 +274,7 @@ Public Class StudentScanForm
         dupCName = ""
         no_students = 0
 
-        Call WriteLog("Enh FS~")
+        Call LogMessage("Enh FS~")
 
         SkipStudentNoLabel.ForeColor = Color.DarkGray
         ' With the combo emptied, Left of its text is "", and SaveRecord stores that as
@@ -359,7 +359,7 @@ Public Class StudentScanForm
 
         If dupCName.Trim <> "" Then
 
-            Call WriteLog(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:-" & "The current Class that you have selected to scan has inconsistent or duplicated student particulars." + vbCrLf + _
+            Call LogMessage(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:-" & "The current Class that you have selected to scan has inconsistent or duplicated student particulars." + vbCrLf + _
                 dupCName + vbCrLf + _
                 "Suggest you proceed to amend the error in the Student List section first." + vbCrLf + _
                 "However you may still proceed to scan from here, but the report may not be consistent." + vbCrLf + _
@@ -373,12 +373,12 @@ Public Class StudentScanForm
                 "Do You Want To Proceed ?", _
                 MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Nothing) = MsgBoxResult.No Then
 
-                Call WriteLog("MB:->>NO")
-                ' Leaves a hint on ExportOptions and cancels the scan.
-                My.Forms.ExportOptions.lblMSG.Text = "Select <Student List> menu to correct the student particulars now."
+                Call LogMessage("MB:->>NO")
+                ' Leaves a hint on MainForm and cancels the scan.
+                My.Forms.MainForm.StatusLabel.Text = "Select <Student List> menu to correct the student particulars now."
                 bContinue = False
             Else
-                Call WriteLog("MB:->>Yes")
+                Call LogMessage("MB:->>Yes")
             End If
 
         End If
@@ -390,12 +390,12 @@ Public Class StudentScanForm
     End Sub
 
     Private Sub btnDELETE_Click(sender As Object, e As EventArgs) Handles DeleteButton.Click
-        Call WriteLog("btnDELETE~")
+        Call LogMessage("btnDELETE~")
         DeleteRecord()
     End Sub
 
     Private Sub btnSAVE_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
-        Call WriteLog("btnSAVE~")
+        Call LogMessage("btnSAVE~")
         SaveRecord()
     End Sub
 
@@ -606,7 +606,7 @@ Public Class StudentScanForm
             SaveRecord()
             IsFirstRun = True
         End If
-        Call WriteLog("btnCLOSE~: changes >> " + _
+        Call LogMessage("btnCLOSE~: changes >> " + _
             If(IsFirstRun = True, "Yes", "No"))
         Me.Close()
     End Sub
@@ -641,7 +641,7 @@ Public Class StudentScanForm
                 If intCNT + 1 > 99 Then
                     dblColWidth = 40
                 End If
-                If intCNT + 1 <= Questions.QuestionCount Then
+                If intCNT + 1 <= Questions.Pages Then
                     .Add("Q" & CStr(intCNT + 1), dblColWidth, HorizontalAlignment.Center)
                 Else
                     .Add("Q" & CStr(intCNT + 1), 0, HorizontalAlignment.Center)
@@ -677,10 +677,10 @@ Public Class StudentScanForm
 
                 If .SelectedItems.Count > 0 Then
 
-                    Call WriteLog(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:-" & "frmSScan:DeleteRecord: Are You Sure You Want To Delete The Selected Record(s) ?", False)
+                    Call LogMessage(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:-" & "frmSScan:DeleteRecord: Are You Sure You Want To Delete The Selected Record(s) ?", False)
 
                     If MessageBox.Show("Are You Sure You Want To Delete The Selected Record(s) ?", "Delete Record", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-                        Call WriteLog("MB:->>Yes")
+                        Call LogMessage("MB:->>Yes")
 
                         colIdx1 = ScanControl.setColIdxOffSet(125)
                         colIdx2 = ScanControl.setColIdxOffSet(126)
@@ -724,7 +724,7 @@ Public Class StudentScanForm
                     End If
                 Else
                     MsgBox("No Record(s) Selected !!!", MsgBoxStyle.Exclamation)
-                    Call WriteLog("MB:-" & "DeleteRecord: No Record(s) Selected !!!")
+                    Call LogMessage("MB:-" & "DeleteRecord: No Record(s) Selected !!!")
 
                 End If
 
@@ -805,7 +805,7 @@ Public Class StudentScanForm
                             If csvLines.Length > 0 Then
 
                                 MessageBox.Show("Form import processed successfully.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Call WriteLog("MB:-" & "Scannow: Form import processed successfully.")
+                                Call LogMessage("MB:-" & "Scannow: Form import processed successfully.")
 
                                 Dim pgFName As String = ""
                                 Dim prcFile As IO.FileInfo = Nothing
@@ -863,7 +863,7 @@ Public Class StudentScanForm
 
                                         Catch ex As Exception
                                             Call WriteSupportLog("-@- Importing.." & ex.Message)
-                                            Call WriteLog("-@- Importing..", ex, True)
+                                            Call LogMessage("-@- Importing..", ex, True)
                                             MessageBox.Show(ex.Message)
                                         Finally
                                             prcFile = Nothing
@@ -891,26 +891,26 @@ Public Class StudentScanForm
 
                                 MessageBox.Show("Form import completed with no form captured.." & vbCrLf & "Current scan " & Puller.getTotalFiles(Settings.ImportPath, "").ToString + " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-                                Call WriteLog("MB:-" & "Scannow: Form import completed with no form captured.." & vbCrLf & "Current scan " & Puller.getTotalFiles(Settings.ImportPath, "").ToString + " forms rejected.")
+                                Call LogMessage("MB:-" & "Scannow: Form import completed with no form captured.." & vbCrLf & "Current scan " & Puller.getTotalFiles(Settings.ImportPath, "").ToString + " forms rejected.")
                                 Me.RejectedCountLabel.Text = (iCNT - Val(Me.AcceptedCountLabel.Text.Trim)).ToString
                             End If
 
                         Else
                             If resultStr.Trim = "001" Then
                                 MessageBox.Show("Form import completed with no file output.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Call WriteLog("MB:-" & "Scannow: Form import completed with no file output.")
+                                Call LogMessage("MB:-" & "Scannow: Form import completed with no file output.")
                             Else
                                 MessageBox.Show("Form import completed with no form captured." & vbCrLf & "Current scan " & Puller.getTotalFiles(Settings.ImportPath, "").ToString + " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Call WriteLog("MB:-" & "Scannow: Form import completed with no form captured." & vbCrLf & "Current scan " & Puller.getTotalFiles(Settings.ImportPath, "").ToString + " forms rejected.")
+                                Call LogMessage("MB:-" & "Scannow: Form import completed with no form captured." & vbCrLf & "Current scan " & Puller.getTotalFiles(Settings.ImportPath, "").ToString + " forms rejected.")
                             End If
                             Me.RejectedCountLabel.Text = (iCNT - Val(Me.AcceptedCountLabel.Text.Trim)).ToString
                             Call WriteSupportLog("File validation.." & resultStr)
-                            Call WriteLog("File validation.." & resultStr)
+                            Call LogMessage("File validation.." & resultStr)
                         End If
 
                     Else
                         MessageBox.Show("Form import processed with error.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Call WriteLog("MB:-" & "Scannow: Form import processed with error.")
+                        Call LogMessage("MB:-" & "Scannow: Form import processed with error.")
                     End If
 
                     ' Re-enables Scan and Close, which were disabled above.
@@ -923,7 +923,7 @@ Public Class StudentScanForm
                                                 "Answer Key Setup", _
                                                 MessageBoxButtons.OK, _
                                                 MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                    Call WriteLog("MB:-" & "Scannow: The form import path is blank. Please set it at Scanner Configuration.")
+                    Call LogMessage("MB:-" & "Scannow: The form import path is blank. Please set it at Scanner Configuration.")
                 End If
 
             ElseIf Settings.ScannerModel.Trim = "Document - Scan" Then
@@ -968,7 +968,7 @@ Public Class StudentScanForm
                             If csvLines.Length > 0 Then
 
                                 MessageBox.Show("Form scan processed successfully.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Call WriteLog("MB:-" & "Scannow: Form scan processed successfully.")
+                                Call LogMessage("MB:-" & "Scannow: Form scan processed successfully.")
 
                                 ' This counts image files in that folder, not CSV lines.
                                 iCNT += Puller.getTotalFiles(pgFName, "")
@@ -1036,26 +1036,26 @@ Public Class StudentScanForm
 
                             Else
                                 MessageBox.Show("Form scan completed with no form captured.." & vbCrLf & "Current scan " & Puller.getTotalFiles(pgFName, "").ToString + " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Call WriteLog("MB:-" & "Scannow: Form scan completed with no form captured..")
+                                Call LogMessage("MB:-" & "Scannow: Form scan completed with no form captured..")
                                 Me.RejectedCountLabel.Text = (iCNT - Val(Me.AcceptedCountLabel.Text.Trim)).ToString
                             End If
 
                         Else
                             If tempStr.Trim = "001" Then
                                 MessageBox.Show("Form scan completed with no file output.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Call WriteLog("MB:-" & "Scannow: Form scan completed with no file output.")
+                                Call LogMessage("MB:-" & "Scannow: Form scan completed with no file output.")
                             Else
                                 MessageBox.Show("Form scan completed with no form captured." & vbCrLf & "Current scan " & Puller.getTotalFiles(pgFName, "").ToString + " forms rejected.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Call WriteLog("MB:-" & "ScanNow: Form scan completed with no form captured.")
+                                Call LogMessage("MB:-" & "ScanNow: Form scan completed with no form captured.")
                             End If
                             Me.RejectedCountLabel.Text = (iCNT - Val(Me.AcceptedCountLabel.Text.Trim)).ToString
                             Call WriteSupportLog("File validation.." & tempStr)
-                            Call WriteLog("Scannow: File validation.." & tempStr)
+                            Call LogMessage("Scannow: File validation.." & tempStr)
                         End If
 
                     Else
                         MessageBox.Show("Form scan processed with error.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Call WriteLog("MB:-" & "Scannow: Form scan processed with error.")
+                        Call LogMessage("MB:-" & "Scannow: Form scan processed with error.")
                     End If
 
                     SetButton(True)
@@ -1067,7 +1067,7 @@ Public Class StudentScanForm
                                                 "Answer Key Setup", _
                                                 MessageBoxButtons.OK, _
                                                 MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                    Call WriteLog("MB:-" & "Scannow: The form output path is blank. Please set it at Scanner Configuration.")
+                    Call LogMessage("MB:-" & "Scannow: The form output path is blank. Please set it at Scanner Configuration.")
                 End If
 
             Else
@@ -1115,7 +1115,7 @@ Public Class StudentScanForm
 
         Catch ex As Exception
             MessageBox.Show("Scan Error" & vbCrLf & Err.Description, "Scan Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-            Call WriteLog("MB:-" & "@- Scannow: Scan Error" & vbCrLf & Err.Description & " Scan Error ", ex, True)
+            Call LogMessage("MB:-" & "@- Scannow: Scan Error" & vbCrLf & Err.Description & " Scan Error ", ex, True)
             Call WriteSupportLog("-@- Scan Error" & vbCrLf & Err.Description & vbCrLf & ex.Message)
             SetButton(True)
         Finally
@@ -1157,15 +1157,15 @@ Public Class StudentScanForm
                     totScore = 0.0
 
                     ' Only questions with an answer key are scored.
-                    For qIdx As Short = 0 To Questions.QuestionCount - 1
-                        If Questions.AnswerKeys(qIdx + 1) <> "" Then
+                    For qIdx As Short = 0 To Questions.Pages - 1
+                        If Questions.LabelList(qIdx + 1) <> "" Then
                             totScore += Val(ScanControl.GetScore(qIdx + 1, ExamDetails.Subjects(qIdx + 1)))
                         End If
                     Next qIdx
 
-                    ' A total of 35 out of 50 gives "35/50(70.0)". A MaxScore of 0 gives a
+                    ' A total of 35 out of 50 gives "35/50(70.0)". A Average of 0 gives a
                     ' non-numeric percentage rather than an exception.
-                    percScore = totScore.ToString.Trim + "/" + Questions.MaxScore.ToString.Trim + "(" + Format((totScore / Questions.MaxScore * 100), "0.0") + ")"
+                    percScore = totScore.ToString.Trim + "/" + Questions.Average.ToString.Trim + "(" + Format((totScore / Questions.Average * 100), "0.0") + ")"
 
                     If Me.SkipStudentNoCheckBox.Checked = True Then
                         pnt2prnt = ExamDetails.YearText + " " + percScore
@@ -1175,20 +1175,20 @@ Public Class StudentScanForm
                         clssFULLName = Strings.Right(clssFULLName, Len(clssFULLName) - 6).Trim()
                         ' Cuts the student name so that name, a space and the score fit in 22
                         ' characters. An 11-character score leaves 10 for the name.
-                        pnt2prnt = Strings.Left(ScanControl.get_StudentName(ExamDetails.YearText, Strings.Left(Me.KeyComboBox.Text, 1), clssFULLName).Trim, 22 - percScore.Length - 1) + " " + percScore
+                        pnt2prnt = Strings.Left(ScanControl.StudentName(ExamDetails.YearText, Strings.Left(Me.KeyComboBox.Text, 1), clssFULLName).Trim, 22 - percScore.Length - 1) + " " + percScore
 
                     End If
-                    ExamDetails.pntToPrint = pnt2prnt
+                    ExamDetails.PrintText = pnt2prnt
 
                 End If
 
             Else
-                ExamDetails.pntToPrint = ""
+                ExamDetails.PrintText = ""
             End If
 
             ' Rejected sheets get an empty string, so nothing is printed on them.
             If hasRejForm = True Then
-                ScanEventArgs.Sheet.PrintString = ExamDetails.pntToPrint
+                ScanEventArgs.Sheet.PrintString = ExamDetails.PrintText
             End If
 
             Call WriteDebugLog("+ frmSScan:   mySCMgr_XPrint:X")
@@ -1197,7 +1197,7 @@ Public Class StudentScanForm
             Dim st As StackTrace = New StackTrace(True)
             st = New StackTrace(ex, True)
             Call WriteSupportLog("-@- frmSScan Xprint, " & ex.Message & " Line: " & st.GetFrame(0).GetFileLineNumber().ToString())
-            Call WriteLog("-@- frmSScan_mySCMgr_Xprint:", ex, True)
+            Call LogMessage("-@- frmSScan_mySCMgr_Xprint:", ex, True)
 
         End Try
 
@@ -1306,8 +1306,8 @@ Public Class StudentScanForm
             imageFName = New IO.FileInfo(pgFNAME)
 
         Catch ex As Exception
-            Call WriteLog("-@- frmSScan: AssignOMRBuffer: EXERROR: ")
-            Call WriteLog("", ex, True)
+            Call LogMessage("-@- frmSScan: AssignOMRBuffer: EXERROR: ")
+            Call LogMessage("", ex, True)
             ' Rethrown with the message only, so the caller's catch gets the text but not the
             ' original stack.
             Throw New Exception(ex.Message)
@@ -1344,7 +1344,7 @@ Public Class StudentScanForm
                 Next
             Catch ex As Exception
                 Call WriteSupportLog("-@- AssignOMRBuffer error.." & ex.Message)
-                Call WriteLog("-@- frmSScan: AssignOMRBuffer error:", ex, True)
+                Call LogMessage("-@- frmSScan: AssignOMRBuffer error:", ex, True)
             End Try
 
             .StartDate = Now
@@ -1371,8 +1371,8 @@ Public Class StudentScanForm
             Next i
             Return cRet
         Catch ex As Exception
-            Call WriteLog("-@- frmSScan: GetClassName(1Arg): ExERROR: ")
-            Call WriteLog("", ex, True)
+            Call LogMessage("-@- frmSScan: GetClassName(1Arg): ExERROR: ")
+            Call LogMessage("", ex, True)
         End Try
         Return Nothing
     End Function
@@ -1393,8 +1393,8 @@ Public Class StudentScanForm
             Next i
             Return bRet
         Catch ex As Exception
-            Call WriteLog("-@- frmSScan: GetBandName: ExERROR: ")
-            Call WriteLog("", ex, True)
+            Call LogMessage("-@- frmSScan: GetBandName: ExERROR: ")
+            Call LogMessage("", ex, True)
         End Try
 
         Return Nothing
@@ -1473,7 +1473,7 @@ Public Class StudentScanForm
                         If ScanListView.Items(rowIdx).SubItems(2).Text = .YearText AndAlso _
                                                ScanListView.Items(rowIdx).Text = "CLASS " + tempStudClsName Then
                             ' This replaces any earlier text rather than appending to it.
-                            strRet = "- Student Name : " + ScanControl.get_StudentName(ExamDetails.YearText, ExamDetails.BatchText, tempStudClsName) + vbCrLf
+                            strRet = "- Student Name : " + ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, tempStudClsName) + vbCrLf
                             strRet += "- Student No. ( " + .YearText + " ) Exist In Current Scan Session Class ( " + tempStudClsName + " )" + vbCrLf
                             Exit For
                         End If
@@ -1485,19 +1485,19 @@ Public Class StudentScanForm
                         ' row.
                         If StudentNoExist(tempStudClsName, .YearText) = True Then
 
-                            Call WriteLog(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:-" & "Class " + tempStudClsName + " : " & _
-                                "Student Name : " + ScanControl.get_StudentName(ExamDetails.YearText, ExamDetails.BatchText, tempStudClsName) + vbCrLf + " : Student No. (" + .YearText + ") Exist In Database" + vbCrLf + vbCrLf + "Do You Want To Replace ?", False)
+                            Call LogMessage(Format(Now(), "dd_MM_yyyy hh:mm:ss") + "  MB:-" & "Class " + tempStudClsName + " : " & _
+                                "Student Name : " + ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, tempStudClsName) + vbCrLf + " : Student No. (" + .YearText + ") Exist In Database" + vbCrLf + vbCrLf + "Do You Want To Replace ?", False)
 
                             If _
                             MsgBox("Class " + tempStudClsName + " : " & _
-                            "Student Name : " + ScanControl.get_StudentName(ExamDetails.YearText, ExamDetails.BatchText, tempStudClsName) + vbCrLf + " : Student No. (" + .YearText + ") Exist In Database" + vbCrLf + vbCrLf + "Do You Want To Replace ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Nothing) = MsgBoxResult.No Then
+                            "Student Name : " + ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, tempStudClsName) + vbCrLf + " : Student No. (" + .YearText + ") Exist In Database" + vbCrLf + vbCrLf + "Do You Want To Replace ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Nothing) = MsgBoxResult.No Then
 
-                                Call WriteLog("MB:->>NO")
+                                Call LogMessage("MB:->>NO")
 
-                                strRet &= "- Student Name : " + ScanControl.get_StudentName(ExamDetails.YearText, ExamDetails.BatchText, tempStudClsName) + vbCrLf
+                                strRet &= "- Student Name : " + ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, tempStudClsName) + vbCrLf
                                 strRet += "- Student No. (" & .YearText & ") Exist In Database" & vbCrLf
                             Else
-                                Call WriteLog("MB:->>Yes")
+                                Call LogMessage("MB:->>Yes")
                             End If
 
                         End If
@@ -1512,11 +1512,11 @@ Public Class StudentScanForm
 
                 ' noCont makes the header line appear at most once across the question checks.
                 noCont = 1
-                For i As Short = 1 To Questions.QuestionCount
+                For i As Short = 1 To Questions.Pages
                     ' Checking the Multiple or Blank box bypasses that check. Only questions that
                     ' have an answer key are tested.
                     If MultipleCheckBox.Checked = False Then
-                        If Questions.AnswerKeys(i) <> "" AndAlso .Subjects(i) <> "" Then
+                        If Questions.LabelList(i) <> "" AndAlso .Subjects(i) <> "" Then
                             If ContainsStarChar(.Subjects(i)) Then
                                 If noCont = 1 And strRet.Trim = "" Then
                                     strRet &= "Student No. (" & .YearText & ") " & vbCrLf
@@ -1528,7 +1528,7 @@ Public Class StudentScanForm
                     End If
 
                     If BlankCheckBox.Checked = False Then
-                        If Questions.AnswerKeys(i) <> "" AndAlso IsBlank(.Subjects(i)) Then
+                        If Questions.LabelList(i) <> "" AndAlso IsBlank(.Subjects(i)) Then
                             If noCont = 1 And strRet.Trim = "" Then
                                 strRet &= "Student No. (" & .YearText & ") " & vbCrLf
                                 noCont += 1
@@ -1606,7 +1606,7 @@ Public Class StudentScanForm
     ''' XPrint has set Subtitle.
     ''' </summary>
     Private Sub mySCMgr_OnDocComplete(oDOC As ScanToolsPlusLink.DocOutput) Handles mySCMgr.OnDocComplete
-        Call WriteLog("+ frmSScan:   mySCMgr_OnDocComplete: ~")
+        Call LogMessage("+ frmSScan:   mySCMgr_OnDocComplete: ~")
 
         Try
 
@@ -1642,7 +1642,7 @@ Public Class StudentScanForm
                         .SubItems.Add(ExamDetails.FirstName + "")
                         .SubItems.Add(ExamDetails.YearText + "")
                         ' Mid from position 6 of "CLASS 3A" is " 3A", which trims to "3A".
-                        .SubItems.Add(ScanControl.get_StudentName(ExamDetails.YearText, ExamDetails.BatchText, Mid(ExamDetails.Name, 6).Trim) + "")
+                        .SubItems.Add(ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, Mid(ExamDetails.Name, 6).Trim) + "")
                         .SubItems.Add(ExamDetails.ClassName + "")
 
                         For q As Short = 1 To Settings.MaxQuestionsPerForm
@@ -1678,7 +1678,7 @@ Public Class StudentScanForm
                 ' The rejected label is counted per document here, but ScanNow overwrites it after
                 ' a document run.
                 RejectedCountLabel.Text = CStr(Val(Me.RejectedCountLabel.Text) + 1)
-                ShowFormModal(My.Forms.RejectNoticeForm)
+                ShowFormModal(My.Forms.ScanErrorForm)
 
                 Me.Focus()
 
@@ -1688,7 +1688,7 @@ Public Class StudentScanForm
             Dim st As StackTrace = New StackTrace(True)
             st = New StackTrace(ex, True)
             Call WriteSupportLog("-@- frmSScan_mySCMgr_OnDocComplete, " & ex.Message & " Line: " & st.GetFrame(0).GetFileLineNumber().ToString())
-            Call WriteLog("-@- frmSScan_mySCMgr_OnDocComplete:", ex, True)
+            Call LogMessage("-@- frmSScan_mySCMgr_OnDocComplete:", ex, True)
         End Try
 
     End Sub
@@ -1758,7 +1758,7 @@ Public Class StudentScanForm
             Dim st As StackTrace = New StackTrace(True)
             st = New StackTrace(ex, True)
             Call WriteSupportLog("-@- frmSScan_mySCMgr_SessionComplete, " & ex.Message & " Line: " & st.GetFrame(0).GetFileLineNumber().ToString())
-            Call WriteLog("-@- frmSScan_mySCMgr_SessionComplete:", ex, True)
+            Call LogMessage("-@- frmSScan_mySCMgr_SessionComplete:", ex, True)
         End Try
 
     End Sub
@@ -1783,15 +1783,15 @@ Public Class StudentScanForm
                 ClassInfo.ExtraKeys(0) = Me.ScanListView.FocusedItem.SubItems(picCol).Text.Trim
                 ClassInfo.ExtraKeys(1) = ""
 
-                My.Forms.StudentImageForm.ShowDialog(Me)
+                My.Forms.PageViewerForm.ShowDialog(Me)
             End If
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
-            Call WriteLog("MB:-" & "@- frmSScan lvwSCAN_MouseDoubleClick", ex, True)
+            Call LogMessage("MB:-" & "@- frmSScan lvwSCAN_MouseDoubleClick", ex, True)
         Finally
-            My.Forms.StudentImageForm.Dispose()
-            My.Forms.StudentImageForm = Nothing
+            My.Forms.PageViewerForm.Dispose()
+            My.Forms.PageViewerForm = Nothing
             ClassInfo.Year = tmpStudNo
             ClassInfo.ExtraKeys(0) = ""
             ClassInfo.ExtraKeys(1) = ""
@@ -1801,7 +1801,7 @@ Public Class StudentScanForm
     End Sub
 
     Private Sub btnViewScan_Click(sender As Object, e As EventArgs) Handles ViewScanButton.Click
-        Call WriteLog("frmSScan" + "~")
+        Call LogMessage("frmSScan" + "~")
 
         Try
             If Settings.ScannerModel.Trim = "Document - Scan" Then
@@ -1815,7 +1815,7 @@ Public Class StudentScanForm
             End If
 
         Catch ex As Exception
-            Call WriteLog("-@- frmSScan btnViewScan~", ex, True)
+            Call LogMessage("-@- frmSScan btnViewScan~", ex, True)
         End Try
 
     End Sub

@@ -13,7 +13,7 @@ Public Class SurveyExporter
     Dim currRow As String = ""
 
     'create dif file instance
-    objWriter = File.CreateText(Settings.DataFolder & ClassInfo.SurveyCode & ".dif")
+    objWriter = File.CreateText(Settings.DataFolder & ClassInfo.ClassSuffix & ".dif")
 
     With busyForm
       .MessageLabel.Text = "Exporting Survey Data, Please Wait .... " 'initializing label
@@ -21,7 +21,7 @@ Public Class SurveyExporter
       .Refresh()
     End With
 
-    Dim itms As ListView.ListViewItemCollection = My.Forms.ExportOptions.lvwSurveyData.Items
+    Dim itms As ListView.ListViewItemCollection = My.Forms.MainForm.lvwMAIN.Items
     For i As Integer = 0 To itms.Count - 1
       'add barcode for each row, Barcode is first column
       busyForm.MessageLabel.Text = "Exporting Survey Data, Please Wait .... Q" & i
@@ -30,7 +30,7 @@ Public Class SurveyExporter
       'initialize currRow
       currRow = ""
       currRow = currRow & itms(i).SubItems(1).Text & vbTab
-      For j As Short = 1 To ClassInfo.QuestionCount
+      For j As Short = 1 To ClassInfo.Priority
         ' Question j is read from column j + 3, so with QuestionCount 3 columns 4, 5 and 6 are
         ' written; every value, the last included, is followed by a tab.
         currRow = currRow & itms(i).SubItems(j + 3).Text & vbTab
@@ -46,7 +46,7 @@ Public Class SurveyExporter
     busyForm = Nothing
     objWriter = Nothing
 
-    MessageBox.Show("All Data Within This Session Was Exported To" & vbCrLf & vbCrLf & Settings.DataFolder & ClassInfo.SurveyCode & ".dif", "Data Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    MessageBox.Show("All Data Within This Session Was Exported To" & vbCrLf & vbCrLf & Settings.DataFolder & ClassInfo.ClassSuffix & ".dif", "Data Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
   End Sub
 End Class

@@ -173,7 +173,7 @@ Public Class SurveySessionForm
         Dim strSTPAPPSNUM As Short = 2
         Dim intFORMTYPEKEY As Short
         ' Stored before validation, so it holds the typed value even when the save is rejected.
-        MainModule.ClassInfo.MaxQuestionEntry = Val(MaxQnTextBox.Text)
+        MainModule.ClassInfo.Priority = Val(MaxQnTextBox.Text)
         If ValidEntries() Then
             If SessionNoValueLabel.Text <> "" Then
                 ' Val stops at the hyphen, so "12-Sheet" gives 12. A key of four or more digits
@@ -304,10 +304,10 @@ Public Class SurveySessionForm
                 ' names and missing files are skipped.
                 For intPAGEINDEX = 1 To 2
                     If rstLCL.Fields("FormPg" & Trim(intPAGEINDEX.ToString)).Value <> "" Then
-                        ' The path is joined without a separator, so TempClipperPath must end with
+                        ' The path is joined without a separator, so ImageFolder must end with
                         ' one.
-                        If System.IO.File.Exists(MainModule.Settings.TempClipperPath & rstLCL.Fields("FormPg" & Trim(intPAGEINDEX.ToString)).Value & ".jpg") Then
-                            System.IO.File.Delete(MainModule.Settings.TempClipperPath & rstLCL.Fields("FormPg" & Trim(intPAGEINDEX.ToString)).Value & ".jpg")
+                        If System.IO.File.Exists(MainModule.Settings.ImageFolder & rstLCL.Fields("FormPg" & Trim(intPAGEINDEX.ToString)).Value & ".jpg") Then
+                            System.IO.File.Delete(MainModule.Settings.ImageFolder & rstLCL.Fields("FormPg" & Trim(intPAGEINDEX.ToString)).Value & ".jpg")
                         End If
                     End If
                 Next
@@ -375,8 +375,8 @@ Public Class SurveySessionForm
                 If Not IsNumeric(MaxQnTextBox.Text.Trim) Then
                     strERROR = strERROR & "- Maximum Number of Survey Question Entered Must Be Numeric" & vbCrLf
                 Else
-                    ' The upper limit comes from Settings.MaxQuestions.
-                    If Val(MaxQnTextBox.Text) > MainModule.Settings.MaxQuestions Then
+                    ' The upper limit comes from Settings.MaxQuestionsPerForm.
+                    If Val(MaxQnTextBox.Text) > MainModule.Settings.MaxQuestionsPerForm Then
                         strERROR = strERROR & "- Maximum Number of Survey Question Entered Exceeded 120 !!!" & vbCrLf
                     End If
                 End If

@@ -6,7 +6,7 @@ Public Class AboutForm2
     End Sub
 
     Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.TitleLabel.Text = MainModule.Settings.ApplicationTitle
+        Me.TitleLabel.Text = MainModule.Settings.AppTitle
         ' Replaces the designer placeholders; ProductVersion comes from the assembly's version
         ' attributes.
         Me.VersionLabel.Text = "Version : " & Application.ProductVersion
