@@ -7,26 +7,6 @@ Imports DSLib8
 ' J01, J02: the licence check shows the DSLib8 forms and refuses; frmPrompt installs a licence file.
 Public Class LicenceTests
 
-    ' Answers each form this thread shows, once, after the tick, so that modal dialogs can nest.
-    Private Shared Function Watch(answer As Action(Of Form)) As Timer
-        Dim answered As New HashSet(Of Form)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If Not f.InvokeRequired AndAlso f.Visible AndAlso answered.Add(f) Then
-                                       f.BeginInvoke(New MethodInvoker(Sub() answer(f)))
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    ' A form's Friend control, by name.
-    Private Shared Function Part(f As Form, name As String) As Control
-        Return CType(f.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Control)
-    End Function
-
     <Fact>
     Public Sub LicenceCheckShowsTheMachineCodeAndRefusesWhateverFileIsPresent()
         Dim licFile = Path.Combine(Application.StartupPath, "present.lic")

@@ -457,7 +457,7 @@ Partial Public Class AnswerKeyForm
     Private Sub SaveSSEntry(ByVal pYEAR As String, ByVal pSSID As Integer, ByVal pLEVEL As String, ByVal pCLASS As String, ByVal pSUBJECT As Short, ByVal pTEST As Short)
         Dim rs As New ADODB.Recordset
         rs.Open(NewCommand("SELECT SSID FROM TSESSION WHERE Yr = ? AND ClassType = 'C' AND SSID = ? AND StudLevel = ? AND StudClass = ? AND Subject = ? AND Test = ?", Val(pYEAR), pSSID, pLEVEL, pCLASS, CStr(pSUBJECT), CStr(pTEST)))
-        If rs.EOF Then NewCommand("INSERT INTO TSESSION (SSID,Yr,StudLevel,StudClass,Subject,Test,ClassType) VALUES (?,?,?,?,?,?,'C')", pSSID, Val(pYEAR), pLEVEL, pCLASS, pSUBJECT, pTEST).Execute()
+        If rs.EOF Then NewCommand("INSERT INTO TSESSION (SSID,Yr,StudLevel,StudClass,Subject,Test,ClassType) VALUES (?,?,?,?,?,?,'C')", pSSID, Val(pYEAR), pLEVEL, pCLASS, CStr(pSUBJECT), CStr(pTEST)).Execute()
         rs.Close()
     End Sub
 
@@ -541,8 +541,8 @@ Partial Public Class AnswerKeyForm
                         Dim fi As New FileInfo(ScanTextBox.Text.Trim.Split(";"c)(0).Trim)
                         If Not bImport Then fi = New FileInfo(MainModule.EnsureTrailingSlash(New FileInfo(MainModule.Settings.ScanFilePath).DirectoryName) & MainModule.Settings.FormName.Trim & "_files\" & fi.Name)
                         Directory.CreateDirectory(MainModule.EnsureTrailingSlash(MainModule.Settings.ImageFolder) & "AnswerKey\")
-                        Dim sName As String = answerKeyWriter.RenameImageFName(fi.Name.Replace(fi.Extension, ""), fi.Extension) & fi.Extension
                         MainModule.Settings.ImagePath = MainModule.EnsureTrailingSlash(fi.DirectoryName)
+                        Dim sName As String = answerKeyWriter.RenameImageFName(fi.Name.Replace(fi.Extension, ""), fi.Extension) & fi.Extension
                         MainModule.Questions.Remark = MainModule.EnsureTrailingSlash(MainModule.Settings.ImageFolder) & "AnswerKey\" & sName
                         File.Copy(MainModule.Settings.ImagePath & sName, MainModule.Questions.Remark, True)
                         File.Delete(MainModule.Settings.ImagePath & sName)

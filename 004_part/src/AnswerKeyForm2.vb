@@ -682,7 +682,7 @@ Public Class AnswerKeyForm2
                 End If
             Else
 
-                ' Hardware scan. Buttons stay disabled until Scan returns SAMERR_OK or
+                ' Hardware scan. Buttons stay disabled until Scan returns 0 (success) or
                 ' SessionComplete fires.
                 CurrentSession = New ScanToolsPlusLink.SessionInfoClass
                 mySCMGR.SetClientWindowHandle(Me.Handle.ToInt32)

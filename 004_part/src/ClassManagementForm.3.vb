@@ -400,4 +400,99 @@ Partial Public Class ClassManagementForm
     End Function
 
 
+    ''' <summary>
+    ''' Imports a class list file: of the CVTPARAM format chosen in the option list or, for School
+    ''' Cockpit, an Excel class list. Duplicates in the file are shown first; Continue imports anyway.
+    ''' </summary>
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        OptionsPanel.Visible = False
+        Try
+            If Settings.Action = "School Cockpit" Then
+                Settings.FilePath = PickExcelFile("", CShort(3))
+                Settings.FileExtension = LCase(Path.GetExtension(Settings.FilePath))
+            Else
+                GetImportParams(ItemListBox.Text)
+            End If
+            If Settings.FilePath & "" = "" Then Exit Sub
+            LoadFileKeys()
+            NoteTextBox.Text = ValidateDuplicate()
+            If NoteTextBox.Text <> "" Then ButtonPanel.Visible = True Else ImportFileClasses()
+        Catch ex As Exception
+            MessageBox.Show("Error Import Student Class !!! (" & ex.Message & ")", "Import Student Class", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            LogMessage("-@- MB:CM:btnOK: Error Import Student Class !!!", ex, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Puts the "year|level|class" of every student row of the file into ExistingKeys, read as
+    ''' ValidateDuplicate reads them.
+    ''' </summary>
+    Private Sub LoadFileKeys()
+        Dim cb As ExcelHelper
+        Dim f() As String
+        Settings.ExistingKeys = New Collection
+        If Settings.FileExtension = ".xls" Or Settings.FileExtension = ".xlsx" Then
+            PendingState = CreateObject("Excel.Application")
+            cb = New ExcelHelper
+            cb.ExcelOpenWorkBook(Settings.FilePath)
+            Dim sYear As String = Microsoft.VisualBasic.Right(cb.ReadCell("A1").ToString.Trim, 4)
+            Dim sLevel As String = cb.ReadCell("A5").ToString.Split(":"c)(1).Trim.ToUpper
+            For row As Integer = MainModule.Settings.ImpStartIdx To 16000
+                If cb.ReadCell(MainModule.Settings.RegNoIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim = "" Then Exit For
+                Dim sClass As String = cb.ReadCell(MainModule.Settings.StudClassIdx.Trim.Split("|").GetValue(1).ToString.Trim & row.ToString).ToString.Trim
+                If sClass.Split("-"c).Count = 2 Then sClass = sClass.Split("-"c)(1).Trim
+                If Not FoundKey(Settings.ExistingKeys, sYear, sLevel, sClass) Then Settings.ExistingKeys.Add(sYear & "|" & sLevel & "|" & sClass)
+            Next
+            cb.ExcelCloseWorkBook(Settings.FilePath)
+            PendingState.Workbooks.Close()
+            PendingState.Quit()
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            PendingState = Nothing
+        Else
+            For Each line As String In File.ReadAllLines(Settings.FilePath)
+                If line <> "" Then
+                    With Settings
+                        ' Fields 2, 3 and 4 are year, level and class; fixed-width ones are "start-length".
+                        If .FormatType = "F" Then
+                            f = {"", "", Mid$(line, Val(.Yr.Split("-"c)(0)), Val(.Yr.Split("-"c)(1))), Mid$(line, Val(.StudLevel.Split("-"c)(0)), Val(.StudLevel.Split("-"c)(1))), Mid$(line, Val(.StudClass.Split("-"c)(0)), Val(.StudClass.Split("-"c)(1)))}
+                        Else
+                            f = Microsoft.VisualBasic.Split(line, If(.FormatType = "T", vbTab, .Delimiter))
+                        End If
+                    End With
+                    If Not FoundKey(Settings.ExistingKeys, f(2).Trim, f(3).Trim.ToUpper, f(4).Trim.ToUpper) Then Settings.ExistingKeys.Add(f(2).Trim & "|" & f(3).Trim.ToUpper & "|" & f(4).Trim.ToUpper)
+                End If
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Imports every class of ExistingKeys, then reloads the years and the tree.
+    ''' </summary>
+    Private Sub ImportFileClasses()
+        Dim failed As String = ""
+        For Each key As String In Settings.ExistingKeys
+            ImportClassList(key.Split("|"c)(0), key.Split("|"c)(1), key.Split("|"c)(2))
+            If Not ImportSucceeded Then failed &= key & vbNewLine
+        Next
+        If failed = "" Then
+            MessageBox.Show("Class List Imported.", "Import Student Class", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show("Import Failed For :" & vbNewLine & failed, "Import Student Class", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End If
+        LogMessage("MB:-CM: ImportFileClasses: " & Settings.ExistingKeys.Count & " class(es), failed: " & failed)
+        IsFirstRun = True
+        LoadLBYear()
+        LoadTVWContent()
+        CollapseNodes()
+    End Sub
+
+    Private Sub btnCONTINUE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContinueButton.Click
+        ButtonPanel.Visible = False
+        ImportFileClasses()
+    End Sub
+
+    Private Sub btnDUPCLOSE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DuplicateCloseButton.Click
+        ButtonPanel.Visible = False
+    End Sub
+
 End Class

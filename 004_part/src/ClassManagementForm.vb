@@ -391,4 +391,81 @@ Partial Public Class ClassManagementForm
 
     End Sub
 
+    Private Sub frmClassMgtm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Settings.ExistingKeys = New Collection
+        LoadLBYear()
+        LoadTVWContent()
+        CollapseNodes()
+    End Sub
+
+    ' The tree shows the year chosen in the year list.
+    Private Sub lstYEAR_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles YearChoiceListBox.SelectedIndexChanged
+        LoadTVWContent()
+        CollapseNodes()
+    End Sub
+
+    ''' <summary>
+    ''' Clears the entry fields of the current tab for a new class or session. The year is the one
+    ''' chosen in the year list, or this year when the list is empty.
+    ''' </summary>
+    Private Sub btnNEW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewButton.Click
+        Dim sYear As String = If(YearChoiceListBox.Text <> "", YearChoiceListBox.Text, CStr(Year(Now)))
+        If ClassManagementTabs.SelectedIndex = 0 Then
+            DetailTextBox2.Text = sYear : LevelTextBox.Text = "" : ClassNameTextBox.Text = ""
+            LevelTextBox.Focus()
+        ElseIf ClassManagementTabs.SelectedIndex = 1 Then
+            ToYearTextBox.Text = sYear : ToYearTextBox.Enabled = True
+            SpecialYearLabel.Text = Format(GetNewSSID(), "000")
+            SpecialNameTextBox.Text = "" : SpecialNameTextBox.Enabled = True : SpecialNameTextBox.BackColor = Color.White
+            SearchTextBox.Text = "0" : SearchTextBox.Enabled = True : SearchTextBox.BackColor = Color.White
+        Else
+            StartYearTextBox.Text = sYear : StartYearTextBox.Enabled = True
+            SpecialClassLabel.Text = ""
+            LoadSLevel()
+            ClassComboBox.Enabled = True : ClassComboBox.DropDownStyle = ComboBoxStyle.DropDownList
+            SubjectTitleTextBox.Text = "" : SubjectTitleTextBox.Enabled = True
+        End If
+    End Sub
+
+    Private Sub btnSAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
+        MainModule.IsFirstRun = False
+        SaveSession()
+        If MainModule.IsFirstRun Then
+            LoadLBYear()
+            LoadTVWContent()
+            CollapseNodes()
+        End If
+    End Sub
+
+    ' On the Standard Class tab the delete options are shown first; the other tabs delete the
+    ' selected session as the tree's Delete does.
+    Private Sub btnDELETE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
+        If ClassManagementTabs.SelectedIndex = 0 Then ShowDeleteOption() Else mnuDELETE_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the selected level, class or test titles, as the chosen option says, through
+    ''' DeleteStandard, which asks before each delete.
+    ''' </summary>
+    Private Sub btnPROCEED_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProceedButton.Click
+        OptionsGroupBox.Visible = False
+        If FirstOptionRadioButton.Checked Then
+            _deleteAction = 0 : DeleteStandard()
+        ElseIf SecondOptionRadioButton.Checked Then
+            _deleteAction = 8 : DeleteStandard()
+        ElseIf ThirdOptionRadioButton.Checked Then
+            Dim sYear As String = DetailTextBox2.Text, sLevel As String = LevelTextBox.Text, sClass As String = ClassNameTextBox.Text
+            ' The session number leads the fourth column, e.g. "007-Subject-Test".
+            For Each ssid As Integer In (From item As ListViewItem In ClassListView.SelectedItems Select CInt(Val(Strings.Left(item.SubItems(3).Text, 3)))).ToList
+                DetailTextBox2.Text = sYear : LevelTextBox.Text = sLevel : ClassNameTextBox.Text = sClass
+                _sessionId = ssid : _deleteAction = 3
+                DeleteStandard()
+            Next
+        End If
+    End Sub
+
+    Private Sub btnCANCEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
+        OptionsGroupBox.Visible = False
+    End Sub
+
 End Class

@@ -90,13 +90,12 @@ Partial Class MainForm
     Friend WithEvents lvwMAIN As System.Windows.Forms.ListView
     Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
     Friend WithEvents tvwMAIN As System.Windows.Forms.TreeView
-    ' Named by FormResize and radANSKEY*_Click only; InitializeComponent creates none of these.
-    Friend WithEvents pctGuide As System.Windows.Forms.PictureBox
-    Friend WithEvents pctSchoolLogo As System.Windows.Forms.PictureBox
-    Friend WithEvents picLogout As System.Windows.Forms.PictureBox
-    Friend WithEvents lblClassName As System.Windows.Forms.Label
-    Friend WithEvents tabPANELS As System.Windows.Forms.TabControl
-    Friend WithEvents dgrViews As System.Windows.Forms.Control
+    ' Named by FormResize and radANSKEY*_Click only; this layout shows none of these.
+    Friend WithEvents pctGuide As New System.Windows.Forms.PictureBox
+    Friend WithEvents pctSchoolLogo As New System.Windows.Forms.PictureBox
+    Friend WithEvents lblClassName As New System.Windows.Forms.Label
+    Friend WithEvents tabPANELS As New System.Windows.Forms.TabControl
+    Friend WithEvents dgrViews As New System.Windows.Forms.Control
     Friend WithEvents lvwSUBMAIN As System.Windows.Forms.ListView
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents btnUG As System.Windows.Forms.Button

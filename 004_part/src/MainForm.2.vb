@@ -509,9 +509,11 @@ Partial Public Class MainForm
 
             gtextbox.SelectAll()
 
-            ' The length counts the line breaks between rows as well as the cell text.
-            copiedLength = gtextbox.TextLength
-            gtextbox.Copy()
+            ' The length counts the line breaks between rows as well as the cell text. The
+            ' clipboard gets the rows as the Windows rich text box copies them: each one, the last
+            ' too, ends in CR LF (Mono's box drops the last break and copies LF alone).
+            copiedLength = File.ReadAllText(s).Replace(vbCr, "").Length
+            My.Computer.Clipboard.SetText(File.ReadAllText(s).Replace(vbCr, "").Replace(vbLf, vbCrLf))
 
             File.Delete(s)
         End If

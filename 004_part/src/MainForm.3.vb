@@ -240,6 +240,10 @@ Partial Public Class MainForm
             LogMessage("Menu items..", e, True)
         End Try
     End Sub
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        Call FormResize()
+    End Sub
+
     Private Sub FormResize()
         Try
             If WindowState <> FormWindowState.Minimized Then
@@ -324,7 +328,7 @@ Partial Public Class MainForm
                 tbrMAIN.Width = Me.Width - ScrollMargin
 
                 'Position Logout Button
-                picLogout.Left = Me.Width - 150
+                Panel6.Left = Me.Width - 150
 
                 'Position ResponseOption or VirtualPackOption Button
                 ModePanel.Top = Panel7.Top

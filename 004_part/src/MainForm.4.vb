@@ -190,7 +190,7 @@ Partial Public Class MainForm
     Private Sub mnuHELP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenuItem.Click
     End Sub
 
-    Private Sub mnuExRawData_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuExRawData_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDATAEXPORT.Click, DataExportMenuItem.Click
         Dim FRM As New DataExportForm
         Dim ok As Boolean = False
 
@@ -250,7 +250,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub mnuExportSession_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuExportSession_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSSEXPORT.Click
         Dim FRM As New SessionExporter
 
         Try
@@ -265,7 +265,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub mnuImportSession_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuImportSession_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SsImportButton.Click
         Dim FRM As New SessionExporter
 
         Try
@@ -443,7 +443,7 @@ Partial Public Class MainForm
     End Sub
 #End Region
 
-    Private Sub radANSKEYSHOW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub radANSKEYSHOW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radANSKEYSHOW.Click
         pnlAnsKey.Top = stbMAIN.Top - 115
         ' 35 + 112 = 147 px is kept clear below the list. The Single 35.0F makes the sum
         ' floating-point before it is stored back as a whole height. Example: form 768, status 22,
@@ -458,7 +458,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub radANSKEYHIDE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub radANSKEYHIDE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radANSKEYHIDE.Click
         lvwMAIN.Height = (stbMAIN.Top - 124)
 
         If My.Computer.Screen.Bounds.Width = 1024 And My.Computer.Screen.Bounds.Height = 768 Then
@@ -470,7 +470,7 @@ Partial Public Class MainForm
 
     Private Sub chkShowStudName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowStudentNameCheck.CheckedChanged
         With ClassInfo
-            If Settings.StudListExportLayoutNo.Trim = "Class" Then
+            If Settings.ModuleType.Trim = "Class" Then
                 ' Flags 0 and 8 leave the name column unchanged. Width 250 shows names and 0 hides
                 ' them.
                 If .Flag <> 0 And Not (.Flag = 8) Then
@@ -591,7 +591,7 @@ Partial Public Class MainForm
         End Select
     End Sub
 
-    Private Sub tvwMAIN_NodeMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
+    Private Sub tvwMAIN_NodeMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvwMAIN.NodeMouseClick
         Dim thisNode As System.Windows.Forms.TreeNode = tvwMAIN.HitTest(e.X, e.Y).Node
 
         ' Clearing and then re-setting the selection makes it change twice, so selection handlers
@@ -599,6 +599,109 @@ Partial Public Class MainForm
         If thisNode Is e.Node Then
             tvwMAIN.SelectedNode = Nothing
             tvwMAIN.SelectedNode = thisNode
+        End If
+    End Sub
+
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The module type picks the tree/list controller; the session one also names the answer key menus.
+        ' The first root is selected, as after InitialiseDB or a session import.
+        ClassInfo.Owner = "1|0|-|-"
+        currentSession = New SessionController
+        If Settings.ModuleType.Trim = "Class" Then
+            treeController = New ClassTreeController
+            treeController.loadMainFrmEvtHandler(Me)
+            btnFILTER.Visible = True
+            lblFILTER.Visible = True
+            btnFILTER.BringToFront()
+            lblFILTER.BringToFront()
+        Else
+            currentSession.loadMainFrmEvtHandler(Me)
+        End If
+        lvwMAIN.ContextMenu = GridContextMenu
+        Call ScanControl.LoadYearList(cboYEAR)
+        Call LoadTVWContent()
+        Select Case Settings.ModuleCode.Trim
+            Case "11" : Call LoadLVHeaderSCAF()
+            Case "12" : Call LoadLVHeaderSTA()
+            Case Else
+                Call LoadLVHeader()
+                Call InitColumnWidth()
+        End Select
+        Call LoadMenuToolbarButton()
+        For Each pButton As ToolBarButton In tbrMAIN.Buttons
+            If pButton.Style = ToolBarButtonStyle.DropDownButton Then Call ShowHideMenuItems(pButton)
+        Next
+        Call SetStartupColor()
+        Call RefreshDisplay()
+        Call CollapseNodes()
+    End Sub
+
+    Private Sub cboYEAR_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboYEAR.SelectedIndexChanged
+        Call LoadTVWContent()
+    End Sub
+
+    Private Sub btnCOPY_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCOPY.Click, CopyMenuItem.Click
+        Call CopyDataToClipboard()
+    End Sub
+
+    Private Sub btnPASTE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPASTE.Click, PasteMenuItem.Click
+        Call PasteFromClipboard()
+    End Sub
+
+    Private Sub btnMARKALL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMARKALL.Click, MarkAllMenuItem.Click
+        For Each lvItem As ListViewItem In lvwMAIN.Items
+            lvItem.Selected = True
+        Next
+    End Sub
+
+    Private Sub btnGRIDLINE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGRIDLINE.Click
+        lvwMAIN.GridLines = Not lvwMAIN.GridLines
+    End Sub
+
+    Private Sub btnPAGEVIEW_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPAGEVIEW.Click, ShowImageMenuItem.Click
+        Call SetClipImagesToPointer()
+        My.Forms.PageViewerForm.ShowDialog(Me)
+    End Sub
+
+    Private Sub btnFILTER_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFILTER.Click
+        Call LoadCBFilterLists()
+        pnlFILTER.Visible = True
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OkButton.Click, CancelActionButton.Click
+        ' "12 - Maths" and "5  - Maths" both show as "Maths".
+        ' The tree lists only the chosen subject (Index) and test (Offset); 0 stands for all.
+        If sender Is OkButton Then
+            ClassInfo.Index = Val(RowComboBox.Text)
+            ClassInfo.Offset = Val(ColumnComboBox.Text)
+            lblFILTER.Text = Mid(RowComboBox.Text, 6) & " | " & Mid(ColumnComboBox.Text, 6)
+            Call LoadTVWContent()
+        End If
+        pnlFILTER.Visible = False
+    End Sub
+
+    Private Sub btnCOLOR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCOLORTOP.Click, btnCOLORBOTTOM.Click, btnCOLORBG.Click, btnCOLORPANEL.Click
+        Call ShowColorPicker(sender)
+    End Sub
+
+    Private Sub btnCOLORSAVE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCOLORSAVE.Click
+        Call SaveColorScheme()
+    End Sub
+
+    Private Sub btnCOLORRESET_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCOLORRESET.Click
+        Call ColorReset()
+    End Sub
+
+    Private Sub btnMERGE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MergeButton.Click
+        ShowFormModal(New MergeClassesForm)
+        If IsFirstRun Then Call LoadTVWContent()
+    End Sub
+
+    Private Sub btnABOUT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnABOUT.Click
+        If Settings.ModuleCode.Trim = "12" Then
+            ShowFormModal(New AboutForm2)
+        Else
+            ShowFormModal(New AboutForm)
         End If
     End Sub
 
@@ -754,7 +857,7 @@ Partial Public Class MainForm
         ShowFormModal(New ChangePasswordForm)
     End Sub
 
-    Private Sub mnuDELRECORD_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuDELRECORD_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDELETE.Click, DeleteMenuItem.Click
         If Settings.ModuleCode.Trim = "12" Then
             Call DeleteRecordSTA()
         Else

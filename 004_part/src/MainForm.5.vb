@@ -50,7 +50,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub lvwMAIN_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lvwMAIN_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwMAIN.MouseDoubleClick
         Dim strDirBAK As String = Settings.ImageFolder
         ' Only module codes 8 and 10 open marked images on double-click. Code 10 uses its own
         ' pointer setter.
@@ -117,7 +117,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub lvwSUBMAIN_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lvwSUBMAIN_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwSUBMAIN.MouseDoubleClick
         ' Year and ImageFolder are saved here because they are pointed at a single image file
         ' below and restored in Finally.
         Dim strDirBAK As String = Settings.ImageFolder
@@ -584,7 +584,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub btnUG_Click(sender As Object, e As System.EventArgs)
+    Private Sub btnUG_Click(sender As Object, e As System.EventArgs) Handles btnUG.Click
         Try
             ' The guide is expected next to the executable and is opened with whatever program the
             ' shell links to PDF files.

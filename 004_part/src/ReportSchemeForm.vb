@@ -59,7 +59,7 @@ Public Class ReportSchemeForm
         End Try
     End Sub
 
-    Private Function OpenQuery(ByVal sSql As String, ByVal ParamArray values() As Object) As Recordset
+    Friend Function OpenQuery(ByVal sSql As String, ByVal ParamArray values() As Object) As Recordset
         Dim cmd As New Command
         cmd.ActiveConnection = MainModule.MainDb
         cmd.CommandText = sSql

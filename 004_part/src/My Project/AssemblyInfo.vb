@@ -5,3 +5,4 @@ Imports System.Reflection
 <Assembly: AssemblyTitle("OMR Scanning Application")>
 <Assembly: AssemblyProduct("App (Program) OMR Scanning Application")>
 <Assembly: AssemblyVersion("1.0.0.0")>
+<Assembly: Runtime.CompilerServices.InternalsVisibleTo("Tests")>
