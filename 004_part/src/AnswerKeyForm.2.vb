@@ -110,7 +110,7 @@ Partial Public Class AnswerKeyForm
             If Questions.Title <> "" Then Text = Text & "   ( " & _
                 "Timestamp : " & Questions.Title & " )"
 
-            ThirdLabel.Text = ClassInfo.Title
+            ThirdLabel.Text = ClassInfo.ClassSuffix
 
             ' A virtual class shows the section list, so the answer list moves to its right.
             ' Columns 1 to 5 are narrowed to 76 each, and column 0 keeps its width.

@@ -218,11 +218,11 @@ Partial Public Class AnswerKeyForm
                 ' Class type "C" filters by class, subject and test. "S" filters by level only,
                 ' and any other type by session only.
                 If MainModule.ClassInfo.ClassType = "C" Then
-                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND StudLevel = '" & Replace(MainModule.ClassInfo.LevelCode, "'", "''") & "' AND SSID = " & pSSID & " AND StudClass = '" & Replace(MainModule.ClassInfo.StdSuffix, "'", "''") & "' AND Subject = '" & pSubject & "' AND Test = '" & pTest & "' "
+                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.SubjectCode) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND StudLevel = '" & Replace(MainModule.ClassInfo.LevelCode, "'", "''") & "' AND SSID = " & pSSID & " AND StudClass = '" & Replace(MainModule.ClassInfo.StdSuffix, "'", "''") & "' AND Subject = '" & pSubject & "' AND Test = '" & pTest & "' "
                 ElseIf MainModule.ClassInfo.ClassType = "S" Then
-                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND StudLevel = '" & Replace(MainModule.ClassInfo.LevelCode, "'", "''") & "' AND SSID = " & pSSID
+                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.SubjectCode) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND StudLevel = '" & Replace(MainModule.ClassInfo.LevelCode, "'", "''") & "' AND SSID = " & pSSID
                 Else
-                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.Year) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND SSID = " & pSSID
+                    strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(MainModule.ClassInfo.SubjectCode) & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & "' AND SSID = " & pSSID
                 End If
 
                 ' Every branch that does not stop the loop must call MoveNext, or the loop never

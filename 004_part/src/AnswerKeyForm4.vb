@@ -719,7 +719,7 @@ Public Class AnswerKeyForm4
 
         ' CHECK ANSWER KEY FILL OUT IN EACH CLASS
         ' EVEN ARE SAME SUBJECT AND TEST
-        If ClassInfo.SubjectCode = 9 AndAlso ClassInfo.ClassType = "S" _
+        If ClassInfo.Flag = 9 AndAlso ClassInfo.ClassType = "S" _
         AndAlso SessionLabel.Text.Trim <> "" Then
             For iRow As Short = 0 To ClassDataGrid.Rows.Count - 1
                 If AnsKeyFound(Mid(ClassDataGrid.Item(0, iRow).Value, 7).Trim) Then
@@ -1045,7 +1045,7 @@ Public Class AnswerKeyForm4
                     End If
                 Next
             End If
-            If ClassInfo.SubjectCode = 9 AndAlso IsFirstRun Then
+            If ClassInfo.Flag = 9 AndAlso IsFirstRun Then
                 If AnswerKeyListView.Items.Count > 0 Then
                     intSSID = CInt(Val(strSTATE(0)))
                     If intSSID > 0 Then
@@ -1260,10 +1260,10 @@ Public Class AnswerKeyForm4
         rs = Nothing
     End Sub
 
-    Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As ScanToolsPlusLink.SheetOutput)
+    Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As ScanToolsPlusLink.SheetOutput) Handles myScanningManager.OnSheetAtPrintHead
     End Sub
 
-    Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
+    Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles myScanningManager.XPrint
 
         Try
             ' Assign OMR and barcode Information
@@ -1283,7 +1283,7 @@ Public Class AnswerKeyForm4
         End Try
     End Sub
 
-    Private Sub mySCMgr_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput)
+    Private Sub mySCMgr_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput) Handles myScanningManager.OnDocComplete
 
         Dim sngMaxScore As Single = 0
 
@@ -1358,7 +1358,7 @@ Public Class AnswerKeyForm4
 
     End Sub
 
-    Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
+    Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles myScanningManager.SessionComplete
 
         Try
             Sleep(200)
@@ -1498,7 +1498,7 @@ Public Class AnswerKeyForm4
 
     Private Sub SaveScannedAnswerKey()
         Dim intSSID As Integer = 0
-        If ClassInfo.SubjectCode = 9 AndAlso IsFirstRun Then
+        If ClassInfo.Flag = 9 AndAlso IsFirstRun Then
             If AnswerKeyListView.Items.Count > 0 Then
                 intSSID = CInt(Val(strSTATE(0)))
                 If intSSID > 0 Then

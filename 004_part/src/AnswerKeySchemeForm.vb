@@ -474,7 +474,7 @@ Public Class AnswerKeySchemeForm
         End If
     End Sub
 
-    Private Sub myScanMgr_DocComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
+    Private Sub myScanMgr_DocComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mScanManager.DocComplete
         Try
             Dim i As Integer, j As Integer
 
@@ -574,7 +574,7 @@ Public Class AnswerKeySchemeForm
         End Try
     End Sub
 
-    Private Sub myScanMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
+    Private Sub myScanMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mScanManager.SessionComplete
         ScanButton.Enabled = True
         ' Save is offered only if a scan changed the key.
         If AnsKeyChanged = True Then
@@ -586,7 +586,7 @@ Public Class AnswerKeySchemeForm
         MainModule.CurrentSession = Nothing
     End Sub
 
-    Private Sub myScanMgr_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
+    Private Sub myScanMgr_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mScanManager.XPrint
         'Get the datarecord and assign it to our format
         mclsOMRAnsKeySchemeDS.AssignOMRAnsKeyScheme(ScanEventArgs.Document.DataRecordInNCSFormat, 46)
 

@@ -402,7 +402,8 @@ Partial Public Class ClassManagementForm
 
     ''' <summary>
     ''' Imports a class list file: of the CVTPARAM format chosen in the option list or, for School
-    ''' Cockpit, an Excel class list. Duplicates in the file are shown first; Continue imports anyway.
+    ''' Cockpit, an Excel class list. Duplicates in the file are listed in the error panel instead,
+    ''' and nothing is imported.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         OptionsPanel.Visible = False
@@ -416,7 +417,7 @@ Partial Public Class ClassManagementForm
             If Settings.FilePath & "" = "" Then Exit Sub
             LoadFileKeys()
             NoteTextBox.Text = ValidateDuplicate()
-            If NoteTextBox.Text <> "" Then ButtonPanel.Visible = True Else ImportFileClasses()
+            If NoteTextBox.Text <> "" Then ShowErrorPanel() Else ImportFileClasses()
         Catch ex As Exception
             MessageBox.Show("Error Import Student Class !!! (" & ex.Message & ")", "Import Student Class", MessageBoxButtons.OK, MessageBoxIcon.Error)
             LogMessage("-@- MB:CM:btnOK: Error Import Student Class !!!", ex, True)
@@ -484,6 +485,16 @@ Partial Public Class ClassManagementForm
         LoadLBYear()
         LoadTVWContent()
         CollapseNodes()
+    End Sub
+
+    ''' <summary>
+    ''' The error panel sits beside the form in the designer, behind the tree; it is shown over
+    ''' the tree, as the delete options are.
+    ''' </summary>
+    Private Sub ShowErrorPanel()
+        ButtonPanel.Location = New Point(150, 75)
+        ButtonPanel.Visible = True
+        ButtonPanel.BringToFront()
     End Sub
 
     Private Sub btnCONTINUE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContinueButton.Click

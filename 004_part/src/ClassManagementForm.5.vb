@@ -215,6 +215,8 @@ Partial Public Class ClassManagementForm
         ManageClassButton.Enabled = False
         ReshuffleMenuItem.Visible = False
         tvwMain_afterselect_coding(sender, e)
+        ' Students are pasted into a class, a virtual session or an enhanced virtual session.
+        ReshuffleMenuItem.Visible = CallerFormName <> "" And (e.Node.ImageIndex = 2 Or e.Node.ImageIndex = 9 Or (e.Node.ImageIndex = 8 AndAlso e.Node.Parent.Text <> "Enhanced Virtual"))
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' A right-click does not move the selection by itself, so it is set here for the menu
             ' actions to act on the clicked node.

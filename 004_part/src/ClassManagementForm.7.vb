@@ -310,10 +310,12 @@ Partial Public Class ClassManagementForm
     Private Sub mnuRESHUFFLE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReshuffleMenuItem.Click
         ' Owner is cast to the list form type that matches CallerFormName. An owner of any other
         ' type makes CType throw.
+        Dim importList As ListView
         If CallerFormName = "frmStudList" Then
-            Dim importList As Object = CType(Owner, StudentListForm2).ImportListView
+            importList = CType(Owner, StudentListForm2).ImportListView
         Else
-            Dim importList As Object = CType(Owner, StudentListForm).ImportListView
+            importList = CType(Owner, StudentListForm).ImportListView
         End If
+        SaveStudent(_yearText, levelCode, ClassNameTextBox.Text.Trim, importList)
     End Sub
 End Class

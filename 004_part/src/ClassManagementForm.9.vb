@@ -596,5 +596,48 @@ Err:
 
     End Function
 
+    ''' <summary>
+    ''' "Import File" on the Enhanced Virtual tab: a teaching-group workbook goes straight into
+    ''' enhanced virtual sessions, one per "year|level_TG|group" key ValidateFile4TG collects, saved
+    ''' as the tab saves a session and holding its group's students with their sheet order as SeqNo.
+    ''' </summary>
+    Private Sub btnEnhVImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnhancedImportButton.Click
+        Settings.FilePath = PickExcelFile("", CShort(3))
+        If Settings.FilePath = "" Then Exit Sub
+        Settings.FileExtension = LCase(Path.GetExtension(Settings.FilePath))
+        ReportDate = ""
+        ReDim RegisterNoCells(timeoutTicks), StudentNameCells(timeoutTicks), ClassCells(timeoutTicks), NricCells(timeoutTicks), columnTitles(timeoutTicks), _gradeScores(timeoutTicks)
+        NoteTextBox.Text = ValidateFile4TG()
+        If NoteTextBox.Text <> "" Then
+            ShowErrorPanel()
+            Exit Sub
+        End If
+        Dim imported As Integer = 0
+        For Each key As String In Settings.ExistingKeys
+            Dim k() As String = key.Split("|"c)
+            StartYearTextBox.Text = k(0)
+            ClassComboBox.DropDownStyle = ComboBoxStyle.DropDown
+            ClassComboBox.Text = k(1)
+            SubjectTitleTextBox.Text = k(2)
+            Dim ssid As Integer = GetNewSSID()
+            SpecialClassLabel.Text = Format(ssid, "000")
+            IsFirstRun = False
+            SaveSession()
+            If IsFirstRun Then
+                imported += 1
+                For i As Integer = 0 To UBound(RegisterNoCells)
+                    If RegisterNoCells(i) <> "" And columnTitles(i) = k(2) Then
+                        ExecuteInsert("INSERT INTO STUDLIST (ClassType,Yr,StudLevel,StudClass,StudNRIC,StudRegNo,StudName,SSID,SeqNo,Org) VALUES (?,?,?,?,?,?,?,?,?,?)", "S", Val(k(0)), k(1), ClassCells(i), NricCells(i), RegisterNoCells(i), StudentNameCells(i), ssid, _gradeScores(i), ReportDate)
+                    End If
+                Next
+            End If
+        Next
+        LogMessage("MB:-CM: btnEnhVImport: " & imported & " of " & Settings.ExistingKeys.Count & " teaching group(s) from " & Settings.FilePath)
+        MessageBox.Show(imported & " of " & Settings.ExistingKeys.Count & " Teaching Group(s) Imported.", "Import Teaching Group", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        IsFirstRun = True
+        LoadLBYear()
+        LoadTVWContent()
+        CollapseNodes()
+    End Sub
 
 End Class

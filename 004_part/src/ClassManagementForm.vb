@@ -195,6 +195,8 @@ Partial Public Class ClassManagementForm
         Me.OptionsGroupBox.Top = 75
         Me.OptionsGroupBox.Left = 160
         Me.OptionsGroupBox.Visible = True
+        ' Added to the form after the tree, the options would otherwise open behind it.
+        Me.OptionsGroupBox.BringToFront()
         Me.ReferenceListBox.Items.Clear()
         Me.ThirdOptionRadioButton.Enabled = False
 
@@ -393,6 +395,8 @@ Partial Public Class ClassManagementForm
 
     Private Sub frmClassMgtm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Settings.ExistingKeys = New Collection
+        ' Opened by a student list, the tree offers to paste that list's selected students.
+        CallerFormName = If(TypeOf Owner Is StudentListForm, Owner.Name, "")
         LoadLBYear()
         LoadTVWContent()
         CollapseNodes()

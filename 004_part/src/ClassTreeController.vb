@@ -146,9 +146,9 @@ Public Class ClassTreeController
                     MainModule.ScanControl.LoadStudentList()
                     MainModule.ScanControl.dBAssignAnsKey()
 
-                    ' Headers are rebuilt here only for form type 9. Otherwise the existing
-                    ' columns are kept and only their widths change.
-                    If MainModule.Settings.FormTypeCode.Trim = "9" Then 'For enhanced virtual group, the headers are different
+                    ' Headers are rebuilt here only for form type (STPAppNum) 9. Otherwise the
+                    ' existing columns are kept and only their widths change.
+                    If MainModule.Settings.AppNumber.Trim = "9" Then 'For enhanced virtual group, the headers are different
                         loadLVHeaders(oLVW, oSubLVW)
                     End If
 
@@ -238,7 +238,7 @@ Public Class ClassTreeController
                         frmMain.ResetColumnWidth()
                     End If
 
-                    If MainModule.Settings.FormTypeCode.Trim = "9" Then
+                    If MainModule.Settings.AppNumber.Trim = "9" Then
                         loadLVHeaders(oLVW, oSubLVW)
                     End If
 

@@ -82,7 +82,7 @@ Public Class GenerateReportForm
 
 
     Private Function PrintRawData() As Boolean
-        Dim strExcelFile As String = MainModule.Settings.appPath & "RptDATA.xlsx"
+        Dim strExcelFile As String = MainModule.Settings.ReportTemplatePath & "RptDATA.xlsx"
         Dim strRptPath As String = ""
         Dim strTmp As String = ""
         Dim i As Integer

@@ -97,8 +97,7 @@ Public Class ImportStudentForm
             Dim U As DataGridView = ImportGrid
 
             U.Columns(0).HeaderText = "S/No."
-            ' The column stays in the grid with zero width so its RecNo value remains readable.
-            U.Columns(0).Width = 0
+            ' The column stays in the grid, hidden, so its RecNo value remains readable.
             U.Columns(0).Visible = False
 
             U.Columns(1).HeaderText = "Index No."

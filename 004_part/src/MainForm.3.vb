@@ -49,6 +49,10 @@ Partial Public Class MainForm
                             ' date, 127 is StudentNoType and 129 is the source reference. A row
                             ' with fewer than 130 columns throws, and there is no Try here.
                             strClipContentCols = strClipContentRows(x).Split(vbTab)
+                            ' A list of fewer than 120 questions folds the later columns back
+                            ' (setColIdxOffSet); the missing question cells are put back for this layout.
+                            Dim ofs As Integer = ScanControl.setColIdxOffSet(126) - 126
+                            strClipContentCols = strClipContentCols.Take(124 + ofs).Concat(Enumerable.Repeat("", -ofs)).Concat(strClipContentCols.Skip(124 + ofs)).ToArray()
                             strClipSchID = strClipContentCols(0).Trim
                             strClipRoundNo = strClipContentCols(1)
 
@@ -85,13 +89,14 @@ Partial Public Class MainForm
                                 End If
                             Next
 
-                            strClipDateScanned = strClipContentCols(126)
+                            ' The list shows the date day first and Jet reads #date# month first, so it goes in as year-month-day.
+                            strClipDateScanned = Date.ParseExact(strClipContentCols(126), "dd/MM/yyyy HH:mm:ss", Nothing).ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
                             strClipStudNoType = strClipContentCols(127)
 
-                            ' A blank response becomes a single space so each of the 120 answers
+                            ' A blank response becomes a single space so each of the answers
                             ' keeps its position between separators; "A", "", "C" becomes "A| |C".
                             strClipResponses = ""
-                            For indx As Integer = 4 To 123
+                            For indx As Integer = 4 To 123 + ofs
                                 If strClipContentCols(indx).Trim = "" Then
                                     strClipResponses = strClipResponses + " " + "|"
                                 Else

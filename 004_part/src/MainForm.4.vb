@@ -602,10 +602,43 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    Private Sub tvwMAIN_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles tvwMAIN.AfterSelect
+        ' SessionController leaves modules 10, 11 and 12 to this window. A session node's text
+        ' begins with its three-digit number ("007-..."); the SCAF root gives 0, which lists nothing.
+        Try
+            Select Case Settings.ModuleCode.Trim
+                Case "10"
+                    ClassInfo.Size = Val(Strings.Left(e.Node.Text, 3))
+                    ClassInfo.Total = ClassInfo.Size
+                    ReportEngineInstance.GetSSProperties()
+                    ReportEngineInstance.dBAssignAnsKey()
+                Case "11"
+                    ClassInfo.Size = Val(Strings.Left(e.Node.Text, 3))
+                    ExportEngineInstance.GetSSProperties()
+                    Call LoadLVDataSCAF()
+                Case "12"
+                    ' Flag 3 (a session node) lets the answer key be set up. The course type nodes
+                    ' hold no session and leave the list as it is.
+                    ClassInfo.Flag = e.Node.ImageIndex
+                    If e.Node.Parent IsNot Nothing Then
+                        ClassInfo.Total = Val(Strings.Left(e.Node.Text, 3))
+                        ClassInfo.Reference = Strings.Left(e.Node.Parent.Text, 1)
+                        PrintEngineInstance.GetSSProperties()
+                        PrintEngineInstance.dBAssignAnsKey()
+                        Call AdjustLVHeaderSTA()
+                        Call LoadLVDataSTA()
+                    End If
+            End Select
+        Catch ex As Exception
+            WriteSupportLog("frmMain tvwMAIN_AfterSelect, " & ex.Message & ".." & ex.StackTrace.ToString)
+            LogMessage("frmMain tvwMAIN_AfterSelect, ", ex, True)
+        End Try
+    End Sub
+
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The module type picks the tree/list controller; the session one also names the answer key menus.
         ' The first root is selected, as after InitialiseDB or a session import.
         ClassInfo.Owner = "1|0|-|-"
+        ' The module type picks the tree/list controller; the session one also names the answer key menus.
         currentSession = New SessionController
         If Settings.ModuleType.Trim = "Class" Then
             treeController = New ClassTreeController
@@ -614,6 +647,7 @@ Partial Public Class MainForm
             lblFILTER.Visible = True
             btnFILTER.BringToFront()
             lblFILTER.BringToFront()
+            pnlFILTER.BringToFront()
         Else
             currentSession.loadMainFrmEvtHandler(Me)
         End If
@@ -623,9 +657,7 @@ Partial Public Class MainForm
         Select Case Settings.ModuleCode.Trim
             Case "11" : Call LoadLVHeaderSCAF()
             Case "12" : Call LoadLVHeaderSTA()
-            Case Else
-                Call LoadLVHeader()
-                Call InitColumnWidth()
+            Case Else : Call LoadLVHeader()
         End Select
         Call LoadMenuToolbarButton()
         For Each pButton As ToolBarButton In tbrMAIN.Buttons
@@ -736,7 +768,7 @@ Partial Public Class MainForm
                     Case "12"
                         mnuANSKEYSTA_Click(sender, e)
                     Case Else
-                        ShowFormModal(New AnswerKeyForm)
+                        ShowFormModal(If(ClassInfo.ClassType = "S", CType(AnswerKeyForm4, Form), AnswerKeyForm))
                 End Select
                 If IsFirstRun And ClassInfo.Size > 0 Then Call LoadLVData()
             Case "FormScan"

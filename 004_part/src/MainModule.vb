@@ -1664,7 +1664,7 @@ Module MainModule
                     End If
                     countText = ReadIniFile("Deletefiles", "Count", decrypted)
                     If Int(countText) > 0 Then
-                        Dim baseFolder As String = EnsureTrailingSlash(Path.GetFullPath(Application.StartupPath))
+                        Dim baseFolder As String = Path.GetFullPath(EnsureTrailingSlash(Application.StartupPath))
                         For i As Integer = 1 To CInt(countText)
                             ' The inner catch keeps one failed deletion from stopping the others.
                             Try
@@ -1845,11 +1845,12 @@ Module MainModule
     End Structure
 
     ''' <summary>
-    ''' Where an answer key's classes come from; the values are ClassInfo.Flag's tree image indexes.
+    ''' Where an answer key's classes come from; the values are ClassInfo.Flag's tree image indexes:
+    ''' a class node (8), or a level node (0) whose checked classes share the key.
     ''' </summary>
     Public Enum SourceType
-        Database = 0
-        VirtualClass = 2
+        Database = 8
+        VirtualClass = 0
     End Enum
 
     Public Structure ExamInfo
@@ -1985,7 +1986,6 @@ Module MainModule
         Public ClassMode As Integer
         Public EditMode As Integer
         Public ShowEdited As Boolean
-        Public FormTypeCode As String
         Public HeaderCount As Short
         Public NoOfChoice As Integer
         Public MasterSession As Boolean

@@ -16,6 +16,7 @@ Public Class MergeClassesForm
         Me.Text = Me.Text & ClassInfo.LevelCode & " ( " & ClassInfo.SubjectCode & " )"
         Me.InfoLabel.Text = "The following classes has the same answer key as (Year : " & ClassInfo.SubjectCode & " " & Settings.SchoolLevelPrefix & " " & ClassInfo.LevelCode & " Class " & ClassInfo.StdSuffix & ") " & ClassInfo.ClassSuffix
         MasterSSID = ""
+        LoadClassList()
     End Sub
 
     Private Sub frmMerge_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

@@ -897,7 +897,7 @@ Public Class OmrFormProcessor
 
         Try
             strAnskeyPg1Img = ""
-            If ClassInfo.VersionString.Length > 0 Then strAnskeyPg1Img = Questions.Remark
+            If Len(ClassInfo.VersionString) > 0 Then strAnskeyPg1Img = Questions.Remark
 
             Dim lvwData As System.Windows.Forms.ListView.ListViewItemCollection = pLVW.Items
             Dim iRecCnt As Int32
@@ -970,7 +970,7 @@ Public Class OmrFormProcessor
             Dim nMultipleScore As Single
             Dim nBlankScore As Single
             Dim strAnskeyPg1Img As String = ""
-            If ClassInfo.VersionString.Length > 0 Then strAnskeyPg1Img = Questions.Remark
+            If Len(ClassInfo.VersionString) > 0 Then strAnskeyPg1Img = Questions.Remark
 
             Dim lvwData As System.Windows.Forms.ListView.ListViewItemCollection = pLVW.Items
 

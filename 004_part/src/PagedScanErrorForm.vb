@@ -51,9 +51,9 @@ Public Class PagedScanErrorForm
 
             If nMaxFormPage > 0 Then
                 If .Teachers(pPageNo).Trim <> "" Then
-                    If System.IO.File.Exists(Settings.ImageFolder & .Teachers(pPageNo) & ".jpg") Then
+                    If System.IO.File.Exists(Settings.ImagePath & .Teachers(pPageNo) & ".jpg") Then
 
-                        Dim fStream As New System.IO.FileStream(Settings.ImageFolder & .Teachers(pPageNo) & ".jpg", IO.FileMode.Open, IO.FileAccess.Read)
+                        Dim fStream As New System.IO.FileStream(Settings.ImagePath & .Teachers(pPageNo) & ".jpg", IO.FileMode.Open, IO.FileAccess.Read)
                         PagePanel.BackgroundImage = Image.FromStream(fStream)
                         fStream.Close()
                     End If

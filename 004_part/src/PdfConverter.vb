@@ -14,7 +14,7 @@ Public Class PdfConverter
 
         Try
 
-            If MainModule.Settings.CopyInput.Trim() = "1" Then
+            If Trim(MainModule.Settings.CopyInput) = "1" Then
                 Exit Sub
             End If
 
@@ -88,12 +88,14 @@ Public Class PdfConverter
 
             Using myProcess As New Process()
                 With myProcess.StartInfo
-                    .FileName = Application.StartupPath & "\c.bat"
+                    ' The batch runs through the command interpreter, which is looked up in the
+                    ' current folder first.
+                    .FileName = "cmd.exe"
                     .UseShellExecute = False
                     .CreateNoWindow = True
                     .RedirectStandardOutput = True
                     .RedirectStandardError = True
-                    .Arguments = ""
+                    .Arguments = "/c """ & batchfile & """"
                     .Verb = "runas"
                 End With
 

@@ -278,15 +278,17 @@ Public Class ReportMenuForm
 
     Private Sub dgvSection_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles SectionGrid.CellValueChanged
 
+        ' Row 0 already holds the value it passes on, and Mono's grid raises this event again for a
+        ' value set unchanged, so the loops start at row 1.
         Try
             If e.ColumnIndex = 0 And e.RowIndex >= 0 Then
                 If e.RowIndex = 0 Then
                     If CType(SectionGrid.Item(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell).Value = True Then
-                        For ctr As Int16 = 0 To SectionGrid.Rows.Count - 1
+                        For ctr As Int16 = 1 To SectionGrid.Rows.Count - 1
                             SectionGrid(0, ctr).Value = True
                         Next
                     Else
-                        For ctr As Int16 = 0 To SectionGrid.Rows.Count - 1
+                        For ctr As Int16 = 1 To SectionGrid.Rows.Count - 1
                             SectionGrid(0, ctr).Value = False
                         Next
                         SectionGrid(4, 0).Value = False
@@ -302,7 +304,7 @@ Public Class ReportMenuForm
             ElseIf e.ColumnIndex = 4 And e.RowIndex >= 0 Then
                 If e.RowIndex = 0 Then
                     If CType(SectionGrid.Item(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell).Value = True Then
-                        For ctr As Int16 = 0 To SectionGrid.Rows.Count - 1
+                        For ctr As Int16 = 1 To SectionGrid.Rows.Count - 1
                             If SectionGrid(0, e.RowIndex).Value = True Then
                                 SectionGrid(4, ctr).Value = True
                             ElseIf SectionGrid(0, ctr).Value = True Then
@@ -310,7 +312,7 @@ Public Class ReportMenuForm
                             End If
                         Next
                     Else
-                        For ctr As Int16 = 0 To SectionGrid.Rows.Count - 1
+                        For ctr As Int16 = 1 To SectionGrid.Rows.Count - 1
                             SectionGrid(4, ctr).Value = False
                         Next
                     End If

@@ -1038,7 +1038,7 @@ NextSheet:
             End With
 
             ' The file is tab-separated despite its .dif extension: sequence number, id, name,
-            ' then one answer per question from ListView column 4. Joining DataDir with an extra
+            ' then one answer per question from ListView column 6. Joining DataDir with an extra
             ' backslash and then collapsing "\\" gives one separator whether or not DataDir
             ' already ends with one.
             strDirName = Settings.DataFolder & "\" & CStr(ClassInfo.Size) & "-" & _
@@ -1055,13 +1055,13 @@ NextSheet:
                         fExcel.MessageLabel.Text = "Exporting Raw Data To File, Please Wait ...." & .Text
                         fExcel.Refresh()
                         FileLine = ""
-                        strStudName = ScanControl.GetStudentName(.Text, ClassInfo.Batch, ClassInfo.SubjectCode & "|" & ClassInfo.ClassType)
+                        strStudName = ScanControl.GetStudentName(.SubItems(2).Text, ClassInfo.Batch, ClassInfo.SubjectCode & "|" & ClassInfo.ClassType)
 
-                        FileLine = CStr((intCount + 1)) & HDel & .Text _
+                        FileLine = CStr((intCount + 1)) & HDel & .SubItems(2).Text _
                                 & HDel & strStudName & HDel
                         strData = ""
                         For i As Integer = 1 To Questions.Pages
-                            strData = strData & .SubItems(i + 3).Text & vbTab
+                            strData = strData & .SubItems(i + 5).Text & vbTab
                         Next
                         ' Print adds no line break of its own, so each row ends with the explicit
                         ' vbCr only, not CR LF.
@@ -1475,8 +1475,8 @@ NextSheet:
                                     If sngScore > sngMax Then sngMax = sngScore
                                     If sngScore < sngMin Then sngMin = sngScore
                                     sngTotal = sngTotal + sngScore
-                                    If sngScore / Questions.Pages * ClassInfo.PageCount > sngPctMax Then sngPctMax = sngScore / Questions.Average * ClassInfo.PageCount
-                                    If sngScore / Questions.Pages * ClassInfo.PageCount < sngPctMin Then sngPctMin = sngScore / Questions.Average * ClassInfo.PageCount
+                                    If sngScore / Questions.Average * ClassInfo.PageCount > sngPctMax Then sngPctMax = sngScore / Questions.Average * ClassInfo.PageCount
+                                    If sngScore / Questions.Average * ClassInfo.PageCount < sngPctMin Then sngPctMin = sngScore / Questions.Average * ClassInfo.PageCount
                                     ' The percent is score / Questions.Average *
                                     ' ClassInfo.PageCount; for example, 30 / 40 * 100 = 75.00.
                                     sngPctTotal = sngPctTotal + sngScore / Questions.Average * ClassInfo.PageCount
@@ -1692,8 +1692,8 @@ NextSheet:
                     fExcel.MessageLabel.Text = "Generating Item Analysis Report ...... Q" & CStr(intQCnt)
                     fExcel.Refresh()
                     WriteDebugLog("+ clsReport: PrintIAReport: 5")
-                    ' Answers are read from ListView column 4 onward, so question 1 is column 4.
-                    lngColNo = intQCnt + 3
+                    ' Question 1's answer is in column 6 of a "Session" list, as in CalcDiscriminationIndex.
+                    lngColNo = intQCnt + IIf(Settings.ModuleType.Trim = "Session", 5, 6)
                     lngTotalGrp1 = 0
                     lngTotalGrp2 = 0
                     lngTotalGrp3 = 0

@@ -93,7 +93,7 @@ Public Class ScanErrorForm
                 If .Teachers(pPAGENO).IndexOf(".") > 0 Then
                     wrkEXT = ""
                 End If
-                wrkFNAME = Settings.ImageFolder & .Teachers(pPAGENO) & wrkEXT
+                wrkFNAME = Settings.ImagePath & .Teachers(pPAGENO) & wrkEXT
                 If File.Exists(wrkFNAME) Then
                     wrkJPGimage = New FileStream(wrkFNAME, FileMode.Open, FileAccess.Read)
                     Me.ZoomViewer.Image = System.Drawing.Image.FromStream(wrkJPGimage)

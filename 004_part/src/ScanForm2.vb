@@ -539,7 +539,7 @@ Public Class ScanForm2
 
     End Sub
 
-    Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanEventArgs)
+    Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanEventArgs) Handles mySCMgr.XPrint
 
         ' Prints the score prepared in mySCMgr_OnSheetAtPrintHead, which is empty for rejected
         ' sheets.
@@ -547,7 +547,7 @@ Public Class ScanForm2
 
     End Sub
 
-    Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As SheetOutput)
+    Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As SheetOutput) Handles mySCMgr.OnSheetAtPrintHead
 
         Dim cScore As String = ""
         Dim fScore As Single = 0.0
@@ -583,7 +583,7 @@ Public Class ScanForm2
 
     End Sub
 
-    Private Sub mySCMgr_OnDocComplete(ByVal oDOC As DocOutput)
+    Private Sub mySCMgr_OnDocComplete(ByVal oDOC As DocOutput) Handles mySCMgr.OnDocComplete
 
         If (Not oDOC Is Nothing) Then
             ' Only scanner sheets carry form page data. File rows pass Nothing.
@@ -649,7 +649,7 @@ Public Class ScanForm2
 
     End Sub
 
-    Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanEventArgs)
+    Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanEventArgs) Handles mySCMgr.SessionComplete
 
         ' Buttons come back here when the scanner session ends.
         SetButton(True)

@@ -655,9 +655,9 @@ Public Class ScanForm3
                     ScanGrid.Columns("SNo").Width = 90
                     ScanGrid.Columns("SNo").ReadOnly = True
                     .Add("StudName", "Student Name")
-                    ' Survey rows show no name, but the column stays at width 0 so later column
-                    ' indexes do not move.
-                    ScanGrid.Columns("StudName").Width = 0
+                    ' Survey rows show no name, but the column stays at the least width (5; Mono
+                    ' throws below it) so later column indexes do not move.
+                    ScanGrid.Columns("StudName").Width = 5
                     ScanGrid.Columns("StudName").ReadOnly = True
                 Else
                     .Add("StudNo", "StudentNo")
@@ -670,7 +670,7 @@ Public Class ScanForm3
                 ' Error message
                 .Add("Error", "Error")
                 ' Column 3 is kept though hidden, so answer columns start at index 4.
-                ScanGrid.Columns("Error").Width = 0
+                ScanGrid.Columns("Error").Width = 5
                 ScanGrid.Columns("Error").ReadOnly = True
                 ' Student Answer
 
@@ -692,7 +692,7 @@ Public Class ScanForm3
                 ScanGrid.Columns("Form1").Width = 142
                 ScanGrid.Columns("Form1").ReadOnly = True
                 .Add("Form2", colText(1))
-                ScanGrid.Columns("Form2").Width = 0  'hide
+                ScanGrid.Columns("Form2").Width = 5  'hide
                 ' Date
                 .Add("DateScan", "Date Scanned")
                 ScanGrid.Columns("DateScan").Width = 162
@@ -1156,7 +1156,7 @@ Public Class ScanForm3
     ''' mySCMgr_XPrint then copies it onto the sheet. Class and Session modules read the partial
     ''' record through different buffer calls.
     ''' </summary>
-    Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As ScanToolsPlusLink.SheetOutput)
+    Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As ScanToolsPlusLink.SheetOutput) Handles mySCMgr.OnSheetAtPrintHead
         Dim fTotalScore As Single = 0
         Dim sOMR_No As String = ""
         Dim sScoreVal As String = ""
@@ -1221,7 +1221,7 @@ Public Class ScanForm3
             LogMessage("-@- frmScanPro_mySCMgr_OnSheetAtPrintHead ", ex, True)
         End Try
     End Sub
-    Private Sub mySCMgr_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
+    Private Sub mySCMgr_XPrint(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mySCMgr.XPrint
         Try
             WriteDebugLog("+ frmScanPro:  mySCMgr_XPrint:    ")
             If bTransportPrint = True Then
@@ -1240,7 +1240,7 @@ Public Class ScanForm3
     ''' errors in pink. It is raised by the scanner and also called directly by the import and
     ''' document-scan loops.
     ''' </summary>
-    Private Sub mySCMgr_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput)
+    Private Sub mySCMgr_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput) Handles mySCMgr.OnDocComplete
         Try
             WriteDebugLog("+ frmScanPro: Sub mySCMgr_OnDocComplete:     ")
             'check  the page format 
@@ -1355,7 +1355,7 @@ Public Class ScanForm3
     ''' After a hardware scan, moves the form images from ImagePath to TempFolder under their
     ''' renamed file names, then re-enables the buttons.
     ''' </summary>
-    Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
+    Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles mySCMgr.SessionComplete
         Dim readform As New StatusForm
         Dim baseFilename As String
         Dim rowcountsc As Integer = ScanGrid.Rows.Count - 1

@@ -55,7 +55,7 @@ Partial Public Class ScanForm8
                 ScanGrid.Columns("Form1").Width = 142
                 ScanGrid.Columns("Form1").ReadOnly = True
                 .Add("Form2", FormNames(1))
-                ScanGrid.Columns("Form2").Width = 0
+                ScanGrid.Columns("Form2").Width = 5 ' the least width; Mono throws below it
                 ScanGrid.Columns("Form2").ReadOnly = True
                 .Add("DateScan", "Date Scanned")
                 ScanGrid.Columns("DateScan").Width = 162

@@ -6,7 +6,7 @@ Imports ScanToolsPlusLink
 Partial Public Class ScanForm8
     Inherits System.Windows.Forms.Form
 
-    Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As SheetOutput)
+    Private Sub mySCMgr_OnSheetAtPrintHead(ByVal oSHEET As SheetOutput) Handles Scanner.OnSheetAtPrintHead
         Dim iQ1Mark As Single = 0
         Dim strFullName As String = ""
         Dim strsubjn As String = ""
@@ -67,7 +67,7 @@ Partial Public Class ScanForm8
         End Try
     End Sub
     'Handle Xprint event string send for double pass scan
-    Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanEventArgs)
+    Private Sub mySCMGR_XPrint(ByVal ScanEventArgs As ScanEventArgs) Handles Scanner.XPrint
         Try
             WriteDebugLog("+ frmSScanPro:   mySCMgr_XPrint: ~")
             If Me.IsLoaded Then

@@ -11,7 +11,7 @@ Partial Public Class ScanForm8
     ''' Runs once for each completed page. It adds one grid row, marks problem cells pink, sets the
     ''' status to "ERROR" where needed and appends messages to ExamDetails.Subtitle.
     ''' </summary>
-    Private Sub mySCMgr_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput)
+    Private Sub mySCMgr_OnDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput) Handles Scanner.OnDocComplete
         Dim StudNo As String
         Dim tmpBand As String
         Dim CurrStudentClass As String = ""
@@ -176,7 +176,7 @@ Partial Public Class ScanForm8
     ''' Moves each row's page images from ImagePath to TempFolder under their renamed
     ''' names, and writes the new name back into the cell.
     ''' </summary>
-    Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs)
+    Private Sub mySCMgr_SessionComplete(ByVal ScanEventArgs As ScanToolsPlusLink.ScanEventArgs) Handles Scanner.SessionComplete
         Dim i As Integer
         Dim frmIM As New StatusForm
 

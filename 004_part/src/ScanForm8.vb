@@ -51,7 +51,7 @@ Partial Class ScanForm8
     ''' </summary>
     Private Session2 As ScannerConfigMapper = New ScannerConfigMapper()
     Private ResultStore As OmrFormProcessor = New OmrFormProcessor()
-    Private Scanner As ScanToolsPlusLink.ScanningManager
+    Private WithEvents Scanner As ScanToolsPlusLink.ScanningManager
     ''' <summary>
     ''' These arrays are Nothing until assigned, so check them before indexing.
     ''' </summary>

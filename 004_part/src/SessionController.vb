@@ -1576,7 +1576,7 @@ Public Class SessionController
                                 & ClassInfo.Size & ",'" _
                                 & SqlText(ClassInfo.ClassType) & "'," _
                                 & Val(ClassInfo.SubjectCode) & ",'" _
-                                & SqlText(ClassInfo.Room.Trim) & "','" _
+                                & SqlText(Trim(ClassInfo.Room)) & "','" _
                                 & intQn & "','" _
                                 & SqlText(strQn) & "'," _
                                 & intCorrect & "," _
@@ -1825,7 +1825,7 @@ Public Class SessionController
                     ' StudClass comes from ClassInfo.StdSuffix and StudentNoType from
                     ' ExamDetails.BatchText, the same values for every row in the batch.
                     strSQL = "INSERT INTO SCANFORM (AcademicYr,Yr,ClassType,SSID,RoundNo,StudentNo,StudLevel,StudClass,StudentNoType,Responses,GroupNo,DateScanned) VALUES (" _
-                        & "'" & SqlText(ClassInfo.Room.Trim) & "'," _
+                        & "'" & SqlText(Trim(ClassInfo.Room)) & "'," _
                         & Val(ClassInfo.SubjectCode) & ",'" _
                         & SqlText(ClassInfo.ClassType) & "'," _
                         & Val(ClassInfo.Size) & "," _
@@ -2558,7 +2558,7 @@ Public Class SessionController
                                 & ClassInfo.Size & ",'" _
                                 & SqlText(ClassInfo.ClassType) & "'," _
                                 & Val(ClassInfo.SubjectCode) & ",'" _
-                                & SqlText(ClassInfo.Room.Trim) & "','" _
+                                & SqlText(Trim(ClassInfo.Room)) & "','" _
                                 & intQn & "','" _
                                 & SqlText(strQn) & "'," _
                                 & intCorrect & "," _
@@ -2662,7 +2662,7 @@ Public Class SessionController
 
                 If Not ScanControl.StudentNoExist(strStudentNo) Then
                     strSQL = "INSERT INTO SCANFORM (AcademicYr,Yr,ClassType,SSID,RoundNo,StudentNo,StudLevel,StudClass,StudentNoType,Responses,DateScanned) VALUES (" _
-                        & "'" & SqlText(ClassInfo.Room.Trim) & "'," _
+                        & "'" & SqlText(Trim(ClassInfo.Room)) & "'," _
                         & Val(ClassInfo.SubjectCode) & ",'" _
                         & SqlText(ClassInfo.ClassType) & "'," _
                         & Val(ClassInfo.Size) & "," _

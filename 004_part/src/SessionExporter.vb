@@ -655,6 +655,8 @@ Public Class SessionExporter
                     strREC = strREC & i & vbTab & Questions.LabelList(i) & vbTab & Questions.ScoreA(i) & vbTab & Questions.ScoreB(i) & vbTab & Questions.ScoreC(i) & vbTab & Questions.ScoreD(i) & vbTab & Questions.Title & vbTab & Questions.Keys(i) & vbTab & Questions.Notes(i)
                     stw.WriteLine(strREC)
                 Next
+                ' Page 1, page 2, date and key type follow the answer columns: 127 to 130 with 120 questions.
+                Dim O As Integer = ScanControl.setColIdxOffSet(127) - 127
                 For iX As Integer = 0 To pLVW.Items.Count - 1
                     strLINE = ""
                     ' All Settings.MaxQuestionsPerForm response columns go out, not just acc, so the
@@ -677,22 +679,22 @@ Public Class SessionExporter
                         ' Field order is 1 StudentNo, 2 StudentNoType, 3 FormNo, 4 FormPg1, 5
                         ' FormPg2, 6 DateScanned and 7 responses, then 8 class and 9 band for "S".
                         ' dBImport's type-4 inserts read these exact indexes.
-                        strREC = "4" & vbTab & pLVW.Items(iX).SubItems(3).Text & vbTab & pLVW.Items(iX).SubItems(130).Text & vbTab & pLVW.Items(iX).SubItems(4).Text & vbTab & pLVW.Items(iX).SubItems(127).Text & vbTab & pLVW.Items(iX).SubItems(128).Text & vbTab & pLVW.Items(iX).SubItems(129).Text & vbTab & strLINE & vbTab & pLVW.Items(iX).SubItems(1).Text & vbTab & pLVW.Items(iX).SubItems(2).Text
+                        strREC = "4" & vbTab & pLVW.Items(iX).SubItems(3).Text & vbTab & pLVW.Items(iX).SubItems(130 + O).Text & vbTab & pLVW.Items(iX).SubItems(4).Text & vbTab & pLVW.Items(iX).SubItems(127 + O).Text & vbTab & pLVW.Items(iX).SubItems(128 + O).Text & vbTab & pLVW.Items(iX).SubItems(129 + O).Text & vbTab & strLINE & vbTab & pLVW.Items(iX).SubItems(1).Text & vbTab & pLVW.Items(iX).SubItems(2).Text
                     Else
-                        strREC = "4" & vbTab & pLVW.Items(iX).SubItems(3).Text & vbTab & pLVW.Items(iX).SubItems(130).Text & vbTab & pLVW.Items(iX).SubItems(4).Text & vbTab & pLVW.Items(iX).SubItems(127).Text & vbTab & pLVW.Items(iX).SubItems(128).Text & vbTab & pLVW.Items(iX).SubItems(129).Text & vbTab & strLINE
+                        strREC = "4" & vbTab & pLVW.Items(iX).SubItems(3).Text & vbTab & pLVW.Items(iX).SubItems(130 + O).Text & vbTab & pLVW.Items(iX).SubItems(4).Text & vbTab & pLVW.Items(iX).SubItems(127 + O).Text & vbTab & pLVW.Items(iX).SubItems(128 + O).Text & vbTab & pLVW.Items(iX).SubItems(129 + O).Text & vbTab & strLINE
                     End If
                     stw.WriteLine(strREC)
                     ' Each page name is also the image file name. Pages without a .jpg in the
                     ' image folder are skipped without notice, and existing copies in the export
                     ' folder are overwritten.
-                    If pLVW.Items(iX).SubItems(127).Text.Trim() <> "" Then
-                        If File.Exists(Settings.ImageFolder & pLVW.Items(iX).SubItems(127).Text.Trim() & ".jpg") Then
-                            File.Copy(Settings.ImageFolder & pLVW.Items(iX).SubItems(127).Text.Trim() & ".jpg", EnsureTrailingSlash(strReourcesFiles) & EnsureTrailingSlash(strFOLDER) & pLVW.Items(iX).SubItems(127).Text.Trim() & ".jpg", True)
+                    If pLVW.Items(iX).SubItems(127 + O).Text.Trim() <> "" Then
+                        If File.Exists(Settings.ImageFolder & pLVW.Items(iX).SubItems(127 + O).Text.Trim() & ".jpg") Then
+                            File.Copy(Settings.ImageFolder & pLVW.Items(iX).SubItems(127 + O).Text.Trim() & ".jpg", EnsureTrailingSlash(strReourcesFiles) & EnsureTrailingSlash(strFOLDER) & pLVW.Items(iX).SubItems(127 + O).Text.Trim() & ".jpg", True)
                         End If
                     End If
-                    If pLVW.Items(iX).SubItems(128).Text.Trim() <> "" Then
-                        If File.Exists(Settings.ImageFolder & pLVW.Items(iX).SubItems(128).Text.Trim() & ".jpg") Then
-                            File.Copy(Settings.ImageFolder & pLVW.Items(iX).SubItems(128).Text.Trim() & ".jpg", EnsureTrailingSlash(strReourcesFiles) & EnsureTrailingSlash(strFOLDER) & pLVW.Items(iX).SubItems(128).Text.Trim() & ".jpg", True)
+                    If pLVW.Items(iX).SubItems(128 + O).Text.Trim() <> "" Then
+                        If File.Exists(Settings.ImageFolder & pLVW.Items(iX).SubItems(128 + O).Text.Trim() & ".jpg") Then
+                            File.Copy(Settings.ImageFolder & pLVW.Items(iX).SubItems(128 + O).Text.Trim() & ".jpg", EnsureTrailingSlash(strReourcesFiles) & EnsureTrailingSlash(strFOLDER) & pLVW.Items(iX).SubItems(128 + O).Text.Trim() & ".jpg", True)
                         End If
                     End If
                 Next

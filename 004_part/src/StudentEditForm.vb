@@ -199,8 +199,6 @@ Public Class StudentEditForm
         Dim myOrg As String = ""
         Dim myCentre As String = ""
 
-        Dim lvwImport As ListView = CType(Me.Owner, StudentImportForm).StudentListView
-
         Try
 
             myIndexNo = IndexNoTextBox.Text.Replace("'", "")
@@ -321,7 +319,7 @@ Public Class StudentEditForm
                     ",Org = '" & myOrg & "'" & _
                     ",Centre = '" & myCentre & "'" & _
                     ",DateRecorded = #" & myDate & "#" & _
-                    " WHERE RecNo = " & Val(lvwImport.SelectedItems.Item(0).Text) & _
+                    " WHERE RecNo = " & Val(SelectedRecNo()) & _
                     " AND ClassType = '" & MainModule.ClassInfo.ClassType & "' "
 
                     MainModule.MainDb.Execute(SQL)
@@ -345,6 +343,14 @@ Public Class StudentEditForm
             Call LogMessage("", ex, True)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The RecNo of the record being edited: the hidden first column of the owner's list or grid.
+    ''' </summary>
+    Private Function SelectedRecNo() As String
+        If TypeOf Me.Owner Is ImportStudentForm Then Return CType(Me.Owner, ImportStudentForm).ImportGrid.SelectedRows(0).Cells(0).Value & ""
+        Return CType(Me.Owner, StudentImportForm).StudentListView.SelectedItems.Item(0).Text
+    End Function
 
     Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecordGroupBox.Enter
 

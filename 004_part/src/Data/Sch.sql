@@ -13,13 +13,14 @@ CREATE TABLE PMNUDROPDOWN (moduleid TEXT COLLATE NOCASE, toolbarid INTEGER, mnui
 CREATE TABLE RPTCTRL (RptName TEXT COLLATE NOCASE, RptProcName TEXT COLLATE NOCASE, RptType INTEGER, DisplayOrder INTEGER);
 CREATE TABLE PMODULERPT (MODULEID TEXT COLLATE NOCASE, RPTPROCNAME TEXT COLLATE NOCASE);
 
+-- A Session module's ClassType is none of C, V, S: the code tests those (class, virtual, enhanced virtual) before the module type.
 INSERT INTO PMODULECFG VALUES
-  ('1', 'Session', 'Session Module', 'Session', 1, 0, 'S', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 1, 1),
+  ('1', 'Session', 'Session Module', 'Session', 1, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 1, 1),
   ('2', 'Class', 'Class Module', 'Class', 1, 0, 'C', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 1, 1),
-  ('8', 'Session', 'Document Scanning Module', 'Session', 1, 0, 'S', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 1, 1),
-  ('10', 'Session', 'Session Module 10', 'Session', 0, 0, 'S', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 1),
-  ('11', 'Session', 'Scaffolding Request Module', 'Session', 0, 0, 'S', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 0),
-  ('12', 'Session', 'Employee Examination Scanning Module', 'Session', 0, 0, 'S', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 1);
+  ('8', 'Session', 'Document Scanning Module', 'Session', 1, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 1, 1),
+  ('10', 'Session', 'Session Module 10', 'Session', 0, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 1),
+  ('11', 'Session', 'Scaffolding Request Module', 'Session', 0, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 0),
+  ('12', 'Session', 'Employee Examination Scanning Module', 'Session', 0, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 1);
 
 -- Push buttons go to the toolbar's ButtonClick by tbname, drop-down items to menuItem_Click by mnuitemname.
 -- m lists the modules that have the button or item.
