@@ -43,7 +43,7 @@ Public Class AnswerKeyForm2
         mySCMGR.License = Settings.ProductKey
         ' The session number is padded to three digits, so session 7 "Physics" shows
         ' "007-Physics".
-        Me.SessionLabel.Text = Format(ClassInfo.Size, "000") & "-" & ClassInfo.ClassSuffix
+        Me.SessionLabel.Text = Format(ClassInfo.Size, "000") & "-" & ClassInfo.Title
         Me.PassMarkTextBox.Text = Questions.Maximum
         LoadLVAnsKey()
         IsFirstRun = False
@@ -777,7 +777,7 @@ Public Class AnswerKeyForm2
                 'OUTPUT ANSWER KEY DIRECTLY TO LISTVIEW
                 '------------------------------------------------------------------------------
                 lvASH.Clear()
-                For i = 1 To Questions.Pages
+                For i = 1 To Questions.Step
                     lvASH.Add(Questions.Ids(i))
                     With lvASH(lvASH.Count - 1).SubItems
                         .Add(Questions.LabelList(i))

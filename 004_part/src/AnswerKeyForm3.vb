@@ -334,9 +334,9 @@ Public Class AnswerKeyForm3
 
                 If DataCommitted Then
                     .Clear()
-                    ' This loop is bounded by Pages, while LoadLVAnsKey uses
+                    ' This loop is bounded by Rows (the scanned key), while LoadLVAnsKey uses
                     ' Questions.Pages.
-                    For ILoop As Short = 1 To MainModule.Questions.Pages
+                    For ILoop As Short = 1 To MainModule.Questions.Rows
                         .Add(CStr(MainModule.Questions.Ids(ILoop)))
                         With .Item(.Count - 1).SubItems
                             .Add(MainModule.Questions.LabelList(ILoop))

@@ -44,12 +44,12 @@ Public Class AnswerKeySchemeForm
         End If
         AnsKeyChanged = False
 
-        ' Code "A" maps to scheme 2 and grade "A", and "B" maps to scheme 3 and grade "B". Any
-        ' other value leaves the grade empty, and ActivateScanAnsKey refuses to scan until a paper
-        ' radio button sets it.
-        If MainModule.ClassInfo.Code = "A" Then
+        ' The session's Scheme (ClassInfo.Label) "A" maps to scheme 2 and grade "A", and "B" maps
+        ' to scheme 3 and grade "B". Any other value leaves the grade empty, and ActivateScanAnsKey
+        ' refuses to scan until a paper radio button sets it.
+        If MainModule.ClassInfo.Label = "A" Then
             SchemeTextBox.Text = "2"
-        ElseIf MainModule.ClassInfo.Code = "B" Then
+        ElseIf MainModule.ClassInfo.Label = "B" Then
             SchemeTextBox.Text = "3"
         Else
             SchemeTextBox.Text = ""

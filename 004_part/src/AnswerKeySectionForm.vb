@@ -594,7 +594,7 @@ Public Class AnswerKeySectionForm
     End Sub
 
 
-    Private Sub cboQNFROM_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboQNFROM_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FromQuestionCombo.SelectedIndexChanged
         ToQuestionCombo.Text = FromQuestionCombo.Text
     End Sub
 

@@ -1179,7 +1179,7 @@ Public Class ClassTreeController
                     .DataBaseName = MainModule.Settings.DatabasePath
                     .AppID = MainModule.Settings.ModuleCode
                     .AppTitle = MainModule.Settings.AppTitle & " " & Application.ProductVersion
-                    .AppPath = MainModule.Settings.AppPath & "\"
+                    .AppPath = MainModule.Settings.ReportTemplatePath
 
                     .ReportPath = MainModule.Settings.ReportFolder
                     .ImageStorePath = MainModule.Settings.ImageFolder

@@ -557,7 +557,7 @@ Public Class ReportWriter
                 End If
                 ' A non-empty AccessType adds ClassInfo.Invigilator to both the file name and the
                 ' sheet titles.
-                If Settings.AccessType.Trim <> "" Then
+                If Trim(Settings.AccessType) <> "" Then
                     strRptFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-" & ClassInfo.Invigilator & "-Summary" & clsX.FileExtension
                 Else
@@ -692,7 +692,7 @@ NextSheet:
             iSubGrpInd = 0
             iSheetNo = iSheetNo + 1S
 
-            If Settings.AccessType.Trim <> "" Then
+            If Trim(Settings.AccessType) <> "" Then
                 If incAbsentee Then
                     clsX.WriteCell("A1", ClassInfo.SubjectCode & "-" & strModCode & "-" & ClassInfo.Invigilator & _
                                    "-Summary (Include Absentee)")
@@ -776,7 +776,7 @@ NextSheet:
                         strResp = strResp & vbTab & lvwcol(iCnt).SubItems(intQ + intRespIndx).Text.Trim
                         ' A key of several letters accepts any one of them; key "AC" counts both
                         ' "A" and "C" as correct.
-                        If strMarkKey.Trim.Contains(lvwcol(iCnt).SubItems(intQ + intRespIndx).Text.Trim) Then
+                        If lvwcol(iCnt).SubItems(intQ + intRespIndx).Text.Trim <> "" And strMarkKey.Trim.Contains(lvwcol(iCnt).SubItems(intQ + intRespIndx).Text.Trim) Then
                             intCorrect = 1
                         End If
                         intCorrectCnt = intCorrectCnt + intCorrect
@@ -1229,7 +1229,7 @@ NextSheet:
                             ' The trimmed answer is tested against the key, so a key of several
                             ' letters accepts any of them. A wrong answer prints as, for example,
                             ' "B (C) X".
-                            If Questions.LabelList(iColCnt).Contains(.SubItems(iColCnt + 5).Text.Trim) Then
+                            If .SubItems(iColCnt + 5).Text.Trim <> "" And Questions.LabelList(iColCnt).Contains(.SubItems(iColCnt + 5).Text.Trim) Then
                                 clsX.WriteCell(strColData & CStr(jCnt), .SubItems(iColCnt + 5).Text)
                             Else
                                 clsX.WriteCell(strColData & CStr(jCnt), .SubItems(iColCnt + 5).Text & " (" & Questions.LabelList(iColCnt) & ") X")
@@ -1926,7 +1926,7 @@ NextSheet:
             Dim strNextSheet As String
 
             Try
-                If Settings.AccessType.Trim <> "" Then
+                If Trim(Settings.AccessType) <> "" Then
                     strRptFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-" & ClassInfo.Invigilator & "-Analysis" & clsX.FileExtension
                 Else
@@ -2009,7 +2009,7 @@ NextSheet:
                 lvwTemp.Items.Add(itmAction.Clone())
             Next
 
-            If Settings.AccessType.Trim <> "" Then
+            If Trim(Settings.AccessType) <> "" Then
                 If blnAbsentee = True Then
                     clsX.WriteCell("A1", ClassInfo.SubjectCode & "-" & strModCode & "-" & _
                                    ClassInfo.Invigilator & "-Analysis (Include Absentee)")
@@ -2499,7 +2499,7 @@ NextSheet:
                 strModCode = ClassInfo.ClassSuffix
             End If
             Try
-                If Settings.AccessType.Trim <> "" Then
+                If Trim(Settings.AccessType) <> "" Then
                     strFile = Settings.DataFolder & ClassInfo.SubjectCode & "-" & _
                     strModCode & "-" & ClassInfo.Invigilator & "-Score.txt"
                 Else
@@ -2552,7 +2552,7 @@ NextSheet:
             sorter.Order = SortOrder.Ascending
             pLVW.Sort()
 
-            If Settings.AccessType.Trim <> "" Then
+            If Trim(Settings.AccessType) <> "" Then
                 strPTitle = ClassInfo.SubjectCode & "-" & strModCode & "-" & ClassInfo.Invigilator & "-Score"
             Else
                 strPTitle = ClassInfo.SubjectCode & "-" & strModCode & "-Score"

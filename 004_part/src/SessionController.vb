@@ -2066,7 +2066,7 @@ Public Class SessionController
                     .DataBaseName = Settings.DatabasePath
                     .AppID = Settings.ModuleCode
                     .AppTitle = Settings.AppTitle & " " & Application.ProductVersion
-                    .AppPath = Settings.AppPath & "\"
+                    .AppPath = Settings.ReportTemplatePath
                     .ReportPath = Settings.ReportFolder
                     .ImageStorePath = Settings.ImagePath
                     .Year = ClassInfo.SubjectCode

@@ -88,6 +88,9 @@ Partial Public Class SessionForm3
         YearValueLabel.Text = Year(Today)
         ProjectNoTextBox.Text = ""
         LocationTextBox.Text = ""
+        ' The new session is saved under the signed-in user, and ValidEntries checks duplicates
+        ' for the user shown here.
+        UserIdTextBox.Text = Settings.LoginUser
         ProjectNoTextBox.BackColor = Color.WhiteSmoke
         ProjectNoTextBox.Enabled = True
         ' A missing or non-numeric ini value becomes 0 through Val.

@@ -105,8 +105,10 @@ Partial Public Class TORRERO8RptLIB
                                     sTotalwGarbage(iKeyIdx) = sTotalwGarbage(iKeyIdx) + 1
                             End Select
                             ' A key longer than one character lists several accepted options, and
-                            ' each option it contains adds to sIndicator.
+                            ' each option it contains adds to sIndicator, recounted for each student
+                            ' like the single-option case; the rest of the students are incorrect.
                             If stemp1.Trim.Length > 1 Then
+                                sIndicator(iKeyIdx) = 0
 
                                 If stemp1.Contains("A") Or stemp1.Contains("1") Then
                                     sIndicator(iKeyIdx) += sCorrect(iKeyIdx)
@@ -123,7 +125,7 @@ Partial Public Class TORRERO8RptLIB
                                 If stemp1.Contains("E") Or stemp1.Contains("5") Then
                                     sIndicator(iKeyIdx) += sBlank(iKeyIdx)
                                 End If
-                                sIncorrect(iKeyIdx) = bMax - sIndicator(iKeyIdx)
+                                sIncorrect(iKeyIdx) = sTotalStudentCount - sIndicator(iKeyIdx)
                             Else
 
                                 ' With a single-option key, sIndicator is the running count of

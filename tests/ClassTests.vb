@@ -1,0 +1,368 @@
+Imports System.Collections.Generic
+Imports System.Linq
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports ClosedXML.Excel
+
+' J19-J23: classes, sessions and students through Class Management, the student list forms and
+' Merge Classes, checked in STUDCLASS, STUDLIST, TSESSION, SCANFORM and the class tree.
+<Collection("Program")>
+Public Class ClassTests
+    Private ReadOnly yr As String = CStr(Year(Now))
+    Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "omrtest-classes") & "/"
+    Private ReadOnly shown As New List(Of String)
+    Private picked As String = ""
+
+    Public Sub New()
+        For Each table In {"STUDCLASS", "STUDLIST", "TSESSION", "SCANFORM", "ANSWERKEY"}
+            MainDb.Execute("DELETE FROM " & table)
+        Next
+        Directory.CreateDirectory(folder)
+        ' Main makes these after the login, before it opens the main window.
+        ClassInfo.Entries = New Collection()
+        ClassInfo.SubjectCode = yr
+        Dim n = Settings.MaxQuestionsPerForm
+        Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
+        Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
+        Questions.Buckets = New Integer(10) {}
+    End Sub
+
+    ' A form's Friend control or menu item by name (a designer's property, or a field).
+    Private Shared Function P(f As Object, name As String) As Object
+        Dim member = f.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return If(member IsNot Nothing, member.GetValue(f), f.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+    End Function
+
+    ' Answers a message box with Yes (or OK), recording its text, and the file dialog with the picked file.
+    Private Function Reply(f As Form) As Boolean
+        If f.GetType().Name = "MessageBoxForm" Then
+            shown.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            Dim buttons = f.Controls.OfType(Of Button)()
+            Dim button = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), buttons.First())
+            button.PerformClick()
+        ElseIf f.Text = "File Selection Dialog" Then
+            f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = picked
+            CType(f.AcceptButton, Button).PerformClick()
+        Else
+            Return False
+        End If
+        Return True
+    End Function
+
+    Private Function Answer(Optional other As Action(Of Form) = Nothing) As Timer
+        Return Watch(Sub(f)
+                         If Not Reply(f) AndAlso f.Modal AndAlso other IsNot Nothing Then other(f)
+                     End Sub)
+    End Function
+
+    Private Shared Function Nodes(c As TreeNodeCollection) As IEnumerable(Of TreeNode)
+        Return c.Cast(Of TreeNode)().SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
+    End Function
+
+    Private Shared Function Tree(f As Form) As String
+        Return String.Join("|", Nodes(CType(P(f, "NodeTreeView"), TreeView).Nodes).Select(Function(n) n.Text))
+    End Function
+
+    ' A click on the tree node with this text.
+    Private Shared Sub Click(f As Form, text As String)
+        Dim tv = CType(P(f, "NodeTreeView"), TreeView)
+        Dim node = Nodes(tv.Nodes).First(Function(n) n.Text = text)
+        tv.SelectedNode = node
+        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tv, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+    End Sub
+
+    ' The rows of a query, columns joined by "," and rows by ";".
+    Private Shared Function Rows(sql As String, columns As Integer) As String
+        Dim rs As New ADODB.Recordset, result As New List(Of String)
+        If RunQuery(rs, sql) Then
+            Do Until rs.EOF
+                result.Add(String.Join(",", Enumerable.Range(0, columns).Select(Function(i) CStr(rs.Fields(i).Value & ""))))
+                rs.MoveNext()
+            Loop
+        End If
+        rs.Close()
+        Return String.Join(";", result)
+    End Function
+
+    Private Function Workbook(name As String, cells As String(,)) As String
+        Using wb As New XLWorkbook
+            Dim ws = wb.AddWorksheet("Sheet1")
+            For r = 0 To cells.GetUpperBound(0)
+                For c = 0 To cells.GetUpperBound(1)
+                    If cells(r, c) <> "" Then ws.Cell(r + 1, c + 1).Value = cells(r, c)
+                Next
+            Next
+            wb.SaveAs(folder & name)
+        End Using
+        Return folder & name
+    End Function
+
+    <Fact>
+    Public Sub ClassManagementCreatesRenamesAndDeletesClassesAndSessions()
+        Using f As New ClassManagementForm, w = Answer()
+            f.Show()
+            P(f, "NewButton").PerformClick()
+            P(f, "LevelTextBox").Text = "P5" : P(f, "ClassNameTextBox").Text = "5A"
+            P(f, "SaveButton").PerformClick()
+            P(f, "ClassManagementTabs").SelectedIndex = 1
+            P(f, "NewButton").PerformClick()
+            P(f, "SpecialNameTextBox").Text = "Mixed"
+            P(f, "SaveButton").PerformClick()
+            Assert.Equal(yr & ",P5,5A,C", Rows("SELECT * FROM STUDCLASS", 4))
+            Assert.Equal("1,V,Mixed", Rows("SELECT SSID, ClassType, VirtualClassName FROM TSESSION", 3))
+            Assert.Equal("Level P5|Class-5A|Virtual|001-Mixed|Enhanced Virtual", Tree(f))
+
+            Click(f, "Class-5A")
+            P(f, "RenameMenuItem").PerformClick()
+            P(f, "RenameTextBox").Text = "5B"
+            P(f, "RenameOkButton").PerformClick()
+            Assert.Equal(yr & ",P5,5B,C", Rows("SELECT * FROM STUDCLASS", 4))
+            Assert.Contains("Class-5B", Tree(f))
+
+            Click(f, "Class-5B")
+            P(f, "DeleteButton").PerformClick()
+            P(f, "SecondOptionRadioButton").Checked = True
+            P(f, "ProceedButton").PerformClick()
+            Assert.Equal("", Rows("SELECT * FROM STUDCLASS", 4))
+            Assert.Equal("Virtual|001-Mixed|Enhanced Virtual", Tree(f))
+        End Using
+        Assert.Equal({"Class " & yr & "-P5-5A Successfully Created.", "All Data Successfully Renamed."}, shown.Where(Function(s) Not s.Contains("?")))
+    End Sub
+
+    <Fact>
+    Public Sub AnExistingClassOrANameWithInvalidCharactersIsRefused()
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (" & yr & ",'P5','5A','C')")
+        Using f As New ClassManagementForm, w = Answer()
+            f.Show()
+            For Each name In {"5a", "5/A"}
+                P(f, "NewButton").PerformClick()
+                P(f, "LevelTextBox").Text = "P5" : P(f, "ClassNameTextBox").Text = name
+                P(f, "SaveButton").PerformClick()
+            Next
+            Click(f, "Class-5A")
+            P(f, "RenameMenuItem").PerformClick()
+            P(f, "RenameTextBox").Text = "5.B"
+            P(f, "RenameOkButton").PerformClick()
+        End Using
+        Assert.Equal({"Class " & yr & "-P5-5a Have Already Exist In Database !!!", "Class Contains Invalid Character !!!", "New Class Name Contains Invalid Character !!!"}, shown)
+        Assert.Equal(yr & ",P5,5A,C", Rows("SELECT * FROM STUDCLASS", 4))
+    End Sub
+
+    <Fact>
+    Public Sub AFailedRenameRestoresTheDatabaseFromItsBackup()
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (" & yr & ",'P5','5A','C')")
+        MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, StudClass, StudName, ClassType) VALUES (" & yr & ",'P5','5A','Ann','C')")
+        MainDb.Execute("INSERT INTO SCANFORM (Yr, SSID, ClassType, StudLevel, StudClass) VALUES (" & yr & ",1,'C','P5','5A')")
+        ' SCANFORM is renamed last, so STUDLIST and STUDCLASS are already renamed when it fails.
+        MainDb.Execute("CREATE TRIGGER Locked BEFORE UPDATE ON SCANFORM BEGIN SELECT RAISE(ABORT, 'locked'); END")
+        Try
+            Using f As New ClassManagementForm, w = Answer()
+                f.Show()
+                Click(f, "Class-5A")
+                P(f, "RenameMenuItem").PerformClick()
+                P(f, "RenameTextBox").Text = "5B"
+                P(f, "RenameOkButton").PerformClick()
+                Assert.Contains("Class-5A", Tree(f))
+            End Using
+        Finally
+            MainDb.Execute("DROP TRIGGER Locked")
+        End Try
+        Assert.Equal("Renamed Class Failed." & vbCrLf & "Database had been successfully Restored", shown.Last())
+        Assert.Equal(yr & ",P5,5A,C", Rows("SELECT * FROM STUDCLASS", 4))
+        Assert.Equal("5A,Ann", Rows("SELECT StudClass, StudName FROM STUDLIST", 2))
+        Assert.Empty(Directory.GetFiles(Settings.DataFolder, "TORRERO8_*"))
+    End Sub
+
+    <Fact>
+    Public Sub ClassListsImportFromATabFileAndACockpitWorkbook()
+        File.WriteAllLines(folder & "tabs.txt", {"S1|Ann Lee|" & yr & "|p5|5a|1", "S2|Bob Tan|" & yr & "|P5|5B|1"}.Select(Function(l) l.Replace("|", vbTab)))
+        ' The INI's Cockpit layout: year at the end of A1, level in A5, students from row 7 in columns A-D.
+        Dim cockpit = Workbook("cockpit.xlsx", {{"Class List " & yr, "", "", ""}, {"", "", "", ""}, {"", "", "", ""}, {"", "", "", ""},
+                                                {"Level: P6", "", "", ""}, {"Reg No", "Name", "NRIC", "Class"}, {"1", "Cat Ong", "S3", "6-6A"}})
+        Using f As New ClassManagementForm, w = Answer()
+            f.Show()
+            P(f, "ImportOtherButton").PerformClick()
+            P(f, "ItemListBox").SelectedItem = "Tabs"
+            picked = folder & "tabs.txt"
+            P(f, "OkButton").PerformClick()
+            picked = cockpit
+            P(f, "ImportCpkButton").PerformClick()
+            Assert.Equal("Level P5|Class-5A|Class-5B|Level P6|Class-6A|Virtual|Enhanced Virtual", Tree(f))
+        End Using
+        Assert.Equal({"Class List Imported.", "Class List Imported."}, shown)
+        Assert.Equal("P5,5A,S1,1,Ann Lee;P5,5B,S2,1,Bob Tan;P6,6A,S3,1,Cat Ong", Rows("SELECT StudLevel, StudClass, StudNRIC, StudRegNo, StudName FROM STUDLIST ORDER BY StudName", 5))
+    End Sub
+
+    <Fact>
+    Public Sub AClassListRepeatingARegisterNumberOrNameIsNotImported()
+        File.WriteAllLines(folder & "dup.txt", {"S1,Gus,2026,P2,2A,1", "S2,Gus,2026,P2,2A,1"})
+        Using f As New ClassManagementForm, w = Answer()
+            f.Show()
+            P(f, "ImportOtherButton").PerformClick()
+            P(f, "ItemListBox").SelectedItem = "Commas"
+            picked = folder & "dup.txt"
+            P(f, "OkButton").PerformClick()
+            Assert.True(CBool(P(f, "ButtonPanel").Visible))
+            Assert.Equal({"- Level P2 Class 2A Register No. : 1", "- Level P2 Class 2A Student Name : Gus"}, CStr(P(f, "NoteTextBox").Text).Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+        End Using
+        Assert.Equal("", Rows("SELECT * FROM STUDCLASS", 4) & Rows("SELECT StudName FROM STUDLIST", 1))
+    End Sub
+
+    <Fact>
+    Public Sub ATeachingGroupWorkbookBecomesEnhancedVirtualSessions()
+        Dim saved = ReadIni("MAIN", "TG")
+        ' Header|column pairs for number, name, NRIC, subclass and teaching group, the first data row, the level row.
+        WriteIni("MAIN", "TG", "Reg No|A|Name|B|NRIC|C|Subclass|D|Teaching Group|E|5|3")
+        picked = Workbook("tg.xlsx", {{"Teaching Groups " & yr, "", "", "", ""}, {"", "", "", "", ""}, {"Level: P5", "", "", "", ""},
+                                      {"Reg No", "Name", "NRIC", "Subclass", "Teaching Group"}, {"1", "Ann", "S1", "5A", "MATH1"},
+                                      {"2", "Bob", "S2", "5B", "SCI"}, {"3", "Cat", "S3", "5B", "MATH1"}})
+        Try
+            Using f As New ClassManagementForm, w = Answer()
+                f.Show()
+                P(f, "ClassManagementTabs").SelectedIndex = 2
+                P(f, "EnhancedImportButton").PerformClick()
+                Assert.Equal("Virtual|Enhanced Virtual|Level P5_TG|001-MATH1|002-SCI", Tree(f))
+            End Using
+        Finally
+            WriteIni("MAIN", "TG", saved)
+        End Try
+        Assert.Equal({"2 of 2 Teaching Group(s) Imported."}, shown)
+        Assert.Equal("1,S,P5_TG,MATH1;2,S,P5_TG,SCI", Rows("SELECT SSID, ClassType, StudLevel, VirtualClassName FROM TSESSION ORDER BY SSID", 4))
+        Assert.Equal("1,5A,1,Ann,1;1,5B,3,Cat,3;2,5B,2,Bob,2", Rows("SELECT SSID, StudClass, StudRegNo, StudName, SeqNo FROM STUDLIST WHERE ClassType = 'S' ORDER BY SSID, SeqNo", 5))
+    End Sub
+
+    <Fact>
+    Public Sub ManageClassPastesStudentsFromTheStudentListIntoAClass()
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (" & yr & ",'P5','5A','C'), (" & yr & ",'P5','5B','C')")
+        MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, StudClass, StudNRIC, StudRegNo, StudName, ClassType) VALUES (" & yr & ",'P5','5A','S1','1','Ann','C'), (" & yr & ",'P5','5B','S3','1','Cat','C')")
+        Dim main = Global.My.MyProject.Forms.MainForm
+        Dim inDialog = ""
+        main.Show()
+        Try
+            Using w = Answer(Sub(f)
+                                 If TypeOf f Is ManageClassDialog Then
+                                     P(f, "StudentListButton").PerformClick()
+                                     inDialog = String.Join("|", CType(P(f, "StudentListView"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text))
+                                 ElseIf TypeOf f Is StudentListForm2 Then
+                                     CType(P(f, "ImportListView"), ListView).Items(0).Selected = True
+                                     P(f, "PasteButton").PerformClick()
+                                 ElseIf TypeOf f Is ClassManagementForm Then
+                                     Click(f, "Class-5B")
+                                     If TypeOf f.Owner Is StudentListForm Then P(f, "ReshuffleMenuItem").PerformClick() Else P(f, "ManageClassButton").PerformClick()
+                                 End If
+                                 f.Close()
+                             End Sub)
+                Dim toolbar = CType(P(main, "tbrMAIN"), ToolBar)
+                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(toolbar, {New ToolBarButtonClickEventArgs(toolbar.Buttons("ClassMgmt"))})
+            End Using
+        Finally
+            main.Close()
+        End Try
+        Assert.Equal({"Class assign successful for 1 of 1 selected student(s)."}, shown)
+        Assert.Equal("Cat|Ann", inDialog)
+        Assert.Equal("5A,1,Ann;5B,1,Cat;5B,2,Ann", Rows("SELECT StudClass, StudRegNo, StudName FROM STUDLIST ORDER BY StudClass, StudRegNo", 3))
+    End Sub
+
+    <Fact>
+    Public Sub StudentListImportsPagesAddsEditsAndDeletesStudents()
+        ClassInfo.ClassType = "C"
+        Dim cells(4, 11) As String
+        For r = 0 To 4
+            Dim values = {"", "IDX0" & r, "School", "S" & r, "Student " & r, yr, "P5", "EN", "5A", "", "", ""}
+            For c = 0 To 11
+                cells(r, c) = values(c)
+            Next
+        Next
+        picked = Workbook("students.xlsx", cells)
+        Using f As New StudentImportForm, w = Answer(Sub(d)
+                                                         If d.Tag = "Add" Then P(d, "IndexNoTextBox").Text = "IDX09" : P(d, "YearTextBox").Text = yr : P(d, "LevelTextBox").Text = "P5" : P(d, "LanguageTextBox").Text = "EN" : P(d, "ClassTextBox").Text = "5B"
+                                                         P(d, "NameTextBox").Text = "O'Neil"
+                                                         P(d, "SaveButton").PerformClick()
+                                                         d.Close()
+                                                     End Sub)
+            f.Show()
+            P(f, "ImportButton").PerformClick()
+            Dim list = CType(P(f, "StudentListView"), ListView)
+            Assert.Equal(5, list.Items.Count)
+            P(f, "PageSizeTextBox").Text = "2"
+            f.GetType().GetMethod("txtPageSize_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {P(f, "PageSizeTextBox"), New KeyEventArgs(Keys.Enter)})
+            P(f, "btnLast").PerformClick()
+            Assert.Equal({"IDX04"}, list.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+            P(f, "AddButton").PerformClick()
+            list.Items(0).Selected = True
+            P(f, "EditButton").PerformClick()
+            P(f, "btnFirs").PerformClick()
+            list.Items(0).Selected = True
+            P(f, "DeleteSelectedButton").PerformClick()
+            Assert.Equal("Total No. of Student Record(s) : 5", P(f, "TotalRecordsLabel").Text)
+        End Using
+        Assert.Equal({"Import Student List Completed", "The record is added successfully.", "The record is updated successfully."}, shown.Take(3))
+        Assert.Equal("IDX01,Student 1,5A;IDX02,Student 2,5A;IDX03,Student 3,5A;IDX04,O'Neil,5A;IDX09,O'Neil,5B",
+                     Rows("SELECT StudIndexNo, StudName, StudClass FROM STUDLIST ORDER BY StudIndexNo", 3))
+    End Sub
+
+    <Fact>
+    Public Sub TheGridStudentListEditsItsSelectedRowAndRefusesAStudentTwice()
+        ClassInfo.ClassType = "C"
+        MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, LanguageCD, StudIndexNo, StudName, StudClass, ClassType) VALUES (" & yr & ",'P5','EN','IDX01','Ann','5A','C')")
+        Using f As New ImportStudentForm, w = Answer(Sub(d)
+                                                         If d.Tag = "Add" Then P(d, "IndexNoTextBox").Text = "IDX01" : P(d, "YearTextBox").Text = yr : P(d, "LevelTextBox").Text = "P5" : P(d, "LanguageTextBox").Text = "EN"
+                                                         P(d, "NameTextBox").Text = "Anne" : P(d, "ClassTextBox").Text = "5C"
+                                                         P(d, "SaveButton").PerformClick()
+                                                         d.Close()
+                                                     End Sub)
+            f.Show()
+            P(f, "EditButton").PerformClick()
+            P(f, "AddButton").PerformClick()
+        End Using
+        Assert.Equal({"The record is updated successfully.", "Student Record Exist In Database !!!"}, shown)
+        Assert.Equal("IDX01,Anne,5C", Rows("SELECT StudIndexNo, StudName, StudClass FROM STUDLIST", 3))
+    End Sub
+
+    ' Two classes of a level with the same answer key and a scanned sheet each; the main window has the first one selected.
+    Private Sub TwoScannedClasses()
+        For Each c In {"1,5A", "2,5B"}
+            Dim ssid = c.Split(","c)(0), cls = c.Split(","c)(1)
+            MainDb.Execute("INSERT INTO TSESSION (Yr, SSID, ClassType, StudLevel, StudClass, Subject, Test) VALUES (" & yr & "," & ssid & ",'C','P5','" & cls & "','1','1')")
+            MainDb.Execute("INSERT INTO SCANFORM (Yr, SSID, ClassType, StudLevel, StudClass, StudBand, StudentNo, StudentNoType, Responses, FormPg1, FormPg2, FormNo) VALUES (" & yr & "," & ssid & ",'C','P5','" & cls & "','','1','R','AB','','',1)")
+            For q = 1 To 2
+                MainDb.Execute("INSERT INTO ANSWERKEY (SSID, ClassType, Yr, StudLevel, StudClass, QuestionNo, Answer, CorrectScore, WrongScore, MultipleScore, BlankScore) VALUES (" & ssid & ",'C'," & yr & ",'P5','" & cls & "'," & q & ",'A',1,0,0,0)")
+            Next
+        Next
+        ClassInfo.SubjectCode = yr : ClassInfo.LevelCode = "P5" : ClassInfo.StdSuffix = "5A" : ClassInfo.Size = 1
+        ClassInfo.KeyOne = "1" : ClassInfo.KeyTwo = "1" : ClassInfo.ClassType = "C" : ClassInfo.Flag = 7
+        ScanControl.dBAssignAnsKey()
+    End Sub
+
+    <Fact>
+    Public Sub MergeCopiesTheClassesWithTheSameKeyIntoAVirtualClass()
+        TwoScannedClasses()
+        Dim listed = ""
+        Using w = Answer(Sub(f)
+                             listed = String.Join("|", CType(P(f, "ClassList"), CheckedListBox).CheckedItems.Cast(Of Object))
+                             P(f, "ClassNameBox").Text = "All P5"
+                             P(f, "MergeButton").PerformClick()
+                         End Sub)
+            ShowFormModal(New MergeClassesForm)
+        End Using
+        Assert.Equal("(Class 5A) 001-Subject 1-Test 1|(Class 5B) 002-Subject 1-Test 1", listed)
+        Assert.True(IsFirstRun)
+        Assert.Equal("1,All P5", Rows("SELECT SSID, VirtualClassName FROM TSESSION WHERE ClassType = 'V'", 2))
+        Assert.Equal("V,5A," & yr & "|P5|5A;V,5B," & yr & "|P5|5B", Rows("SELECT StudLevel, StudClass, RecSourceRef FROM SCANFORM WHERE SSID = 1 AND ClassType = 'V' ORDER BY StudClass", 3))
+        Assert.Equal("1,A;2,A", Rows("SELECT QuestionNo, Answer FROM ANSWERKEY WHERE ClassType = 'V'", 2))
+    End Sub
+
+    <Fact>
+    Public Sub MergeRefusesAVirtualClassNameWithInvalidCharacters()
+        TwoScannedClasses()
+        Using w = Answer(Sub(f)
+                             P(f, "ClassNameBox").Text = "P5/All"
+                             P(f, "MergeButton").PerformClick()
+                             f.Close()
+                         End Sub)
+            ShowFormModal(New MergeClassesForm)
+        End Using
+        Assert.Single(shown, Function(s) s.StartsWith("Special characters"))
+        Assert.Equal("", Rows("SELECT SSID FROM TSESSION WHERE ClassType = 'V'", 1))
+    End Sub
+End Class
