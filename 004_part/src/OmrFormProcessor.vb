@@ -38,8 +38,8 @@ Public Class OmrFormProcessor
                 .ExamCode = ""
                 .Note = ""
                 .Remark = ""
-                .Rooms(1) = ""
-                .Rooms(2) = ""
+                .Teachers(1) = ""
+                .Teachers(2) = ""
             End If
 
 
@@ -820,8 +820,8 @@ Public Class OmrFormProcessor
     Public Sub AssigOMRFormPageSTA(ByVal pNCSData As String)
         With ExamDetails
             ' STA records keep their image paths at positions 272 and 372.
-            .Rooms(1) = GetImageFNameFromPath(Mid(pNCSData, 272, 100).Trim)
-            .Rooms(2) = GetImageFNameFromPath(Mid(pNCSData, 372, 100).Trim)
+            .Teachers(1) = GetImageFNameFromPath(Mid(pNCSData, 272, 100).Trim)
+            .Teachers(2) = GetImageFNameFromPath(Mid(pNCSData, 372, 100).Trim)
         End With
 
     End Sub

@@ -428,7 +428,7 @@ Public Class ScanForm3
     ''' <summary>
     ''' Clicking the label toggles the box, but only while the box is enabled.
     ''' </summary>
-    Private Sub lblSKIPSTUDNOTYPE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblSKIPSTUDNOTYPE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SkipLabel.Click
 
         With SkipCheckBox
             If .Enabled Then
