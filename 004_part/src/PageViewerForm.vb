@@ -173,10 +173,10 @@ Public Class PageViewerForm
 
     Private Function GetMaxFormPage() As Int16
         Dim cnt As Int16 = 0
-        ' Counts non-blank keys starting at element 1 and stops at the first blank one. An empty
+        ' Counts non-blank keys starting at element 1 and stops at the first blank or unset one. An empty
         ' array gives 0.
         For i As Int16 = 1 To CShort(MainModule.ClassInfo.ExtraKeys.GetUpperBound(0))
-            If MainModule.ClassInfo.ExtraKeys(i).Trim = "" Then Exit For
+            If Trim(MainModule.ClassInfo.ExtraKeys(i)) = "" Then Exit For
             cnt += 1
         Next
         Return cnt
