@@ -173,9 +173,9 @@ Public Class PageViewerForm
 
     Private Function GetMaxFormPage() As Int16
         Dim cnt As Int16 = 0
-        ' Counts non-blank keys starting at element 1 and stops at the first blank or unset one. An empty
-        ' array gives 0.
-        For i As Int16 = 1 To CShort(MainModule.ClassInfo.ExtraKeys.GetUpperBound(0))
+        ' Counts the pages: non-blank keys from element 0 (page 1) up to the first blank or unset one.
+        ' An empty array gives 0.
+        For i As Int16 = 0 To CShort(MainModule.ClassInfo.ExtraKeys.GetUpperBound(0))
             If Trim(MainModule.ClassInfo.ExtraKeys(i)) = "" Then Exit For
             cnt += 1
         Next
