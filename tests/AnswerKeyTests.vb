@@ -1,0 +1,369 @@
+Imports System.Collections.Generic
+Imports System.Linq
+Imports System.Reflection
+Imports System.Windows.Forms
+
+' J24-J27: exam sessions, answer keys, their weightage, schemes and sections, through the main window
+' behind the licence check. Keys are scanned off sheets put into the scanner stand-in's hopper. The
+' tests' sessions are in the year 2092 (SSID 92x), or this year where the form numbers them itself.
+<Collection("Program")>
+Public Class AnswerKeyTests
+    Implements IDisposable
+
+    Private Shared ReadOnly Hopper As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sheets") & "/"
+    Private ReadOnly Ini As String = File.ReadAllText(Settings.IniPath)
+    Private ReadOnly Said As New List(Of String)
+    Private Reply As String = "OK"
+    Private Failure As Exception
+    Private Main As MainForm
+
+    Public Sub New()
+        For Each table In {"TSESSION", "ANSWERKEY", "STUDCLASS", "STUDLIST"}
+            MainDb.Execute("DELETE FROM " & table & " WHERE Yr = 2092")
+        Next
+        MainDb.Execute("DELETE FROM TSESSION WHERE Subject = 'AKT Survey' OR Description = 'B1234'")
+        MainDb.Execute("DELETE FROM SCHEME")
+        Directory.CreateDirectory(Hopper)
+        For Each f In Directory.GetFiles(Hopper) : File.Delete(f) : Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Main IsNot Nothing Then Main.Close()
+        Global.My.MyProject.Forms.MainForm = Nothing
+        File.WriteAllText(Settings.IniPath, Ini)
+        If Settings.ModuleCode <> "2" Then Start("2").Close()
+    End Sub
+
+    ' The program behind the licence check for a module, as Main sets it up, and its main window.
+    Private Function Start(pModule As String, Optional pYear As String = "2092") As MainForm
+        WriteIni("MAIN", "Module", pModule)
+        MainDb.Close()
+        Assert.True(ProgramFixture.Initialise())
+        Assert.True(LoadModuleConfig(pModule))
+        Dim n = Settings.MaxQuestionsPerForm
+        Answers.Codes = New Short(133) {} : Answers.IsMarked = New Boolean(133) {}
+        ClassInfo.Entries = New Collection : ClassInfo.Answers = New String(n) {} : ClassInfo.ExtraKeys = New String(2) {}
+        ClassInfo.Options = New String(4) {} : ClassInfo.Columns = New String(2) {}
+        Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
+        Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
+        Questions.Buckets = New Integer(10) {}
+        ScoreData.RawScores = New Integer(n) {} : ScoreData.Weights = New Single(n) {}
+        Settings.LoginUser = "admin"
+        Global.My.MyProject.Forms.MainForm = Nothing
+        Main = Global.My.MyProject.Forms.MainForm
+        Main.Show()
+        If Main.cboYEAR.Items.Contains(pYear) Then Main.cboYEAR.SelectedItem = pYear
+        Return Main
+    End Function
+
+    Private Sub Open(path As String)
+        Dim nodes = Main.tvwMAIN.Nodes, found As TreeNode = Nothing
+        For Each name In path.Split("/"c)
+            found = nodes.Cast(Of TreeNode).First(Function(t) t.Text = name)
+            nodes = found.Nodes
+        Next
+        Main.tvwMAIN.SelectedNode = found
+    End Sub
+
+    ' A sheet in the scanner's hopper whose record holds the answers after the first pStart columns.
+    Private Shared Sub Sheet(name As String, pStart As Integer, answers As String)
+        File.WriteAllText(Hopper & name & ".txt", Space(pStart) & answers)
+    End Sub
+
+    ' The rows of a query, their columns (as many as its select list names) joined by spaces.
+    Private Shared Function Rows(sql As String) As String
+        Dim rs As New ADODB.Recordset, result As New List(Of String)
+        Dim columns = Mid(sql, 8, InStr(sql, " FROM") - 8).Split(","c).Length
+        RunQuery(rs, sql)
+        Do Until rs.EOF
+            result.Add(String.Join(" ", Enumerable.Range(0, columns).Select(Function(i) CStr(rs.Fields(i).Value & ""))))
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        Return String.Join(";", result)
+    End Function
+
+    ' Runs a toolbar button or drop-down menu item of the main window; each form it shows is answered
+    ' as given, message boxes with Reply and the scanned key's error form with Close (their text kept).
+    Private Sub Click(name As String, answer As Action(Of Form))
+        Using Watch(Sub(f)
+                        Try
+                            If f.GetType().Name = "MessageBoxForm" Then
+                                Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                f.Controls.OfType(Of Button).First(Function(b) {Reply, "OK"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                            ElseIf TypeOf f Is ScanErrorForm2 Then
+                                Said.Add(CType(f, ScanErrorForm2).MessageBox.Text)
+                                CType(f, ScanErrorForm2).CloseButton.PerformClick()
+                            ElseIf f IsNot Main Then
+                                answer(f)
+                            End If
+                        Catch ex As Exception
+                            Failure = ex
+                            f.Dispose()
+                        End Try
+                    End Sub)
+            Dim button = Main.tbrMAIN.Buttons.Cast(Of ToolBarButton).FirstOrDefault(Function(b) b.Name = name)
+            If button IsNot Nothing Then
+                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.tbrMAIN, {New ToolBarButtonClickEventArgs(button)})
+            Else
+                Main.tbrMAIN.Buttons.Cast(Of ToolBarButton).Where(Function(b) b.DropDownMenu IsNot Nothing).SelectMany(Function(b) b.DropDownMenu.MenuItems.Cast(Of MenuItem)).First(Function(m) m.Name = name).PerformClick()
+            End If
+        End Using
+        If Failure IsNot Nothing Then Throw Failure
+    End Sub
+
+    Private Shared Sub Pick(box As ComboBox, text As String)
+        box.SelectedIndex = box.Items.IndexOf(text)
+    End Sub
+
+    <Fact>
+    Public Sub SessionButtonCreatesASessionInTSession()
+        Start("1")
+        Click("Session", Sub(f)
+                             Dim s = CType(f, SurveySessionForm)
+                             s.NewButton.PerformClick()
+                             s.DescriptionTextBox.Text = "AKT Survey" : s.MaxQnTextBox.Text = "5"
+                             s.SaveButton.PerformClick()
+                             s.CloseButton.PerformClick()
+                         End Sub)
+        Dim ssid = Rows("SELECT SSID FROM TSESSION WHERE Subject = 'AKT Survey'")
+        Assert.Equal($"N {Today.Year} 5 {CInt(ssid):000}-AKT Survey", Rows("SELECT ClassType, Yr, MaxQNs, SessionName FROM TSESSION WHERE Subject = 'AKT Survey'"))
+    End Sub
+
+    <Fact>
+    Public Sub SessionWithoutDescriptionOrQuestionsIsRefused()
+        Start("1")
+        Click("Session", Sub(f)
+                             Dim s = CType(f, SurveySessionForm)
+                             s.NewButton.PerformClick()
+                             s.SaveButton.PerformClick()
+                             s.CloseButton.PerformClick()
+                         End Sub)
+        Assert.Contains("- Session Description Not Specified", Said.Single())
+        Assert.Contains("Must Be Greater Than Zero", Said.Single())
+        Assert.Equal("", Rows("SELECT SSID FROM TSESSION WHERE Subject = ''"))
+    End Sub
+
+    <Fact>
+    Public Sub SameProjectOfTheUserIsRefused()
+        Start("11")
+        Click("Session", Sub(f)
+                             Dim s = CType(f, SessionForm3)
+                             For Each place In {"Hall A", "hall a"}
+                                 s.NewButton.PerformClick()
+                                 s.ProjectNoTextBox.Text = "1234" : s.LocationTextBox.Text = place
+                                 s.SaveButton.PerformClick()
+                             Next
+                             s.CloseButton.PerformClick()
+                         End Sub)
+        Assert.Contains("-UserID (admin), Project Number (B1234), Description (hall a) Exist In Database.", Said.Single())
+        Assert.Equal("admin HALL A", Rows("SELECT UserID, Location FROM TSESSION WHERE Description = 'B1234'"))
+    End Sub
+
+    <Fact>
+    Public Sub ScannedSessionKeyAndItsWeightageAreSavedAndReadBack()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (921,2092,'N','921-Physics')")
+        Start("1")
+        Open("SESSION/921-Physics")
+        Sheet("key", 51, "ABCDA")
+        Click("mnuSESSANSKEY", Sub(f)
+                                   Dim k = CType(f, ScanAnsKeyForm)
+                                   k.ScanButton.PerformClick()
+                                   k.SaveButton.PerformClick()
+                                   k.CloseButton.PerformClick()
+                               End Sub)
+        ScanControl.dBAssignAnsKey()
+        Assert.Equal(" Answer Key Saved.", Said.Single())
+        Assert.Equal((5, "ABCDA", 5.0!), (CInt(Questions.Pages), String.Concat(Questions.LabelList.Skip(1).Take(5)), Questions.Average))
+
+        Dim total = ""
+        Click("mnuEDITWEIGHTAGE", Sub(f)
+                                      Dim k = CType(f, ScanAnsKeyForm)
+                                      k.FromQuestionBox.Text = "1" : k.ToQuestionBox.Text = "2" : k.CorrectScoreBox.Text = "3"
+                                      k.SetCorrectButton.PerformClick()
+                                      total = k.MaxScoreLabel.Text
+                                      k.BasePercentBox.Text = "80"
+                                      k.SaveButton.PerformClick()
+                                      k.CloseButton.PerformClick()
+                                  End Sub)
+        ScanControl.dBAssignAnsKey()
+        Assert.Equal("Max Score : 9", total)
+        Assert.Equal((5, 9.0!, 3.0!), (CInt(Questions.Pages), Questions.Average, Questions.ScoreA(2)))
+        Assert.Equal("80", Rows("SELECT BasePercent FROM TSESSION WHERE SSID = 921"))
+    End Sub
+
+    <Fact>
+    Public Sub SessionKeyWithAGapOrABlankAnswerIsRefused()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (922,2092,'N','922-Physics')")
+        ' With another session's key stored, closing asks before saving the changes (answered No).
+        MainDb.Execute("INSERT INTO ANSWERKEY (SSID,ClassType,Yr,QuestionNo,Answer) VALUES (928,'N',2092,1,'A')")
+        Start("1")
+        Open("SESSION/922-Physics")
+        Sheet("a", 51, "AB DA")
+        Sheet("b", 51, "ABCDA")
+        Reply = "No"
+        Dim listed = 0
+        Click("mnuSESSANSKEY", Sub(f)
+                                   Dim k = CType(f, ScanAnsKeyForm)
+                                   k.ScanButton.PerformClick()
+                                   listed = k.AnswerKeyList.Items.Count
+                                   k.AnswerBox.Text = " "
+                                   k.SetAnswerButton.PerformClick()
+                                   k.CloseButton.PerformClick()
+                               End Sub)
+        Assert.StartsWith("#Question 3 Is Blank. ()" & vbCrLf & vbCrLf & "Form Rejected !!!", Said(0))
+        Assert.Equal(5, listed)
+        Assert.Equal("Answer Cannot Be Blank !!!", Said(1))
+        Assert.StartsWith("There Are Changes Made To The Answer Key", Said(2))
+        Assert.Equal("", Rows("SELECT QuestionNo FROM ANSWERKEY WHERE SSID = 922"))
+    End Sub
+
+    <Fact>
+    Public Sub LevelKeyIsSavedForEachCheckedClassAndReadBack()
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (2092,'8','A','C'), (2092,'8','B','C')")
+        Start("2")
+        Open("Level 8")
+        Sheet("key", 70, "ABCD")
+        Click("AnswerKey", Sub(f)
+                               Dim k = CType(f, AnswerKeyForm)
+                               Pick(k.SubjectComboBox, "001 - Subject 1") : Pick(k.TestComboBox, "001 - Test 1")
+                               For i = 0 To k.SectionCheckedList.Items.Count - 1 : k.SectionCheckedList.SetItemChecked(i, True) : Next
+                               k.ScanButton.PerformClick()
+                               k.SaveButton.PerformClick()
+                               k.CloseButton.PerformClick()
+                           End Sub)
+        Assert.Equal("A 1 1;B 1 1", Rows("SELECT StudClass, Subject, Test FROM TSESSION WHERE Yr = 2092 ORDER BY StudClass"))
+        Dim ssid = Rows("SELECT SSID FROM TSESSION WHERE Yr = 2092 AND StudClass = 'B'")
+        Main.cboYEAR.SelectedItem = Nothing : Main.cboYEAR.SelectedItem = "2092"
+        Open($"Level 8/Class-B/{CInt(ssid):000}-Subject 1-Test 1")
+        Assert.Equal((4, "ABCD"), (CInt(Questions.Pages), String.Concat(Questions.LabelList.Skip(1).Take(4))))
+    End Sub
+
+    <Fact>
+    Public Sub ClassKeyIsRefusedForATakenTitleOrABlankAnswerUnlessBypassed()
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (2092,'8','A','C'), (2092,'8','B','C')")
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,StudClass,Subject,Test) VALUES (926,2092,'C','8','B','1','1')")
+        Start("2")
+        For Each node In {"Level 8/Class-B", "Level 8/Class-A"}
+            Open(node)
+            Sheet("a", 70, "AB D")
+            Click("AnswerKey", Sub(f)
+                                   Dim k = CType(f, AnswerKeyForm)
+                                   Pick(k.SubjectComboBox, "001 - Subject 1") : Pick(k.TestComboBox, "001 - Test 1")
+                                   k.ScanButton.PerformClick()
+                                   If node.EndsWith("A") Then
+                                       k.OptionCheck.Checked = True
+                                       Sheet("a", 70, "AB D")
+                                       k.ScanButton.PerformClick()
+                                   End If
+                                   k.CloseButton.PerformClick()
+                               End Sub)
+        Next
+        Assert.EndsWith("Test Title Have Already Exist !!!", Said(0))
+        Assert.Contains("- Question 3 Not Shaded", Said(1))
+        Assert.Equal(2, Said.Count)
+        Dim ssid = Rows("SELECT SSID FROM TSESSION WHERE Yr = 2092 AND StudClass = 'A'")
+        Assert.Equal("1 A;2 B;3 ;4 D", Rows($"SELECT QuestionNo, Answer FROM ANSWERKEY WHERE SSID = {ssid} AND StudClass = 'A' ORDER BY QuestionNo"))
+    End Sub
+
+    <Fact>
+    Public Sub EnhancedVirtualKeyIsSavedWithItsClassAndBandMapping()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,VirtualClassName) VALUES (923,2092,'S','8','EV')")
+        MainDb.Execute("INSERT INTO STUDLIST (Yr,SSID,ClassType,StudLevel,StudClass) VALUES (2092,923,'S','8','A'), (2092,923,'S','8','B')")
+        Start("2")
+        Open("Enhanced Virtual/Level 8/923-EV")
+        Sheet("key", 70, "ABC")
+        Click("AnswerKey", Sub(f)
+                               Dim k = CType(f, AnswerKeyForm4)
+                               Pick(k.SubjectComboBox, "001 - Subject 1") : Pick(k.TestComboBox, "001 - Test 1")
+                               k.ScanButton.PerformClick()
+                               k.CloseButton.PerformClick()
+                           End Sub)
+        Assert.Equal("1 A;2 B;3 C", Rows("SELECT QuestionNo, Answer FROM ANSWERKEY WHERE SSID = 923 AND ClassType = 'S' AND StudLevel = '8' ORDER BY QuestionNo"))
+        Assert.Equal("1 1 CLASS A CLASS B BAND 1", Rows("SELECT Subject, Test, C1, C2, B1 FROM TSESSION WHERE SSID = 923"))
+    End Sub
+
+    <Fact>
+    Public Sub Module10KeyIsSavedAsScannedWithItsPassMark()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName,Description,RunNo,ExamDate,PassMark) VALUES (924,2092,'N','924-Lab','Lab','1','1/1/2092',0)")
+        Start("10")
+        Open("SESSION/924-Lab")
+        Sheet("key", 57, "ABC")
+        Dim label = ""
+        Click("AnswerKey", Sub(f)
+                               Dim k = CType(f, AnswerKeyForm2)
+                               label = k.SessionLabel.Text
+                               k.ScanButton.PerformClick()
+                               k.PassMarkTextBox.Text = "4"
+                               k.SaveButton.PerformClick()
+                               k.CloseButton.PerformClick()
+                           End Sub)
+        Assert.Equal("924-Lab", label)
+        Assert.Equal("1 A 2;2 B 2;3 C 2", Rows("SELECT QuestionNo, Answer, CorrectScore FROM ANSWERKEY WHERE SSID = 924 ORDER BY QuestionNo"))
+        Assert.Equal("4", Rows("SELECT PassMark FROM TSESSION WHERE SSID = 924"))
+    End Sub
+
+    <Fact>
+    Public Sub Paper2SchemeGivesTheScannedKeyItsSectionsAndWeightage()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (925,2092,'N','925-Science')")
+        Start("1")
+        Open("SESSION/925-Science")
+        Click("mnuSchemeSectPaper2", Sub(f)
+                                         CType(f, AnswerKeySectionForm2).DefaultButton.PerformClick()
+                                         CType(f, AnswerKeySectionForm2).OkButton.PerformClick()
+                                     End Sub)
+        Assert.Equal("A 5 2 35 2", Rows("SELECT SchemeCD, S1QNTo, S3Wtg, S6QNTo, S6Wtg FROM SCHEME"))
+        Sheet("key", 46, "ABCDE".PadRight(35, "A"c))
+        Reply = "No"
+        Click("mnuAnswerKeysScheme", Sub(f)
+                                         Dim k = CType(f, AnswerKeySchemeForm)
+                                         k.Paper2RadioButton.PerformClick()
+                                         k.ScanButton.PerformClick()
+                                         k.SaveButton.PerformClick()
+                                         k.CloseButton.PerformClick()
+                                     End Sub)
+        Assert.Equal("1 1 1;6 2 1;11 3 2;35 6 2", Rows("SELECT QuestionNo, SECID, CorrectScore FROM ANSWERKEY WHERE SSID = 925 AND QuestionNo IN (1, 6, 11, 35) ORDER BY QuestionNo"))
+        Assert.Equal("A", Rows("SELECT Scheme FROM TSESSION WHERE SSID = 925"))
+        ScanControl.AssignSessionProperties()
+        Dim paper2 = False
+        Click("mnuAnswerKeysScheme", Sub(f)
+                                         paper2 = CType(f, AnswerKeySchemeForm).Paper2RadioButton.Checked
+                                         CType(f, AnswerKeySchemeForm).CloseButton.PerformClick()
+                                     End Sub)
+        Assert.True(paper2)
+    End Sub
+
+    <Fact>
+    Public Sub SectionsOfAClassKeyAreSavedWithIt()
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (2092,'8','A','C')")
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,StudClass,Subject,Test) VALUES (927,2092,'C','8','A','1','1')")
+        For q = 1 To 4
+            MainDb.Execute($"INSERT INTO ANSWERKEY (SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore) VALUES (927,'C',2092,'8','A',{q},'A',1,0,0,0)")
+        Next
+        Start("2")
+        Open("Level 8/Class-A/927-Subject 1-Test 1")
+        Click("AnswerKey", Sub(f)
+                               If TypeOf f Is AnswerKeySectionForm Then
+                                   Dim s = CType(f, AnswerKeySectionForm)
+                                   For Each name In {"Part A", "Part B"}
+                                       s.NewButton.PerformClick() : s.SectionNameTextBox.Text = name : s.SaveButton.PerformClick()
+                                   Next
+                                   For Each range In {"1 2 1", "3 3 2", "4 4 2"}
+                                       Dim v = range.Split(" "c)
+                                       s.FromQuestionCombo.Text = v(0) : s.ToQuestionCombo.Text = v(1) : s.SectionNoCombo.Text = v(2)
+                                       s.SetAnswerButton.PerformClick()
+                                       If v(0) = "3" Then s.OkButton.PerformClick()
+                                   Next
+                                   s.OkButton.PerformClick()
+                               Else
+                                   Dim k = CType(f, AnswerKeyForm)
+                                   k.SectionScoreCheck.Checked = True
+                                   k.SectionScoreButton.PerformClick()
+                                   k.CloseButton.PerformClick()
+                               End If
+                           End Sub)
+        Assert.Equal("No Section Found for Question(s) 4", Said.Single())
+        Assert.Equal("1 1 Part A;2 1 Part A;3 2 Part B;4 2 Part B", Rows("SELECT QuestionNo, SECID, SECName FROM ANSWERKEY WHERE SSID = 927 ORDER BY QuestionNo"))
+        Assert.Equal("1|2| Part A|Part B|", Rows("SELECT SECID, SECName FROM TSESSION WHERE SSID = 927"))
+    End Sub
+End Class
