@@ -36,19 +36,7 @@ Public Class AnswerKeyTests
 
     ' The program behind the licence check for a module, as Main sets it up, and its main window.
     Private Function Start(pModule As String, Optional pYear As String = "2092") As MainForm
-        WriteIni("MAIN", "Module", pModule)
-        MainDb.Close()
-        Assert.True(ProgramFixture.Initialise())
-        Assert.True(LoadModuleConfig(pModule))
-        Dim n = Settings.MaxQuestionsPerForm
-        Answers.Codes = New Short(133) {} : Answers.IsMarked = New Boolean(133) {}
-        ClassInfo.Entries = New Collection : ClassInfo.Answers = New String(n) {} : ClassInfo.ExtraKeys = New String(2) {}
-        ClassInfo.Options = New String(4) {} : ClassInfo.Columns = New String(2) {}
-        Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
-        Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
-        Questions.Buckets = New Integer(10) {}
-        ScoreData.RawScores = New Integer(n) {} : ScoreData.Weights = New Single(n) {}
-        Settings.LoginUser = "admin"
+        ProgramFixture.Start(pModule)
         Global.My.MyProject.Forms.MainForm = Nothing
         Main = Global.My.MyProject.Forms.MainForm
         Main.Show()

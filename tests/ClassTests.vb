@@ -18,13 +18,8 @@ Public Class ClassTests
             MainDb.Execute("DELETE FROM " & table)
         Next
         Directory.CreateDirectory(folder)
-        ' Main makes these after the login, before it opens the main window.
-        ClassInfo.Entries = New Collection()
+        ProgramFixture.LoggedIn()
         ClassInfo.SubjectCode = yr
-        Dim n = Settings.MaxQuestionsPerForm
-        Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
-        Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
-        Questions.Buckets = New Integer(10) {}
     End Sub
 
     ' A form's Friend control or menu item by name (a designer's property, or a field).

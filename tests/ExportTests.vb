@@ -19,11 +19,6 @@ Public Class ExportTests
     Private choice As String = "Replace"
 
     Public Sub New()
-        ' The report templates beside the program, as the build puts them beside the tests.
-        Directory.CreateDirectory(ProgramFixture.Folder & "Templates")
-        For Each template In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"))
-            If Not File.Exists(ProgramFixture.Folder & "Templates/" & Path.GetFileName(template)) Then File.Copy(template, ProgramFixture.Folder & "Templates/" & Path.GetFileName(template))
-        Next
         For Each table In {"TSESSION", "SCANFORM", "SCANDATA", "ANSWERKEY", "STUDLIST", "STUDCLASS"}
             MainDb.Execute("DELETE FROM " & table & " WHERE Yr = 2099")
         Next
@@ -31,30 +26,11 @@ Public Class ExportTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Global.My.MyProject.Forms.MainForm = Nothing
-        Restart(saved(0), saved(1))
+        ProgramFixture.Start(saved(0), saved(1))
     End Sub
 
-    ' The program started again for a module, as Main does behind the licence check.
-    Private Shared Sub Restart(pModule As String, pMaxQn As String)
-        WriteIni("MAIN", "Module", pModule) : WriteIni("MAIN", "MaxQnOnForm", pMaxQn)
-        MainDb.Close()
-        Assert.True(ProgramFixture.Initialise())
-        Assert.True(LoadModuleConfig(pModule))
-        Dim n = Settings.MaxQuestionsPerForm
-        Answers.Codes = New Short(133) {} : Answers.IsMarked = New Boolean(133) {}
-        ClassInfo.Entries = New Collection : ClassInfo.Answers = New String(n) {} : ClassInfo.ExtraKeys = New String(2) {}
-        ClassInfo.Options = New String(4) {} : ClassInfo.Columns = New String(2) {}
-        Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
-        Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
-        Questions.Buckets = New Integer(10) {}
-        ScoreData.RawScores = New Integer(n) {} : ScoreData.Weights = New Single(n) {}
-        PassPercent = ReadIni("STE", "PassPercent") : Settings.LoginUser = "admin"
-        ScanControl.GetSystemControlSetting()
-    End Sub
-
-    ' Its main window.
     Private Shared Function Start(pModule As String, Optional pMaxQn As String = "60") As MainForm
-        Restart(pModule, pMaxQn)
+        ProgramFixture.Start(pModule, pMaxQn)
         Global.My.MyProject.Forms.MainForm = Nothing
         Dim m = Global.My.MyProject.Forms.MainForm
         m.Show()
@@ -270,9 +246,7 @@ Public Class ExportTests
                              f.Close()
                          End If
                      End Sub)
-            Using f As New ReportSchemeForm
-                f.ShowDialog()
-            End Using
+            Run(m, "tbrMAIN_ButtonClick", m.tbrMAIN, New ToolBarButtonClickEventArgs(m.tbrMAIN.Buttons("Report")))
         End Using
 
         ' Right answers as they are, wrong ones "answer(key)X", blank "[]"; the merge paper after this one.

@@ -13,8 +13,34 @@ Public Class ProgramFixture
         For Each name In {"TORRERO8my.mdb", "Sch.mdb", "rptSch.MDB", "TORRERO8Pro.INI", "DSLib8.dll", "TalmeLin.dll"}
             File.Copy(Path.Combine(source, name), Folder & name, True)
         Next
+        FileIO.FileSystem.CopyDirectory(Path.Combine(source, "Templates"), Folder & "Templates", True)
         Assert.True(Initialise())
         Assert.True(LoadModuleConfig(Settings.ModuleCode))
+        LoggedIn()
+    End Sub
+
+    ' The program started again for a module (and a number of questions a form holds), as Main does.
+    Public Shared Sub Start(pModule As String, Optional pMaxQn As String = Nothing)
+        WriteIni("MAIN", "Module", pModule)
+        If pMaxQn IsNot Nothing Then WriteIni("MAIN", "MaxQnOnForm", pMaxQn)
+        MainDb.Close()
+        Assert.True(Initialise())
+        Assert.True(LoadModuleConfig(pModule))
+        LoggedIn()
+    End Sub
+
+    ' What Main sets up once the licence check and the log-in have passed, before the main window opens.
+    Public Shared Sub LoggedIn()
+        Dim n = Settings.MaxQuestionsPerForm
+        Answers.Codes = New Short(133) {} : Answers.IsMarked = New Boolean(133) {}
+        ClassInfo.Entries = New Collection : ClassInfo.Answers = New String(n) {} : ClassInfo.ExtraKeys = New String(2) {}
+        ClassInfo.Options = New String(4) {} : ClassInfo.Columns = New String(2) {} : ClassInfo.Index = 0 : ClassInfo.Offset = 0
+        Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
+        Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
+        Questions.Buckets = New Integer(10) {}
+        ScoreData.RawScores = New Integer(n) {} : ScoreData.Weights = New Single(n) {}
+        PassPercent = ReadIni("STE", "PassPercent") : Settings.LoginUser = "admin"
+        ScanControl.GetSystemControlSetting()
     End Sub
 
     Public Shared Function Initialise() As Boolean

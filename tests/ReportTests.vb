@@ -19,7 +19,6 @@ Public Class ReportTests
     Private byName As Boolean
 
     Public Sub New()
-        FileIO.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"), ProgramFixture.Folder & "Templates", True)
         For Each table In {"TSESSION", "SCANFORM", "ANSWERKEY", "STUDLIST", "STUDCLASS"}
             MainDb.Execute("DELETE FROM " & table & " WHERE Yr = 2093")
         Next
@@ -28,26 +27,13 @@ Public Class ReportTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If Main IsNot Nothing Then Main.Close()
         Global.My.MyProject.Forms.MainForm = Nothing
-        WriteIni("MAIN", "Module", saved)
-        MainDb.Close()
-        Assert.True(ProgramFixture.Initialise())
-        Assert.True(LoadModuleConfig(saved))
+        ProgramFixture.Start(saved)
     End Sub
 
     ' The program behind the licence check for a module, as Main sets it up, its main window on the
     ' year 2093 and the session at path in its tree.
     Private Sub Start(pModule As String, path As String)
-        WriteIni("MAIN", "Module", pModule)
-        MainDb.Close()
-        Assert.True(ProgramFixture.Initialise())
-        Assert.True(LoadModuleConfig(pModule))
-        Dim n = Settings.MaxQuestionsPerForm
-        Answers.Codes = New Short(133) {} : Answers.IsMarked = New Boolean(133) {}
-        ClassInfo.Entries = New Collection : ClassInfo.Answers = New String(n) {} : ClassInfo.ExtraKeys = New String(2) {}
-        Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
-        Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
-        Questions.Buckets = New Integer(10) {}
-        ScoreData.RawScores = New Integer(n) {} : ScoreData.Weights = New Single(n) {}
+        ProgramFixture.Start(pModule)
         Sessions(ClassInfo.ClassType)
         Global.My.MyProject.Forms.MainForm = Nothing
         Main = Global.My.MyProject.Forms.MainForm

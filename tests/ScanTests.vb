@@ -29,11 +29,7 @@ Public Class ScanTests
         For i = 1 To 3
             MainDb.Execute($"INSERT INTO STUDLIST (Yr,SSID,ClassType,StudLevel,StudClass,StudRegNo,StudName,StudNRIC,NRIC) VALUES (2091,{910 + i},'C','1','A','100{i}A','Pupil {i}','S000000{i}A','S000000{i}A')")
         Next
-        Dim n = Settings.MaxQuestionsPerForm
-        ClassInfo.Entries = New Collection : ClassInfo.Answers = New String(n) {} : ClassInfo.ExtraKeys = New String(2) {}
-        Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
-        Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
-        Questions.Buckets = New Integer(10) {}
+        ProgramFixture.LoggedIn()
         For Each folder In {Hopper, Settings.ImportPath & "/"}
             Directory.CreateDirectory(folder & "marks")
             For Each f In Directory.GetFiles(folder) : File.Delete(f) : Next

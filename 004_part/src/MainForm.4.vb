@@ -782,7 +782,7 @@ Partial Public Class MainForm
                 Select Case Settings.ModuleCode.Trim
                     Case "11" : ShowFormModal(New GenerateReportForm)
                     Case "12" : mnuREPORTSTA_Click(sender, e)
-                    Case Else : ShowFormModal(New ReportMenuForm)
+                    Case Else : ShowFormModal(If(ClassInfo.Label = "A" Or ClassInfo.Label = "B", CType(New ReportSchemeForm, Form), New ReportMenuForm))
                 End Select
         End Select
     End Sub
@@ -794,6 +794,11 @@ Partial Public Class MainForm
             Case "10" : Return New ScanForm2
             Case "11" : Return New ScanForm4
         End Select
+        ' A session with a paper scheme, a virtual class with survey questions, and a session read by a
+        ' scanner (not a document model) have their own forms.
+        If ClassInfo.Label = "A" Or ClassInfo.Label = "B" Then Return New ScanSchemeForm
+        If ClassInfo.ClassType = "V" And ClassInfo.Priority > 0 Then Return New ScanSurveyForm
+        If Settings.ModuleType.Trim = "Session" And Not Settings.ScannerModel.StartsWith("Document - ") Then Return New ScanForm5
         If ClassInfo.ClassType = "S" Then
             If usePro Then Return New ScanForm8
             Return New StudentScanForm
