@@ -360,4 +360,84 @@ Public Class ClassTests
         Assert.Single(shown, Function(s) s.StartsWith("Special characters"))
         Assert.Equal("", Rows("SELECT SSID FROM TSESSION WHERE ClassType = 'V'", 1))
     End Sub
+
+    ' A session's student list laid out as module 1 reads it: "Label: value" lines in A1-A7, students from row 10.
+    Private Function SessionList(ParamArray students As String()) As String
+        Dim lines = {"Academic Year: " & yr, "Semester: 1", "Subject: Maths", "Class: 5A", "Group: G1", "", "Type: EXAM", "", "S/No.|Matric No.|Name|Sub Group"}.Concat(students).ToArray()
+        Dim cells(lines.Length - 1, 3) As String
+        For r = 0 To lines.Length - 1
+            Dim row = lines(r).Split("|"c)
+            For c = 0 To row.Length - 1
+                cells(r, c) = row(c)
+            Next
+        Next
+        Return Workbook("session.xlsx", cells)
+    End Function
+
+    ' Module 1's main window on session 007, its StudentList button and ImportForm's Import button; gives the list shown.
+    Private Function ImportIntoSession() As String
+        Dim saved = ReadIni("MAIN", "Module"), listed = ""
+        MainDb.Execute("INSERT INTO TSESSION (SSID, Yr, ClassType, SessionName, AcademicYr) VALUES (7," & yr & ",'N','Maths','" & yr & "')")
+        ProgramFixture.Start("1")
+        Global.My.MyProject.Forms.MainForm = Nothing
+        Dim main = Global.My.MyProject.Forms.MainForm
+        Try
+            main.Show()
+            main.cboYEAR.SelectedItem = yr
+            main.tvwMAIN.SelectedNode = main.tvwMAIN.Nodes(0).Nodes(0)
+            Using w = Answer(Sub(f)
+                                 P(f, "ImportExcelButton").PerformClick()
+                                 listed = String.Join(";", CType(P(f, "StudentListView"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) String.Join(",", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))))
+                                 f.Close()
+                             End Sub)
+                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.tbrMAIN, {New ToolBarButtonClickEventArgs(main.tbrMAIN.Buttons("StudentList"))})
+            End Using
+        Finally
+            main.Close()
+            Global.My.MyProject.Forms.MainForm = Nothing
+            ProgramFixture.Start(saved)
+        End Try
+        Return listed
+    End Function
+
+    <Fact>
+    Public Sub StudentListButtonImportsTheSessionsStudentListAndClearsItsScans()
+        MainDb.Execute("INSERT INTO SCANFORM (Yr, SSID, ClassType, StudentNo, StudentNoType, Responses, FormNo, RecSourceRef, DateScanned, RoundNo, GroupNo, FormPg1, FormPg2) VALUES (" & yr & ",7,'N','X1','I','A',1,'',#12/14/2093 10:30:00#,1,'G1','','')")
+        picked = SessionList("1|A01234567|Ann Lee|g2", "2|A01234568|Bob O'Neil|")
+        ' A student without a sub group is in the list's group (A5).
+        Assert.Equal("1,A01234567,Ann Lee,G2;2,A01234568,Bob O'Neil,G1", ImportIntoSession())
+        Assert.Equal("Import Student List Completed Successfully", shown.Last())
+        Assert.Equal("7,N,1,A01234567,Ann Lee,G2;7,N,2,A01234568,Bob O'Neil,G1", Rows("SELECT SSID, ClassType, SeqNo, StudIndexNo, StudName, SubGroupCode FROM STUDLIST WHERE Yr = " & yr & " ORDER BY SeqNo", 6))
+        Assert.Equal("", Rows("SELECT * FROM SCANFORM", 1))
+    End Sub
+
+    <Fact>
+    Public Sub AStudentListWithAShortMatricNumberIsRefusedAndTheOldListStays()
+        MainDb.Execute("INSERT INTO STUDLIST (SSID, ClassType, Yr, StudIndexNo, StudName, SeqNo) VALUES (7,'N'," & yr & ",'A01234567','Ann',1)")
+        picked = SessionList("1|A123|Cat Ong|")
+        Assert.Equal("1,A01234567,Ann,", ImportIntoSession())
+        Assert.Equal({"Student List Exist. Do You Want To Replace ?", "Import Student List Failed Due To The Following" & vbCrLf & "Discrepancies Found In The Excel File" & vbCrLf & vbCrLf &
+                      "- Line 10 - Matric No. (A123) Is Incomplete 9 Characters" & vbCrLf}, shown)
+        Assert.Equal("A01234567,Ann", Rows("SELECT StudIndexNo, StudName FROM STUDLIST", 2))
+    End Sub
+
+    <Fact>
+    Public Sub StudentsPastedIntoAnEnhancedVirtualSessionJoinItsList()
+        MainDb.Execute("INSERT INTO TSESSION (Yr, SSID, VirtualClassName, ClassType, StudLevel) VALUES (" & yr & ",1,'MATH1','S','P5_TG')")
+        MainDb.Execute("INSERT INTO STUDLIST (Yr, SSID, StudLevel, StudClass, StudRegNo, StudName, SeqNo, ClassType) VALUES (" & yr & ",1,'P5_TG','5A','1','Ann',1,'S')")
+        MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, StudClass, StudNRIC, StudRegNo, StudIndexNo, StudName, ClassType) VALUES (" & yr & ",'P5','5B','S2','1','I2','Bob','C'), (" & yr & ",'P5','5B','S3','2','I3','Cat','C')")
+        Using list As New StudentListForm2, w = Answer(Sub(f)
+                                                           Click(f, "001-MATH1")
+                                                           P(f, "ReshuffleMenuItem").PerformClick()
+                                                           f.Close()
+                                                       End Sub)
+            list.Show()
+            For Each item As ListViewItem In list.ImportListView.Items
+                item.Selected = True
+            Next
+            list.PasteButton.PerformClick()
+        End Using
+        Assert.Equal({"Class assign successful for 2 of 2 selected student(s)."}, shown)
+        Assert.Equal("1,5A,1,Ann,1;1,,2,Bob,2;1,,3,Cat,3", Rows("SELECT SSID, StudClass, StudRegNo, StudName, SeqNo FROM STUDLIST WHERE ClassType = 'S' AND StudLevel = 'P5_TG' ORDER BY SeqNo", 5))
+    End Sub
 End Class

@@ -163,9 +163,9 @@ Public Class ReportTests
         Print("ExportStudScore")
         Dim lines = IO.File.ReadAllLines(Settings.DataFolder & "2093-931-Maths-Score.txt")
         Assert.Equal("2093-931-Maths-Score  (Include Absentee)", lines(0))
-        Assert.Equal({"S1;10", "S3;4"}, lines.Skip(1).Take(2).OrderBy(Function(l) l))
-        Assert.Equal({"S2;8", "S4;2"}, lines.Skip(3).Take(2).OrderBy(Function(l) l))
-        Assert.Equal("S5;ABS", lines(5))
+        Assert.Equal({"S1;10;G1", "S3;4;G1"}, lines.Skip(1).Take(2).OrderBy(Function(l) l))
+        Assert.Equal({"S2;8;G2", "S4;2;G2"}, lines.Skip(3).Take(2).OrderBy(Function(l) l))
+        Assert.Equal("S5;ABS;G1", lines(5))
     End Sub
 
     <Fact>

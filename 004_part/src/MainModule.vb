@@ -571,6 +571,9 @@ Module MainModule
                 Settings.StudNameIdx = ReadIni("MAIN", "StudNameIdx").Trim()
                 Settings.StudIdIdx = ReadIni("MAIN", "StudIdIdx").Trim()
                 Settings.StudClassIdx = ReadIni("MAIN", "StudClassIdx").Trim()
+                ' Students pasted into an enhanced virtual session come from a class's student list: by class, no subject group.
+                Settings.StudListBy = "Class"
+                Settings.SubjListBy = ""
                 ' The default of 1000 is written only when the key is missing; a non-numeric value
                 ' leaves 0.
                 Settings.StulstPageSize = CInt(Val(ReadIni("MAIN", "StulstPageSize").Trim()))

@@ -14,10 +14,12 @@ CREATE TABLE RPTCTRL (RptName TEXT COLLATE NOCASE, RptProcName TEXT COLLATE NOCA
 CREATE TABLE PMODULERPT (MODULEID TEXT COLLATE NOCASE, RPTPROCNAME TEXT COLLATE NOCASE);
 
 -- A Session module's ClassType is none of C, V, S: the code tests those (class, virtual, enhanced virtual) before the module type.
+-- The student list a session module imports (ImportForm): "Label: value" lines in column A from row 1 (the group in A5),
+-- then from row 10 S/No. in A, matric no. and name in B and C, the sub group in D.
 INSERT INTO PMODULECFG VALUES
-  ('1', 'Session', 'Session Module', 'Session', 1, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 1, 1),
+  ('1', 'Session', 'Session Module', 'Session', 1, 0, 'N', 'Yr', 'Templates', 0, 10, 'B|C', 1, 1, 'A5', 'D', 1, 1),
   ('2', 'Class', 'Class Module', 'Class', 1, 0, 'C', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 1, 1),
-  ('8', 'Session', 'Document Scanning Module', 'Session', 1, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 1, 1),
+  ('8', 'Session', 'Document Scanning Module', 'Session', 1, 0, 'N', 'Yr', 'Templates', 0, 10, 'B|C', 1, 1, 'A5', 'D', 1, 1),
   ('10', 'Session', 'Session Module 10', 'Session', 0, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 1),
   ('11', 'Session', 'Scaffolding Request Module', 'Session', 0, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 0),
   ('12', 'Session', 'Employee Examination Scanning Module', 'Session', 0, 0, 'N', 'Yr', 'Templates', 0, 1, NULL, 1, NULL, NULL, NULL, 0, 1);
