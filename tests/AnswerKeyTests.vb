@@ -35,8 +35,8 @@ Public Class AnswerKeyTests
     End Sub
 
     ' The program behind the licence check for a module, as Main sets it up, and its main window.
-    Private Function Start(pModule As String, Optional pYear As String = "2092") As MainForm
-        ProgramFixture.Start(pModule)
+    Private Function Start(pModule As String, Optional pYear As String = "2092", Optional pMaxQn As String = Nothing) As MainForm
+        ProgramFixture.Start(pModule, pMaxQn)
         Global.My.MyProject.Forms.MainForm = Nothing
         Main = Global.My.MyProject.Forms.MainForm
         Main.Show()
@@ -44,32 +44,10 @@ Public Class AnswerKeyTests
         Return Main
     End Function
 
-    Private Sub Open(path As String)
-        Dim nodes = Main.tvwMAIN.Nodes, found As TreeNode = Nothing
-        For Each name In path.Split("/"c)
-            found = nodes.Cast(Of TreeNode).First(Function(t) t.Text = name)
-            nodes = found.Nodes
-        Next
-        Main.tvwMAIN.SelectedNode = found
-    End Sub
-
     ' A sheet in the scanner's hopper whose record holds the answers after the first pStart columns.
     Private Shared Sub Sheet(name As String, pStart As Integer, answers As String)
         File.WriteAllText(Hopper & name & ".txt", Space(pStart) & answers)
     End Sub
-
-    ' The rows of a query, their columns (as many as its select list names) joined by spaces.
-    Private Shared Function Rows(sql As String) As String
-        Dim rs As New ADODB.Recordset, result As New List(Of String)
-        Dim columns = Mid(sql, 8, InStr(sql, " FROM") - 8).Split(","c).Length
-        RunQuery(rs, sql)
-        Do Until rs.EOF
-            result.Add(String.Join(" ", Enumerable.Range(0, columns).Select(Function(i) CStr(rs.Fields(i).Value & ""))))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return String.Join(";", result)
-    End Function
 
     ' Runs a toolbar button or drop-down menu item of the main window; each form it shows is answered
     ' as given, message boxes with Reply and the scanned key's error form with Close (their text kept).
@@ -152,7 +130,7 @@ Public Class AnswerKeyTests
     Public Sub ScannedSessionKeyAndItsWeightageAreSavedAndReadBack()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (921,2092,'N','921-Physics')")
         Start("1")
-        Open("SESSION/921-Physics")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "SESSION/921-Physics")
         Sheet("key", 51, "ABCDA")
         Click("mnuSESSANSKEY", Sub(f)
                                    Dim k = CType(f, ScanAnsKeyForm)
@@ -186,7 +164,7 @@ Public Class AnswerKeyTests
         ' With another session's key stored, closing asks before saving the changes (answered No).
         MainDb.Execute("INSERT INTO ANSWERKEY (SSID,ClassType,Yr,QuestionNo,Answer) VALUES (928,'N',2092,1,'A')")
         Start("1")
-        Open("SESSION/922-Physics")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "SESSION/922-Physics")
         Sheet("a", 51, "AB DA")
         Sheet("b", 51, "ABCDA")
         Reply = "No"
@@ -210,7 +188,7 @@ Public Class AnswerKeyTests
     Public Sub LevelKeyIsSavedForEachCheckedClassAndReadBack()
         MainDb.Execute("INSERT INTO STUDCLASS VALUES (2092,'8','A','C'), (2092,'8','B','C')")
         Start("2")
-        Open("Level 8")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level 8")
         Sheet("key", 70, "ABCD")
         Click("AnswerKey", Sub(f)
                                Dim k = CType(f, AnswerKeyForm)
@@ -223,7 +201,7 @@ Public Class AnswerKeyTests
         Assert.Equal("A 1 1;B 1 1", Rows("SELECT StudClass, Subject, Test FROM TSESSION WHERE Yr = 2092 ORDER BY StudClass"))
         Dim ssid = Rows("SELECT SSID FROM TSESSION WHERE Yr = 2092 AND StudClass = 'B'")
         Main.cboYEAR.SelectedItem = Nothing : Main.cboYEAR.SelectedItem = "2092"
-        Open($"Level 8/Class-B/{CInt(ssid):000}-Subject 1-Test 1")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, $"Level 8/Class-B/{CInt(ssid):000}-Subject 1-Test 1")
         Assert.Equal((4, "ABCD"), (CInt(Questions.Pages), String.Concat(Questions.LabelList.Skip(1).Take(4))))
     End Sub
 
@@ -232,14 +210,14 @@ Public Class AnswerKeyTests
         MainDb.Execute("INSERT INTO STUDCLASS VALUES (2092,'8','A','C'), (2092,'8','B','C')")
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,StudClass,Subject,Test) VALUES (926,2092,'C','8','B','1','1')")
         Start("2")
-        For Each node In {"Level 8/Class-B", "Level 8/Class-A"}
-            Open(node)
+        For Each place In {"Level 8/Class-B", "Level 8/Class-A"}
+            Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, place)
             Sheet("a", 70, "AB D")
             Click("AnswerKey", Sub(f)
                                    Dim k = CType(f, AnswerKeyForm)
                                    Pick(k.SubjectComboBox, "001 - Subject 1") : Pick(k.TestComboBox, "001 - Test 1")
                                    k.ScanButton.PerformClick()
-                                   If node.EndsWith("A") Then
+                                   If place.EndsWith("A") Then
                                        k.OptionCheck.Checked = True
                                        Sheet("a", 70, "AB D")
                                        k.ScanButton.PerformClick()
@@ -259,7 +237,7 @@ Public Class AnswerKeyTests
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,VirtualClassName) VALUES (923,2092,'S','8','EV')")
         MainDb.Execute("INSERT INTO STUDLIST (Yr,SSID,ClassType,StudLevel,StudClass) VALUES (2092,923,'S','8','A'), (2092,923,'S','8','B')")
         Start("2")
-        Open("Enhanced Virtual/Level 8/923-EV")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Enhanced Virtual/Level 8/923-EV")
         Sheet("key", 70, "ABC")
         Click("AnswerKey", Sub(f)
                                Dim k = CType(f, AnswerKeyForm4)
@@ -275,7 +253,7 @@ Public Class AnswerKeyTests
     Public Sub Module10KeyIsSavedAsScannedWithItsPassMark()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName,Description,RunNo,ExamDate,PassMark) VALUES (924,2092,'N','924-Lab','Lab','1','1/1/2092',0)")
         Start("10")
-        Open("SESSION/924-Lab")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "SESSION/924-Lab")
         Sheet("key", 57, "ABC")
         Dim label = ""
         Click("AnswerKey", Sub(f)
@@ -292,10 +270,30 @@ Public Class AnswerKeyTests
     End Sub
 
     <Fact>
+    Public Sub Module12KeyIsSavedForTheSelectedCourseAndItsPaper()
+        MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = 929")
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,CourseType,CourseTitle,CourseDate,Examiner,PaperNo) VALUES (929,2092,'N','B','Welding','01-01-2092','',0)")
+        Start("12", pMaxQn:="200")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Basic/929-Welding-01-01-2092")
+        File.WriteAllText(Hopper & "key.txt", Space(40) & "1" & Space(30) & "ABC")
+        Click("AnswerKey", Sub(f)
+                               Dim k = CType(f, AnswerKeyForm3)
+                               Pick(k.PaperCombo, "Paper 2")
+                               k.ScanButton.PerformClick()
+                               File.WriteAllText(Hopper & "key.txt", Space(40) & "2" & Space(30) & "ABC")
+                               k.ScanButton.PerformClick()
+                               k.CloseButton.PerformClick()
+                           End Sub)
+        Assert.Contains("- Paper Number (1) Not Tally With Selection", Said.Single())
+        Assert.Equal("1 A;2 B;3 C", Rows("SELECT QuestionNo, Answer FROM ANSWERKEY WHERE SSID = 929 ORDER BY QuestionNo"))
+        Assert.Equal("2", Rows("SELECT PaperNo FROM TSESSION WHERE SSID = 929"))
+    End Sub
+
+    <Fact>
     Public Sub Paper2SchemeGivesTheScannedKeyItsSectionsAndWeightage()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (925,2092,'N','925-Science')")
         Start("1")
-        Open("SESSION/925-Science")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "SESSION/925-Science")
         Click("mnuSchemeSectPaper2", Sub(f)
                                          CType(f, AnswerKeySectionForm2).DefaultButton.PerformClick()
                                          CType(f, AnswerKeySectionForm2).OkButton.PerformClick()
@@ -329,7 +327,7 @@ Public Class AnswerKeyTests
             MainDb.Execute($"INSERT INTO ANSWERKEY (SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore) VALUES (927,'C',2092,'8','A',{q},'A',1,0,0,0)")
         Next
         Start("2")
-        Open("Level 8/Class-A/927-Subject 1-Test 1")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level 8/Class-A/927-Subject 1-Test 1")
         Click("AnswerKey", Sub(f)
                                If TypeOf f Is AnswerKeySectionForm Then
                                    Dim s = CType(f, AnswerKeySectionForm)

@@ -79,17 +79,6 @@ Public Class ExportTests
                      End Sub)
     End Function
 
-    Private Shared Function Rows(sql As String) As String
-        Dim rs As New ADODB.Recordset, result As New List(Of String)
-        RunQuery(rs, sql)
-        Do Until rs.EOF
-            result.Add(CStr(rs.Fields(0).Value & ""))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return String.Join(";", result)
-    End Function
-
     Private Shared Function Cells(file As String, sheet As String, ParamArray addresses() As String) As String
         Using wb As New XLWorkbook(file)
             Return String.Join("|", addresses.Select(Function(a) wb.Worksheet(sheet).Cell(a).GetFormattedString()))

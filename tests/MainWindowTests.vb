@@ -48,17 +48,6 @@ Public Class MainWindowTests
         Next
     End Sub
 
-    Private Shared Function Rows(sql As String) As String
-        Dim rs As New ADODB.Recordset, result As New List(Of String)
-        RunQuery(rs, sql)
-        Do Until rs.EOF
-            result.Add(CStr(rs.Fields(0).Value & ""))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return String.Join(";", result)
-    End Function
-
     ' The program behind the licence check for a module, as Main sets it up, and its main window.
     Private Function Start(Optional pModule As String = "2", Optional pMaxQn As String = "60") As MainForm
         ProgramFixture.Start(pModule, pMaxQn)
@@ -69,17 +58,8 @@ Public Class MainWindowTests
         Return Main
     End Function
 
-    Private Function Node(path As String) As TreeNode
-        Dim nodes = Main.tvwMAIN.Nodes, found As TreeNode = Nothing
-        For Each name As String In path.Split("/"c)
-            found = nodes.Cast(Of TreeNode).First(Function(t) t.Text = name)
-            nodes = found.Nodes
-        Next
-        Return found
-    End Function
-
     Private Sub Open(path As String)
-        Main.tvwMAIN.SelectedNode = Node(path)
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, path)
     End Sub
 
     ' Answers each message box with the button named and keeps its text.
@@ -96,8 +76,8 @@ Public Class MainWindowTests
     Public Sub BrowseShowsTheTreeAndTheScoredFormsOfASession()
         Start()
         Assert.Contains("2090", Main.cboYEAR.Items.Cast(Of String))
-        Assert.Equal({"Class-A", "Class-B"}, Node("Level 1").Nodes.Cast(Of TreeNode).Select(Function(t) t.Text))
-        Assert.Equal("903-Mix", Node("Virtual").Nodes(0).Text)
+        Assert.Equal({"Class-A", "Class-B"}, Node(Main.tvwMAIN, "Level 1").Nodes.Cast(Of TreeNode).Select(Function(t) t.Text))
+        Assert.Equal("903-Mix", Node(Main.tvwMAIN, "Virtual").Nodes(0).Text)
         Open("Level 1/Class-A/901-Maths-Final")
         Assert.Equal({"101 4 100.00 A B C -", "102 2 50.00 A B D -"},
                      Main.lvwMAIN.Items.Cast(Of ListViewItem).Select(Function(i) String.Join(" ", Enumerable.Range(3, 8).Where(Function(c) c <> 4).Select(Function(c) i.SubItems(c).Text))))
@@ -140,7 +120,7 @@ Public Class MainWindowTests
         Main.RowComboBox.SelectedItem = "92 - Art"
         Main.OkButton.PerformClick()
         Assert.Equal("Art | ALL", Main.lblFILTER.Text)
-        Assert.Equal({"904-Art-Final"}, Node("Level 1/Class-A").Nodes.Cast(Of TreeNode).Select(Function(t) t.Text))
+        Assert.Equal({"904-Art-Final"}, Node(Main.tvwMAIN, "Level 1/Class-A").Nodes.Cast(Of TreeNode).Select(Function(t) t.Text))
     End Sub
 
     ' The colour scheme kept in the settings colours the tree, with black text on a light colour and

@@ -39,12 +39,7 @@ Public Class ReportTests
         Main = Global.My.MyProject.Forms.MainForm
         Main.Show()
         Main.cboYEAR.SelectedItem = "2093"
-        Dim nodes = Main.tvwMAIN.Nodes, found As TreeNode = Nothing
-        For Each name In path.Split("/"c)
-            found = nodes.Cast(Of TreeNode).First(Function(t) t.Text = name)
-            nodes = found.Nodes
-        Next
-        Main.tvwMAIN.SelectedNode = found
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, path)
     End Sub
 
     ' Students are numbered by register number in the class module and by index number elsewhere.
@@ -143,7 +138,6 @@ Public Class ReportTests
     <Fact>
     Public Sub ReportMenuPrintsTheSessionReportsPerGroup()
         Start("1", "SESSION/931-Maths")
-        Settings.SubGroupCellColumn = "E"   ' the module's students come with a sub-group
         Print("PrintSummWGrpReport", "ExportStudScore")
         Assert.Equal({"Summary Report Generated.", "Student Score Export Completed."}, said)
         ' Correct answers, score, percent; a blank answer is not correct; absentees follow.

@@ -1,4 +1,5 @@
 Imports System.Collections.Generic
+Imports System.Linq
 Imports System.Reflection
 Imports System.Windows.Forms
 
@@ -18,6 +19,29 @@ Public Module Ui
                            End Sub
         t.Start()
         Return t
+    End Function
+
+    ' The rows of a query, their columns (as many as its select list names) joined by spaces.
+    Public Function Rows(sql As String) As String
+        Dim rs As New ADODB.Recordset, result As New List(Of String)
+        Dim columns = Mid(sql, 8, InStr(sql, " FROM") - 8).Split(","c).Length
+        RunQuery(rs, sql)
+        Do Until rs.EOF
+            result.Add(String.Join(" ", Enumerable.Range(0, columns).Select(Function(i) CStr(rs.Fields(i).Value & ""))))
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        Return String.Join(";", result)
+    End Function
+
+    ' The tree node at a path of node texts ("Level 1/Class-A").
+    Public Function Node(tree As TreeView, path As String) As TreeNode
+        Dim nodes = tree.Nodes, found As TreeNode = Nothing
+        For Each name In path.Split("/"c)
+            found = nodes.Cast(Of TreeNode).First(Function(t) t.Text = name)
+            nodes = found.Nodes
+        Next
+        Return found
     End Function
 
     ' A form's Friend control, by name.

@@ -621,7 +621,8 @@ Partial Public Class MainForm
                     ' hold no session and leave the list as it is.
                     ClassInfo.Flag = e.Node.ImageIndex
                     If e.Node.Parent IsNot Nothing Then
-                        ClassInfo.Total = Val(Strings.Left(e.Node.Text, 3))
+                        ClassInfo.Size = Val(Strings.Left(e.Node.Text, 3))
+                        ClassInfo.Total = ClassInfo.Size
                         ClassInfo.Reference = Strings.Left(e.Node.Parent.Text, 1)
                         PrintEngineInstance.GetSSProperties()
                         PrintEngineInstance.dBAssignAnsKey()
