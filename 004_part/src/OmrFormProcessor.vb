@@ -750,7 +750,7 @@ Public Class OmrFormProcessor
 
         Try
             If pFNAME.Trim <> "" Then
-                strImageFName = Format(ClassInfo.Size, "000") & Format(Val(pFORMNO), "00000000") & Right(pFNAME, 2)
+                strImageFName = Format(ClassInfo.Total, "000") & Format(Val(pFORMNO), "00000000") & Right(pFNAME, 2)
                 ' MoveTo throws when the target already exists. The catch then makes the function
                 ' return Nothing. A blank pFNAME returns an empty string without touching the
                 ' disk.
@@ -794,7 +794,7 @@ Public Class OmrFormProcessor
                         Next iFileCnt
                         sSQL = "INSERT INTO SCANDATA " & _
                             "(SSID,EmployeeNo,ForeignNo,FormNo,Responses,FormPg1,FormPg2,DateScanned) VALUES (" & _
-                            Val(ClassInfo.Size) & ",'" & _
+                            Val(ClassInfo.Total) & ",'" & _
                             SqlText(lvwData(iRowIdx).Text) & "','" & _
                             SqlText(lvwData(iRowIdx).SubItems(1).Text) & "'," & _
                             Val(lvwData(iRowIdx).SubItems(3).Text) & ",'" & _
@@ -1826,11 +1826,11 @@ Public Class OmrFormProcessor
                     strMsg_Proj &= "- Project No. has Multiple Shading. ~(" & pRsp.Trim & ")" & vbNewLine
                 End If
                 If strMsg_Proj = "" Then
-                    If pRsp.Trim <> ClassInfo.ProjectCode Then
+                    If pRsp.Trim <> ClassInfo.ClassSuffix Then
                         strMsg_Proj &= "- Project No. Shaded (" & pRsp.Trim & ") Not Tally With The Selection." & vbNewLine
                     End If
                 End If
-            ElseIf Mid(ClassInfo.ProjectCode, 1, 1) <> "O" Then
+            ElseIf Mid(ClassInfo.ClassSuffix, 1, 1) <> "O" Then
                 strMsg_Proj &= "- Project No. Shaded (" & pRsp.Trim & ") Not Tally With The Selection." & vbNewLine
             End If
         End If

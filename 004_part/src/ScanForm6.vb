@@ -288,7 +288,7 @@ Public Class ScanForm6
         If MainModule.ExamDetails.Subtitle = "" Then
 
             '*** Assign OMR Data To Registered Array Record
-            clsDOC.AssigOMRFormPage(oDOC.DataRecordInNCSFormat)
+            clsDOC.AssigOMRFormPageSTA(oDOC.DataRecordInNCSFormat)
 
 
             '***** Insert Scanned Image Path To Data Grid *****
@@ -371,7 +371,7 @@ Public Class ScanForm6
                             ' Only names of 10 characters or fewer are renamed, using the Form No.
                             ' column.
                             If .Item(r).SubItems(fNum + 203).Text.Trim.Length <= 10 Then
-                                fName = clsDOC.RenameImageFName(.Item(r).SubItems(fNum + 203).Text, .Item(r).SubItems(3).Text).Trim()
+                                fName = clsDOC.RenameImageFNameSTA(.Item(r).SubItems(fNum + 203).Text, .Item(r).SubItems(3).Text).Trim()
                                 If File.Exists(MainModule.Settings.ImagePath & fName & ".jpg") = True Then
                                     ' Copy with overwrite then delete acts as a move; the grid
                                     ' keeps the old name when the source file is missing.

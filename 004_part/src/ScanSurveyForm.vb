@@ -283,9 +283,9 @@ Public Class ScanSurveyForm
             .InitOMRBuffer()
             .AssignOMRBufferSurvey(ScanEventArgs.Document.DataRecordInNCSFormat(), 40)
 
-            ExamDetails.PrintText = .ValidateDoc(Me)
+            ExamDetails.Subtitle = .ValidateDoc(Me)
 
-            If (ExamDetails.PrintText = "") Then
+            If (ExamDetails.Subtitle = "") Then
 
                 ' Only accepted sheets advance the serial, e.g. "000041" becomes "000042".
                 ' Rejected sheets never use up a number. OnDocComplete then reads this label as
@@ -317,9 +317,9 @@ Public Class ScanSurveyForm
 
         OBJREC.AssigOMRFormPage(oDOC.DataRecordInNCSFormat())
 
-        ' This relies on PrintText having been set by XPrint for the same document. An empty value
+        ' This relies on Subtitle having been set by XPrint for the same document. An empty value
         ' means the sheet passed validation.
-        If (ExamDetails.PrintText = "") Then
+        If (ExamDetails.Subtitle = "") Then
 
             With ScanListView.Items
                 .Add(LastSerialLabel.Text)
