@@ -93,19 +93,6 @@ Public Class ModuleScanTests
         If Failure IsNot Nothing Then Throw Failure
     End Sub
 
-    ' The rows of a query, their columns (as many as its select list names) joined by spaces.
-    Private Shared Function Rows(sql As String) As String
-        Dim rs As New ADODB.Recordset, result As New List(Of String)
-        Dim columns = Mid(sql, 8, InStr(sql, " FROM") - 8).Split(","c).Length
-        RunQuery(rs, sql)
-        Do Until rs.EOF
-            result.Add(String.Join(" ", Enumerable.Range(0, columns).Select(Function(i) CStr(rs.Fields(i).Value & ""))))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return String.Join(";", result)
-    End Function
-
     ' A session's answer key, one mark a question.
     Private Shared Sub Key(ssid As Integer, answers As String)
         For q = 1 To answers.Length
@@ -145,6 +132,7 @@ Public Class ModuleScanTests
                       "Form No.: 0000042" & vbCrLf & "( Form No.: 00000042 ) Exist In Current Session. " & vbCrLf}, Said)
         Assert.Equal("1 00000042 B1234|01-Jan-2093|A|B|C|New|New|A|B|C|D|02-Jan-2093|12|34|A|B|C|56|78|03-Jan-2093",
                      Rows("SELECT SNo, FormNo, Responses FROM SCANDATA WHERE SSID = 931"))
+        Assert.Equal(1, Main.lvwMAIN.Items.Count)
     End Sub
 
     ' Module 12: paper no. at 41, employee no. 42-49, foreign no. 50-61, form no. 62-71, answers from 72.
@@ -241,7 +229,7 @@ Public Class ModuleScanTests
     <Fact>
     Public Sub ASavedFormNumberIsRefusedAndTheSerialGoesOn()
         Dim answers = Requests()
-        MainDb.Execute("INSERT INTO SCANDATA (SSID,Yr,SNo,FormNo) VALUES (931,2093,7,'00000042')")
+        MainDb.Execute("INSERT INTO SCANDATA (SSID,Yr,SNo,FormNo,DateScanned) VALUES (931,2093,7,'00000042',#12/01/2093 09:00:00#)")
         Sheet("0001", Space(40) & "00000042  " & answers)
         Sheet("0002", Space(40) & "00000044  " & answers)
         Start("11", "SESSION/931", "20")

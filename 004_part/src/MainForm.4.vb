@@ -777,7 +777,7 @@ Partial Public Class MainForm
                     mnuFORMSCANSTA_Click(sender, e)
                 ElseIf ClassInfo.Size > 0 Then
                     ShowFormModal(ModuleScanForm())
-                    Call LoadLVData()
+                    If Settings.ModuleCode.Trim = "11" Then Call LoadLVDataSCAF() Else Call LoadLVData()
                 End If
             Case "Report"
                 Select Case Settings.ModuleCode.Trim

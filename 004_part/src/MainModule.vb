@@ -1841,7 +1841,6 @@ Module MainModule
         Public ExamCode As String
         Public PaperCode As String
         Public Subject As String
-        Public ProjectCode As String
         Public VersionString As String
         Public COURSE_LOCN As String
         Public COURSE_TMETABLE As String
