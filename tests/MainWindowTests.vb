@@ -107,6 +107,10 @@ Public Class MainWindowTests
     <Fact>
     Public Sub DisplayOptionsShowNamesMarkAllAndFilterBySubject()
         Start()
+        Open("Level 1")
+        Main.HelpShowCheck.Checked = True
+        Assert.Equal((True, False), (Main.NotesTextBox.Visible, Main.lvwMAIN.Visible))
+        Main.HelpShowCheck.Checked = False
         Open("Level 1/Class-A/901-Maths-Final")
         Main.ShowStudentNameCheck.Checked = True
         Assert.Equal(250, Main.lvwMAIN.Columns(0).Width)

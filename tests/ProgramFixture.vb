@@ -14,6 +14,7 @@ Public Class ProgramFixture
             File.Copy(Path.Combine(source, name), Folder & name, True)
         Next
         FileIO.FileSystem.CopyDirectory(Path.Combine(source, "Templates"), Folder & "Templates", True)
+        FileIO.FileSystem.CopyDirectory(Path.Combine(source, "Icon"), Folder & "Icon", True)
         Assert.True(Initialise())
         Assert.True(LoadModuleConfig(Settings.ModuleCode))
         LoggedIn()

@@ -395,6 +395,7 @@ Module MainModule
                         Directory.CreateDirectory(.DataFolder)
                     End If
                     WriteIni("MAIN", "DataPath", .DataFolder)
+                    .IconPath = Path.Combine(Application.StartupPath, "Icon") & Path.DirectorySeparatorChar
                 Catch ex As Exception
                     MessageBox.Show("Application paths creation Error. Please check With system administrator.", "Runtime Errors", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     LogMessage("-@- MB:mm:I: App paths creation Error.", ex, True)
