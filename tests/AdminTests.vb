@@ -24,7 +24,7 @@ Public Class AdminTests
     ' dialog (kept as "Color") with the colour it opened with.
     Private Shared Sub Answer(f As Form, said As List(Of String))
         If f.GetType().Name = "MessageBoxForm" Then
-            said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            said.Add(MessageText(f))
             CType(f.AcceptButton, Button).PerformClick()
         ElseIf f.Text = "Color" Then
             said.Add(f.Text)

@@ -1,6 +1,5 @@
 Imports System.Collections.Generic
 Imports System.Linq
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ' J24-J27: exam sessions, answer keys, their weightage, schemes and sections, through the main window
@@ -10,7 +9,7 @@ Imports System.Windows.Forms
 Public Class AnswerKeyTests
     Implements IDisposable
 
-    Private Shared ReadOnly Hopper As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sheets") & "/"
+    Private Shared ReadOnly Hopper As String = ProgramFixture.Hopper
     Private ReadOnly Ini As String = File.ReadAllText(Settings.IniPath)
     Private ReadOnly Said As New List(Of String)
     Private Reply As String = "OK"
@@ -37,9 +36,7 @@ Public Class AnswerKeyTests
     ' The program behind the licence check for a module, as Main sets it up, and its main window.
     Private Function Start(pModule As String, Optional pYear As String = "2092", Optional pMaxQn As String = Nothing) As MainForm
         ProgramFixture.Start(pModule, pMaxQn)
-        Global.My.MyProject.Forms.MainForm = Nothing
-        Main = Global.My.MyProject.Forms.MainForm
-        Main.Show()
+        Main = ProgramFixture.MainWindow()
         If Main.cboYEAR.Items.Contains(pYear) Then Main.cboYEAR.SelectedItem = pYear
         Return Main
     End Function
@@ -55,7 +52,7 @@ Public Class AnswerKeyTests
         Using Watch(Sub(f)
                         Try
                             If f.GetType().Name = "MessageBoxForm" Then
-                                Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                Said.Add(MessageText(f))
                                 f.Controls.OfType(Of Button).First(Function(b) {Reply, "OK"}.Contains(b.Text.Replace("&", ""))).PerformClick()
                             ElseIf TypeOf f Is ScanErrorForm2 Then
                                 Said.Add(CType(f, ScanErrorForm2).MessageBox.Text)
@@ -70,7 +67,7 @@ Public Class AnswerKeyTests
                     End Sub)
             Dim button = Main.tbrMAIN.Buttons.Cast(Of ToolBarButton).FirstOrDefault(Function(b) b.Name = name)
             If button IsNot Nothing Then
-                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.tbrMAIN, {New ToolBarButtonClickEventArgs(button)})
+                ClickToolbar(Main, name)
             Else
                 Main.tbrMAIN.Buttons.Cast(Of ToolBarButton).Where(Function(b) b.DropDownMenu IsNot Nothing).SelectMany(Function(b) b.DropDownMenu.MenuItems.Cast(Of MenuItem)).First(Function(m) m.Name = name).PerformClick()
             End If

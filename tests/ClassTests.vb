@@ -31,7 +31,7 @@ Public Class ClassTests
     ' Answers a message box with Yes (or OK), recording its text, and the file dialog with the picked file.
     Private Function Reply(f As Form) As Boolean
         If f.GetType().Name = "MessageBoxForm" Then
-            shown.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            shown.Add(MessageText(f))
             Dim buttons = f.Controls.OfType(Of Button)()
             Dim button = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), buttons.First())
             button.PerformClick()
@@ -247,8 +247,7 @@ Public Class ClassTests
                                  End If
                                  f.Close()
                              End Sub)
-                Dim toolbar = CType(P(main, "tbrMAIN"), ToolBar)
-                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(toolbar, {New ToolBarButtonClickEventArgs(toolbar.Buttons("ClassMgmt"))})
+                ClickToolbar(main, "ClassMgmt")
             End Using
         Finally
             main.Close()
@@ -379,10 +378,8 @@ Public Class ClassTests
         Dim saved = ReadIni("MAIN", "Module"), listed = ""
         MainDb.Execute("INSERT INTO TSESSION (SSID, Yr, ClassType, SessionName, AcademicYr) VALUES (7," & yr & ",'N','Maths','" & yr & "')")
         ProgramFixture.Start("1")
-        Global.My.MyProject.Forms.MainForm = Nothing
-        Dim main = Global.My.MyProject.Forms.MainForm
+        Dim main = ProgramFixture.MainWindow()
         Try
-            main.Show()
             main.cboYEAR.SelectedItem = yr
             main.tvwMAIN.SelectedNode = main.tvwMAIN.Nodes(0).Nodes(0)
             Using w = Answer(Sub(f)
@@ -390,7 +387,7 @@ Public Class ClassTests
                                  listed = String.Join(";", CType(P(f, "StudentListView"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) String.Join(",", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))))
                                  f.Close()
                              End Sub)
-                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.tbrMAIN, {New ToolBarButtonClickEventArgs(main.tbrMAIN.Buttons("StudentList"))})
+                ClickToolbar(main, "StudentList")
             End Using
         Finally
             main.Close()

@@ -31,10 +31,7 @@ Public Class ExportTests
 
     Private Shared Function Start(pModule As String, Optional pMaxQn As String = "60") As MainForm
         ProgramFixture.Start(pModule, pMaxQn)
-        Global.My.MyProject.Forms.MainForm = Nothing
-        Dim m = Global.My.MyProject.Forms.MainForm
-        m.Show()
-        Return m
+        Return ProgramFixture.MainWindow()
     End Function
 
     Private Shared Sub Run(o As Object, name As String, ParamArray args() As Object)
@@ -58,7 +55,7 @@ Public Class ExportTests
     ' Message boxes (their text kept), the folder and file dialogs and the import's replace question.
     Private Function Reply(f As Form) As Boolean
         If f.GetType().Name = "MessageBoxForm" Then
-            shown.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            shown.Add(MessageText(f))
             Press(f, If(f.Controls.OfType(Of Button).Any(Function(b) b.Text = "Yes"), "Yes", f.Controls.OfType(Of Button).First().Text))
         ElseIf f.Text = "Browse For Folder" Then
             Press(f, "OK")
@@ -148,7 +145,7 @@ Public Class ExportTests
                          CType(Part(f, "ReportCheckedList"), CheckedListBox).SetItemChecked(0, True)
                          Press(f, "Generate") : Press(f, "Close")
                      End Sub)
-            Run(m, "tbrMAIN_ButtonClick", m.tbrMAIN, New ToolBarButtonClickEventArgs(m.tbrMAIN.Buttons("Report")))
+            ClickToolbar(m, "Report")
         End Using
 
         Assert.Equal({"Report Generated."}, shown)
@@ -171,7 +168,7 @@ Public Class ExportTests
         Using Answer(Sub(f)
                          Press(f, "Generate") : f.Close()
                      End Sub)
-            Run(m, "tbrMAIN_ButtonClick", m.tbrMAIN, New ToolBarButtonClickEventArgs(m.tbrMAIN.Buttons("Report")))
+            ClickToolbar(m, "Report")
         End Using
 
         Assert.Equal({"Seleted Report Generated Successfully."}, shown)
@@ -193,7 +190,7 @@ Public Class ExportTests
                          Next
                          f.Close()
                      End Sub)
-            Run(m, "tbrMAIN_ButtonClick", m.tbrMAIN, New ToolBarButtonClickEventArgs(m.tbrMAIN.Buttons("Report")))
+            ClickToolbar(m, "Report")
         End Using
 
         ' Completed 10 Nov: in November's range; none completed in January.
@@ -235,7 +232,7 @@ Public Class ExportTests
                              f.Close()
                          End If
                      End Sub)
-            Run(m, "tbrMAIN_ButtonClick", m.tbrMAIN, New ToolBarButtonClickEventArgs(m.tbrMAIN.Buttons("Report")))
+            ClickToolbar(m, "Report")
         End Using
 
         ' Right answers as they are, wrong ones "answer(key)X", blank "[]"; the merge paper after this one.

@@ -1,7 +1,6 @@
 Imports System.Collections.Generic
 Imports System.Drawing
 Imports System.Linq
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ' J14-J18, the main window: browse, display options, copy / paste / delete, page images, user guide.
@@ -51,9 +50,7 @@ Public Class MainWindowTests
     ' The program behind the licence check for a module, as Main sets it up, and its main window.
     Private Function Start(Optional pModule As String = "2", Optional pMaxQn As String = "60") As MainForm
         ProgramFixture.Start(pModule, pMaxQn)
-        Global.My.MyProject.Forms.MainForm = Nothing
-        Main = Global.My.MyProject.Forms.MainForm
-        Main.Show()
+        Main = ProgramFixture.MainWindow()
         If Main.cboYEAR.Enabled Then Main.cboYEAR.SelectedItem = "2090"
         Return Main
     End Function
@@ -66,7 +63,7 @@ Public Class MainWindowTests
     Private Function Answer(button As String) As Timer
         Return Watch(Sub(f)
                          If f.GetType().Name = "MessageBoxForm" Then
-                             Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                             Said.Add(MessageText(f))
                              f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
                          End If
                      End Sub)

@@ -1,6 +1,5 @@
 Imports System.Collections.Generic
 Imports System.Linq
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ' J29, the module scans: <Form Scan> in the main window opens the scan form of the module and session
@@ -11,7 +10,7 @@ Imports System.Windows.Forms
 Public Class ModuleScanTests
     Implements IDisposable
 
-    Private Shared ReadOnly Hopper As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sheets") & "/"
+    Private Shared ReadOnly Hopper As String = ProgramFixture.Hopper
     Private ReadOnly Ini As String = File.ReadAllText(Settings.IniPath)
     Private ReadOnly Said As New List(Of String)
     Private Failure As Exception
@@ -39,9 +38,7 @@ Public Class ModuleScanTests
     Private Sub Start(pModule As String, pNode As String, Optional pMaxQn As String = Nothing)
         WriteIni("SCANNER", "TransportPrinter", "1")
         ProgramFixture.Start(pModule, pMaxQn)
-        Global.My.MyProject.Forms.MainForm = Nothing
-        Main = Global.My.MyProject.Forms.MainForm
-        Main.Show()
+        Main = ProgramFixture.MainWindow()
         If Main.cboYEAR.Items.Contains("2093") Then Main.cboYEAR.SelectedItem = "2093"
         Dim nodes = Main.tvwMAIN.Nodes, found As TreeNode = Nothing
         For Each name In pNode.Split("/"c)
@@ -68,7 +65,7 @@ Public Class ModuleScanTests
                         Try
                             Select Case True
                                 Case f.GetType().Name = "MessageBoxForm"
-                                    Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                    Said.Add(MessageText(f))
                                     f.Controls.OfType(Of Button).First(Function(b) {"OK", "Yes"}.Contains(b.Text.Replace("&", ""))).PerformClick()
                                 Case TypeOf f Is ScanErrorForm
                                     Said.Add(CType(f, ScanErrorForm).MessageBox.Text)
@@ -87,8 +84,7 @@ Public Class ModuleScanTests
                             f.Dispose()
                         End Try
                     End Sub)
-            GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.tbrMAIN,
-                {New ToolBarButtonClickEventArgs(Main.tbrMAIN.Buttons.Cast(Of ToolBarButton).First(Function(b) b.Name = "FormScan"))})
+            ClickToolbar(Main, "FormScan")
         End Using
         If Failure IsNot Nothing Then Throw Failure
     End Sub

@@ -7,6 +7,8 @@ Imports System.Windows.Forms
 ' the tests are copied there first.
 Public Class ProgramFixture
     Public Shared ReadOnly Folder As String = Application.StartupPath & "/"
+    ' The scanner stand-in's hopper: the sheets it feeds.
+    Public Shared ReadOnly Hopper As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sheets") & "/"
 
     Public Sub New()
         Dim source = AppDomain.CurrentDomain.BaseDirectory
@@ -29,6 +31,14 @@ Public Class ProgramFixture
         Assert.True(LoadModuleConfig(pModule))
         LoggedIn()
     End Sub
+
+    ' A new main window, shown.
+    Public Shared Function MainWindow() As MainForm
+        Global.My.MyProject.Forms.MainForm = Nothing
+        Dim m = Global.My.MyProject.Forms.MainForm
+        m.Show()
+        Return m
+    End Function
 
     ' What Main sets up once the licence check and the log-in have passed, before the main window opens.
     Public Shared Sub LoggedIn()

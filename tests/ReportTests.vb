@@ -1,6 +1,5 @@
 Imports System.Collections.Generic
 Imports System.Linq
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports ClosedXML.Excel
 
@@ -35,9 +34,7 @@ Public Class ReportTests
     Private Sub Start(pModule As String, path As String)
         ProgramFixture.Start(pModule)
         Sessions(ClassInfo.ClassType)
-        Global.My.MyProject.Forms.MainForm = Nothing
-        Main = Global.My.MyProject.Forms.MainForm
-        Main.Show()
+        Main = ProgramFixture.MainWindow()
         Main.cboYEAR.SelectedItem = "2093"
         Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, path)
     End Sub
@@ -86,7 +83,7 @@ Public Class ReportTests
                 .GenerateButton.PerformClick()
             End With
         ElseIf f.GetType().Name = "MessageBoxForm" Then
-            said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            said.Add(MessageText(f))
             f.Close()
         ElseIf f.Name = "frmMerge" Then
             DirectCast(Part(f, "btnOK"), Button).PerformClick()
@@ -101,7 +98,7 @@ Public Class ReportTests
     End Sub
 
     Private Sub ClickReport()
-        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.tbrMAIN, {New ToolBarButtonClickEventArgs(Main.tbrMAIN.Buttons("Report"))})
+        ClickToolbar(Main, "Report")
     End Sub
 
     Private Shared Function Cells(file As String, Optional sheet As Integer = 1) As List(Of String)

@@ -1,6 +1,5 @@
 Imports System.Collections.Generic
 Imports System.Linq
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ' J28-J32, scanning: <Form Scan> in the main window opens the scan form of the module and scanner model;
@@ -11,7 +10,7 @@ Imports System.Windows.Forms
 Public Class ScanTests
     Implements IDisposable
 
-    Private Shared ReadOnly Hopper As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sheets") & "/"
+    Private Shared ReadOnly Hopper As String = ProgramFixture.Hopper
     Private ReadOnly Model As String = Settings.ScannerModel, Pages As String = Settings.ImagePath
     Private ReadOnly Said As New List(Of String)
     Private ReadOnly Rejected As New List(Of String)
@@ -65,9 +64,7 @@ Public Class ScanTests
     ' The session in the main window, its answer key ABCDABCDAB (2 marks each) saved as the answer key
     ' form saves it, then <Form Scan> with each form it shows answered.
     Private Sub Scan(answer As Action(Of Form))
-        Global.My.MyProject.Forms.MainForm = Nothing
-        Main = Global.My.MyProject.Forms.MainForm
-        Main.Show()
+        Main = ProgramFixture.MainWindow()
         Main.cboYEAR.SelectedItem = "2091"
         Main.tvwMAIN.SelectedNode = Main.tvwMAIN.Nodes(0).Nodes(0).Nodes(0)
         Dim key As New ListView
@@ -76,8 +73,7 @@ Public Class ScanTests
         Next
         Call New OmrFormProcessor().SaveAnsKey(key, 911, False)
         ScanControl.dBAssignAnsKey()
-        Watching(answer, Sub() GetType(MainForm).GetMethod("tbrMAIN_ButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main,
-            {Main.tbrMAIN, New ToolBarButtonClickEventArgs(Main.tbrMAIN.Buttons.Cast(Of ToolBarButton).First(Function(b) b.Name = "FormScan"))}))
+        Watching(answer, Sub() ClickToolbar(Main, "FormScan"))
     End Sub
 
     ' Runs what shows the scan form; the scan form is answered as given, message boxes and reject forms
@@ -86,7 +82,7 @@ Public Class ScanTests
         Using Watch(Sub(f)
                         Select Case True
                             Case f.GetType().Name = "MessageBoxForm"
-                                Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                Said.Add(MessageText(f))
                                 f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK" OrElse b.Text.Replace("&", "") = "Yes").PerformClick()
                             Case TypeOf f Is ScanErrorForm
                                 Dim reject = CType(f, ScanErrorForm)

@@ -44,6 +44,16 @@ Public Module Ui
         Return found
     End Function
 
+    ' The text of a message box the program shows.
+    Public Function MessageText(f As Form) As String
+        Return CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+    End Function
+
+    ' Clicks a button of the main window's toolbar, by name.
+    Public Sub ClickToolbar(main As MainForm, name As String)
+        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.tbrMAIN, {New ToolBarButtonClickEventArgs(main.tbrMAIN.Buttons(name))})
+    End Sub
+
     ' A form's Friend control, by name.
     Public Function Part(f As Form, name As String) As Control
         Return CType(f.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Control)
