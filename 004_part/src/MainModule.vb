@@ -1984,7 +1984,6 @@ Module MainModule
         Public ArchiveDisabled As Boolean
         Public AccessType As String
         Public LVDataTally As Boolean
-        Public StudListExportLayoutNo As String
         Public ExReportLayoutNo As Integer
         Public ClassMode As Integer
         Public EditMode As Integer
