@@ -34,13 +34,8 @@ Public Class DatabaseTests
     Public Sub InsertThroughProcedureAddsTheRowAndGivesAnId()
         Dim db = Connect("omrtest")
 
-        ' Only "not 0" (0 means failure) and "differs per row": MariaDB Connector/ODBC 3.1.15 writes an
-        ' OUT-only parameter as text into the Int buffer, so id 1 comes back as 49 (the byte "1").
-        Dim first = AddStudent(db, "Ann", 40)
-        Dim second = AddStudent(db, "Ben", 35)
-        Assert.NotEqual(0, first)
-        Assert.NotEqual(0, second)
-        Assert.NotEqual(first, second)
+        Assert.Equal(1, AddStudent(db, "Ann", 40))
+        Assert.Equal(2, AddStudent(db, "Ben", 35))
 
         Dim row = db.ReturnSingleRow("SELECT name, score FROM students WHERE id = 2")
         Assert.Equal("Ben", row("name"))
@@ -85,7 +80,7 @@ Public Class DatabaseTests
     Public Sub DsnModeReachesTheSameDatabase()
         Dim db = Connect("", clsDatabase.ODBC_MODE.DSN_MODE)
 
-        Assert.NotEqual(0, AddStudent(db, "Ann", 40))
+        Assert.Equal(1, AddStudent(db, "Ann", 40))
         Assert.Equal("Ann", db.ReturnSingleRow("SELECT name FROM students WHERE id = 1")("name"))
         Assert.StartsWith("DSN=OmrTest;", db.sConnectionString)
     End Sub

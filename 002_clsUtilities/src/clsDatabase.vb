@@ -171,7 +171,7 @@ Public Class clsDatabase
 
                 ' Added with OdbcType.Int, so the procedure must return an integer id.
                 objOutputParameter = objCommand.Parameters.Add(sOutputParamName, OdbcType.Int)
-                objOutputParameter.Direction = ParameterDirection.Output
+                objOutputParameter.Direction = ParameterDirection.InputOutput
 
                 ' The scalar result is discarded. The row id is read from the output parameter
                 ' after execution.
