@@ -180,41 +180,37 @@ Public Class AdminTests
     End Sub
 
     ' J06: the archive credentials are kept encrypted in docArchive.config; the connection test logs
-    ' in at the configured address (here a service on this machine).
+    ' in at the configured address, here the archive service's stand-in (stubs/archive-service) on a free port.
     <Fact>
     Public Sub ArchiveSettingsKeepTheCredentialsAndTestTheConnection()
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "docArchive.config"), ProgramFixture.Folder & "docArchive.config", True)
-        Dim service As New HttpListener With {.AuthenticationSchemes = AuthenticationSchemes.Basic}
-        service.Prefixes.Add("http://localhost:8086/archive/")
-        service.Start()
-        Dim loggedIn As String = ""
-        service.BeginGetContext(Sub(r)
-                                    Dim context = service.EndGetContext(r)
-                                    loggedIn = context.User.Identity.Name & " " & context.Request.Url.PathAndQuery
-                                    context.Response.Close()
-                                End Sub, Nothing)
+        Dim free As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        free.Start()
+        LoadAppCfg("docArchive.config")
+        SetAppCfg("BaseUrl", "http://localhost:" & CType(free.LocalEndpoint, IPEndPoint).Port & "/archive")
+        free.Stop()
+        Dim service = ArchiveService.Start(GetAppCfg("BaseUrl"))
         Dim archive As New ArchiveSettingsForm
         Dim said As List(Of String)
         Try
             said = Run(archive, Sub(f)
-                                    archive.UserIdBox.Text = "clerk"
-                                    archive.NewPasswordBox.Text = "pw"
+                                    archive.UserIdBox.Text = "archive"
+                                    archive.NewPasswordBox.Text = "wrong"
                                     archive.TestConnectionButton.PerformClick()
-                                    service.Stop()
+                                    archive.NewPasswordBox.Text = "archive"
                                     archive.TestConnectionButton.PerformClick()
                                     archive.OkButton.PerformClick()
-                                    archive.RetypePasswordBox.Text = "pw"
+                                    archive.RetypePasswordBox.Text = "archive"
                                     archive.OkButton.PerformClick()
                                 End Sub)
         Finally
             service.Close()
         End Try
-        Assert.Equal("clerk /archive/user?format=json", loggedIn)
-        Assert.Equal({"Test connection successful.", "Test connection failed.", "Retype Password Cannot Be Blank", "User password changed successfully."}, said)
-        Assert.Contains("Test Connection: ", File.ReadAllLines(ProgramFixture.Folder & "support.log").Last())
+        Assert.Equal({"Test connection failed.", "Test connection successful.", "Retype Password Cannot Be Blank", "User password changed successfully."}, said)
+        Assert.Contains("Test Connection: The remote server returned an error: (401)", File.ReadAllLines(ProgramFixture.Folder & "support.log").Last())
         LoadAppCfg("docArchive.config")
-        Assert.NotEqual("clerk", GetAppCfg("ArcUser"))
-        Assert.Equal("clerk", secDecrypt(GetAppCfg("ArcUser"), objSecData))
+        Assert.NotEqual("archive", GetAppCfg("ArcUser"))
+        Assert.Equal("archive", secDecrypt(GetAppCfg("ArcUser"), objSecData))
         Assert.Equal("False", GetAppCfg("ArcDisable"))
     End Sub
 
