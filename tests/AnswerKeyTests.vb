@@ -348,5 +348,6 @@ Public Class AnswerKeyTests
         Assert.Equal("No Section Found for Question(s) 4", Said.Single())
         Assert.Equal("1 1 Part A;2 1 Part A;3 2 Part B;4 2 Part B", Rows("SELECT QuestionNo, SECID, SECName FROM ANSWERKEY WHERE SSID = 927 ORDER BY QuestionNo"))
         Assert.Equal("1|2| Part A|Part B|", Rows("SELECT SECID, SECName FROM TSESSION WHERE SSID = 927"))
+        Assert.Equal("1 1 2 2", String.Join(" ", Questions.Keys.Skip(1).Take(4)))
     End Sub
 End Class

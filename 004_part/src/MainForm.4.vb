@@ -770,6 +770,7 @@ Partial Public Class MainForm
                         mnuANSKEYSTA_Click(sender, e)
                     Case Else
                         ShowFormModal(If(ClassInfo.ClassType = "S", CType(AnswerKeyForm4, Form), AnswerKeyForm))
+                        If IsFirstRun And ClassInfo.Size > 0 Then ScanControl.dBAssignAnsKey()
                 End Select
                 If IsFirstRun And ClassInfo.Size > 0 Then Call LoadLVData()
             Case "FormScan"
