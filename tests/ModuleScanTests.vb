@@ -172,6 +172,7 @@ Public Class ModuleScanTests
         Assert.Contains("- Matriculation Number (A9999999) Not Found In Student List.", Said(1))
         Assert.Equal("A1234567 2 66.67", listed)
         Assert.Equal("A1234567 A|B|D", Rows("SELECT StudentNo, Responses FROM SCANFORM WHERE SSID = 933"))
+        Assert.Equal(1, Main.lvwMAIN.Items.Count)
     End Sub
 
     ' A session with paper scheme B: the index no. at 41-46, the answers from 47; Save saves the list
@@ -195,6 +196,7 @@ Public Class ModuleScanTests
         Assert.Contains("- Index Number (000102) Not Found In Student List.", Said(1))
         Assert.Contains("- Question 2 Is Blank. ( )", Said(1))
         Assert.Equal("000101 6A A|B|C|D", Rows("SELECT StudentNo, StudClass, Responses FROM SCANFORM WHERE SSID = 934"))
+        Assert.Equal(1, Main.lvwMAIN.Items.Count)
     End Sub
 
     ' A virtual class with 3 survey questions (class module): the answers from 41; each accepted sheet

@@ -45,7 +45,7 @@ Public Class ProgramFixture
         Dim n = Settings.MaxQuestionsPerForm
         Answers.Codes = New Short(133) {} : Answers.IsMarked = New Boolean(133) {}
         ClassInfo.Entries = New Collection : ClassInfo.Answers = New String(n) {} : ClassInfo.ExtraKeys = New String(2) {}
-        ClassInfo.Options = New String(4) {} : ClassInfo.Columns = New String(2) {} : ClassInfo.Index = 0 : ClassInfo.Offset = 0
+        ClassInfo.Options = New String(4) {} : ClassInfo.Columns = New String(2) {} : ClassInfo.Index = 0 : ClassInfo.Offset = 0 : ClassInfo.Pages = 1
         Questions.Ids = New Short(n) {} : Questions.LabelList = New String(n) {} : Questions.Keys = New String(n) {} : Questions.Notes = New String(n) {}
         Questions.ScoreA = New Single(n) {} : Questions.ScoreB = New Single(n) {} : Questions.ScoreC = New Single(n) {} : Questions.ScoreD = New Single(n) {}
         Questions.Buckets = New Integer(10) {}

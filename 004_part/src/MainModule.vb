@@ -196,6 +196,7 @@ Module MainModule
                             .ExtraKeys = New String(2) {}
                             .Index = 0
                             .Offset = 0
+                            .Pages = 1
                         End With
                         If Settings.ModuleCode.Trim() = "11" Then
                             ClassInfo.ExtraKeys = New String(1) {}
