@@ -220,6 +220,7 @@ Public Class ModuleScanTests
         Assert.Equal({"000001", "1"}, saved.Take(2))
         Assert.True(File.Exists(Settings.ImageFolder & saved(2) & ".jpg"), saved(2))
         Assert.StartsWith("A|B|C| |", Rows("SELECT Responses FROM SCANFORM WHERE SSID = 935"))
+        Assert.Equal(1, Main.lvwMAIN.Items.Count)
     End Sub
 
     ' Module 11: a form number the session already holds is refused, and the serial numbers go on
