@@ -544,7 +544,7 @@ Module MainModule
                 ' two document models, the form file is copied there from the install folder on
                 ' every start, overwriting any earlier copy.
                 If Settings.ModuleCode.Trim() = "8" Then
-                    OmrFolder = EnsureTrailingSlash(Path.Combine(Environment.ExpandEnvironmentVariables("%userprofile%"), "Documents")) & "OMR"
+                    OmrFolder = EnsureTrailingSlash(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents")) & "OMR"
                     If Settings.ScannerModel.Trim() = "Document - Import" Or Settings.ScannerModel.Trim() = "Document - Scan" Then
                         Try
                             Directory.CreateDirectory(OmrFolder & "\Form")
