@@ -297,7 +297,6 @@ Partial Public Class ScanForm8
                     ClassInfo.ExtraKeys(0) = CStr(ScanGrid.SelectedRows(0).Cells(selcolumnnumber).Value.Trim)
                     ClassInfo.ExtraKeys(1) = ""
                     ClassInfo.ClassCode = CStr(ScanGrid.SelectedRows(0).Cells(1).Value)
-                    ClassInfo.ClassType = CStr(ScanGrid.SelectedRows(0).Cells(2).Value.Trim)
                     LoadFormPage(1)
                 End If
                 ' Full validation of the selected row. Non-empty text is shown in the page box on
