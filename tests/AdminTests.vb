@@ -295,7 +295,8 @@ Public Class AdminTests
         Assert.Equal(1, Count("SELECT COUNT(*) FROM FORMTYPE WHERE STPAppsNum = 1"))
     End Sub
 
-    ' J10: a new subject code takes the next number; it can be deleted while no session uses it.
+    ' J10: a new subject code takes the next number; it keeps its row when renamed to another code's
+    ' description, and can be deleted while no session uses it.
     <Fact>
     Public Sub CodeMaintenanceAddsAndDeletesASubject()
         Dim codes As New CodeMaintenanceForm
@@ -309,11 +310,15 @@ Public Class AdminTests
                                   ' Picking the row in the list, as a click does.
                                   codes.CodesListView.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "Science").Focused = True
                                   codes.CodeValueLabel.Text = "002"
+                                  ' Renamed to another code's description, it is refused and kept.
+                                  codes.DescriptionBox.Text = "Subject 1"
+                                  codes.SaveButton.PerformClick()
+                                  Assert.Equal(1, Count("SELECT COUNT(*) FROM CODES WHERE CodeType = 1 AND CodeNo = 2 AND Description = 'Science'"))
                                   codes.DescriptionBox.Text = "Science"
                                   codes.DeleteButton.PerformClick()
                               End Sub)
         Assert.Equal("002", number)
-        Assert.Equal({"Are You Sure You Want To Delete Code ( Science) ?"}, said)
+        Assert.Equal({" Subject Name Exist In Database !!!", "Are You Sure You Want To Delete Code ( Science) ?"}, said)
         Assert.Equal(0, Count("SELECT COUNT(*) FROM CODES WHERE Description = 'Science'"))
     End Sub
 

@@ -148,18 +148,18 @@ Public Class CodeMaintenanceForm
             If Me.DescriptionBox.Text.Trim <> "" Then
                 If HasNoInvalidFileChars(Me.DescriptionBox.Text) Then
                     ' An editable code is saved by deleting its row and inserting it again under
-                    ' the same number with Editable 'Y'. The duplicate check runs after the
-                    ' delete, so keeping a code's own description is not taken as a duplicate.
+                    ' the same number with Editable 'Y'. The duplicate check leaves out the
+                    ' code's own row, so keeping its description is not taken as a duplicate.
                     If sCodeListInd = "N" Then
                         MsgBox("Code : " & CurrentDesc & vbCrLf & vbCrLf & "This Standard Code Cannot Be Modified !!!", MsgBoxStyle.Exclamation)
                         LogMessage("MB:- fCDM:SaveCode: Code : " & CurrentDesc & "This Standard Code Cannot Be Modified !!!")
                         Me.DescriptionBox.Text = CurrentDesc
                         Exit Sub
                     Else
-                        'remove code
-                        MainDb.Execute("DELETE FROM CODES WHERE CodeNo = " & Val(Me.CodeValueLabel.Text) & " AND CodeType = " & shtOption)
                         'check duplicate
                         If Not DuplicateName(shtOption, Me.DescriptionBox.Text.Trim) Then
+                            'remove code
+                            MainDb.Execute("DELETE FROM CODES WHERE CodeNo = " & Val(Me.CodeValueLabel.Text) & " AND CodeType = " & shtOption)
                             'add codes
                             MainDb.Execute("INSERT INTO CODES (CodeType,CodeNo,Description,Editable) VALUES (" & shtOption & "," & Val(Me.CodeValueLabel.Text) & ",'" & Replace(Me.DescriptionBox.Text.Trim, "'", "''") & "','Y')")
                             Call LoadCodeList()
@@ -192,7 +192,7 @@ Public Class CodeMaintenanceForm
 
     End Sub
     ''' <summary>
-    ''' Returns True when a code of this type already has the description in the box. A NULL or zero
+    ''' Returns True when another code of this type already has the description in the box. A NULL or zero
     ''' count gives False.
     ''' </summary>
     Private Function DuplicateName(ByVal pshtOPTION As String, ByVal pDescription As String) As Boolean
@@ -201,7 +201,7 @@ Public Class CodeMaintenanceForm
         Dim strSQL As String
 
         ' Apostrophes are doubled for the SQL literal, so Math's is sent as 'Math''s'.
-        strSQL = "SELECT COUNT(*) FROM CODES WHERE CodeType = " & pshtOPTION & " AND Description = '" & Replace(Me.DescriptionBox.Text.Trim, "'", "''") & "'"
+        strSQL = "SELECT COUNT(*) FROM CODES WHERE CodeType = " & pshtOPTION & " AND Description = '" & Replace(Me.DescriptionBox.Text.Trim, "'", "''") & "' AND CodeNo <> " & Val(Me.CodeValueLabel.Text)
 
         RunQuery(r, strSQL)
         If IsDBNull(r.Fields(0).Value) = True Or r.Fields(0).Value = 0 Then
