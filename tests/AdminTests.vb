@@ -368,6 +368,7 @@ Public Class AdminTests
     End Sub
 
     ' J12: the scanner configuration goes to [SCANNER]; the diagnose configures the scanner from it.
+    ' Modules 8 and 10 list the form types.
     <Fact>
     Public Sub ScannerConfigurationAndDiagnose()
         Dim scanner As New ScannerConfigForm
@@ -391,6 +392,16 @@ Public Class AdminTests
         Assert.Equal(CInt(ScanToolsPlusLink.L_SCANNERMODEL_ENUM.L_SCANNER_MODEL_OPSCAN4), ScannerHardware.Model)
         Assert.Equal(0, ScannerHardware.DisableTransportPrinter)
         Assert.Equal("Z1.StxAppDef", CurrentSession.Application)
+
+        ' Modules 8 and 10 offer the forms in MR/Form beside the program.
+        Dim saved = ReadIni("MAIN", "Module")
+        ProgramFixture.Start("10")
+        Try
+            Dim forms As New ScannerConfigForm
+            Run(forms, Sub(f) Assert.Contains("Form1", forms.FormTypeComboBox.Items.Cast(Of String)))
+        Finally
+            ProgramFixture.Start(saved)
+        End Try
     End Sub
 
     ' J13: an entry logged encrypted reads back in clear through DecryptLogFile.

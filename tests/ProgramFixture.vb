@@ -15,8 +15,9 @@ Public Class ProgramFixture
         For Each name In {"TORRERO8my.mdb", "Sch.mdb", "rptSch.MDB", "TORRERO8Pro.INI", "DSLib8.dll", "TalmeLin.dll"}
             File.Copy(Path.Combine(source, name), Folder & name, True)
         Next
-        FileIO.FileSystem.CopyDirectory(Path.Combine(source, "Templates"), Folder & "Templates", True)
-        FileIO.FileSystem.CopyDirectory(Path.Combine(source, "Icon"), Folder & "Icon", True)
+        For Each name In {"Templates", "Icon", "MR"}
+            FileIO.FileSystem.CopyDirectory(Path.Combine(source, name), Folder & name, True)
+        Next
         Assert.True(Initialise())
         Assert.True(LoadModuleConfig(Settings.ModuleCode))
         LoggedIn()

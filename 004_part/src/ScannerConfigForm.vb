@@ -305,7 +305,7 @@ Public Class ScannerConfigForm
             ' The folder must exist, because Directory.GetFiles throws otherwise. Every file is
             ' listed, and Replace strips each ".frm" anywhere in the name, so "a.frm.frm" shows as
             ' "a".
-            files = System.IO.Directory.GetFiles(MainModule.EnsureTrailingSlash(Application.StartupPath) & "MR\form\")
+            files = System.IO.Directory.GetFiles(MainModule.EnsureTrailingSlash(Application.StartupPath) & "MR\Form\")
 
             ' The form-type list is not cleared first. It is filled once per form instance.
             While i < files.Length
