@@ -333,6 +333,7 @@ Module MainModule
                 .ModuleCode = ReadIni("MAIN", "Module").Trim()
                 .ConfigDbPath = .AppFolder & "Sch.mdb"
                 .ApplicationId = ReadIni("MAIN", "ApplicationID").Trim()
+                .IsAdmin = ScanControl.checkRunAsAdmin()
                 ' Val of a missing key is 0. Only a missing key gets a default written back: 200
                 ' for module 12 and 60 for the rest. A value above 32767 makes CShort throw, and
                 ' nothing in Initialise catches that.
