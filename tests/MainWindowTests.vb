@@ -154,6 +154,10 @@ Public Class MainWindowTests
         Assert.Equal("101", Rows("SELECT StudentNo FROM SCANFORM WHERE SSID = 903 AND DateScanned = #12/01/2090 10:00:00#"))
         Dim page = Settings.ImageFolder & Main.lvwMAIN.Items(0).SubItems(ScanControl.setColIdxOffSet(127)).Text & ".jpg"
         Assert.True(File.Exists(page))
+        ' The next start goes on from the image counter the paste advanced.
+        Dim ticks = Settings.Ticks
+        ScanControl.GetSystemControlSetting()
+        Assert.Equal(ticks, Settings.Ticks)
         Using Answer("Yes")
             Main.DeleteMenuItem.PerformClick()
         End Using

@@ -471,8 +471,8 @@ Public Class ExamDatabase4
 
     ''' <summary>
     ''' Seeds Settings.Ticks from SYSCTRL.ImageSNo. A zero value, or one whose first four digits are
-    ''' below the current year, restarts at year times 1,000,000, so after a restart the first four
-    ''' digits are the current year followed by six zeros.
+    ''' below the current year, restarts at year times 1,000,000: the current year followed by six
+    ''' zeros. Otherwise it goes on from the value SaveSystemControlSetting kept.
     ''' </summary>
     Public Sub GetSystemControlSetting()
         Dim rsTMP As New Recordset
@@ -493,6 +493,20 @@ Public Class ExamDatabase4
             rsTMP = Nothing
         Catch ex As Exception
             LogMessage("clsTORRERO8: 1 GetSystemControlSetting: EXERROR:  ")
+            LogMessage("", ex, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Keeps Settings.Ticks in SYSCTRL.ImageSNo, so the next start goes on from it.
+    ''' </summary>
+    Public Sub SaveSystemControlSetting()
+        Try
+            Dim cmd As New Command With {.ActiveConnection = MainDb, .CommandText = "UPDATE SYSCTRL SET ImageSNo = ?"}
+            cmd.Parameters.Append(cmd.CreateParameter("", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, Settings.Ticks))
+            cmd.Execute()
+        Catch ex As Exception
+            LogMessage("clsTORRERO8: 1 SaveSystemControlSetting: EXERROR:  ")
             LogMessage("", ex, True)
         End Try
     End Sub

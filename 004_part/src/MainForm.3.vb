@@ -63,6 +63,7 @@ Partial Public Class MainForm
                                 ' branch does not use it, so generated names stay distinct.
                                 If strClipContentCols(ctr + 123).Trim <> "" Then
                                     Settings.Ticks += 1
+                                    ScanControl.SaveSystemControlSetting()
                                     If strClipContentCols(ctr + 123).Trim.Split("-").Length > 1 Then
                                         ' A name whose first "-" segment is exactly four
                                         ' characters keeps its name, with "-Copy-" and the student

@@ -228,6 +228,7 @@ Public Class MergeClassesForm
 
                     If .Fields("FormPg1").Value <> "" Then
                         Settings.Ticks += 1
+                        ScanControl.SaveSystemControlSetting()
                         ' Each copied page gets a new name made of the new SSID in three digits,
                         ' the next Ticks in ten digits, and the last two characters of the old
                         ' name. With SSID 8 and Ticks 123 it starts "0080000000123".
@@ -240,6 +241,7 @@ Public Class MergeClassesForm
 
                     If .Fields("FormPg2").Value <> "" Then
                         Settings.Ticks += 1
+                        ScanControl.SaveSystemControlSetting()
                         lmFORMPG2 = Format(pNEWSSID, "000") & Format(Settings.Ticks, "0000000000") & Microsoft.VisualBasic.Right(.Fields("FormPg2").Value, 2).Trim
                         If System.IO.File.Exists(Settings.ImageFolder & .Fields("FormPg2").Value & ".jpg") = True Then System.IO.File.Copy(Settings.ImageFolder & .Fields("FormPg2").Value & ".jpg", Settings.ImageFolder & lmFORMPG2 & ".jpg", True)
                     End If

@@ -2093,6 +2093,7 @@ Public Class OmrFormProcessor
         Try
             Dim objImgFile As FileInfo = New FileInfo(Settings.ImagePath & pFNAME & ".jpg")
             Settings.Ticks = Settings.Ticks + 1
+            ScanControl.SaveSystemControlSetting()
 
             If pFNAME.Trim <> "" Then
                 strImageFName = Format(ClassInfo.Size, "000") & Format(Settings.Ticks, "0000000000") & Right(pFNAME, 2)
@@ -2124,6 +2125,7 @@ Public Class OmrFormProcessor
         Try
             Dim objImgFile As FileInfo = New FileInfo(Settings.ImagePath & pFNAME & pFNAMEExt)
             Settings.Ticks = Settings.Ticks + 1
+            ScanControl.SaveSystemControlSetting()
 
             If pFNAME.Trim <> "" Then
                 ' The name is the academic year, a time stamp to the millisecond and the session,
@@ -2156,6 +2158,7 @@ Public Class OmrFormProcessor
         Try
             Dim objImgFile As FileInfo = New FileInfo(Settings.ImagePath & pFNAME & pFNAMEExt)
             Settings.Ticks = Settings.Ticks + 1
+            ScanControl.SaveSystemControlSetting()
 
             If pFNAME.Trim <> "" Then
                 ' For type "N" only the last four characters of the number are kept, so "N" with
