@@ -81,6 +81,8 @@ Public Class AnswerKeyTests
 
     <Fact>
     Public Sub SessionButtonCreatesASessionInTSession()
+        MainDb.Execute("DELETE FROM TSESSION WHERE Yr = " & Today.Year)
+        MainDb.Execute("DELETE FROM STUDCLASS WHERE Yr = " & Today.Year)
         Start("1")
         Click("Session", Sub(f)
                              Dim s = CType(f, SurveySessionForm)
@@ -91,6 +93,8 @@ Public Class AnswerKeyTests
                          End Sub)
         Dim ssid = Rows("SELECT SSID FROM TSESSION WHERE Subject = 'AKT Survey'")
         Assert.Equal($"N {Today.Year} 5 {CInt(ssid):000}-AKT Survey", Rows("SELECT ClassType, Yr, MaxQNs, SessionName FROM TSESSION WHERE Subject = 'AKT Survey'"))
+        ' The session's new year is offered at once.
+        Assert.Contains(CStr(Today.Year), Main.cboYEAR.Items.Cast(Of String))
     End Sub
 
     <Fact>

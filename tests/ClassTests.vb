@@ -122,6 +122,25 @@ Public Class ClassTests
             Assert.Equal("Virtual|001-Mixed|Enhanced Virtual", Tree(f))
         End Using
         Assert.Equal({"Class " & yr & "-P5-5A Successfully Created.", "All Data Successfully Renamed."}, shown.Where(Function(s) Not s.Contains("?")))
+
+        ' Opened from the main window, which lists no year yet, the first class brings its year and shows.
+        MainDb.Execute("DELETE FROM TSESSION")
+        Dim main = ProgramFixture.MainWindow()
+        Try
+            Using w = Answer(Sub(f)
+                                 P(f, "NewButton").PerformClick()
+                                 P(f, "LevelTextBox").Text = "P6" : P(f, "ClassNameTextBox").Text = "6A"
+                                 P(f, "SaveButton").PerformClick()
+                                 f.Close()
+                             End Sub)
+                ClickToolbar(main, "ClassMgmt")
+            End Using
+            Assert.Equal(yr, main.cboYEAR.Text)
+            Assert.NotNull(Node(main.tvwMAIN, "Level P6/Class-6A"))
+        Finally
+            main.Close()
+            Global.My.MyProject.Forms.MainForm = Nothing
+        End Try
     End Sub
 
     <Fact>

@@ -745,7 +745,7 @@ Partial Public Class MainForm
                 Me.Close()
             Case "ClassMgmt"
                 ShowFormModal(New ClassManagementForm)
-                If IsFirstRun Then Call LoadTVWContent()
+                If IsFirstRun Then Call ScanControl.LoadYearList(cboYEAR) : Call LoadTVWContent()
             Case "StudentList"
                 If Settings.ModuleType.Trim = "Class" Then
                     ShowFormModal(New StudentImportForm)

@@ -1233,7 +1233,8 @@ Public Class SessionController
             ' If a new session is set up
             '   then refresh the treeview
             If IsFirstRun = True Then
-                ' Refresh treeview for new year
+                ' Refresh the year list and the treeview for new year
+                ScanControl.LoadYearList(frmMain.cboYEAR)
                 loadTVForYear(frmMain.tvwMain)
                 ' Clear the listview
                 frmMain.lvwMain.Items.Clear()
