@@ -55,6 +55,15 @@ Public Class MainWindowTests
         Return Main
     End Function
 
+    ' Module 1's main window on session 902, made as its Session button makes it, with the forms of 101 and 102.
+    Private Sub StartModule1()
+        Insert("TSESSION (SSID,Yr,ClassType,SessionName,MaxQNs)", "902,2090,'N','902-Sci',3")
+        Insert("SCANFORM (Yr,SSID,ClassType,StudentNo,StudentNoType,Responses,FormPg1,FormPg2,DateScanned,RoundNo)",
+               "2090,902,'N','101','I','A|B|C','P9011','P9012',#12/01/2090 10:00:00#,1", "2090,902,'N','102','I','A|B|D','','',#12/02/2090 11:30:00#,1")
+        Start("1")
+        Open("SESSION/902-Sci")
+    End Sub
+
     Private Sub Open(path As String)
         Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, path)
     End Sub
@@ -164,6 +173,16 @@ Public Class MainWindowTests
         Assert.Equal({"Are You Sure You Want To Delete The Selected Record(s) ?"}, Said)
         Assert.Equal("102", Rows("SELECT StudentNo FROM SCANFORM WHERE SSID = 903"))
         Assert.False(File.Exists(page))
+
+        ' Module 1 asks about the focused form's student and deletes that form.
+        StartModule1()
+        Main.lvwMAIN.Items(1).Focused = True
+        Said.Clear()
+        Using Answer("Yes")
+            Main.DeleteMenuItem.PerformClick()
+        End Using
+        Assert.Equal({"S/No. : 102" & vbNewLine & vbNewLine & "Delete This Record ?"}, Said)
+        Assert.Equal("101", Rows("SELECT StudentNo FROM SCANFORM WHERE SSID = 902"))
     End Sub
 
     ' Forms are not pasted back into the session they came from, nor when the clipboard no longer
@@ -191,7 +210,8 @@ Public Class MainWindowTests
         Assert.True(File.Exists(Settings.ImageFolder & "P9011.jpg"))
     End Sub
 
-    ' The viewer opens on the focused form's first page and steps to its second (missing here).
+    ' The viewer opens on the focused form's first page and steps to its second (missing here), in the
+    ' class module and in module 1.
     <Fact>
     Public Sub ShowFormImageViewsThePagesOfTheFocusedForm()
         Using page As New Bitmap(40, 30), jpg = File.Create(Settings.ImageFolder & "P9011.jpg")
@@ -200,15 +220,24 @@ Public Class MainWindowTests
         Start()
         Open("Level 1/Class-A/901-Maths-Final")
         Dim seen = ""
-        Using Watch(Sub(f)
-                        If TypeOf f Is PageViewerForm Then
-                            Dim viewer = CType(f, PageViewerForm)
-                            seen = viewer.FormIdTextBox.Text & " " & (viewer.ImageViewer.Image IsNot Nothing AndAlso viewer.ImageViewer.Image.Width = 40)
-                            viewer.DownButton.PerformClick()
-                            seen &= " " & viewer.MessageLabel.Text
-                            viewer.Close()
-                        End If
-                    End Sub)
+        Dim view As Action(Of Form) = Sub(f)
+                                          If TypeOf f Is PageViewerForm Then
+                                              Dim viewer = CType(f, PageViewerForm)
+                                              seen = viewer.FormIdTextBox.Text & " " & (viewer.ImageViewer.Image IsNot Nothing AndAlso viewer.ImageViewer.Image.Width = 40)
+                                              viewer.DownButton.PerformClick()
+                                              seen &= " " & viewer.MessageLabel.Text
+                                              viewer.Close()
+                                          End If
+                                      End Sub
+        Using Watch(view)
+            Main.ShowImageMenuItem.PerformClick()
+        End Using
+        Assert.Equal("P9011 True Image File ( P9012.jpg ) Not Found !!!", seen)
+
+        ' Module 1's list holds the page names of its forms too.
+        StartModule1()
+        seen = ""
+        Using Watch(view)
             Main.ShowImageMenuItem.PerformClick()
         End Using
         Assert.Equal("P9011 True Image File ( P9012.jpg ) Not Found !!!", seen)

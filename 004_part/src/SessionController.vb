@@ -918,8 +918,8 @@ Public Class SessionController
                                         lvwMainListView.Items(lvwMainListView.Items.Count - 1).SubItems(intCount + 7).ForeColor = Color.Red
                                     End If
                                 Next
-                                .SubItems.Add("")
-                                .SubItems.Add("")
+                                .SubItems.Add(rs.Fields("FormPg1").Value.ToString)
+                                .SubItems.Add(rs.Fields("FormPg2").Value.ToString)
                             End With
                         Else
 
@@ -982,8 +982,8 @@ Public Class SessionController
                                     Next
 
                                     ' Form Page 1 & Form Page 2
-                                    .SubItems.Add("")
-                                    .SubItems.Add("")
+                                    .SubItems.Add(rs.Fields("FormPg1").Value.ToString)
+                                    .SubItems.Add(rs.Fields("FormPg2").Value.ToString)
                                     .SubItems.Add("")
 
                                     ' This is the fourth of the six trailing cells, under "Key
@@ -1000,8 +1000,8 @@ Public Class SessionController
                                     Next
 
                                     ' Form Page 1 & Form Page 2
-                                    .SubItems.Add("")
-                                    .SubItems.Add("")
+                                    .SubItems.Add(rs.Fields("FormPg1").Value.ToString)
+                                    .SubItems.Add(rs.Fields("FormPg2").Value.ToString)
                                 End If
 
 
@@ -1874,8 +1874,6 @@ Public Class SessionController
 
             If lstCollection.Count > 0 Then
 
-                ' ClassInfo.Year holds a value from the focused row, set by refreshStatusBar or
-                ' lvwMain_Click, not a year.
                 strMsg = "Matriculation No."
                 If Settings.NoOfChoice = 1 Then
                     strMsg = "Student Index No."
@@ -1886,6 +1884,9 @@ Public Class SessionController
                 ' MultiSelect is True only in the single-choice layout set by loadLVHeaders, so
                 ' the branch below is reached only with NoOfChoice = 1.
                 If oMain.lvwMain.MultiSelect = False Then
+                    ' ClassInfo.Year, not a year, takes the focused row's student number, which
+                    ' follows RecNo when Priority is above 0, as refreshStatusBar reads it.
+                    ClassInfo.Year = oMain.lvwMain.FocusedItem.SubItems(If(ClassInfo.Priority > 0, 3, 2)).Text
                     If MessageBox.Show(strMsg & " : " & ClassInfo.Year & vbNewLine & vbNewLine & "Delete This Record ?", "Delete Record", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
                         If ScanControl.dBDeleteRecord() Then
                             If lstCollection.Count > 0 Then
