@@ -395,7 +395,9 @@ Public Class ClassTests
     ' Module 1's main window on session 007, its StudentList button and ImportForm's Import button; gives the list shown.
     Private Function ImportIntoSession() As String
         Dim saved = ReadIni("MAIN", "Module"), listed = ""
-        MainDb.Execute("INSERT INTO TSESSION (SSID, Yr, ClassType, SessionName, AcademicYr) VALUES (7," & yr & ",'N','Maths','" & yr & "')")
+        ' As the Session button makes it, without an academic year, and none held yet, as at a start.
+        MainDb.Execute("INSERT INTO TSESSION (SSID, Yr, ClassType, SessionName) VALUES (7," & yr & ",'N','Maths')")
+        ClassInfo.Room = Nothing
         ProgramFixture.Start("1")
         Dim main = ProgramFixture.MainWindow()
         Try
