@@ -291,7 +291,8 @@ Public Class AdminTests
         Assert.Equal(1, Count("SELECT COUNT(*) FROM FORMTYPE WHERE STPAppsNum = 1"))
     End Sub
 
-    ' J10: a new subject code takes the next number; it can be deleted while no session uses it.
+    ' J10: a new subject code takes the next number; it keeps its row when renamed to another code's
+    ' description, and can be deleted while no session uses it.
     <Fact>
     Public Sub CodeMaintenanceAddsAndDeletesASubject()
         Dim codes As New CodeMaintenanceForm
@@ -305,11 +306,15 @@ Public Class AdminTests
                                   ' Picking the row in the list, as a click does.
                                   codes.CodesListView.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "Science").Focused = True
                                   codes.CodeValueLabel.Text = "002"
+                                  ' Renamed to another code's description, it is refused and kept.
+                                  codes.DescriptionBox.Text = "Subject 1"
+                                  codes.SaveButton.PerformClick()
+                                  Assert.Equal(1, Count("SELECT COUNT(*) FROM CODES WHERE CodeType = 1 AND CodeNo = 2 AND Description = 'Science'"))
                                   codes.DescriptionBox.Text = "Science"
                                   codes.DeleteButton.PerformClick()
                               End Sub)
         Assert.Equal("002", number)
-        Assert.Equal({"Are You Sure You Want To Delete Code ( Science) ?"}, said)
+        Assert.Equal({" Subject Name Exist In Database !!!", "Are You Sure You Want To Delete Code ( Science) ?"}, said)
         Assert.Equal(0, Count("SELECT COUNT(*) FROM CODES WHERE Description = 'Science'"))
     End Sub
 
@@ -359,6 +364,7 @@ Public Class AdminTests
     End Sub
 
     ' J12: the scanner configuration goes to [SCANNER]; the diagnose configures the scanner from it.
+    ' Modules 8 and 10 list the form types.
     <Fact>
     Public Sub ScannerConfigurationAndDiagnose()
         Dim scanner As New ScannerConfigForm
@@ -382,6 +388,16 @@ Public Class AdminTests
         Assert.Equal(CInt(ScanToolsPlusLink.L_SCANNERMODEL_ENUM.L_SCANNER_MODEL_OPSCAN4), ScannerHardware.Model)
         Assert.Equal(0, ScannerHardware.DisableTransportPrinter)
         Assert.Equal("Z1.StxAppDef", CurrentSession.Application)
+
+        ' Modules 8 and 10 offer the forms in MR/Form beside the program.
+        Dim saved = ReadIni("MAIN", "Module")
+        ProgramFixture.Start("10")
+        Try
+            Dim forms As New ScannerConfigForm
+            Run(forms, Sub(f) Assert.Contains("Form1", forms.FormTypeComboBox.Items.Cast(Of String)))
+        Finally
+            ProgramFixture.Start(saved)
+        End Try
     End Sub
 
     ' J13: an entry logged encrypted reads back in clear through DecryptLogFile.
