@@ -201,11 +201,17 @@ Public Class ReportTests
     <Fact>
     Public Sub ItemAnalysisWithDiscriminationIndex()
         Start("2", "Level P5/Class-5A/931-Subject 1-Test 1")
+        ' Dee answers as Ben and question 5 is worth 1: both score 7 of 9 (77.78%), a tie that shares
+        ' one rank, so the upper group is Ann, Ben and Dee, the lower Cy. The list is loaded again.
+        MainDb.Execute("UPDATE SCANFORM SET Responses = 'A|B|C|A|B' WHERE Yr = 2093 AND StudentNo = '4'")
+        MainDb.Execute("UPDATE ANSWERKEY SET CorrectScore = 1 WHERE Yr = 2093 AND QuestionNo = 5")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level P5/Class-5B/932-Subject 1-Test 1")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level P5/Class-5A/931-Subject 1-Test 1")
         Print("PrintIADIDMReport", "PrintSecScoreRpt")
         Dim rows = Cells(Settings.ReportFolder & "Item Analysis With DMI - 2093-P5-5A-Subject 1-Test 1.xls")
-        Assert.Equal({"1 (3) 1 0 0 0 0 0 1 3 0.75 1.33", "4 2 0 0 (2) 0 0 0 2 2 0.5 0"}, {rows(0), rows(3)})
+        Assert.Equal({"1 (4) 0 0 0 0 0 0 0 4 1 1", "4 3 0 0 (1) 0 0 0 3 1 0.25 0.5"}, {rows(0), rows(3)})
         ' Section scores: the key's sections, scored by question.
         Dim sections = Cells(Settings.ReportFolder & "Section Score Report - 2093-P5-5A-Subject 1-Test 1.xls")
-        Assert.Equal({"Part A Part B", "1 Ann P5 5A  10 100 6 4", "2 Ben P5 5A  8 80 6 2"}, sections.Skip(5).Take(3).Select(Function(r) r.Trim()))
+        Assert.Equal({"Part A Part B", "1 Ann P5 5A  9 100 6 3", "2 Ben P5 5A  7 77.78 6 1"}, sections.Skip(5).Take(3).Select(Function(r) r.Trim()))
     End Sub
 End Class
