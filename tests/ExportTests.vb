@@ -304,6 +304,10 @@ Public Class ExportTests
         Assert.Equal("Pupil 1;Pupil 2;Pupil 3", Rows("SELECT StudName FROM STUDLIST WHERE Yr = 2099 ORDER BY StudIndexNo"))
         Assert.Equal("A;B;C;D;A", Rows("SELECT Answer FROM ANSWERKEY WHERE Yr = 2099 AND SSID = 501 ORDER BY QuestionNo"))
         Assert.StartsWith("A|C| |D|*|-|", Rows("SELECT Responses FROM SCANFORM WHERE Yr = 2099 AND StudentNo = '2' AND FormNo = 102"))
+        ' The main window lists the imported forms, scanned on 1 December.
+        m.tvwMAIN.SelectedNode = m.tvwMAIN.Nodes(0).Nodes(0).Nodes(0)
+        Assert.Equal("Record Count : 3", m.stbMAIN.Panels(2).Text)
+        Assert.Contains("01/12/2099 09:00:00", m.lvwMAIN.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(i) i.Text))
     End Sub
 
     <Fact>

@@ -43,11 +43,14 @@ Friend Module Jet
         Return Date.Parse(text, CultureInfo.GetCultureInfo("en-GB"))
     End Function
 
-    ' A value typed by its column's declared type; a date that Jet took as text in another form is read as Jet reads it.
+    ' A value typed by its column's declared type; a date that Jet took as text is read as Jet converted it, by the
+    ' regional setting the program writes its dates in: day first (dd/MM/yyyy), and month first when that is no date.
     Friend Function ReadValue(r As SqliteDataReader, i As Integer) As Object
         Try
             Return r.GetValue(i)
         Catch ex As FormatException
+            Dim d As Date
+            If Date.TryParse(r.GetString(i), CultureInfo.GetCultureInfo("en-GB"), DateTimeStyles.None, d) Then Return d
             Return JetDate(r.GetString(i))
         End Try
     End Function
