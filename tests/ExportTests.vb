@@ -308,6 +308,11 @@ Public Class ExportTests
         m.tvwMAIN.SelectedNode = m.tvwMAIN.Nodes(0).Nodes(0).Nodes(0)
         Assert.Equal("Record Count : 3", m.stbMAIN.Panels(2).Text)
         Assert.Contains("01/12/2099 09:00:00", m.lvwMAIN.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(i) i.Text))
+        ' Modules 1 and 8 keep sessions of no type the export writes: their Database menu offers neither.
+        For Each other In {"1", "8"}
+            Dim items = Start(other).tbrMAIN.Buttons("Database").DropDownMenu.MenuItems
+            Assert.False(items.ContainsKey("mnuExportSessionStrip") Or items.ContainsKey("mnuImportSessionStrip"))
+        Next
     End Sub
 
     <Fact>

@@ -26,6 +26,7 @@ INSERT INTO PMODULECFG VALUES
 
 -- Push buttons go to the toolbar's ButtonClick by tbname, drop-down items to menuItem_Click by mnuitemname.
 -- m lists the modules that have the button or item.
+-- Session export and import (dBExport, dBImport) know the class module's sessions alone (types C, V, S).
 WITH b(id, name, text, style, image, tip, m) AS (VALUES
   (1, 'ClassMgmt', 'Class Management', 1, 6, 'Create and manage classes', ',2,'),
   (2, 'StudentList', 'Student List', 1, 10, 'Import student lists', ',1,2,8,'),
@@ -56,8 +57,8 @@ WITH d(o, id, name, text, m) AS (VALUES
   (14, 9, 'mnuINITDB', 'Initialise Database', ',1,2,8,10,11,12,'),
   (15, 9, 'mnuCODEMAINT', 'Subject / Test Code Maintenance', ',1,2,8,'),
   (16, 9, 'mnuExRawDataStrip', 'Export Formatted Raw Data To File', ',1,2,8,10,'),
-  (17, 9, 'mnuExportSessionStrip', 'Export Session', ',1,2,8,'),
-  (18, 9, 'mnuImportSessionStrip', 'Import Session', ',1,2,8,'),
+  (17, 9, 'mnuExportSessionStrip', 'Export Session', ',2,'),
+  (18, 9, 'mnuImportSessionStrip', 'Import Session', ',2,'),
   (19, 9, 'mnuDELRECORDStrip', 'Delete Record (s)', ',1,2,8,10,11,12,'),
   (20, 10, 'mnuSETTING', 'Program Setting', ',2,8,'),
   (21, 10, 'mnuSETTINGSurvey', 'Program Setting', ',1,'),
