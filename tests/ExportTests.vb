@@ -17,6 +17,8 @@ Public Class ExportTests
     Private ReadOnly shown As New List(Of String)
     Private picked As String = ""
     Private choice As String = "Replace"
+    ' What the report forms' Folder button threw, if anything.
+    Private folder As Exception
 
     Public Sub New()
         For Each table In {"TSESSION", "SCANFORM", "SCANDATA", "ANSWERKEY", "STUDLIST", "STUDCLASS"}
@@ -143,12 +145,13 @@ Public Class ExportTests
         Using Answer(Sub(f)
                          Check(f, "ClassReportCheckBox", "ItemAnalysisCheckBox", "IndividualReportCheckBox", "IndividualImageCheckBox")
                          CType(Part(f, "ReportCheckedList"), CheckedListBox).SetItemChecked(0, True)
-                         Press(f, "Generate") : Press(f, "Close")
+                         Press(f, "Generate") : folder = Record.Exception(Sub() Press(f, "Folder")) : Press(f, "Close")
                      End Sub)
             ClickToolbar(m, "Report")
         End Using
 
         Assert.Equal({"Report Generated."}, shown)
+        Assert.Null(folder)
         Dim name = Settings.ReportFolder & "Exam{0}_Type_011299.xlsx"
         ' 10 of 20 marks is the pass mark (50%): a pass.
         Assert.Equal("Welding|Type|01 December 99|2|2|1|E3|F3|10|50", Cells(String.Format(name, "ClassReport"), "CLASS-Report", "D2", "D3", "D4", "D6", "D8", "D9", "C14", "D14", "E14", "F14"))
@@ -166,12 +169,13 @@ Public Class ExportTests
     Public Sub ScafRawDataWorkbookHoldsEachFormWithItsDatesSplitAndTheExcessFormulas()
         Dim m = ScafSession()
         Using Answer(Sub(f)
-                         Press(f, "Generate") : f.Close()
+                         Press(f, "Generate") : folder = Record.Exception(Sub() Press(f, "Folder")) : f.Close()
                      End Sub)
             ClickToolbar(m, "Report")
         End Using
 
         Assert.Equal({"Seleted Report Generated Successfully."}, shown)
+        Assert.Null(folder)
         Dim file = Directory.GetFiles(Settings.DataFolder, "Scanned Data - 701-Plant- Scanffolding_Report_*.xlsx").Single()
         Assert.Equal("F1|P7|1|11|2099|Elec|Z1|Erect|ABC|3|11|2099|40|2|10|11|2099|35|10",
                      Cells(file, "Data", "A4", "B4", "C4", "D4", "E4", "F4", "H4", "K4", "P4", "Q4", "R4", "S4", "T4", "Z4", "AA4", "AB4", "AC4", "AD4", "AE4"))
@@ -221,6 +225,7 @@ Public Class ExportTests
                              Press(f, "Generate")
                              CType(Part(f, "IndividualStudentRadio"), RadioButton).Checked = True
                              Press(f, "Generate")
+                             folder = Record.Exception(Sub() Press(f, "Folder"))
                              f.Close()
                          Else
                              Dim viewer = All(f).OfType(Of Microsoft.Reporting.WinForms.ReportViewer).Single()
@@ -239,6 +244,7 @@ Public Class ExportTests
         Assert.Equal({"Merge Individual Report: 1||1 - Ann|Ann|4.00 / 12|P6-6A (2099)|A|B|D(C)X|A(C)X|B(C)X|D(C)X",
                       "Merge Individual Report: 2||2 - ||6.00 / 12|P6-6A (2099)|A|[](B)X|C|A(C)X|[](C)X|C",
                       "Merge Individual Report: Merge Class Report - 901-P6-EN (2099) Paper 2 + 902-P6-EN (2099) Paper 3"}, viewed.Take(3))
+        Assert.Null(folder)
         Dim kept = File.ReadAllLines(Settings.ReportFolder & "Individual Student Report - 901-P6-EN (2099) Paper 2 - ALL.dif")
         Assert.StartsWith("2" & T & T & "2 - " & T & T & "4.00 / 6" & T & "P6-6A (2099)" & T & "A" & T & "[](B)X" & T & "C" & T & T, kept(3))
     End Sub

@@ -16,6 +16,7 @@ Public Class ReportTests
     Private Main As MainForm
     Private ticked As String()
     Private byName As Boolean
+    Private folder As Exception
 
     Public Sub New()
         For Each table In {"TSESSION", "SCANFORM", "ANSWERKEY", "STUDLIST", "STUDCLASS"}
@@ -75,6 +76,7 @@ Public Class ReportTests
                 DirectCast(f, ReportMenuForm).PrintButton.PerformClick()
                 row.Cells(0).Value = False
             Next
+            folder = Record.Exception(AddressOf DirectCast(f, ReportMenuForm).OpenFolderButton.PerformClick)
             f.Close()
         ElseIf TypeOf f Is ReportSortForm Then
             With DirectCast(f, ReportSortForm)
@@ -164,6 +166,8 @@ Public Class ReportTests
         Start("2", "Level P5/Class-5A/931-Subject 1-Test 1")
         Print("PrintClassReport")
         Assert.Equal({"Class Report Generated Successfully." & vbCrLf}, said)
+        ' Folder shows the report folder, through the file manager's stand-in.
+        Assert.Null(folder)
         Dim rows = Cells(Settings.ReportFolder & "Class Report - 2093-P5-5A-Subject 1-Test 1.xls")
         Assert.Equal({"6.00  (60.00%)", "10", "2"}, rows.Skip(2).Take(3).Select(Function(r) r.Trim()))
         Assert.Equal({"1 Ann P5 5A  10 100", "2 Ben P5 5A  8 80", "3 Cy P5 5A  4 40", "4 Dee P5 5A  2 20"}, rows.Skip(5))

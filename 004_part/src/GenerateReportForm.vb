@@ -396,7 +396,7 @@ Public Class GenerateReportForm
     End Function
     Private Sub btnOpenFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FolderButton.Click
         BackupRoot = "OpenFolder explorer"
-        System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.DataFolder)
+        System.Diagnostics.Process.Start("explorer.exe", """" & MainModule.Settings.DataFolder.TrimEnd("\"c) & """")
 
     End Sub
 

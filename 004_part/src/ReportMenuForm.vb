@@ -182,7 +182,7 @@ Public Class ReportMenuForm
 
         MainModule.LogMessage("FR:btnOpenFolder~")
         MainModule.BackupRoot = "OpenFolder explorer"
-        System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.ReportFolder)
+        System.Diagnostics.Process.Start("explorer.exe", """" & MainModule.Settings.ReportFolder.TrimEnd("\"c) & """")
 
     End Sub
 

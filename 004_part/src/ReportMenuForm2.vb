@@ -119,6 +119,6 @@ Public Class ReportMenuForm2
 
 
     Private Sub btnFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FolderButton.Click
-        Process.Start("explorer.exe", MainModule.Settings.ReportFolder)
+        Process.Start("explorer.exe", """" & MainModule.Settings.ReportFolder.TrimEnd("\"c) & """")
     End Sub
 End Class

@@ -201,7 +201,7 @@ Public Class ReportSchemeForm
 
     Private Sub btnFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FolderButton.Click
         MainModule.BackupRoot = "OpenFolder explorer"
-        System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.ReportFolder)
+        System.Diagnostics.Process.Start("explorer.exe", """" & MainModule.Settings.ReportFolder.TrimEnd("\"c) & """")
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
