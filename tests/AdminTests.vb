@@ -111,7 +111,8 @@ Public Class AdminTests
     End Sub
 
     ' J05: each module family's settings dialog (the main window's menus open SettingsForm for the class
-    ' module and 8, 2 for 10, 3 for 11, 4 for 12, 5 for 1) writes what is typed into the settings file on OK.
+    ' module and 8, 2 for 10, 3 for 11, 4 for 12, 5 for 1) names its OK button and writes what is typed
+    ' into the settings file on OK.
     <Theory>
     <InlineData("SettingsForm", "LevelPrefixBox", "SchoolLevelPrefix", "OkButton")>
     <InlineData("SettingsForm2", "LevelPrefixBox", "SchoolLevelPrefix", "OkButton")>
@@ -121,6 +122,7 @@ Public Class AdminTests
     Public Sub SettingsDialogWritesTheSettingsFile(dialog As String, box As String, key As String, ok As String)
         Run(CType(Activator.CreateInstance(GetType(MainForm).Assembly.GetType(dialog)), Form),
             Sub(f)
+                Assert.NotEqual("", Part(f, ok).Text)
                 Part(f, box).Text = "42"
                 Click(f, ok)
             End Sub)
