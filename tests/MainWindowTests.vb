@@ -211,7 +211,7 @@ Public Class MainWindowTests
     End Sub
 
     ' The viewer opens on the focused form's first page and steps to its second (missing here), in the
-    ' class module and in module 1.
+    ' class module and in module 1; its title names the focused row's student.
     <Fact>
     Public Sub ShowFormImageViewsThePagesOfTheFocusedForm()
         Using page As New Bitmap(40, 30), jpg = File.Create(Settings.ImageFolder & "P9011.jpg")
@@ -220,9 +220,11 @@ Public Class MainWindowTests
         Start()
         Open("Level 1/Class-A/901-Maths-Final")
         Dim seen = ""
+        Dim title = ""
         Dim view As Action(Of Form) = Sub(f)
                                           If TypeOf f Is PageViewerForm Then
                                               Dim viewer = CType(f, PageViewerForm)
+                                              title = viewer.Text
                                               seen = viewer.FormIdTextBox.Text & " " & (viewer.ImageViewer.Image IsNot Nothing AndAlso viewer.ImageViewer.Image.Width = 40)
                                               viewer.DownButton.PerformClick()
                                               seen &= " " & viewer.MessageLabel.Text
@@ -233,6 +235,11 @@ Public Class MainWindowTests
             Main.ShowImageMenuItem.PerformClick()
         End Using
         Assert.Equal("P9011 True Image File ( P9012.jpg ) Not Found !!!", seen)
+        Main.lvwMAIN.Items(1).Focused = True
+        Using Watch(view)
+            Main.ShowImageMenuItem.PerformClick()
+        End Using
+        Assert.Equal("Page Viewer - S/No. : 102", title)
 
         ' Module 1's list holds the page names of its forms too.
         StartModule1()
@@ -241,6 +248,11 @@ Public Class MainWindowTests
             Main.ShowImageMenuItem.PerformClick()
         End Using
         Assert.Equal("P9011 True Image File ( P9012.jpg ) Not Found !!!", seen)
+        Main.lvwMAIN.Items(1).Focused = True
+        Using Watch(view)
+            Main.ShowImageMenuItem.PerformClick()
+        End Using
+        Assert.Equal("Page Viewer - S/No. : 102", title)
     End Sub
 
     ' The guide is opened beside the program: without it the user is told; with it, it is handed to

@@ -179,11 +179,21 @@ Public Class ScanTests
         Page("s1", "1001;A;A;B;C;D;A;B;C;D;A;B;Form1")
         Page("s2", "1002;A;A;B;C;D;A;B;C;D;A;B;Form2")
         Page("s3", "1003;A;A;B; ;D;A;B;C;D;A;B;Form1")
+        ' View Scan hands the file manager's stand-in the import folder whole; its xdg-open here writes what it is given.
+        Dim tools = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "omr-xdg")).FullName & "/", opened = tools & "opened.txt"
+        File.Delete(opened)
+        File.WriteAllText(tools & "xdg-open", "#!/bin/sh" & vbLf & "echo ""$1"" > '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x """ & tools & "xdg-open""").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", tools & ":" & Environment.GetEnvironmentVariable("PATH"))
         Scan(Sub(f)
                  CType(f, ScanForm).BlankCheckBox.Checked = False
                  CType(f, ScanForm).ScanButton.PerformClick()
+                 CType(f, ScanForm).ViewScanButton.PerformClick()
                  CType(f, ScanForm).CloseButton.PerformClick()
              End Sub)
+        Dim waited = Stopwatch.StartNew()
+        Do Until File.Exists(opened) OrElse waited.ElapsedMilliseconds > 10000 : Threading.Thread.Sleep(100) : Loop
+        Assert.Equal(Settings.ImportPath.Replace("\", "/"), File.ReadAllText(opened).TrimEnd())
         Assert.Equal({"Form import processed successfully."}, Said)
         Assert.Equal(2, Rejected.Count)
         Assert.StartsWith("Form  is not the correct form scanned.", Rejected(0))

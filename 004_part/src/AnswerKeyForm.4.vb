@@ -384,9 +384,9 @@ Partial Public Class AnswerKeyForm
                 ' The folder is "<FormName>_files" next to the scan file. With ScanFilePath
                 ' "C:\Scan\a.pdf" and FormName "Key", this opens "C:\Scan\Key_files\".
                 pTempFolderPath = MainModule.EnsureTrailingSlash(fInfo.DirectoryName) & MainModule.Settings.FormName.Trim() & "_files\"
-                Call System.Diagnostics.Process.Start("explorer.exe", pTempFolderPath)
+                Call System.Diagnostics.Process.Start("explorer.exe", """" & pTempFolderPath.TrimEnd("\"c) & """")
             ElseIf MainModule.Settings.ScannerModel.Trim = "Document - Import" Then
-                Call System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.ImportPath)
+                Call System.Diagnostics.Process.Start("explorer.exe", """" & MainModule.Settings.ImportPath.TrimEnd("\"c) & """")
             End If
         Catch ex As Exception
             Call MainModule.LogMessage("-@- btnViewScan~ ", ex, True)

@@ -838,9 +838,9 @@ Public Class AnswerKeyForm2
                 Dim fi As New IO.FileInfo(Settings.ScanFilePath)
                 Dim sFullImagePath As String
                 sFullImagePath = EnsureTrailingSlash(fi.DirectoryName) & Settings.FormName.Trim & "_files\"
-                Process.Start("explorer.exe", sFullImagePath)
+                Process.Start("explorer.exe", """" & sFullImagePath.TrimEnd("\"c) & """")
             ElseIf Settings.ScannerModel.Trim = "Document - Import" Then
-                Process.Start("explorer.exe", Settings.ImportPath)
+                Process.Start("explorer.exe", """" & Settings.ImportPath.TrimEnd("\"c) & """")
             End If
         Catch ex As Exception
 

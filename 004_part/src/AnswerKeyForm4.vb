@@ -1634,9 +1634,9 @@ Public Class AnswerKeyForm4
                 Dim fi As FileInfo = New FileInfo(Settings.ScanFilePath)
                 Dim strFOLDER As String
                 strFOLDER = EnsureTrailingSlash(fi.DirectoryName) & Settings.FormName.Trim & "_files\"
-                Process.Start("explorer.exe", strFOLDER)
+                Process.Start("explorer.exe", """" & strFOLDER.TrimEnd("\"c) & """")
             ElseIf Settings.ScannerModel.Trim = "Document - Import" Then
-                Process.Start("explorer.exe", Settings.ImportPath)
+                Process.Start("explorer.exe", """" & Settings.ImportPath.TrimEnd("\"c) & """")
             End If
         Catch ex As Exception
             LogMessage("btnViewScan~ ", ex, True)

@@ -693,6 +693,8 @@ Partial Public Class MainForm
 
     Private Sub btnPAGEVIEW_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPAGEVIEW.Click, ShowImageMenuItem.Click
         Call SetClipImagesToPointer()
+        ' The viewer's title takes the focused row's student number, from the column the double-click reads.
+        If lvwMAIN.FocusedItem IsNot Nothing Then ClassInfo.Year = lvwMAIN.FocusedItem.SubItems(If(Settings.ModuleType.Trim = "Session" AndAlso Settings.MainLvwTheme = 0 AndAlso Not ClassInfo.Priority > 0, 2, 3)).Text.Trim
         My.Forms.PageViewerForm.ShowDialog(Me)
     End Sub
 

@@ -1064,9 +1064,9 @@ Public Class ScanForm
                 Dim scanDir As String
                 scanDir = scanFile.DirectoryName
                 filesPath = MainModule.EnsureTrailingSlash(scanDir) & MainModule.Settings.FormName.Trim & "_files\"
-                System.Diagnostics.Process.Start("explorer.exe", filesPath)
+                System.Diagnostics.Process.Start("explorer.exe", """" & filesPath.TrimEnd("\"c) & """")
             ElseIf MainModule.Settings.ScannerModel.Trim = "Document - Import" Then
-                System.Diagnostics.Process.Start("explorer.exe", MainModule.Settings.ImportPath)
+                System.Diagnostics.Process.Start("explorer.exe", """" & MainModule.Settings.ImportPath.TrimEnd("\"c) & """")
             End If
         Catch ex As Exception
             MainModule.WriteSupportLog("-@- frmScan btnViewScan_Click, " & ex.Message & ".." & ex.StackTrace.ToString)

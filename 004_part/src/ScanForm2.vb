@@ -670,9 +670,9 @@ Public Class ScanForm2
                 fileNames = fi.DirectoryName
                 inFileDirectory = EnsureTrailingSlash(fileNames) & Settings.FormName.Trim() & "_files\"
 
-                System.Diagnostics.Process.Start("explorer.exe", inFileDirectory)
+                System.Diagnostics.Process.Start("explorer.exe", """" & inFileDirectory.TrimEnd("\"c) & """")
             ElseIf (Settings.ScannerModel.Trim() = "Document - Import") Then
-                System.Diagnostics.Process.Start("explorer.exe", Settings.ImportPath)
+                System.Diagnostics.Process.Start("explorer.exe", """" & Settings.ImportPath.TrimEnd("\"c) & """")
             End If
         Catch ex As Exception
             ' Errors here are only logged, with no message to the user.

@@ -1615,9 +1615,9 @@ Public Class ScanForm3
                 Dim lstInnerFiles As String = TmpImageFil.DirectoryName
                 lstFiles = EnsureTrailingSlash(lstInnerFiles) & Settings.FormName.Trim & "_files\"
 
-                System.Diagnostics.Process.Start("explorer.exe", lstFiles)
+                System.Diagnostics.Process.Start("explorer.exe", """" & lstFiles.TrimEnd("\"c) & """")
             ElseIf Settings.ScannerModel.Trim = "Document - Import" Then
-                System.Diagnostics.Process.Start("explorer.exe", Settings.ImportPath)
+                System.Diagnostics.Process.Start("explorer.exe", """" & Settings.ImportPath.TrimEnd("\"c) & """")
 
             End If
         Catch ex As Exception

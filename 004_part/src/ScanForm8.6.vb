@@ -537,9 +537,9 @@ Partial Public Class ScanForm8
                 Dim strViewPath As String
 
                 strViewPath = EnsureTrailingSlash(ifiSelectedImage.DirectoryName) & Settings.FormName.Trim & "_files\"
-                System.Diagnostics.Process.Start("explorer.exe", strViewPath)
+                System.Diagnostics.Process.Start("explorer.exe", """" & strViewPath.TrimEnd("\"c) & """")
             ElseIf (Settings.ScannerModel.Trim = "Document - Import") Then
-                System.Diagnostics.Process.Start("explorer.exe", Settings.ImportPath)
+                System.Diagnostics.Process.Start("explorer.exe", """" & Settings.ImportPath.TrimEnd("\"c) & """")
             End If
 
         Catch ex As Exception

@@ -1809,9 +1809,9 @@ Public Class StudentScanForm
                 Dim pgFLDR As String = fi.DirectoryName
                 Dim pgFName As String = EnsureTrailingSlash(pgFLDR) + Settings.FormName.Trim + "_files\"
 
-                System.Diagnostics.Process.Start("explorer.exe", pgFName)
+                System.Diagnostics.Process.Start("explorer.exe", """" & pgFName.TrimEnd("\"c) & """")
             ElseIf Settings.ScannerModel.Trim = "Document - Import" Then
-                System.Diagnostics.Process.Start("explorer.exe", Settings.ImportPath)
+                System.Diagnostics.Process.Start("explorer.exe", """" & Settings.ImportPath.TrimEnd("\"c) & """")
             End If
 
         Catch ex As Exception

@@ -1,5 +1,5 @@
 #!/bin/bash
-# Stand-in for the Windows file manager (run as explorer.exe FOLDER, the path not quoted, so it may come in pieces):
+# Stand-in for the Windows file manager (run as explorer.exe FOLDER; an unquoted path may come in pieces):
 # shows the folder, handed to xdg-open where the machine has it, else as its listing.
 folder="$*"
 folder=${folder//\\//}
