@@ -24,7 +24,7 @@ Public Class ScanTests
             MainDb.Execute("DELETE FROM " & table & " WHERE Yr = 2091")
         Next
         MainDb.Execute("INSERT INTO STUDCLASS VALUES (2091,'1','A','C')")
-        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,StudClass,Subject,Test) VALUES (911,2091,'C','1','A','1','1'), (912,2091,'N','','','','')")
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,StudClass,Subject,Test,SessionName) VALUES (911,2091,'C','1','A','1','1',''), (912,2091,'N','','','','','912-Survey')")
         For i = 1 To 3
             MainDb.Execute($"INSERT INTO STUDLIST (Yr,SSID,ClassType,StudLevel,StudClass,StudRegNo,StudName,StudNRIC,NRIC) VALUES (2091,{910 + i},'C','1','A','100{i}A','Pupil {i}','S000000{i}A','S000000{i}A')")
         Next
