@@ -192,7 +192,7 @@ Public Class ScanTests
                  CType(f, ScanForm).CloseButton.PerformClick()
              End Sub)
         Dim waited = Stopwatch.StartNew()
-        Do Until File.Exists(opened) OrElse waited.ElapsedMilliseconds > 10000 : Threading.Thread.Sleep(100) : Loop
+        Do Until File.Exists(opened) AndAlso New FileInfo(opened).Length > 0 OrElse waited.ElapsedMilliseconds > 10000 : Threading.Thread.Sleep(100) : Loop
         Assert.Equal(Settings.ImportPath.Replace("\", "/"), File.ReadAllText(opened).TrimEnd())
         Assert.Equal({"Form import processed successfully."}, Said)
         Assert.Equal(2, Rejected.Count)
