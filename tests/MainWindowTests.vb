@@ -231,28 +231,24 @@ Public Class MainWindowTests
                                               viewer.Close()
                                           End If
                                       End Sub
-        Using Watch(view)
-            Main.ShowImageMenuItem.PerformClick()
-        End Using
-        Assert.Equal("P9011 True Image File ( P9012.jpg ) Not Found !!!", seen)
-        Main.lvwMAIN.Items(1).Focused = True
-        Using Watch(view)
-            Main.ShowImageMenuItem.PerformClick()
-        End Using
-        Assert.Equal("Page Viewer - S/No. : 102", title)
+        ' The first row's pages, then the second row's student in the title.
+        Dim showRows As Action = Sub()
+                                     seen = ""
+                                     Using Watch(view)
+                                         Main.ShowImageMenuItem.PerformClick()
+                                     End Using
+                                     Assert.Equal("P9011 True Image File ( P9012.jpg ) Not Found !!!", seen)
+                                     Main.lvwMAIN.Items(1).Focused = True
+                                     Using Watch(view)
+                                         Main.ShowImageMenuItem.PerformClick()
+                                     End Using
+                                     Assert.Equal("Page Viewer - S/No. : 102", title)
+                                 End Sub
+        showRows()
 
         ' Module 1's list holds the page names of its forms too.
         StartModule1()
-        seen = ""
-        Using Watch(view)
-            Main.ShowImageMenuItem.PerformClick()
-        End Using
-        Assert.Equal("P9011 True Image File ( P9012.jpg ) Not Found !!!", seen)
-        Main.lvwMAIN.Items(1).Focused = True
-        Using Watch(view)
-            Main.ShowImageMenuItem.PerformClick()
-        End Using
-        Assert.Equal("Page Viewer - S/No. : 102", title)
+        showRows()
     End Sub
 
     ' The guide is opened beside the program: without it the user is told; with it, it is handed to
