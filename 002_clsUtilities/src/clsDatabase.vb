@@ -187,6 +187,7 @@ Public Class clsDatabase
             End If
 
         Catch ex As Exception
+            DisconnectDB()
             objLog.Log(ex.Message + " (" + ex.StackTrace + ")")
         End Try
 
@@ -220,6 +221,7 @@ Public Class clsDatabase
                 DisconnectDB()
             End If
         Catch ex As Exception
+            DisconnectDB()
             objLog.Log(ex.Message + " (" + ex.StackTrace + ")")
         End Try
 
@@ -249,6 +251,7 @@ Public Class clsDatabase
                 DisconnectDB()
             End If
         Catch ex As Exception
+            DisconnectDB()
             objLog.Log(ex.Message + " (" + ex.StackTrace + ")")
         End Try
 
@@ -293,6 +296,7 @@ Public Class clsDatabase
                 ' Hashtable order is not defined, so the table order in the DataSet can differ
                 ' from the order entries were added. Look tables up by their key name.
                 For Each objItem In htTableQueries
+                    objDataAdapter.Dispose()
                     objDataAdapter = New OdbcDataAdapter(objItem.Value, objConnection)
                     ' Each key becomes a DataTable name. Hashtable keys are unique, so no two
                     ' queries fill the same table.
@@ -306,6 +310,7 @@ Public Class clsDatabase
                 DisconnectDB()
             End If
         Catch ex As Exception
+            DisconnectDB()
             objLog.Log(ex.Message + " (" + ex.StackTrace + ")")
         End Try
 
