@@ -172,6 +172,7 @@ Public Class clsFileManager
         Dim sReturn As String = ""
 
         Try
+            sFilePath = GetFileName(sFilePath)
             Dim iIndex As Integer = InStrRev(sFilePath, ".")
 
             If iIndex > 0 Then
@@ -236,12 +237,14 @@ Public Class clsFileManager
             ' lOffset, not inserted, so only an offset equal to the file size appends.
             Dim objFileStream As FileStream = New FileStream(sFilePath, FileMode.Open, FileAccess.ReadWrite, FileShare.Read)
 
-            ' Start writing our data starting where in the file
-            objFileStream.Seek(lOffset, SeekOrigin.Begin)
-            objFileStream.Write(bBytes, 0, bBytes.Length)
-
-            objFileStream.Close()
-            objFileStream.Dispose()
+            Try
+                ' Start writing our data starting where in the file
+                objFileStream.Seek(lOffset, SeekOrigin.Begin)
+                objFileStream.Write(bBytes, 0, bBytes.Length)
+            Finally
+                objFileStream.Close()
+                objFileStream.Dispose()
+            End Try
 
             bBytes = Nothing
 
@@ -264,18 +267,20 @@ Public Class clsFileManager
             Dim iCount As Integer
             Dim objFileStream As FileStream = New FileStream(sFilePath, FileMode.Open, FileAccess.Read, FileShare.Read)
 
-            ' Seek the starting offset
-            objFileStream.Seek(lOffset, SeekOrigin.Begin)
+            Try
+                ' Seek the starting offset
+                objFileStream.Seek(lOffset, SeekOrigin.Begin)
 
-            ' Read it!
-            iCount = objFileStream.Read(bBuffer, 0, iSize2Read)
+                ' Read it!
+                iCount = objFileStream.Read(bBuffer, 0, iSize2Read)
 
-            ' Let us discard the bytes that we don't need
-            ' e.g. Let's say the file size is 10MB, we may not need the rest after 2MB
-            ReDim Preserve bBuffer(iCount - 1)
-
-            objFileStream.Close()
-            objFileStream.Dispose()
+                ' Let us discard the bytes that we don't need
+                ' e.g. Let's say the file size is 10MB, we may not need the rest after 2MB
+                ReDim Preserve bBuffer(iCount - 1)
+            Finally
+                objFileStream.Close()
+                objFileStream.Dispose()
+            End Try
 
             Dim sTemp As String = objEncoder.GetString(bBuffer)
             bBuffer = Nothing
