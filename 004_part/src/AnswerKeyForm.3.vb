@@ -131,7 +131,7 @@ Partial Public Class AnswerKeyForm
 
         Dim cAnsKey As New ExamDatabase4
 
-        LogMessage("btnSETA~ kn:" & AnswerListView.Items.Item(AnswerListView.FocusedItem.Index).SubItems(2).Text)
+        If AnswerListView.FocusedItem IsNot Nothing Then LogMessage("btnSETA~ kn:" & AnswerListView.Items.Item(AnswerListView.FocusedItem.Index).SubItems(2).Text)
         With AnswerListView.Items
             If .Count > 0 Then
                 If cAnsKey.ValidAnswer(NameTextBox.Text) Then
@@ -391,6 +391,8 @@ Partial Public Class AnswerKeyForm
             objListView = AnswerListView.Items
             'Clear ListView
             objListView.Clear()
+            SecondComboBox.Items.Clear()
+            FirstComboBox.Items.Clear()
             ' Questions arrays are 1-based and list rows 0-based, so question vI fills row vI-1.
             For vI = 1 To Questions.Pages
 
@@ -439,6 +441,7 @@ Partial Public Class AnswerKeyForm
             rstCODE.Close()
             rstCODE = Nothing
         Catch ex As Exception
+            If rstCODE IsNot Nothing AndAlso rstCODE.State = ADODB.ObjectStateEnum.adStateOpen Then rstCODE.Close()
             LogMessage("-@- frmAnskey:LoadCBList:EXERROR: ")
             LogMessage("", ex, True)
         End Try
