@@ -97,6 +97,8 @@ Partial Public Class AnswerKeyForm
         Catch ex As Exception
             Call MainModule.LogMessage("-@- frmAnsKey:  AssignAnsKey: EXERROR ")
             Call MainModule.LogMessage("", ex, True)
+        Finally
+            If lRst IsNot Nothing AndAlso (lRst.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then lRst.Close()
         End Try
     End Sub
 
@@ -110,6 +112,8 @@ Partial Public Class AnswerKeyForm
             If MainModule.Questions.Pages > 0 Then
                 With AnswerListView.Items
                     Call .Clear()
+                    SecondComboBox.Items.Clear()
+                    FirstComboBox.Items.Clear()
                     ' Item i-1 in the list holds question i, because list items start at 0 and the
                     ' arrays start at 1.
                     For i As Int16 = 1 To MainModule.Questions.Pages
