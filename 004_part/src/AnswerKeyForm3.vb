@@ -143,7 +143,7 @@ Public Class AnswerKeyForm3
         RefreshInputBox()
     End Sub
     Private Sub LoadLVAnsKey()
-        Dim ScoreTally As Short = 0
+        Dim ScoreTally As Single = 0
         MainModule.PrintEngineInstance.dBAssignAnsKey()
         If MainModule.Questions.Pages > 0 Then
             With AnswerList.Items
@@ -168,7 +168,7 @@ Public Class AnswerKeyForm3
                 .Item(0).Selected = True
                 .Item(0).Focused = True
                 For ILOOP As Short = 0 To .Count - 1
-                    ScoreTally += 1
+                    If .Item(ILOOP).SubItems(2).Text.Trim <> "" Then ScoreTally += Val(.Item(ILOOP).SubItems(2).Text)
                 Next ILOOP
                 MaxScoreLabel.Text = "Maximum Score : " + CStr(ScoreTally)
             End With
