@@ -497,10 +497,10 @@ Public Class AnswerKeyForm4
         ' Save the Answer Key entered from user input
         Dim bblANSINCHEK As Boolean = False
         Dim intIDX As Integer = 0
-        Dim intMaxScore As Short = 0
+        Dim intMaxScore As Single = 0
         Dim checkANS As New ExamDatabase4
 
-        LogMessage("SetA~. kn  " & AnswerKeyListView.Items.Item(AnswerKeyListView.FocusedItem.Index).SubItems(2).Text)
+        If AnswerKeyListView.FocusedItem IsNot Nothing Then LogMessage("SetA~. kn  " & AnswerKeyListView.Items.Item(AnswerKeyListView.FocusedItem.Index).SubItems(2).Text)
 
         With AnswerKeyListView.Items
             If .Count > 0 Then
@@ -545,7 +545,7 @@ Public Class AnswerKeyForm4
 
             For i As Short = 0 To .Count - 1
                 If .Item(i).SubItems(3).Text <> "" Then
-                    intMaxScore = intMaxScore + 1
+                    intMaxScore = intMaxScore + Val(.Item(i).SubItems(4).Text)
                 Else
                     bblANSINCHEK = True
                 End If
@@ -628,7 +628,7 @@ Public Class AnswerKeyForm4
             SetBlankButton.Enabled = True
             BlankLabel.Enabled = True
             If AnswerKeyListView.Items.Count > 0 Then
-                BlankTextBox.Text = AnswerKeyListView.FocusedItem.SubItems(5).Text
+                BlankTextBox.Text = AnswerKeyListView.FocusedItem.SubItems(7).Text
             End If
         End If
 
@@ -645,7 +645,7 @@ Public Class AnswerKeyForm4
             SetMultipleButton.Enabled = True
             MultipleLabel.Enabled = True
             If AnswerKeyListView.Items.Count > 0 Then
-                MultipleTextBox.Text = AnswerKeyListView.FocusedItem.SubItems(4).Text
+                MultipleTextBox.Text = AnswerKeyListView.FocusedItem.SubItems(6).Text
             End If
         End If
     End Sub
@@ -1081,6 +1081,7 @@ Public Class AnswerKeyForm4
         Catch ex As Exception
             LogMessage("-@- frmSAnsKey closed", ex, True)
             WriteSupportLog("-@- frmSAnsKey closeC, " & ex.Message & ".." & ex.StackTrace.ToString)
+            MessageBox.Show("Answer key could not be saved." & vbNewLine & ex.Message, "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
@@ -1213,8 +1214,8 @@ Public Class AnswerKeyForm4
                     & "," & wr _
                     & "," & mul _
                     & "," & bl _
-                    & ",#" & dtDateScanned _
-                    & "#,'" & strForm1 _
+                    & ",#" & dtDateScanned.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) _
+                    & "#,'" & Replace(strForm1, "'", "''") _
                     & "')")
 
             Next
