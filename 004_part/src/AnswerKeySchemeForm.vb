@@ -247,7 +247,7 @@ Public Class AnswerKeySchemeForm
         If TreatBlankAsWrongCheckBox.Checked Then
             BlankScoreTextBox.Text = WrongScoreTextBox.Text
         Else
-            If AnswerListView.Items.Count > 0 Then
+            If AnswerListView.SelectedItems.Count > 0 Then
                 BlankScoreTextBox.Text = AnswerListView.SelectedItems.Item(0).SubItems(5).Text
             End If
         End If
@@ -255,7 +255,7 @@ Public Class AnswerKeySchemeForm
         If TreatMultipleAsWrongCheckBox.Checked Then
             MultipleScoreTextBox.Text = WrongScoreTextBox.Text
         Else
-            If AnswerListView.Items.Count > 0 Then
+            If AnswerListView.SelectedItems.Count > 0 Then
                 MultipleScoreTextBox.Text = AnswerListView.SelectedItems.Item(0).SubItems(4).Text
             End If
         End If
@@ -337,7 +337,7 @@ Public Class AnswerKeySchemeForm
             If ValidAnswer() Then
                 i = CShort(Val(FromQuestionComboBox.Text))
                 j = CShort(Val(ToQuestionComboBox.Text))
-                Do While i <= j
+                Do While i <= j AndAlso i >= 1 AndAlso i <= lvi.Count
                     ' Answers are stored in upper case whatever the operator typed.
                     lvi.Item(i - 1).SubItems(QuesAns).Text = AnswerTextBox.Text.ToUpper
                     i = CShort(i + 1)
@@ -366,7 +366,7 @@ Public Class AnswerKeySchemeForm
             AnsKeyChanged = True
             i = CInt(Val(FromQuestionComboBox.Text))
             j = CInt(Val(ToQuestionComboBox.Text))
-            Do While i <= j
+            Do While i <= j AndAlso i >= 1 AndAlso i <= lvi.Count
                 ' Marks pass through Val, so "2.5" is stored as "2.5", "3x" as "3" and "abc" as
                 ' "0".
                 lvi.Item(i - 1).SubItems(QuesCorrect).Text = CStr(Val(CorrectScoreTextBox.Text))
@@ -394,7 +394,7 @@ Public Class AnswerKeySchemeForm
             AnsKeyChanged = True
             i = CInt(Val(FromQuestionComboBox.Text))
             j = CInt(Val(ToQuestionComboBox.Text))
-            Do While i <= j
+            Do While i <= j AndAlso i >= 1 AndAlso i <= lvi.Count
                 lvi.Item(i - 1).SubItems(QuesWrong).Text = CStr(Val(WrongScoreTextBox.Text))
                 ' When blank or multiple is treated as wrong, those columns are overwritten with
                 ' the same Wrong mark. This keeps each pair equal in the stored key.
@@ -421,7 +421,7 @@ Public Class AnswerKeySchemeForm
             AnsKeyChanged = True
             i = CInt(Val(FromQuestionComboBox.Text))
             j = CInt(Val(ToQuestionComboBox.Text))
-            Do While i <= j
+            Do While i <= j AndAlso i >= 1 AndAlso i <= lvi.Count
                 lvi.Item(i - 1).SubItems(4).Text = CStr(Val(MultipleScoreTextBox.Text))
                 i = i + 1
             Loop
@@ -438,7 +438,7 @@ Public Class AnswerKeySchemeForm
             AnsKeyChanged = True
             i = CInt(Val(FromQuestionComboBox.Text))
             j = CInt(Val(ToQuestionComboBox.Text))
-            Do While i <= j
+            Do While i <= j AndAlso i >= 1 AndAlso i <= lvi.Count
                 lvi.Item(i - 1).SubItems(5).Text = CStr(Val(BlankScoreTextBox.Text))
                 i = i + 1
             Loop
@@ -546,12 +546,15 @@ Public Class AnswerKeySchemeForm
                 Me.BlankLabel.Enabled = True
                 Me.SetBlankButton.Enabled = True
 
+                Me.FromQuestionComboBox.Items.Clear()
+                Me.ToQuestionComboBox.Items.Clear()
                 For j = 1 To AnswerListView.Items.Count
                     Me.FromQuestionComboBox.Items.Add(j)
                     Me.ToQuestionComboBox.Items.Add(j)
                 Next j
-                ' Row 0 is selected before the editors are filled from FocusedItem.
+                ' Row 0 is selected and focused before the editors are filled from FocusedItem.
                 AnswerListView.Items(0).Selected = True
+                AnswerListView.Items(0).Focused = True
                 FromQuestionComboBox.Text = CStr(1)
                 ToQuestionComboBox.Text = CStr(1)
 
@@ -602,6 +605,8 @@ Public Class AnswerKeySchemeForm
         ' the SubItems indices used throughout the form.
         If pWithHdr Then
             Me.AnswerListView.Items.Clear()
+            Me.FromQuestionComboBox.Items.Clear()
+            Me.ToQuestionComboBox.Items.Clear()
             With Me.AnswerListView.Columns
                 .Clear()
                 .Add("Question", 75, HorizontalAlignment.Left)
@@ -706,6 +711,7 @@ Public Class AnswerKeySchemeForm
         ' Only the first row of the scheme table is read. Section k covers questions SkQNFrom to
         ' SkQNTo: RawScores gets k and Weights gets SkWtg. Example: with S1 covering 1 to 10 and
         ' S2 covering 11 to 20, RawScores(5) = 1 and RawScores(15) = 2.
+        Try
         If MainModule.ClassInfo.ExamCode = "P4" Then
             SQL = "SELECT * FROM P4SCHEME"
             RS.Open(SQL, MainModule.MainDb, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -745,8 +751,10 @@ Public Class AnswerKeySchemeForm
                 MainModule.ScoreData.Count = CInt(RS.Fields("S6QNTo").Value)
             End If
         End If
-        RS.Close()
-        RS = Nothing
+        Finally
+            If RS.State = ADODB.ObjectStateEnum.adStateOpen Then RS.Close()
+            RS = Nothing
+        End Try
     End Sub
 
     ''' <summary>
@@ -770,7 +778,7 @@ Public Class AnswerKeySchemeForm
                 AnsKeyChanged = True
                 i = CInt(Val(FromQuestionComboBox.Text))
                 j = CInt(Val(ToQuestionComboBox.Text))
-                Do While i <= j
+                Do While i <= j AndAlso i >= 1 AndAlso i <= .Count
                     ' The combo text is written as typed. It is checked only by
                     ' cboSect_SelectedIndexChanged.
                     .Item(i - 1).SubItems(6).Text = SectionComboBox.Text
