@@ -293,7 +293,7 @@ Public Class AnswerKeySectionForm2
                             ' SCHEME has columns for six sections only, so the loop stops at a
                             ' seventh.
                             Case Else
-                                Exit Sub
+                                Exit While
                         End Select
 
                         SectionDataGridView.Item(0, intCountSchemeCD).Value = strSEC
@@ -368,7 +368,7 @@ Public Class AnswerKeySectionForm2
                                 strSecWtg = "S10Wtg"
                             ' P4SCHEME has columns for ten sections only.
                             Case Else
-                                Exit Sub
+                                Exit While
                         End Select
 
                         SectionDataGridView.Item(0, intCountSchemeCD).Value = strSEC
@@ -409,6 +409,10 @@ Public Class AnswerKeySectionForm2
                 Next
             End If
 
+        End If
+
+        If rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+            rs.Close()
         End If
 
     End Sub
@@ -679,10 +683,8 @@ Public Class AnswerKeySectionForm2
                     Dim strSSNo As String = ""
                     Dim strSSName As String = ""
                     Dim intSSID As Integer
-                    ' The SSID is the number at the start of the paper name. For example, "12-
-                    ' Maths" gives Left 3 = "12-" and Val gives 12. A name starting with a letter
-                    ' gives 0.
-                    intSSID = Val(Strings.Left(PaperValueLabel.Text, 3))
+                    ' The SSID is the current session's ID.
+                    intSSID = ClassInfo.Size
                     'Updating database
                     ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE ClassType = ? AND SSID = ?", _
                                strSSNo, strSSName, ClassInfo.ClassType, intSSID)
@@ -763,9 +765,8 @@ Public Class AnswerKeySectionForm2
 
             If SectionDataGridView.RowCount > 0 Then
                 For i = 0 To SectionDataGridView.RowCount - 1
-                    ' The Trim runs on the cell value, so a row whose column 0 is empty throws
-                    ' here.
-                    If SectionDataGridView.Item(0, i).Value.Trim() = L_SelectedItem.Text.Trim() Then
+                    ' The cell value is read as text, so an empty column 0 reads as "".
+                    If Convert.ToString(SectionDataGridView.Item(0, i).Value).Trim() = L_SelectedItem.Text.Trim() Then
                         QuestionFromComboBox.Text = SectionDataGridView.Item(1, i).Value
                         QuestionToComboBox.Text = SectionDataGridView.Item(2, i).Value
                         WeightageTextBox.Text = SectionDataGridView.Item(3, i).Value
@@ -1085,8 +1086,8 @@ Public Class AnswerKeySectionForm2
             ' check for questions without a section
             For i As Short = 0 To SectionDataGridView.Rows.Count - 1
                 ' Column 1 is the assigned section in the per-question layout and the first
-                ' question in the Paper 2 layout. A cell that was never set throws on ToString.
-                If SectionDataGridView.Item(1, i).Value.ToString() = "" Then
+                ' question in the Paper 2 layout. A cell that was never set reads as empty.
+                If Convert.ToString(SectionDataGridView.Item(1, i).Value) = "" Then
                     If strMsg = "" Then
                         strMsg = SectionDataGridView.Item(0, i).Value.ToString()
                     Else
@@ -1383,6 +1384,7 @@ Public Class AnswerKeySectionForm2
         ' Update Answer key Section
 
         Dim i As Integer
+        Dim intRow As Integer
         Dim strQC As String = ""
         Dim strFQASW As String = ""
         Dim strFQA As String = ""
@@ -1395,6 +1397,12 @@ Public Class AnswerKeySectionForm2
             ' Fewer rows than sections means some section has no range, so nothing is deleted or
             ' written.
             strFQASW = "Question Weightage list is incomplete! Please complete question weightage for all the section."
+        Else
+            For i = 1 To mintMaxQues
+                If FindSectionRow(i) < 0 Then
+                    strFQASW = "Question Weightage list is incomplete! Please complete question weightage for all the section."
+                End If
+            Next
         End If
 
         If strFQASW = "" Then
@@ -1411,13 +1419,14 @@ Public Class AnswerKeySectionForm2
             strSQL = ""
 
             ' update answer Key Section 
-            While i < SectionDataGridView.RowCount
-                strQC = SectionDataGridView.Item(0, i).Value.ToString()
+            While i < mintMaxQues
+                intRow = FindSectionRow(i + 1)
+                strQC = (i + 1).ToString()
 
-                strFQA = SectionDataGridView.Item(1, i).Value.ToString()
-                strQATO = SectionDataGridView.Item(2, i).Value.ToString()
-                strSECW = SectionDataGridView.Item(3, i).Value.ToString()
-                ' Values are appended in grid row order, so rows must be in section order 1 to 6.
+                strFQA = SectionDataGridView.Item(1, intRow).Value.ToString()
+                strQATO = SectionDataGridView.Item(2, intRow).Value.ToString()
+                strSECW = SectionDataGridView.Item(3, intRow).Value.ToString()
+                ' Values are appended in section order 1 to 6, whatever the grid row order.
                 ' Case "1" starts the list afresh, and case "6" adds no trailing comma.
                 Select Case strQC
 
@@ -1451,8 +1460,7 @@ Public Class AnswerKeySectionForm2
                 i = i + 1
             End While
 
-            ' A row missing any of sections 1 to 6 leaves the value count short of the column list
-            ' and the insert fails.
+            ' Every section 1 to 6 was found above, so the value count matches the column list.
             strSQL = "INSERT INTO SCHEME (SchemeCD,S1QNFrom,S1QNTo,S1Wtg,S2QNFrom,S2QNTo,S2Wtg,S3QNFrom,S3QNTo,S3Wtg,S4QNFrom,S4QNTo,S4Wtg,S5QNFrom,S5QNTo,S5Wtg,S6QNFrom,S6QNTo,S6Wtg) VALUES ('A'," & strSQL & ")"
 
             MainDb.Execute(strSQL)
@@ -1475,6 +1483,7 @@ Public Class AnswerKeySectionForm2
     Private Function SaveP4Scheme() As String
         ' Update Answer key Section
         Dim i As Integer
+        Dim intRow As Integer
         Dim strQC As String = ""
         Dim strFQASW As String = ""
         Dim strFQA As String = ""
@@ -1485,6 +1494,12 @@ Public Class AnswerKeySectionForm2
         ' Check complete weightage in Q Weightage List
         If SectionDataGridView.RowCount < mintMaxQues Then
             strFQASW = "Question Weightage list is incomplete! Please complete question weightage for all the section."
+        Else
+            For i = 1 To mintMaxQues
+                If FindSectionRow(i) < 0 Then
+                    strFQASW = "Question Weightage list is incomplete! Please complete question weightage for all the section."
+                End If
+            Next
         End If
 
         If strFQASW = "" Then
@@ -1502,11 +1517,12 @@ Public Class AnswerKeySectionForm2
             strSQL = ""
 
             ' update answer Key Section 
-            While i < SectionDataGridView.RowCount
-                strQC = SectionDataGridView.Item(0, i).Value.ToString()
-                strFQA = SectionDataGridView.Item(1, i).Value.ToString()
-                strQATO = SectionDataGridView.Item(2, i).Value.ToString()
-                strSECW = SectionDataGridView.Item(3, i).Value.ToString()
+            While i < mintMaxQues
+                intRow = FindSectionRow(i + 1)
+                strQC = (i + 1).ToString()
+                strFQA = SectionDataGridView.Item(1, intRow).Value.ToString()
+                strQATO = SectionDataGridView.Item(2, intRow).Value.ToString()
+                strSECW = SectionDataGridView.Item(3, intRow).Value.ToString()
                 Select Case strQC
                     Case "1"
                         strSQL = Val(strFQA) & "," & Val(strQATO) & "," & Val(strSECW) & ","
@@ -1545,6 +1561,18 @@ Public Class AnswerKeySectionForm2
             IsFirstRun = False
             Return strFQASW
         End If
+    End Function
+
+    ''' <summary>
+    ''' Returns the grid row whose column 0 holds the given section number, or -1 if none does.
+    ''' </summary>
+    Private Function FindSectionRow(ByVal intSec As Integer) As Integer
+        For r As Integer = 0 To SectionDataGridView.RowCount - 1
+            If Convert.ToString(SectionDataGridView.Item(0, r).Value).Trim() = intSec.ToString() Then
+                Return r
+            End If
+        Next
+        Return -1
     End Function
 
     ''' <summary>
@@ -1644,11 +1672,11 @@ Public Class AnswerKeySectionForm2
     End Sub
 
     ''' <summary>
-    ''' Anything ContainsDigit rejects is cleared after a message. Otherwise a default last question
+    ''' Non-empty text that ContainsDigit rejects is cleared after a message. Otherwise a default last question
     ''' is proposed.
     ''' </summary>
     Private Sub cboQNFROM_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuestionFromComboBox.TextChanged
-        If Not ContainsDigit(QuestionFromComboBox.Text.Trim()) Then
+        If QuestionFromComboBox.Text.Trim() <> "" AndAlso Not ContainsDigit(QuestionFromComboBox.Text.Trim()) Then
             MessageBox.Show("Section " & SectionNoComboBox.Text & " QN From Is Not A Number", "Error")
             LogMessage("MB:-Section " & SectionNoComboBox.Text & " QN From Is Not A Number")
             QuestionFromComboBox.Text = ""
@@ -1682,7 +1710,7 @@ Public Class AnswerKeySectionForm2
                         ' default.
                         If (Val(QuestionToComboBox.Text.Trim()) < Val(QuestionFromComboBox.Text.Trim())) Then
                             QuestionToComboBox.Text = Val(QuestionFromComboBox.Text.Trim()) + 5
-                        Else
+                        ElseIf Val(QuestionToComboBox.Text.Trim()) = Val(QuestionFromComboBox.Text.Trim()) Then
                             MessageBox.Show("Please Select Question Greater Than " & QuestionFromComboBox.Text.Trim())
                             LogMessage("MB:-Please Select Question Greater Than " & QuestionFromComboBox.Text.Trim())
                         End If
