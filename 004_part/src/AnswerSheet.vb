@@ -459,7 +459,7 @@ Public Class AnswerSheet
 
         If strValue = "00" Then
         Else
-            If InStr(1, Math.Log(Val(strValue)) / Math.Log(2), ".", CompareMethod.Text) > 0 Then
+            If InStr(1, (Math.Log(Val(strValue)) / Math.Log(2)).ToString(System.Globalization.CultureInfo.InvariantCulture), ".", CompareMethod.Text) > 0 Then
                 GetAnswer = "*"
             Else
                 Select Case strScoringMode
