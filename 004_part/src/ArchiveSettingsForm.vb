@@ -102,16 +102,19 @@ Public Class ArchiveSettingsForm
                 End If
                 SetAppCfg("ArcUser", secEncrypt(m_UserId, objSecData))
                 SetAppCfg("ArcPwd", secEncrypt(m_NewPassword, objSecData))
-
-                MessageBox.Show("User password changed successfully.")
             End If
             MainModule.Settings.ArchiveDisabled = DisableArchiveCheckBox.Checked
             SetAppCfg("ArcDisable", DisableArchiveCheckBox.Checked.ToString)
+            If bChangePwd = True Then
+                MessageBox.Show("User password changed successfully.")
+            End If
 
-            ' This is reached only if saving succeeded. An exception is logged and the dialog
-            ' stays open.
+            ' This is reached only if saving succeeded. An exception is logged and shown, the
+            ' dialog stays open and is treated as cancelled unless Change succeeds later.
             Me.Close()
         Catch ex As Exception
+            m_IsCancelled = True
+            MessageBox.Show("Error! " & ex.Message)
             LogMessage("frmArchiveSettings: btnOK_Click: exerror:")
             LogMessage("", ex, True)
         End Try
