@@ -153,9 +153,9 @@ Partial Class ClassManagementForm
                 Exit Sub
             End If
         ElseIf ClassManagementTabs.SelectedIndex = 2 Then
-            ' The SSID is assigned before the completeness check, so the year and level must
-            ' already be filled for GetNewSSID to number within them.
-            If SpecialClassLabel.Text = "" Then
+            ' The SSID is assigned only once the year and level are filled, so GetNewSSID
+            ' numbers within them.
+            If SpecialClassLabel.Text = "" And StartYearTextBox.Text <> "" And ClassComboBox.Text.Trim <> "" Then
                 ' Padded to three digits, e.g. 7 shows as "007"; Val reads it back as 7.
                 SpecialClassLabel.Text = Format(GetNewSSID(), "000")
             End If
