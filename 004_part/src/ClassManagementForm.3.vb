@@ -92,8 +92,10 @@ Partial Public Class ClassManagementForm
                                 If Microsoft.VisualBasic.Left(line1, 1) = "1" Then
                                     details = details & "- Level " & sLevel & " Class " & sClass & " Register No. : " & sRegno & vbNewLine
                                 End If
-                                ' The Excel branch reports only the register and name flags. The
-                                ' text branch also reports the middle NRIC flag.
+                                ' Both branches report the register, NRIC and name flags.
+                                If Microsoft.VisualBasic.Mid(line1, 2, 1) = "1" Then
+                                    details = details & "- Level " & sLevel & " Class " & sClass & " NRIC No. : " & sNRIC & vbNewLine
+                                End If
                                 If Microsoft.VisualBasic.Right(line1, 1) = "1" Then
                                     details = details & "- Level " & sLevel & " Class " & sClass & " Student Name : " & sStudentName & vbNewLine
                                 End If
@@ -124,10 +126,12 @@ Partial Public Class ClassManagementForm
                 WriteSupportLog("-@- CM:  ValidateDupFile Error   " & ex.Message & ".." & ex.StackTrace.ToString)
                 LogMessage("-@- CM:ValidateDupFile:   ", ex, True)
                 ' Cleanup repeats here so Excel is closed when reading fails partway through.
-                cb.ExcelCloseWorkBook(Settings.FilePath)
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                If cb IsNot Nothing Then cb.ExcelCloseWorkBook(Settings.FilePath)
+                If PendingState IsNot Nothing Then
+                    PendingState.Workbooks.Close()
+                    PendingState.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                End If
                 WriteDebugLog("+ CM:ValidateDuplicate:2 bef_GC.Collect")
                 GC.Collect()
                 WriteDebugLog("+ CM:ValidateDuplicate:2 aft_GC.Collect")
@@ -138,11 +142,13 @@ Partial Public Class ClassManagementForm
             End Try
         Else
             st = File.OpenText(Settings.FilePath)
+            Try
             ' For each key the file is read again from the start. Only lines matching that key are
             ' checked.
             For c As Integer = 1 To Settings.ExistingKeys.Count
                 KeyFound = Split(Settings.ExistingKeys(c), "|", -1, CompareMethod.Text)
                 result.Clear()
+                st.Close()
                 st = File.OpenText(Settings.FilePath)
                 While st.Peek <> -1
                     datayear = ""
@@ -209,6 +215,9 @@ Partial Public Class ClassManagementForm
                 End While
                 st.Close()
             Next
+            Finally
+                st.Close()
+            End Try
 
         End If
 
@@ -377,6 +386,15 @@ Partial Public Class ClassManagementForm
             ' The message is shown and ImportSucceeded is cleared; the exception goes no further.
             MessageBox.Show(ex.Message)
             ImportSucceeded = False
+            If PendingState IsNot Nothing Then
+                PendingState.Workbooks.Close()
+                PendingState.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                GC.Collect()
+                PendingState = Nothing
+            End If
+        Finally
+            If DataFromFile IsNot Nothing Then DataFromFile.Close()
         End Try
 
         ' This runs after the Try because the Catch does not rethrow, so the cursor is reset on
