@@ -127,8 +127,9 @@ Partial Public Class ClassManagementForm
                 rsTemp.MoveNext()
             Loop
         End If
+        rsTemp.Close()
 
-
+        If Not MainModule.Settings.ClassMode = 1 Then
         rsTemp = New ADODB.Recordset
         If RunQuery(rsTemp, "SELECT DISTINCT StudLevel FROM TSESSION WHERE ClassType = 'S' AND Yr = " & Val(YearChoiceListBox.Text) & " ORDER BY StudLevel") Then
             Do While rsTemp.EOF = False
@@ -161,6 +162,7 @@ Partial Public Class ClassManagementForm
             End If
             rsTemp.Close()
         Next
+        End If
 
         NodeTreeView.Visible = True
         If NodeTreeView.Nodes.Count > 0 Then
