@@ -113,13 +113,13 @@ Partial Public Class ClassManagementForm
                 ' box holding "12a" writes 12.
                 MainDb.Execute("UPDATE SCANFORM Set StudClass = " & "'" & SqlText(RenameTextBox.Text.Trim()) & "'" & ", RecSourceRef = " & "'" & Val(CodeTextBox.Text) & "|" & SqlText(ValueTextBox.Text) & "|" & SqlText(RenameTextBox.Text.Trim()) & "'" & " WHERE Yr = " & Val(CodeTextBox.Text) & " AND ClassType = " & "'V'" & " AND StudLevel = " & "'" & SqlText(ValueTextBox.Text) & "'" & " AND studClass = " & "'" & SqlText(DetailTextBox.Text.Trim()) & "'")
 
+                RenameSucceeded = True
                 Update_ClassRecSourceRef(ValueTextBox.Text)
 
                 sOldStudClass = "V"
                 ' This second pass covers scan forms whose StudLevel is literally "V". Setting
                 ' sOldStudClass here also means a failure in this pass logs "V" as the level.
                 Update_ClassRecSourceRef(sOldStudClass)
-                RenameSucceeded = True
 
             Else
                 LogMessage(">>No")
@@ -172,13 +172,13 @@ Partial Public Class ClassManagementForm
                 ' This must run after the SCANFORM update above, because its query selects rows by
                 ' the level name they now carry. The references it rewrites still hold the old
                 ' level name.
+                RenameSucceeded = True
                 Update_LevelRecSourceRef(RenameTextBox.Text.Trim())
 
                 sTableLevel = "V"
                 ' This second pass covers scan forms whose StudLevel is literally "V". Setting
                 ' sTableLevel here also means a failure in this pass logs "V" as the level.
                 Update_LevelRecSourceRef(sTableLevel)
-                RenameSucceeded = True
 
             Else
                 LogMessage("MB:->>No")
@@ -245,6 +245,7 @@ Partial Public Class ClassManagementForm
             WriteSupportLog("-@- Update_LevelRecSourceRef, " & ex.Message & " Line: " & st.GetFrame(0).GetFileLineNumber().ToString _
                    & "  Table: SCANFORM" & "  Year: " & CStr(Val(CodeTextBox.Text)) & "  Level: " & ValueTextBox.Text & "  New Level: " & RenameTextBox.Text.Trim() & "  Class: " & sOldClass)
             LogMessage("-@- CM:Update_LevelRecSourceRef, " & "  Table: SCANFORM" & " Year: " & CStr(Val(CodeTextBox.Text)) & "  Level: " & ValueTextBox.Text & "  New Level: " & RenameTextBox.Text.Trim() & "  Class: " & sOldClass, ex, True)
+            If rsULoader IsNot Nothing AndAlso rsULoader.State <> ObjectStateEnum.adStateClosed Then rsULoader.Close()
 
         End Try
     End Sub
@@ -303,6 +304,7 @@ Partial Public Class ClassManagementForm
                    & "  New Level: " & RenameTextBox.Text.Trim())
             LogMessage("-@- CM:Update_ClassRecSourceRef, " & "Table: SCANFORM " & " Year: " & CStr(Val(CodeTextBox.Text)) & "  Level: " & ValueTextBox.Text & "  Class: " & DetailTextBox.Text.Trim() _
                    & "  New Level: " & RenameTextBox.Text.Trim(), ex, True)
+            If rsULoader IsNot Nothing AndAlso rsULoader.State <> ObjectStateEnum.adStateClosed Then rsULoader.Close()
 
         End Try
     End Sub
