@@ -79,7 +79,7 @@ Partial Public Class ClassManagementForm
                         ElseIf MainModule.ClassInfo.ClassType = "V" Then
                             'insert record to the student list table
                             sqlstr = "INSERT INTO STUDLIST (Yr,SSID,StudLevel,StudNRIC,StudRegNo,StudIndexNo,StudName,ClassType,Org) VALUES (?,?,?,?,?,?,?,?,?)"
-                            ExecuteInsert(sqlstr, Val(strYear), MainModule.ClassInfo.Size, MainModule.ClassInfo.ClassType, strStudentNRIC, strStudentRegNo, strStudentIndexNo, strStudentName, MainModule.ClassInfo.ClassType, MainModule.ReportDate)
+                            ExecuteInsert(sqlstr, Val(strYear), MainModule.ClassInfo.Size, strSTUDLEVEL, strStudentNRIC, strStudentRegNo, strStudentIndexNo, strStudentName, MainModule.ClassInfo.ClassType, MainModule.ReportDate)
                             MainModule.IsFirstRun = True
                         ElseIf MainModule.ClassInfo.ClassType = "S" Then
                             'insert record to the student list table
