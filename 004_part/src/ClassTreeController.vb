@@ -394,7 +394,11 @@ Public Class ClassTreeController
             Loop
         End If
 
+        objRecordset.Close()
+
         'enhance virtual class node
+        ' Only with an Enhanced Virtual root, so that ClassMode 1 hangs none under "Virtual".
+        If MainModule.Settings.ClassMode <> 1 Then
         objRecordset = New Recordset
         ' Enhanced virtual levels go under the last root and use image 8 like class nodes.
         ' TVAfterSelectEvent tells them apart by the parent's text.
@@ -430,6 +434,7 @@ Public Class ClassTreeController
             End If
             objRecordset.Close()
         Next
+        End If
         tvwMAIN.Visible = True
 
         objRecordset = Nothing
@@ -444,9 +449,9 @@ Public Class ClassTreeController
             With ClassInfo
                 If tvwMAIN.Nodes.Count = 0 Then
                     lblGUIDE.Text = ""
-                ElseIf (tvwMAIN.Nodes.Count = 1) And (tvwMAIN.Nodes.Item(0).Nodes.Count = 0) Then
-                    ' A single root with no children is taken to mean no students have been
-                    ' imported for the year.
+                ElseIf (tvwMAIN.Nodes.Count = If(MainModule.Settings.ClassMode = 1, 1, 2)) And (tvwMAIN.Nodes.Item(0).Nodes.Count = 0) Then
+                    ' A tree holding only the virtual roots, the first with no children, is taken
+                    ' to mean no students have been imported for the year.
                     lblGUIDE.Text = "To Start, click on <Class Mgtm> to import your Student file first"
                 ElseIf .Flag = 0 Then
                     If .ClassType = "C" Then
@@ -502,13 +507,17 @@ Public Class ClassTreeController
                     .StdSuffix = oLVW.FocusedItem.SubItems(1).Text
                     .Year = oLVW.FocusedItem.SubItems(3).Text
                     .Term = oLVW.FocusedItem.SubItems(4).Text
-                    .ClassName = oLVW.FocusedItem.SubItems(71).Text
-                    ' Fixed indices assume 120 question columns, Q1 at 7 through Q120 at 126.
-                    ' Index 130 is then Key Type, the form's StudentNoType, and it passes through
-                    ' setColIdxOffSet.
-                    .Batch = oLVW.FocusedItem.SubItems(MainModule.ScanControl.setColIdxOffSet(130)).Text
-                    ' Index 132 in the same layout is RecSRC, the form's RecSourceRef.
-                    .ClassCode = oLVW.FocusedItem.SubItems(MainModule.ScanControl.setColIdxOffSet(132)).Text
+                    If oLVW.FocusedItem.SubItems.Count > MainModule.ScanControl.setColIdxOffSet(132) Then
+                        .ClassName = oLVW.FocusedItem.SubItems(71).Text
+                        ' Fixed indices assume 120 question columns, Q1 at 7 through Q120 at 126.
+                        ' Index 130 is then Key Type, the form's StudentNoType, and it passes through
+                        ' setColIdxOffSet.
+                        .Batch = oLVW.FocusedItem.SubItems(MainModule.ScanControl.setColIdxOffSet(130)).Text
+                        ' Index 132 in the same layout is RecSRC, the form's RecSourceRef.
+                        .ClassCode = oLVW.FocusedItem.SubItems(MainModule.ScanControl.setColIdxOffSet(132)).Text
+                    Else
+                        .ClassCode = ""
+                    End If
                     ' Seq is the row count and is passed to the report as TotalRecordCount.
                     .Seq = oLVW.Items.Count
                     ' A blank source reference looks the name up by student number, type and
@@ -672,7 +681,7 @@ Public Class ClassTreeController
                             If ClassInfo.ClassType = "C" Then
                                 strSQL = strSQL & "AND ClassType = 'C' AND StudLevel = '" & QuoteSql(ClassInfo.LevelCode) & "' AND StudClass = '" & QuoteSql(ClassInfo.StdSuffix) & "' AND NOT ISNUMERIC(STUDENTNO) ORDER BY StudentNo"
                             ElseIf ClassInfo.ClassType = "S" Then
-                                strSQL = strSQL & "AND ClassType = 'S' AND StudLevel = '" & QuoteSql(ClassInfo.LevelCode) & "' AND NOT ISNUMERIC(STUDENTNO) ORDER BY StudClass,StudBand,VAL(StudentNo)"
+                                strSQL = strSQL & "AND ClassType = 'S' AND StudLevel = '" & QuoteSql(ClassInfo.LevelCode) & "' AND NOT ISNUMERIC(STUDENTNO) ORDER BY StudClass,StudBand,StudentNo"
                             Else
                                 strSQL = strSQL & "AND ClassType = 'V' AND NOT ISNUMERIC(STUDENTNO) ORDER BY StudentNo"
                             End If
@@ -1077,7 +1086,7 @@ Public Class ClassTreeController
                         ' Rows are not removed inside this loop, so the indices stay valid. The
                         ' list is reloaded once after it.
                         For i As Integer = 0 To oLVItems.Count - 1
-                            If oLVItems(i).Selected Then
+                            If oLVItems(i).Selected AndAlso oLVItems(i).SubItems.Count > MainModule.ScanControl.setColIdxOffSet(131) Then
                                 ' Index 131 is RecNo and 127 to 128 are the two page file names,
                                 ' all before setColIdxOffSet.
                                 If MainModule.ScanControl.dBDeleteRecord(oLVItems(i).SubItems(MainModule.ScanControl.setColIdxOffSet(131)).Text) Then
