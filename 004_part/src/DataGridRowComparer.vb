@@ -2,8 +2,8 @@ Imports System.Windows.Forms
 Imports System.ComponentModel
 
 ''' <summary>
-''' Sorts DataGridView rows by one column. The format is chosen from the first row's cell text only,
-''' and the second row's cell is read as if it had the same format.
+''' Sorts DataGridView rows by one column. The format is chosen from both rows' cell text,
+''' so both rows are read in the same format whichever comes first.
 ''' </summary>
 Public Class DataGridRowComparer
     Implements IComparer
@@ -20,11 +20,13 @@ Public Class DataGridRowComparer
         ' cast the objects to be compared to DataGridViewRow objects
         ListViewX = CType(x, DataGridViewRow)
         ListViewY = CType(y, DataGridViewRow)
+        Dim TextX As String = Convert.ToString(ListViewX.Cells(ColToSort).Value)
+        Dim TextY As String = Convert.ToString(ListViewY.Cells(ColToSort).Value)
 
-        ' A cell whose Value is Nothing throws on ToString here. An empty cell has no letters and
-        ' no slash, so it falls through to numeric sorting.
-        If CheckForAlphaCharacters(ListViewX.Cells(ColToSort).Value.ToString()) Then
-            If CheckForddMonthyyyy(ListViewX.Cells(ColToSort).Value.ToString) Then
+        ' A cell whose Value is Nothing is read as an empty string here. An empty cell has no letters and
+        ' no slash, so it never selects the text or date formats by itself.
+        If CheckForAlphaCharacters(TextX) OrElse CheckForAlphaCharacters(TextY) Then
+            If CheckForddMonthyyyy(TextX) AndAlso CheckForddMonthyyyy(TextY) Then
                 'ddMMMyyyy Date Format
                 Dim strStrDate As String
                 Dim strEndDate As String
@@ -43,9 +45,9 @@ Public Class DataGridRowComparer
 
             Else
                 'Alphanumeric Sorting
-                CompareResult = CaseInsensitiveComparer.Compare(ListViewX.Cells(ColToSort).Value, ListViewY.Cells(ColToSort).Value)
+                CompareResult = CaseInsensitiveComparer.Compare(TextX, TextY)
             End If
-        ElseIf CheckForSalahCharacters(ListViewX.Cells(ColToSort).Value) Then
+        ElseIf CheckForSalahCharacters(TextX) AndAlso CheckForSalahCharacters(TextY) Then
             Dim strStrDate As String
             Dim strEndDate As String
 
@@ -61,13 +63,13 @@ Public Class DataGridRowComparer
             CompareResult = CaseInsensitiveComparer.Compare(Val(str1), Val(str2))
         Else
             'Numeric Sorting
-            CompareResult = CaseInsensitiveComparer.Compare(Val(ListViewX.Cells(ColToSort).Value.ToString), Val(ListViewY.Cells(ColToSort).Value.ToString))
+            CompareResult = CaseInsensitiveComparer.Compare(Val(TextX), Val(TextY))
         End If
 
         If SortOrder = ListSortDirection.Descending Then
-            Return CompareResult
-        ElseIf SortOrder = ListSortDirection.Ascending Then
             Return -CompareResult
+        ElseIf SortOrder = ListSortDirection.Ascending Then
+            Return CompareResult
         Else
             Return 0
         End If
