@@ -348,6 +348,8 @@ ErrHandle:
         objCmd.Open(strSQLStmt, MainDb, 1, 3)
         'if not exist  then quit
         If IsDBNull(objCmd(0).Value) Or objCmd(0).Value = 0 Then bExist = False
+        objCmd.Close()
+        objCmd = Nothing
         AnsKeyExist = bExist
     End Function
 
