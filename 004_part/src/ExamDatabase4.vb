@@ -85,7 +85,7 @@ Public Class ExamDatabase4
                 For lngX As Short = 0 To lst.GetUpperBound(0)
                     MainDb.Execute("DELETE * FROM " & lst(lngX))
                 Next
-                If Directory.GetFiles(Settings.ImageFolder).Length > 1 Then
+                If Directory.GetFiles(Settings.ImageFolder).Length > 0 Then
                     Dim astrADesigns As String() = {"*.jpg", "*.png"}
                     For temp1 As Short = 0 To astrADesigns.GetUpperBound(0)
                         Dim Filename = Directory.GetFiles(EnsureTrailingSlash(Settings.ImageFolder), astrADesigns(temp1).ToString)
@@ -106,11 +106,11 @@ Public Class ExamDatabase4
                 End If
 
                 If Directory.Exists(EnsureTrailingSlash(Settings.ImageFolder) & "AnswerKey") Then
-                    If Directory.GetFiles(EnsureTrailingSlash(Settings.ImageFolder) & "AnswerKey").Length > 1 Then
+                    If Directory.GetFiles(EnsureTrailingSlash(Settings.ImageFolder) & "AnswerKey").Length > 0 Then
                         Dim astrADesigns As String() = {"*.jpg", "*.png"}
                         For temp2 As Short = 0 To astrADesigns.GetUpperBound(0)
                             Dim aFiles As String()
-                            aFiles = Directory.GetFiles(EnsureTrailingSlash(Settings.ImageFolder & "AnswerKey"), astrADesigns(temp2).ToString)
+                            aFiles = Directory.GetFiles(EnsureTrailingSlash(EnsureTrailingSlash(Settings.ImageFolder) & "AnswerKey"), astrADesigns(temp2).ToString)
                             For Each delfile2 As String In aFiles
                                 If File.Exists(delfile2) Then
                                     File.Delete(delfile2)
@@ -1767,6 +1767,7 @@ Public Class ExamDatabase4
             rsTMP = Nothing
             Return strNewANS
         Catch ex As Exception
+            If rsTMP IsNot Nothing AndAlso (rsTMP.State And ObjectStateEnum.adStateOpen) <> 0 Then rsTMP.Close()
             LogMessage("clsTORRERO8: 1 GetResponse2s: ExERROR: ")
             LogMessage("", ex, True)
         End Try
@@ -1993,7 +1994,7 @@ Public Class ExamDatabase4
         Try
             If Settings.YearKeyField.Trim = "txtAcademicYr" Then
                 strSubField = "AcademicYr"
-                strSubValue = ClassInfo.Room.Trim
+                If ClassInfo.Room IsNot Nothing Then strSubValue = ClassInfo.Room.Trim
                 IsIntegar = False
             Else
                 strSubField = "Yr"
