@@ -118,9 +118,11 @@ Public Class ExamReportExporter
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
-            lFRM.Close()
-            utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
-            PendingState.Quit()
+            If lFRM IsNot Nothing Then
+                lFRM.Close()
+                utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
+                PendingState.Quit()
+            End If
         End Try
         lFRM = Nothing
 
@@ -239,9 +241,11 @@ Public Class ExamReportExporter
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
-            lFRM.Close()
-            utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
-            PendingState.Quit()
+            If lFRM IsNot Nothing Then
+                lFRM.Close()
+                utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
+                PendingState.Quit()
+            End If
         End Try
 
         lFRM = Nothing
@@ -348,9 +352,11 @@ Public Class ExamReportExporter
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
-            lFRM.Close()
-            utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
-            PendingState.Quit()
+            If lFRM IsNot Nothing Then
+                lFRM.Close()
+                utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
+                PendingState.Quit()
+            End If
         End Try
 
         lFRM = Nothing
@@ -525,9 +531,11 @@ Public Class ExamReportExporter
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
-            lFRM.Close()
-            utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
-            PendingState.Quit()
+            If lFRM IsNot Nothing Then
+                lFRM.Close()
+                utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
+                PendingState.Quit()
+            End If
         End Try
 
     End Sub
