@@ -16,6 +16,7 @@ Public Class ExcelHelper
 
     Private pFExt As String
     Private pFVer As Short
+    Private pRetrying As Boolean
     '----------------------------------------------------
     Public Property FileFormat() As Short
         Get
@@ -53,7 +54,7 @@ Public Class ExcelHelper
             ExcelVersion = Val(Microsoft.VisualBasic.Strings.Replace(My.Computer.Registry.ClassesRoot.OpenSubKey("Excel.Application", False).OpenSubKey("CurVer", False).GetValue("").ToString, "Excel.Application.", "", 1, -1, CompareMethod.Text))
             If ExcelVersion < 12 Then
                 pFExt = ".xls"
-                pFVer = 1
+                pFVer = -4143
             Else
                 pFExt = ".xlsx"
                 ' 51 is the Open XML workbook format, which matches the .xlsx extension. SaveAs
@@ -222,7 +223,14 @@ Public Class ExcelHelper
             PendingState.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- CopyPasteCell", ex, True)
-            Call CopyPasteCell(strSourceCellRange, strTargetCellRange)
+            If Not pRetrying Then
+                pRetrying = True
+                Try
+                    Call CopyPasteCell(strSourceCellRange, strTargetCellRange)
+                Finally
+                    pRetrying = False
+                End Try
+            End If
         End Try
     End Sub
     Public Sub PasteCell(strCell As String, varValue As Object)
@@ -243,7 +251,14 @@ Public Class ExcelHelper
             PendingState.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- PasteCell:2", ex, True)
-            Call PasteCell(strCell, varValue)
+            If Not pRetrying Then
+                pRetrying = True
+                Try
+                    Call PasteCell(strCell, varValue)
+                Finally
+                    pRetrying = False
+                End Try
+            End If
         End Try
     End Sub
     Public Sub PasteCell(pTargetSheet As String, pCell As String, pValue As Object)
@@ -262,7 +277,14 @@ Public Class ExcelHelper
             PendingState.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- PasteCell:3:", ex, True)
-            Call PasteCell(pTargetSheet, pCell, pValue)
+            If Not pRetrying Then
+                pRetrying = True
+                Try
+                    Call PasteCell(pTargetSheet, pCell, pValue)
+                Finally
+                    pRetrying = False
+                End Try
+            End If
         End Try
     End Sub
     Public Sub InsertPageBreak(pCellRange As String)
@@ -315,7 +337,7 @@ Public Class ExcelHelper
             With PendingState
                 If ExcelOpenWorkBook(strRptName) = True Then
                     Dim I As Integer = 1
-                    Dim pSheetExists As Boolean = True
+                    Dim pSheetExists As Boolean = False
                     While I <= .ActiveWorkBook.Worksheets.Count
                         With .ActiveWorkbook.Worksheets(I)
                             If .Name.ToString.Trim = pSheetName.Trim Then
@@ -368,6 +390,7 @@ Public Class ExcelHelper
         End With
     End Sub
     Public Sub InsertHeader(pHDR As String, pLOC As String)
+        If pHDR <> "" AndAlso Char.IsDigit(pHDR(0)) Then pHDR = " " & pHDR
         With PendingState.ActiveSheet.PageSetup
             If pLOC = "Left" Then
                 ' &"Arial,Bold" sets the font and style, and &10 sets 10 pt. For example, "Report"
@@ -382,6 +405,7 @@ Public Class ExcelHelper
         End With
     End Sub
     Public Sub InsertFooter(pFOOTER As String, pLOC As String)
+        If pFOOTER <> "" AndAlso Char.IsDigit(pFOOTER(0)) Then pFOOTER = " " & pFOOTER
         LogMessage("+clsExcel :  InsertFooter~")
 
         With PendingState.ActiveSheet.PageSetup
@@ -411,7 +435,7 @@ Public Class ExcelHelper
                         NewImage.Left = .Left + 2
                         If pRotation <> "" Then
                             ' Val gives 0 degrees for non-numeric text.
-                            NewImage.ShapeRange.Rotation = Val(pRotation)
+                            NewImage.Rotation = Val(pRotation)
                         End If
                     End With
                 End If
@@ -439,7 +463,14 @@ Public Class ExcelHelper
             Clipboard.Clear()
         Catch ex As Exception
             LogMessage("-@- CopyPasteCellRange:", ex, True)
-            Call CopyPasteCellRange(strSourceCellRange, strTargetCellRange)
+            If Not pRetrying Then
+                pRetrying = True
+                Try
+                    Call CopyPasteCellRange(strSourceCellRange, strTargetCellRange)
+                Finally
+                    pRetrying = False
+                End Try
+            End If
         End Try
     End Sub
     Public Function ExcelGetWorkBook() As Object
@@ -482,11 +513,10 @@ Public Class ExcelHelper
     Public Sub AddWorkSheet(pWKNAME As String)
         With PendingState
             .Sheets.Add()
-            ' The new sheet is looked up as "Sheet" followed by the sheet count. For example, with
-            ' four sheets after the add it is "Sheet4", and that sheet is the one renamed.
-            .Sheets("Sheet" & .Sheets.Count).Select()
+            ' The added sheet becomes the active sheet, and that sheet is the one renamed.
+            .ActiveSheet.Select()
             If pWKNAME <> "" Then
-                .Sheets("Sheet" & .Sheets.Count).Name = pWKNAME
+                .ActiveSheet.Name = pWKNAME
             End If
             .Range("A1").Select()
         End With
