@@ -43,15 +43,15 @@ Public Class FormRegistration
     Private Sub btnFILEDIALOG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileDialogButton.Click
         WriteDebugLog("FReg:btnFILEDIALOG~")
         FormNoTextBox.Text = PickExcelFile(Application.StartupPath, 6)
-        ' Keeps the three characters just before the first "." in the picked path, so
+        ' Keeps the three characters just before the last "." in the picked path, so
         ' "C:\Forms\Scan123.xls" gives "123".
-        If FormNoTextBox.Text.Trim <> "" Then FormNoTextBox.Text = Mid(FormNoTextBox.Text, InStr(FormNoTextBox.Text, ".", CompareMethod.Text) - 3, 3)
+        If FormNoTextBox.Text.Trim <> "" Then FormNoTextBox.Text = Mid(FormNoTextBox.Text, InStrRev(FormNoTextBox.Text, ".", -1, CompareMethod.Text) - 3, 3)
     End Sub
 
     Private Sub lvwFORMREG_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FormListView.MouseUp
         If FormListView.Items.Count > 0 AndAlso FormListView.FocusedItem IsNot Nothing Then
             With FormListView.FocusedItem
-                If .SubItems(2).Text = "*" Then SetAsDefaultCheckBox.Checked = True
+                SetAsDefaultCheckBox.Checked = (.SubItems(2).Text = "*")
                 FormNoTextBox.Text = .Text
                 ' The number is locked once a row is picked, so saving replaces that row instead
                 ' of adding another.
@@ -161,7 +161,7 @@ Public Class FormRegistration
         Dim IsF As Boolean = False
         With FormListView
             For I As Int16 = 0 To .Items.Count - 1
-                If .Items(I).Text.Trim = FormNoTextBox.Text.Trim Then
+                If Val(.Items(I).Text.Trim) = Val(FormNoTextBox.Text.Trim) Then
                     IsF = True
                     Exit For
                 End If
@@ -177,6 +177,8 @@ Public Class FormRegistration
         If RunQuery(rsC, "SELECT * FROM TSESSION WHERE STPAppsNum = " & Val(FormNoTextBox.Text)) Then
             NoUsed = False
         End If
+        If rsC.State = ObjectStateEnum.adStateOpen Then rsC.Close()
+        rsC = Nothing
         Return NoUsed
     End Function
 
