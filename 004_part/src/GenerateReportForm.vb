@@ -290,6 +290,13 @@ Public Class GenerateReportForm
 
             Catch ex As Exception
                 bReturn = False
+                If frmPrint IsNot Nothing Then frmPrint.Close()
+                Try
+                    PendingState.DisplayAlerts = False
+                    PendingState.Quit()
+                Catch quitEx As Exception
+                    LogMessage("SCAF RptMenu PrintRawData Quit, ", quitEx, True)
+                End Try
                 Dim st As StackTrace = New StackTrace(True)
                 st = New StackTrace(ex, True)
 
