@@ -120,6 +120,7 @@ Public Class ImportForm
         ' A keyset cursor is used so RecordCount returns the real count for the label; a
         ' forward-only cursor would report -1.
         rc.Open(sql, MainModule.MainDb, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        Me.StudentListView.Items.Clear()
         If Not rc.EOF Then
             With Me.StudentListView.Items
                 .Clear()
@@ -388,6 +389,7 @@ Public Class ImportForm
         ' prefixed label such as "007-ABC" fails here and validation stops before any row is read.
         If strErrMsg.Trim() = "" AndAlso MainModule.Settings.IsSessionImport AndAlso (SessionValueLabel.Text.Trim() <> "" And Me.SessionValueLabel.Text.Trim() <> MainModule.ClassInfo.ClassSuffix) Then
             strErrMsg = strErrMsg + "Invalid Student List File, session not matched." & vbCrLf
+            Call CloseValidationExcel(pstrFile)
             Return strErrMsg
         End If
 
@@ -501,6 +503,7 @@ Public Class ImportForm
             If Not isValidFormat Then
                 ' This replaces any messages gathered so far instead of appending to them.
                 strErrMsg = "Cell read undefined. Please contact system administrator."
+                Call CloseValidationExcel(pstrFile)
                 Return strErrMsg
             ElseIf cellSeqNo = "" And cellMatricNo = "" And cellStudName = "" Then
                 Exit For
@@ -554,6 +557,16 @@ Public Class ImportForm
         MainModule.PendingState = Nothing
         Return strErrMsg
     End Function
+
+    Private Sub CloseValidationExcel(ByVal pstrFile As String)
+        oExclUtil.ExcelCloseWorkBook(pstrFile)
+        MainModule.PendingState.Workbooks.Close()
+        MainModule.PendingState.Quit()
+        Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+        System.GC.Collect()
+        oExclUtil = Nothing
+        MainModule.PendingState = Nothing
+    End Sub
 
     Private Sub ClearStudentList()
         Dim academicYear As String
