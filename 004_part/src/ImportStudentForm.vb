@@ -62,6 +62,8 @@ Public Class ImportStudentForm
             If MainModule.IsFirstRun Then
                 TotalRecords = getTotRecords()
                 LoadLVWData(TotalRecords)
+                Call loadStuLstPages()
+                Call enablePagination()
             End If
             Exit Sub
         End If
@@ -75,9 +77,9 @@ Public Class ImportStudentForm
         ClearStudentList()
         ' LoadLVWData leaves the grid untouched when its page comes back empty. The rows are
         ' cleared here first so that deleted records do not stay on screen.
-        ImportGrid.Rows.Clear()
 
         If MainModule.IsFirstRun Then
+            ImportGrid.Rows.Clear()
             TotalRecords = getTotRecords()
             LoadLVWData(TotalRecords)
         End If
@@ -292,10 +294,10 @@ Public Class ImportStudentForm
                                         sChar = "A"
                                         id_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(0).ToString
                                         name_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(1).ToString
+                                        'read current value of academic year
+                                        strAcademicYr = CStr(objExcelRoles.ReadCell(sChar & iNdx))
                                     End If
 
-                                    'read current value of academic year
-                                    strAcademicYr = CStr(objExcelRoles.ReadCell(sChar & iNdx))
                                     'read index no. and student name
                                     strStudNRIC = CStr(objExcelRoles.ReadCell(id_strChar & iNdx))
                                     strStudName = CStr(objExcelRoles.ReadCell(name_strChar & iNdx))
@@ -566,7 +568,7 @@ Public Class ImportStudentForm
                 ' On a read failure the collected messages are replaced by this single message,
                 ' not appended to it.
                 strErrMsg = "Cell read undefined. Please contact system administrator."
-                Return strErrMsg
+                Exit For
             Else
                 ' A row with a blank index no., blank column F and blank name marks the end of the
                 ' data.
@@ -764,7 +766,7 @@ Public Class ImportStudentForm
 
             If blnCheckDupSuccess = False Then
                 pErrMsg = "Cell read undefined. Please contact system administrator."
-                Return True
+                Exit For
             Else
                 If ai_StudID = "" Then
                     Exit For
@@ -829,14 +831,14 @@ Public Class ImportStudentForm
     Private Sub lvwImport_ColumnClick(sender As Object, e As System.Windows.Forms.ColumnClickEventArgs)
 
         If (e.Column = objListViewItemSorter.SortColumn) Then
-            If (objListViewItemSorter.Order = SortOrder.Ascending) Then
-                objListViewItemSorter.Order = SortOrder.Descending
+            If (objListViewItemSorter.Order = System.ComponentModel.ListSortDirection.Ascending) Then
+                objListViewItemSorter.Order = System.ComponentModel.ListSortDirection.Descending
             Else
-                objListViewItemSorter.Order = SortOrder.Ascending
+                objListViewItemSorter.Order = System.ComponentModel.ListSortDirection.Ascending
             End If
         Else
             objListViewItemSorter.SortColumn = e.Column
-            objListViewItemSorter.Order = SortOrder.Ascending
+            objListViewItemSorter.Order = System.ComponentModel.ListSortDirection.Ascending
         End If
         ImportGrid.Sort(objListViewItemSorter)
 
@@ -902,7 +904,9 @@ Public Class ImportStudentForm
                 cbxPages.Text = "1"
             End If
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MainModule.LogMessage("loadStuLstPages", ex, True)
         End Try
     End Sub
 
