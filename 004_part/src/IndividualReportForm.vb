@@ -4,7 +4,7 @@ Public Class IndividualReportForm
 
     ''' <summary>
     ''' True once OK has been clicked, even if no row was checked and the form stayed open. Load
-    ''' resets it to False.
+    ''' and Cancel reset it to False.
     ''' </summary>
     Public ReadOnly Property Confirmed()
         Get
@@ -71,7 +71,8 @@ Public Class IndividualReportForm
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
 
         LogMessage("FIR: btnCancel~")
-        ' Leaves blnOK_Click as it was, so Confirmed keeps whatever an earlier OK set.
+        ' Resets blnOK_Click, so Confirmed is False after Cancel whatever an earlier OK set.
+        blnOK_Click = False
         Me.Hide()
     End Sub
 
