@@ -131,8 +131,8 @@ Public Class LoginForm
     End Sub
 
     Private Sub frmLogin_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' A close with a blank user ID, such as from the title bar, is reported as cancelled.
-        If UserIdTextBox.Text.Trim = "" And UserIdTextBox.Text.Trim = "" Then
+        ' A close without a stored user ID and password, such as from the title bar, is reported as cancelled.
+        If strUID = "" OrElse strPassword = "" Then
             blnCancelled = True
         End If
     End Sub
