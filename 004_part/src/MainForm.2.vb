@@ -259,13 +259,17 @@ Partial Public Class MainForm
 
                         '------------------------ responses
                         If IsDBNull(rsTemp.Fields("Responses").Value) = False Or Trim(rsTemp.Fields("Responses").Value & "") <> "" Then
-                            ' Assumes at least 20 pipe-separated fields. Fewer raises an
-                            ' out-of-range error, and fields past the twentieth are dropped.
+                            ' Expects 20 pipe-separated fields. Missing fields are added as
+                            ' blanks, and fields past the twentieth are dropped.
                             saResponse = Split(rsTemp.Fields("Responses").Value, "|", -1, CompareMethod.Text) 'responses, separated by |
 
                             'insert responses into listview subitems
                             For nIndex As Short = 0 To 19
-                                Call .Add(saResponse(nIndex) & "")
+                                If nIndex <= UBound(saResponse) Then
+                                    Call .Add(saResponse(nIndex) & "")
+                                Else
+                                    Call .Add("")
+                                End If
                             Next
                         Else
                             'assign blanks to listview subitems
@@ -440,6 +444,8 @@ Partial Public Class MainForm
             rsTemp.Close()          ' Close and remove CODES recordset
             rsTemp = Nothing
         Catch ex As Exception
+            If rsTemp IsNot Nothing AndAlso rsTemp.State = ObjectStateEnum.adStateOpen Then rsTemp.Close()
+
             WriteSupportLog("frmMain LoadCBFilterLists, " + ex.Message + ".." + ex.StackTrace.ToString)
 
             LogMessage("frmMain LoadCBFilterLists, ", ex, True)
