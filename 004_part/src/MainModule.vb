@@ -81,6 +81,7 @@ Module MainModule
     Public LoginName As String
     Public OmrFolder As String
     Private EncryptNextLog As Boolean
+    Private SupportLogBusy As Boolean
     Public ReportDate As String
     Public EvcSetting As String
     Public PassPercent As String
@@ -585,10 +586,10 @@ Module MainModule
                     .StulstPageSize = 1000
                 End If
                 If ValidateSettings() Then
-                    If FolderExists(.DataFilesPath) Then
+                    If Not FolderExists(.DataFilesPath) Then
                         Directory.CreateDirectory(.DataFilesPath)
                     End If
-                    If FolderExists(.ProfilesPath) Then
+                    If Not FolderExists(.ProfilesPath) Then
                         Directory.CreateDirectory(.ProfilesPath)
                     End If
                 ElseIf Settings.ModuleCode.Trim() = "12" Then
@@ -868,7 +869,7 @@ Module MainModule
             monthPart = Mid(pDATE, 4, 2)
             yearPart = Right(pDATE, 4)
             If (Val(dayPart) > 0 And Val(dayPart) <= 31) AndAlso (Val(monthPart) > 0 And Val(monthPart) <= 12) AndAlso yearPart.Length = 4 Then
-                result = dayPart & " " & MonthName(CInt(monthPart), True) & " " & yearPart
+                result = dayPart & " " & MonthName(CInt(Val(monthPart)), True) & " " & yearPart
             End If
         End If
         Return result
@@ -904,7 +905,7 @@ Module MainModule
     Public Function HasNoAsterisk(pTEXT As String) As Boolean
         Dim asterisk As String = "*"
         Dim isValid As Boolean = True
-        For i As Integer = 1 To pTEXT.Trim().Length
+        For i As Integer = 1 To pTEXT.Length
             If InStr(1, asterisk, Mid(pTEXT, i, 1), CompareMethod.Text) > 0 Then
                 isValid = False
                 Exit For
@@ -1099,8 +1100,12 @@ Module MainModule
             writer.WriteLine(CStr(Now) & " " & varLogMessage)
             writer.Close()
         Catch ex As Exception
-            MsgBox("System encountered perrmission issue", MsgBoxStyle.Information)
-            LogMessage("-@- mm:Log:", ex, True)
+            If Not SupportLogBusy Then
+                SupportLogBusy = True
+                MsgBox("System encountered perrmission issue", MsgBoxStyle.Information)
+                LogMessage("-@- mm:Log:", ex, True)
+                SupportLogBusy = False
+            End If
         End Try
     End Sub
 
@@ -1642,7 +1647,7 @@ Module MainModule
         Try
             If File.Exists(supportFile) Then
                 Dim decrypted As String = DecryptLogFile(supportFile)
-                If decrypted <> "False" Or decrypted <> "" Then
+                If decrypted <> "False" AndAlso decrypted <> "" Then
                     Dim entry, settingKey, iniSection As String
                     Dim countText As String = ReadIniFile("Internal", "Count", decrypted)
                     ' Each of the three sections needs a numeric Count key. A missing one throws
