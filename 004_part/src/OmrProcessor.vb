@@ -57,7 +57,7 @@ Public Class OmrProcessor
 
         If importResult.ToLower = "true" Then
           ImportFormData = True
-        ElseIf importResult.ToLower = "false" Then
+        Else
           ImportFormData = False
         End If
       End If
@@ -75,7 +75,7 @@ Public Class OmrProcessor
         th.Abort()
       End If
     End Try
-    Return True
+    Return ImportFormData
   End Function
 
   Public Function ScanFormData(ByVal sOutFilePath As String) As Boolean
@@ -129,7 +129,7 @@ Public Class OmrProcessor
         th.Abort()
       End If
     End Try
-    Return True
+    Return ScanFormData
   End Function
 
   ''' <summary>
@@ -169,11 +169,12 @@ Public Class OmrProcessor
       If rc = True Then
         ''waiting
         LogMessage("Waiting for  " & processType & " complete")
-        ' The wait is 60 milliseconds; rc turns False if the tool is still running, and ReadToEnd
-        ' below then blocks until the tool closes its output.
-        rc = thisprocess.WaitForExit(60)
+        ' ReadToEnd below blocks until the tool closes its output, and the wait for exit follows it.
       End If
       Dim sReccount As String = thisprocess.StandardOutput.ReadToEnd
+      If rc = True Then
+        thisprocess.WaitForExit()
+      End If
       ' The count is the number of CRLF breaks in the output, so "a" CRLF "b" CRLF logs 2.
       LogMessage("Files/Processes " & UBound(Split(sReccount, vbCrLf)) & " " & processType & "ed Successfully. " & vbCrLf & sReccount)
       WriteSupportLog(Now.ToString("dd/MM/yyyy hh:mm:ss tt") & " : " & processType & " : " & sReccount)
@@ -195,8 +196,8 @@ Public Class OmrProcessor
       Dim errorCode As Integer = Marshal.GetExceptionCode()
 
       WriteSupportLog("cF211" & exp.Message & "-" & javaExePath)
-      WriteSupportLog("cF212Exception Exit.." & thisprocess.ExitCode & "-" & javaExePath)
-      LogMessage("Exception Exit.." & thisprocess.ExitCode & "-" & javaExePath, exp, True)
+      WriteSupportLog("cF212Exception Exit.." & exitCodeText(thisprocess) & "-" & javaExePath)
+      LogMessage("Exception Exit.." & exitCodeText(thisprocess) & "-" & javaExePath, exp, True)
 
 
       If processType = "import" Then
@@ -219,6 +220,15 @@ Public Class OmrProcessor
 
   End Function
 
+  Private Shared Function exitCodeText(ByVal p As Process) As String
+    If p Is Nothing Then Return ""
+    Try
+      Return p.ExitCode.ToString
+    Catch ex As Exception
+      Return ""
+    End Try
+  End Function
+
   Public Function readCSVFile(csvFilePath As String) As String
     Dim row As String = ""
 
@@ -234,6 +244,7 @@ Public Class OmrProcessor
       ' One tick per 1000 ms, so Settings.Timeout is counted in seconds; a timeout of 30 waits
       ' about 30 seconds.
       objTimer.Interval = 1000
+      Dim openWatch As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
       Do
         'Start timer
         objTimer.Start()
@@ -268,6 +279,9 @@ Public Class OmrProcessor
             FR.Dispose()
           End If
         End Try
+        If openWatch.Elapsed.TotalSeconds >= iTimeOut Then
+          Throw New Exception(csvFilePath & " CSV output file could not be opened. Timeout.." & iTimeOut.ToString)
+        End If
 
       Loop
 
@@ -316,6 +330,7 @@ Public Class OmrProcessor
       objTimer.AutoReset = True
       objTimer.Enabled = True
       objTimer.Interval = 1000
+      Dim openWatch As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
       Do
         'Start timer
         objTimer.Start()
@@ -343,6 +358,9 @@ Public Class OmrProcessor
             FR.Dispose()
           End If
         End Try
+        If openWatch.Elapsed.TotalSeconds >= iTimeOut Then
+          Throw New Exception(csvFilePath & " CSV output file could not be opened. Timeout.." & iTimeOut.ToString)
+        End If
       Loop
 
       Dim dataLineCount As Integer = 0
@@ -438,12 +456,12 @@ Public Class OmrProcessor
     Dim iColIndex As Integer = 0
     Try
 
-      ' 99999 means to the end: with "a;;c;d", start 1 and end 99999, end becomes 3, fields 1 and
-      ' 2 are checked, field 2 is blank and "001" is returned.
+      ' 99999 means to the end: with "a;;c;d", start 1 and end 99999, end becomes 5, fields 1 to
+      ' 4 are checked, field 2 is blank and "001" is returned.
       If iEndIndex = 99999 Then
-        iEndIndex = strDataLine.Split(strDelim).Length - 1
+        iEndIndex = strDataLine.Split(strDelim).Length + 1
       End If
-      If csvHeaderLine IsNot Nothing AndAlso csvHeaderLine.ToLower.IndexOf("Barcode".ToLower) > 0 Then
+      If csvHeaderLine IsNot Nothing AndAlso csvHeaderLine.ToLower.IndexOf("Barcode".ToLower) >= 0 Then
         Dim sForm() As String = strDataLine.Split(strDelim)
         'get the columnindex of barcode field in csv file
         iColIndex = getStartPositionByHeader(csvHeaderLine, "Barcode", strDelim)
