@@ -54,7 +54,9 @@ Public Class PagedScanErrorForm
                     If System.IO.File.Exists(Settings.ImagePath & .Teachers(pPageNo) & ".jpg") Then
 
                         Dim fStream As New System.IO.FileStream(Settings.ImagePath & .Teachers(pPageNo) & ".jpg", IO.FileMode.Open, IO.FileAccess.Read)
-                        PagePanel.BackgroundImage = Image.FromStream(fStream)
+                        Using streamImage As Image = Image.FromStream(fStream)
+                            PagePanel.BackgroundImage = New Bitmap(streamImage)
+                        End Using
                         fStream.Close()
                     End If
                 End If
