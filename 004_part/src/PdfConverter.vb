@@ -50,9 +50,10 @@ Public Class PdfConverter
                 runapp = runapp & vbCrLf & "pdfutilities " & QuoteBatchArgument(filelist(k)) & " ### " & MainModule.Settings.ImportPath
                 EXE_FILE(runapp)
 
-                File.Delete(filelist(k))
                 If ConvertOutput.Contains("Successfully converted") = False Then
                     message = message & filelist(k).Substring(filelist(k).LastIndexOf("\") + 1) & " Problem Processing selected File. " & vbCrLf
+                Else
+                    File.Delete(filelist(k))
                 End If
             Next
 
@@ -73,6 +74,7 @@ Public Class PdfConverter
 
     Public Sub EXE_FILE(ByVal msg As String)
         Dim batchfile As String = Application.StartupPath & "\C.bat"
+        ConvertOutput = ""
 
         Try
             If Directory.Exists(Application.StartupPath) Then
@@ -100,15 +102,15 @@ Public Class PdfConverter
                 End With
 
 
+                Dim errorTask As System.Threading.Tasks.Task(Of String) = Nothing
                 If myProcess.Start Then
+                    errorTask = myProcess.StandardError.ReadToEndAsync()
+                    ConvertOutput = myProcess.StandardOutput.ReadToEnd()
                     myProcess.WaitForExit(-1)
                 End If
 
-                ConvertOutput = myProcess.StandardOutput.ReadToEnd()
-
-                If (myProcess.StandardError IsNot Nothing) Then
-                    Dim myStreamReader As StreamReader = myProcess.StandardError
-                    foldername = myStreamReader.ReadToEnd().ToString.Trim
+                If (errorTask IsNot Nothing) Then
+                    foldername = errorTask.Result.ToString.Trim
                 End If
 
             End Using
@@ -126,7 +128,7 @@ Public Class PdfConverter
             Dim myFilePath As String = ""
             Dim fileTypes As String = ""
 
-            Dim openFileDialog1 As New OpenFileDialog()
+            Using openFileDialog1 As New OpenFileDialog()
             fileTypes = "(*.pdf)|*.pdf|All files (*.*)|*.*"
 
             With openFileDialog1
@@ -143,6 +145,7 @@ Public Class PdfConverter
 
                 .Dispose()
             End With
+            End Using
 
             Return myFilePath
 
