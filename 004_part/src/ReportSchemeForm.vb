@@ -155,7 +155,7 @@ Public Class ReportSchemeForm
                     Else
                         MessageBox.Show("Merge Session Not Selected !!!")
                         MainModule.LogMessage("FRS:PR: Merge Session Not Selected !!!")
-                        pReport = Nothing : Exit Sub
+                        pReport.Dispose() : pReport = Nothing : Exit Sub
                     End If
                 End If
                 If IndividualStudentRadio.Checked = True Then pReport.PrintIndividualStudReport(Me, Settings.ReportFolder, ClassComboBox.Text)
@@ -180,7 +180,7 @@ Public Class ReportSchemeForm
 
     Private Sub optMergeClass_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MergeClassRadio.CheckedChanged
         SessionGroup.Visible = True
-        If MergePaperTextBox.Text <> "" Then LoadMergeClasses(MergePaperTextBox.Text)
+        If MergePaperTextBox.Text <> "" Then LoadMergeClasses(If(MergePaperTextBox.Text = "2", "A", "B"))
     End Sub
 
     Private Sub optIndvStudRpt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IndividualStudentRadio.CheckedChanged
