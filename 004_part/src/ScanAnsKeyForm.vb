@@ -188,21 +188,21 @@ Public Class ScanAnsKeyForm
 
     ''' <summary>
     ''' While Blank or Multiple is tied to Wrong, its box mirrors the Wrong box. Otherwise the box
-    ''' is reloaded from the selected row.
+    ''' is reloaded from the focused row.
     ''' </summary>
     Private Sub txtScoreWrong1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WrongScoreBox.TextChanged
         If Me.BlankCheck.Checked = True Then
             Me.BlankScoreBox.Text = Me.WrongScoreBox.Text
         Else
             If Me.AnswerKeyList.Items.Count > 0 Then
-                Me.BlankScoreBox.Text = Me.AnswerKeyList.SelectedItems(0).SubItems(5).Text
+                Me.BlankScoreBox.Text = Me.AnswerKeyList.FocusedItem.SubItems(5).Text
             End If
         End If
         If Me.MultipleCheck.Checked = True Then
             Me.MultipleScoreBox.Text = Me.WrongScoreBox.Text
         Else
             If Me.AnswerKeyList.Items.Count > 0 Then
-                Me.MultipleScoreBox.Text = Me.AnswerKeyList.SelectedItems(0).SubItems(4).Text
+                Me.MultipleScoreBox.Text = Me.AnswerKeyList.FocusedItem.SubItems(4).Text
             End If
         End If
     End Sub
@@ -256,7 +256,7 @@ Public Class ScanAnsKeyForm
                 EOQ = Val(Me.ToQuestionBox.Text)
                 ' Question numbers are 1-based, so question kn is row kn - 1. The range is
                 ' inclusive. When From is greater than To, nothing changes.
-                For kn As Int16 = SOQ To EOQ
+                For kn As Int16 = Math.Max(SOQ, 1S) To Math.Min(EOQ, CShort(LVW.Count))
                     ' Answers are stored in upper case.
                     LVW.Item(kn - 1).SubItems(1).Text = CStr(Me.AnswerBox.Text.ToUpper)
                 Next kn
@@ -279,7 +279,7 @@ Public Class ScanAnsKeyForm
             Dim EOQ As Integer
             SOQ = Val(Me.FromQuestionBox.Text)
             EOQ = Val(Me.ToQuestionBox.Text)
-            For kn As Integer = SOQ To EOQ
+            For kn As Integer = Math.Max(SOQ, 1) To Math.Min(EOQ, LVW.Count)
                 ' Val turns non-numeric text into 0, so "abc" stores 0 and "2.5" stores 2.5.
                 LVW.Item(kn - 1).SubItems(2).Text = Val(Me.CorrectScoreBox.Text)
             Next kn
@@ -310,7 +310,7 @@ Public Class ScanAnsKeyForm
             Dim EOQ As Integer
             SOQ = Val(Me.FromQuestionBox.Text)
             EOQ = Val(Me.ToQuestionBox.Text)
-            For kn As Integer = SOQ To EOQ
+            For kn As Integer = Math.Max(SOQ, 1) To Math.Min(EOQ, LVW.Count)
                 ' When Blank or Multiple is treated as Wrong, setting the Wrong mark also writes
                 ' the Blank (column 5) and Multiple (column 4) marks for the same rows.
                 LVW.Item(kn - 1).SubItems(3).Text = Val(Me.WrongScoreBox.Text)
@@ -334,7 +334,7 @@ Public Class ScanAnsKeyForm
             Dim EOQ As Integer
             SOQ = Val(Me.FromQuestionBox.Text)
             EOQ = Val(Me.ToQuestionBox.Text)
-            For kn As Integer = SOQ To EOQ
+            For kn As Integer = Math.Max(SOQ, 1) To Math.Min(EOQ, LVW.Count)
                 LVW.Item(kn - 1).SubItems(4).Text = Val(Me.MultipleScoreBox.Text)
             Next kn
         End If
@@ -350,7 +350,7 @@ Public Class ScanAnsKeyForm
             Dim EOQ As Integer
             SOQ = Val(Me.FromQuestionBox.Text)
             EOQ = Val(Me.ToQuestionBox.Text)
-            For kn As Integer = SOQ To EOQ
+            For kn As Integer = Math.Max(SOQ, 1) To Math.Min(EOQ, LVW.Count)
                 LVW.Item(kn - 1).SubItems(5).Text = Val(Me.BlankScoreBox.Text)
             Next kn
         End If
@@ -446,14 +446,18 @@ Public Class ScanAnsKeyForm
 
                 'populate the cBoxes
                 Dim ItmCnt As Integer = Me.AnswerKeyList.Items.Count
+                Me.FromQuestionBox.Items.Clear()
+                Me.ToQuestionBox.Items.Clear()
                 For CNT = 1 To ItmCnt
                     Me.FromQuestionBox.Items.Add(CNT)
                     Me.ToQuestionBox.Items.Add(CNT)
                 Next
                 Me.AnswerKeyList.Items(0).Selected = True
+                Me.AnswerKeyList.Items(0).Focused = True
                 Me.FromQuestionBox.Text = 1
                 Me.ToQuestionBox.Text = 1
                 With Me.AnswerKeyList.FocusedItem
+                    Me.AnswerBox.Text = .SubItems(1).Text
                     Me.CorrectScoreBox.Text = .SubItems(2).Text
                     Me.WrongScoreBox.Text = .SubItems(3).Text
                     Me.MultipleScoreBox.Text = .SubItems(4).Text
@@ -496,10 +500,12 @@ Public Class ScanAnsKeyForm
 
     Private Sub LoadAnswerKey(ByVal pWithHdr As Boolean)
         Dim jn As Integer
-        Dim MAXSCORE As Int16 = 0
+        Dim MAXSCORE As Single = 0
         ' With pWithHdr, the designer's column headers are replaced as well as the rows.
         If pWithHdr = True Then
             Me.AnswerKeyList.Items.Clear()
+            Me.FromQuestionBox.Items.Clear()
+            Me.ToQuestionBox.Items.Clear()
             ' Column order is Question, Answer, Correct, Wrong, Multiple, Blank, which is SubItems
             ' 0 to 5. Every handler indexes SubItems by this order. ScoreA to ScoreD fill columns
             ' 2 to 5.
