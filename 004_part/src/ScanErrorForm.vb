@@ -79,7 +79,11 @@ Public Class ScanErrorForm
             End If
         End With
 
+        Dim wrkOldImage As System.Drawing.Image = Me.ZoomViewer.Image
         Me.ZoomViewer.Image = Nothing
+        If wrkOldImage IsNot Nothing Then
+            wrkOldImage.Dispose()
+        End If
         Me.PageTextLabel.Text = "Page " & CStr(pPAGENO) & " of " & CStr(mvrtMAXFORMPAGE)
         With ExamDetails
             Me.MessageBox.Text = .Subtitle & vbCrLf & vbCrLf & "*** Form Rejected ****"
@@ -96,8 +100,13 @@ Public Class ScanErrorForm
                 wrkFNAME = Settings.ImagePath & .Teachers(pPAGENO) & wrkEXT
                 If File.Exists(wrkFNAME) Then
                     wrkJPGimage = New FileStream(wrkFNAME, FileMode.Open, FileAccess.Read)
-                    Me.ZoomViewer.Image = System.Drawing.Image.FromStream(wrkJPGimage)
-                    wrkJPGimage.Close()
+                    Try
+                        Using wrkPageImage As System.Drawing.Image = System.Drawing.Image.FromStream(wrkJPGimage)
+                            Me.ZoomViewer.Image = New System.Drawing.Bitmap(wrkPageImage)
+                        End Using
+                    Finally
+                        wrkJPGimage.Close()
+                    End Try
                 End If
             End If
         End With
