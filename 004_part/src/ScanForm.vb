@@ -449,11 +449,11 @@ Public Class ScanForm
                                 selItem.Remove()
                             Next selItem
                             If .Items.Count > 0 Then
-                                .Items(.FocusedItem.Index).Selected = True
-                                AcceptCountLabel.Text = .Items.Count
+                                If .FocusedItem IsNot Nothing Then .Items(.FocusedItem.Index).Selected = True
                             Else
                                 KeyComboBox.Enabled = True
                             End If
+                            AcceptCountLabel.Text = .Items.Count
                         Else
                             MainModule.LogMessage("MB:->>NO")
                         End If
@@ -544,7 +544,7 @@ Public Class ScanForm
                                     ' OnDocComplete runs. "001" is treated as no error for a
                                     ' single line.
                                     If validation <> "" And validation <> "001" Then
-                                        MainModule.ExamDetails.Subtitle &= "Form " & imgName & " is " & validation.ToLower & " " & vbCrLf
+                                        MainModule.ExamDetails.Subtitle &= "Form " & Path.GetFileName(line.Trim.Split(";"c)(0).Trim) & " is " & validation.ToLower & " " & vbCrLf
                                     End If
                                     ' ValidateDoc runs only when the line checks left Subtitle
                                     ' empty. Its result then decides acceptance.
@@ -674,7 +674,7 @@ Public Class ScanForm
                                     processor.AssignOMRBuffer(line.Trim, answersPos, barcodePos, ";")
                                     scanValidation = formImporter.fileDataValidation(line, answersPos, barcodePos, ";"c)
                                     If scanValidation <> "" And scanValidation <> "001" Then
-                                        MainModule.ExamDetails.Subtitle &= "Form " & imgName & " is " & scanValidation.ToLower & " " & vbCrLf
+                                        MainModule.ExamDetails.Subtitle &= "Form " & Path.GetFileName(line.Trim.Split(";"c)(0).Trim) & " is " & scanValidation.ToLower & " " & vbCrLf
                                     End If
                                     If MainModule.ExamDetails.Subtitle.Trim = "" Then MainModule.ExamDetails.Subtitle = processor.ValidateDoc(Me)
                                     If line.Trim.Split(";"c).Length > 0 Then
