@@ -164,9 +164,9 @@ Public Class ScanForm2
                         ' Only TotalCountLabel follows deletions. AcceptedCountLabel keeps every
                         ' accepted sheet, and the rejected figure in ScanNow is derived from it.
                         If .Items.Count > 0 Then
-                            .Items(.FocusedItem.Index).Selected = True
-                            TotalCountLabel.Text = .Items.Count
+                            If .FocusedItem IsNot Nothing Then .Items(.FocusedItem.Index).Selected = True
                         End If
+                        TotalCountLabel.Text = .Items.Count
                     End If
                 End If
             End If
@@ -263,7 +263,7 @@ Public Class ScanForm2
                                     tstResult1 = myIMPORT.fileDataValidation(strBuffer, i_omr_start_pos, i_barcode_start_pos, ";"c)
 
                                     If tstResult1 <> "" And tstResult1 <> "001" Then
-                                        MainModule.ExamDetails.Subtitle = MainModule.ExamDetails.Subtitle & "Form " & imgName & " is " & tstResult1.ToLower() & " " & vbCrLf
+                                        MainModule.ExamDetails.Subtitle = MainModule.ExamDetails.Subtitle & "Form " & strBuffer.Trim.Split(";"c)(0).Trim() & " is " & tstResult1.ToLower() & " " & vbCrLf
                                     End If
 
                                     ' An empty Subtitle means accepted. Document validation runs
@@ -420,7 +420,7 @@ Public Class ScanForm2
                                     tstResult1 = myIMPORT.fileDataValidation(strBuffer, i_omr_start_pos, i_barcode_start_pos, ";"c)
 
                                     If tstResult1 <> "" And tstResult1 <> "001" Then
-                                        MainModule.ExamDetails.Subtitle = MainModule.ExamDetails.Subtitle & "Form " & imgName & " is " & tstResult1.ToLower() & " " & vbCrLf
+                                        MainModule.ExamDetails.Subtitle = MainModule.ExamDetails.Subtitle & "Form " & strBuffer.Trim.Split(";"c)(0).Trim() & " is " & tstResult1.ToLower() & " " & vbCrLf
                                     End If
 
                                     If MainModule.ExamDetails.Subtitle.Trim() = "" Then
@@ -642,7 +642,7 @@ Public Class ScanForm2
                                       vbCrLf & "Form Rejected !!!"
                 .ShowDialog()
             End With
-            frmError.Close()
+            frmError.Dispose()
             frmError = Nothing
 
         End If
