@@ -619,9 +619,7 @@ Public Class ScanForm3
         Try
             LogMessage("FS: btnSAVE~")
             ' Saving goes through the same row checks as closing.
-            If btnCLOSE_CHECKING() = True Then
-                callScan1.SaveRecord1(Me)
-            End If
+            btnCLOSE_CHECKING()
 
 
         Catch ex As Exception
@@ -867,7 +865,7 @@ Public Class ScanForm3
                                     ' "" and "001" are not errors for a single record. Any other
                                     ' text is added to ExamDetails.Subtitle.
                                     If errMessage <> "" And errMessage <> "001" Then
-                                        ExamDetails.Subtitle &= "Form " & filename & " is " & errMessage.ToLower & " " & vbNewLine
+                                        ExamDetails.Subtitle &= "Form " & ScanFromFilename.Trim.Split(";"c)(0).Trim & " is " & errMessage.ToLower & " " & vbNewLine
                                     End If
 
                                     ' ValidateDoc runs only when no error is noted yet.
@@ -1011,7 +1009,7 @@ Public Class ScanForm3
                                     'file validation
                                     errMessage = ImportForm.fileDataValidation(ScanFromFilename, arrSrcIdxPos, arrBarcodeIdxPos, ";"c)
                                     If errMessage <> "" And errMessage <> "001" Then
-                                        ExamDetails.Subtitle &= "Form " & filename & " is " & errMessage.ToLower & " " & vbNewLine
+                                        ExamDetails.Subtitle &= "Form " & ScanFromFilename.Trim.Split(";"c)(0).Trim & " is " & errMessage.ToLower & " " & vbNewLine
                                     End If
 
                                     If ExamDetails.Subtitle.Trim = "" Then
@@ -1533,11 +1531,11 @@ Public Class ScanForm3
     ''' and Settings.ImageFolder set by the caller.
     ''' </summary>
     Private Sub LoadFormPage(ByVal Index As Integer)
+        Dim fs As System.IO.FileStream = Nothing
         Try
             ZoomPicture.Image = Nothing
 
 
-            Dim fs As System.IO.FileStream
             Dim strPath As String = ""
             '------------------------------------------------
             ' Displaying DATA FORM 1/2 
@@ -1588,6 +1586,7 @@ Public Class ScanForm3
                 End With
             End If
         Catch ex As Exception
+            If fs IsNot Nothing Then fs.Close()
             WriteSupportLog("-@- fS1725Load form image.." & ex.StackTrace.ToString())
             LogMessage("-@- LoadFormPage:", ex, True)
             If ClassInfo.ExtraKeys(Index - 1) Is Nothing Then
