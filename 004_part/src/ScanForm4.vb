@@ -131,11 +131,11 @@ Partial Public Class ScanForm4
                         Next
 
                         If .Items.Count > 0 Then
-                            .Items(.FocusedItem.Index).Selected = True
-                            ' The accepted count is reset to the number of rows left, so deleting
-                            ' rows lowers it. The rejected count is not changed.
-                            AcceptCountLabel.Text = .Items.Count
+                            If .FocusedItem IsNot Nothing Then .Items(.FocusedItem.Index).Selected = True
                         End If
+                        ' The accepted count is reset to the number of rows left, so deleting
+                        ' rows lowers it. The rejected count is not changed.
+                        AcceptCountLabel.Text = .Items.Count
                     End If
                 End If
             End If
