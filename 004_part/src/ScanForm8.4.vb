@@ -101,20 +101,19 @@ Partial Public Class ScanForm8
                                         ' and ".x" (dot at index 0) as ".x.jpg". A missing file is
                                         ' skipped without error.
                                         If Obj.Item(nIndex, nRowIndex).Value.Trim.IndexOf(".") > 0 Then
-                                            ' Settings.TempFolder is joined to the cell text with
-                                            ' no separator. It must already end with one for these
-                                            ' paths to match the copies ScanNow makes through
-                                            ' EnsureTrailingSlash.
-                                            If File.Exists(Settings.TempFolder & _
+                                            ' Settings.TempFolder is joined to the cell text
+                                            ' through EnsureTrailingSlash, the same way ScanNow
+                                            ' makes the copies.
+                                            If File.Exists(EnsureTrailingSlash(Settings.TempFolder) & _
                                                            Obj.Item(nIndex, nRowIndex).Value.Trim) Then
-                                                File.Delete(Settings.TempFolder & _
+                                                File.Delete(EnsureTrailingSlash(Settings.TempFolder) & _
                                                             Obj.Item(nIndex, nRowIndex).Value.Trim)
                                             End If
                                         Else
-                                            If File.Exists(Settings.TempFolder & _
+                                            If File.Exists(EnsureTrailingSlash(Settings.TempFolder) & _
                                                            Obj.Item(nIndex, nRowIndex).Value.Trim & _
                                                            ".jpg") Then
-                                                File.Delete(Settings.TempFolder & _
+                                                File.Delete(EnsureTrailingSlash(Settings.TempFolder) & _
                                                Obj.Item(nIndex, nRowIndex).Value.Trim & _
                                                ".jpg")
                                             End If
@@ -128,13 +127,14 @@ Partial Public Class ScanForm8
                             ScanGrid.Rows.Remove(r)
                         Next
 
-                        ' When rows remain, the current row is reselected and the count updated.
+                        ' The count is updated. When rows remain, the current row is reselected.
                         ' When none remain, TypeCombo is re-enabled, the same rule SetButton
                         ' applies.
                         If Obj.Rows.Count > 0 Then
                             Obj.Rows(Obj.CurrentRow.Index).Selected = True
                             CountLabel.Text = Obj.Rows.Count
                         Else
+                            CountLabel.Text = Obj.Rows.Count
                             TypeCombo.Enabled = True
                         End If
 
@@ -253,7 +253,7 @@ Partial Public Class ScanForm8
                                     ' ExamDetails.Subtitle. ValidateDoc fills it only while it is
                                     ' still empty.
                                     If strFileValMsg <> "" And strFileValMsg <> "001" Then
-                                        ExamDetails.Subtitle &= "Form " & strFileName & " is " & strFileValMsg.ToLower() & " " & vbCrLf
+                                        ExamDetails.Subtitle &= "Form " & strDataLine.Trim.Split(";"c)(0).Trim & " is " & strFileValMsg.ToLower() & " " & vbCrLf
                                     End If
 
                                     If ExamDetails.Subtitle = "" Then
@@ -421,7 +421,7 @@ Partial Public Class ScanForm8
                                     AssignOMRBuffer(strDataLine.Trim, nFrm1colIdx, nFrm2colIdx, ";")
                                     strFileValMsg = Session.fileDataValidation(strDataLine, nFrm1colIdx, nFrm2colIdx, ";"c)
                                     If strFileValMsg <> "" And strFileValMsg <> "001" Then
-                                        ExamDetails.Subtitle &= "Form " & strFileName & " is " & strFileValMsg.ToLower() & " " & vbCrLf
+                                        ExamDetails.Subtitle &= "Form " & strDataLine.Trim.Split(";"c)(0).Trim & " is " & strFileValMsg.ToLower() & " " & vbCrLf
                                     End If
                                     If ExamDetails.Subtitle = "" Then
                                         ExamDetails.Subtitle = ValidateDoc()
