@@ -64,6 +64,7 @@ Partial Public Class ScanForm8
             st = New StackTrace(ex, True)
             WriteSupportLog("-@- frmSScanPro_mySCMgr_OnSheetAtPrintHead, " & ex.Message & " Line: " & st.GetFrame(0).GetFileLineNumber().ToString)
             LogMessage("-@- Scannow: frmSScanPro_mySCMgr_OnSheetAtPrintHead, ", ex, True)
+            MainModule.ExamDetails.PrintText = "" 'Not to print
         End Try
     End Sub
     'Handle Xprint event string send for double pass scan
@@ -360,7 +361,7 @@ Partial Public Class ScanForm8
                                 ' accepted and replaces the stored result.
                                 If Settings.ConfirmMode = 1 Then  'Message Box Option say yes or no
                                     LogMessage("MB:-ValidateDoc: Class " & strStudClass & " : Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine & " : Student No. (" & .YearText & ") Exist In Database.Do You Want To Replace ?")
-                                    If MsgBox("Class " & strStudClass & " : Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine & " : Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", vbYesNo + vbCritical + vbQuestion) = vbNo Then
+                                    If MsgBox("Class " & strStudClass & " : Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine & " : Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", vbYesNo + vbQuestion) = vbNo Then
                                         LogMessage("MB:->>No")
                                         strErrMsg &= "- Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine
                                         strErrMsg &= "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
@@ -373,7 +374,7 @@ Partial Public Class ScanForm8
                                         strErrMsg &= "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                     Else
                                         LogMessage("MB:-ValidateDoc: Class " & strStudClass & " : Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine & " : Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?")
-                                        If MsgBox("Class " & strStudClass & " : Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine & " : Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", vbYesNo + vbCritical + vbQuestion) = vbNo Then
+                                        If MsgBox("Class " & strStudClass & " : Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine & " : Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", vbYesNo + vbQuestion) = vbNo Then
                                             LogMessage("MB:->>NO")
                                             strErrMsg &= "- Student Name : " & MainModule.ScanControl.StudentName(ExamDetails.YearText, MainModule.ExamDetails.BatchText, strStudClass) & vbNewLine
                                             strErrMsg &= "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
@@ -436,6 +437,7 @@ Partial Public Class ScanForm8
         Catch ex As Exception
             LogMessage("-@- frmSScanPro: ValidateDoc: ExERROR: ")
             LogMessage("", ex, True)
+            Return strErrMsg & "- Validation Error: " & ex.Message & vbNewLine
         End Try
     End Function
     Private Function StudentNoExist(ByVal pCNAME As String, ByVal pSTUDNO As String) As Boolean
