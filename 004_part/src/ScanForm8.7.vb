@@ -40,7 +40,7 @@ Partial Public Class ScanForm8
             ' match means the student number was scanned twice in this session.
             If iFirstDup > 1 Then
                 LogMessage("+ 4.frmSSCcanPro: ValidateStudentNo:   iFirstDup")
-                strERR &= "- Student No. (" & strStudentNo & ") Exist In Current Scan Session"
+                strERR &= "- Student No. (" & strStudentNo & ") Exist In Current Scan Session" & vbNewLine
             End If
             ' ClassType "C" checks the plain student list and "S" the list filtered by class.
             ' Any other code skips the roster check.
@@ -227,6 +227,22 @@ Partial Public Class ScanForm8
         ScanGrid.SelectAll()
     End Sub
 
+    Private gridRegularFont As Font
+    Private gridBoldFont As Font
+
+    Private Function GridFont(ByVal bold As Boolean) As Font
+        If bold Then
+            If gridBoldFont Is Nothing OrElse gridBoldFont.Size <> fontSize + 5 Then
+                gridBoldFont = New Font("Courier New", fontSize + 5, FontStyle.Bold)
+            End If
+            Return gridBoldFont
+        End If
+        If gridRegularFont Is Nothing OrElse gridRegularFont.Size <> fontSize Then
+            gridRegularFont = New Font("Courier New", fontSize, FontStyle.Regular)
+        End If
+        Return gridRegularFont
+    End Function
+
     Private Sub DGVScan_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ScanGrid.KeyDown
         Try
             If e.KeyCode = Keys.A And e.Control = True Then
@@ -332,13 +348,13 @@ Partial Public Class ScanForm8
                 ' SelectedIndex and PageSize hold the row and column of the cell enlarged last
                 ' time. The guard covers rows deleted since then.
                 If SelectedIndex < Me.ScanGrid.Rows.Count Then
-                    Me.ScanGrid.Item(PageSize, SelectedIndex).Style.Font = New Font("Courier New", fontSize, FontStyle.Regular)
+                    Me.ScanGrid.Item(PageSize, SelectedIndex).Style.Font = GridFont(False)
                 End If
-                ScanGrid.DefaultCellStyle.Font = New Font("Courier New", fontSize, FontStyle.Regular)
+                ScanGrid.DefaultCellStyle.Font = GridFont(False)
                 Me.ScanGrid.Refresh()
                 ' The current cell is drawn 5 points larger and bold. Its position is stored so
                 ' the next selection can reset it.
-                Me.ScanGrid.Item(Me.ScanGrid.CurrentCellAddress.X, Me.ScanGrid.CurrentCellAddress.Y).Style.Font = New Font("Courier New", fontSize + 5, FontStyle.Bold)
+                Me.ScanGrid.Item(Me.ScanGrid.CurrentCellAddress.X, Me.ScanGrid.CurrentCellAddress.Y).Style.Font = GridFont(True)
                 SelectedIndex = Me.ScanGrid.CurrentCellAddress.Y
                 PageSize = Me.ScanGrid.CurrentCellAddress.X
                 Filter = currentRow.Cells(1).Value
