@@ -24,14 +24,14 @@ Partial Public Class ScanForm8
                         If Asc(ScanGrid.CurrentCell.Value) >= 97 And Asc(ScanGrid.CurrentCell.Value) <= 101 Then ScanGrid.CurrentCell.Value = ScanGrid.CurrentCell.Value.ToString.ToUpper
                         ' A space means no answer and "*" means multiple marks; both pass the
                         ' check.
-                        If Not (Asc(ScanGrid.CurrentCell.Value.TRIM) >= 65 And Asc(ScanGrid.CurrentCell.Value.TRIM) <= 69) And ScanGrid.CurrentCell.Value <> " " And ScanGrid.CurrentCell.Value <> "*" Then
+                        If ScanGrid.CurrentCell.Value <> " " AndAlso ScanGrid.CurrentCell.Value <> "*" AndAlso Not (Asc(ScanGrid.CurrentCell.Value.TRIM) >= 65 And Asc(ScanGrid.CurrentCell.Value.TRIM) <= 69) Then
                             ScanGrid.CurrentCell.Value = StatusText
                             MsgBox("Invalid Response! Please enter a valid response based on your form. ")
                             LogMessage("MB:-ListEdit :Please enter a valid response based on your form !")
                             Exit Sub
                         End If
                     ElseIf TimeoutSeconds = 4 Then
-                        If Not (Asc(ScanGrid.CurrentCell.Value.TRIM) >= 49 And Asc(ScanGrid.CurrentCell.Value.TRIM) <= 52) And ScanGrid.CurrentCell.Value <> " " And ScanGrid.CurrentCell.Value <> "*" Then
+                        If ScanGrid.CurrentCell.Value <> " " AndAlso ScanGrid.CurrentCell.Value <> "*" AndAlso Not (Asc(ScanGrid.CurrentCell.Value.TRIM) >= 49 And Asc(ScanGrid.CurrentCell.Value.TRIM) <= 52) Then
                             ScanGrid.CurrentCell.Value = StatusText
                             ' The question number is the column index minus 3; column 7 reports
                             ' Question 4.
@@ -80,7 +80,7 @@ Partial Public Class ScanForm8
                 ElseIf col = 2 Then
                     ' Codes 49 to 57 allow digits 1 to 9; an empty or space entry is also
                     ' accepted.
-                    If Not (Asc(ScanGrid.CurrentCell.Value.TRIM) >= 49 And Asc(ScanGrid.CurrentCell.Value.TRIM) <= 57) And ScanGrid.CurrentCell.Value <> "" And ScanGrid.CurrentCell.Value <> " " Then
+                    If ScanGrid.CurrentCell.Value <> "" AndAlso ScanGrid.CurrentCell.Value <> " " AndAlso Not (Asc(ScanGrid.CurrentCell.Value.TRIM) >= 49 And Asc(ScanGrid.CurrentCell.Value.TRIM) <= 57) Then
                         ScanGrid.CurrentCell.Value = StatusText
                         MsgBox("Please enter a valid response based on the Band shaded! Expect One digit: 1 to 8", MsgBoxStyle.Exclamation)
                         LogMessage("MB:-tb_ListEdit_LostFocus: " + "Please enter a valid response based on the Band shaded! Expect One digit: 1 to 8")
