@@ -375,6 +375,7 @@ Partial Public Class ScanSchemeForm
                 .MessageBox.Text = vbCrLf & "Last Scanned Form (" & MainModule.ExamDetails.YearText & ")  Has The Following Errors :-" & vbCrLf & vbCrLf & MainModule.ExamDetails.Subtitle & vbCrLf & "Form Rejected !!!"
                 .ShowDialog(Me)
             End With
+            RejFrm.Dispose()
             RejFrm = Nothing
 
             'Wait until Synchronous reject form posting end only resume scanning.
@@ -416,6 +417,7 @@ Partial Public Class ScanSchemeForm
             End If
             Exit Sub
         Catch ex As Exception
+            MessageBox.Show("Failure in Save " & vbCrLf & ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         End Try
 
