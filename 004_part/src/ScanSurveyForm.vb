@@ -157,8 +157,8 @@ Public Class ScanSurveyForm
                                        MessageBoxIcon.Question, _
                                        MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
 
-                        ColStart = ScanControl.setColIdxOffSet(120)
-                        ColEnd = ScanControl.setColIdxOffSet(121)
+                        ColStart = ScanControl.setColIdxOffSet(121)
+                        ColEnd = ScanControl.setColIdxOffSet(122)
 
                         ' Image files are deleted before the rows are removed, because their names
                         ' are read from the selected rows' subitems.
@@ -182,12 +182,14 @@ Public Class ScanSurveyForm
                         Next
 
                         If .Items.Count > 0 Then
-                            .Items(.FocusedItem.Index).Selected = True
-
-                            ' The accepted count is reset to the number of rows left rather than
-                            ' decremented.
-                            Me.AcceptCountLabel.Text = .Items.Count
+                            If Not .FocusedItem Is Nothing Then
+                                .Items(.FocusedItem.Index).Selected = True
+                            End If
                         End If
+
+                        ' The accepted count is reset to the number of rows left rather than
+                        ' decremented.
+                        Me.AcceptCountLabel.Text = .Items.Count
 
                     End If
 
