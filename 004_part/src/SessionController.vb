@@ -143,6 +143,9 @@ Public Class SessionController
 
     Private oListColumnSorter As ListViewColumnSorter
 
+    ' Set once the section row space has been given to the sub list
+    Private booSectionRowSized As Boolean
+
     ' Report Form Object
     Public ReportForm As ReportMenuForm
 
@@ -860,7 +863,7 @@ Public Class SessionController
 
         ' Headers were built before any row because rows fill cells by position, and
         ' ResetColumnWidth reads the widths loadLVHeaders stored in Answers.Codes. Any exception
-        ' in this block is swallowed, and the list then stays hidden and partly filled.
+        ' in this block is logged, and the list then stays hidden and partly filled.
         Try
             With lvwMainListView.Items
 
@@ -1161,8 +1164,11 @@ Public Class SessionController
             ' Section row display
             If Settings.NoOfChoice = 1 Then
 
-                lvwMainListView.Height = lvwMainListView.Height - 50
-                lvwSubListView.Height = lvwSubListView.Height + 50
+                If Not booSectionRowSized Then
+                    lvwMainListView.Height = lvwMainListView.Height - 50
+                    lvwSubListView.Height = lvwSubListView.Height + 50
+                    booSectionRowSized = True
+                End If
                 ' Sub Total
                 listItemCollection.Add("6")
                 With listItemCollection.Item(listItemCollection.Count - 1)
@@ -1192,6 +1198,7 @@ Public Class SessionController
             lvwSubListView.Refresh()
 
         Catch ex As Exception
+            WriteSupportLog("loadLVData:" & ex.Message & ".." & ex.StackTrace.ToString)
         End Try
 
         ' Closed after the Try, so the recordset is released even when building the list fails.
@@ -1658,6 +1665,7 @@ Public Class SessionController
         If objRs.Fields(0).Value = 0 Then
             booStatus = True
         End If
+        objRs.Close()
         IsDBTableEmpty = booStatus
 
     End Function
@@ -1691,7 +1699,7 @@ Public Class SessionController
             If strErrorMsg = "" Then
                 booExist = False
                 For i = 0 To (pForm.ScanListView.Items.Count - 1)
-                    If pForm.ScanListView.Items(i).Text = ExamDetails.YearText Then
+                    If pForm.ScanListView.Items(i).SubItems(1).Text = ExamDetails.YearText Then
                         booExist = True
                         Exit For
                     End If
@@ -2432,7 +2440,7 @@ Public Class SessionController
                         End If
 
                     Else
-                        .Item(i + 6).Width = 0
+                        .Item(i + sDateScanned).Width = 0
                         Answers.IsMarked(i + sDateScanned) = False
                     End If
                 End If
