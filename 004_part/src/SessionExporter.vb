@@ -153,7 +153,7 @@ Public Class SessionExporter
                     With LVW(intLOOP).SubItems
                         If Val(.Item(6).Text) < pPassPercentage Then strRESULT = "F"
                         If .Item(RC).Text.Trim() = "-" Then '[rev.V3.0.1.257]
-                            strLINE = strLINE & .Item(3).Text & vbTab & vbTab & vbTab & vbTab & .Item(6).Text & vbTab & .Item(5).Text & vbTab & strRESULT '[rev.V3.0.1.4] [rev.V3.0.1.257]
+                            strLINE = strLINE & .Item(3).Text & vbTab & vbTab & vbTab & .Item(6).Text & vbTab & .Item(5).Text & vbTab & strRESULT '[rev.V3.0.1.4] [rev.V3.0.1.257]
                         Else
                             Dim s As String = ClassInfo.StdSuffix
                             If ClassInfo.ClassType = "S" Then
@@ -420,7 +420,7 @@ Public Class SessionExporter
             ' False, so a blank cell switches it too.
             For i = 1 To acc
                 For i1 = 0 To pLVW.Items.Count - 1
-                    If Not IsNumeric(pLVW.Items(i1).SubItems(i + 4).Text) Then
+                    If Not IsNumeric(pLVW.Items(i1).SubItems(i + 6).Text) Then
                         strHEADER = vbTab & "A" & vbTab & "B" & vbTab & "C" & vbTab & "D" & vbTab & "E" & vbTab & "Omit()" & vbTab & "Multiple"
                         blnNUM = True : Exit For
                     End If
@@ -522,6 +522,7 @@ Public Class SessionExporter
             If strReourcesFiles.Trim() <> "" Then
                 strDBFILENAME = EnsureTrailingSlash(strReourcesFiles) & strDBFILENAME
                 stw = File.CreateText(strDBFILENAME)
+                Try
                 Dim iTot_Sec As Integer = 0
                 iTot_Sec = ScanControl.GetTotSection(ClassInfo.Size, Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType)
                 ' S1 and S2 stay empty when the session has no sections. The type-1 lines below
@@ -698,7 +699,9 @@ Public Class SessionExporter
                         End If
                     End If
                 Next
-                stw.Close()
+                Finally
+                    stw.Close()
+                End Try
                 MsgBox(strExpType & " Exported Successfully", MsgBoxStyle.Information)
                 LogMessage("MB:- DE: " & strExpType & " Exported Successfully")
             End If
@@ -742,6 +745,7 @@ Public Class SessionExporter
                 ST21B = GetSubjectFromFilename(strTXTFILENAME1)
                 ST22B = GetTestFromFilename(strTXTFILENAME1)
                 stw = File.OpenText(strTXTFILENAME1)
+                Try
                 Do While stw.Peek() <> -1
                     strLINE = Split(stw.ReadLine(), vbTab, -1, CompareMethod.Text)
                     ' Val("") is 0, so an empty line is also treated as type 0. It splits to a
@@ -988,7 +992,9 @@ Public Class SessionExporter
                             End If
                     End Select
                 Loop
-                stw.Close()
+                Finally
+                    stw.Close()
+                End Try
                 IMPORT.Close()
                 If blnOK Then
                     MsgBox(strTEMP & " Imported Successfully", MsgBoxStyle.Information)
