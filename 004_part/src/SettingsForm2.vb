@@ -170,7 +170,7 @@ Public Class SettingsForm2
                     IO.Directory.CreateDirectory(ImageStorePathBox.Text.Trim)
                 End If
             End If
-            Settings.ImageFolder = ImageStorePathBox.Text
+            Settings.ImageFolder = ImageStorePathBox.Text.Trim
             WriteIni("MAIN", "ImageStorePath", Settings.ImageFolder)
 
             If ReportPathBox.Text.Trim <> "" Then
