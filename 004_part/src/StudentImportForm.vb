@@ -78,6 +78,8 @@ Public Class StudentImportForm
                     ' to load import records
                     TotalRecords = getTotRecords()
                     LoadLVWData(TotalRecords)
+                    loadStuLstPages(CurrentPage)
+                    enablePagination()
                 End If
             Else
                 MsgBox("Excel Application Not Installed !!!", MsgBoxStyle.Exclamation)
@@ -351,8 +353,8 @@ Public Class StudentImportForm
                                 If MainModule.ScanControl.StudIDExist("STUDLIST", strIndexNo, strYear, strLevel, strLang) = False Then
                                     Dim sqlInsert As String
                                     ' Yr stores the numeric value of the year and AcademicYr its
-                                    ' trimmed text. Now() is turned into text by the current
-                                    ' culture and placed between # delimiters, which mark a date
+                                    ' trimmed text. Now() is turned into month-first invariant
+                                    ' text and placed between # delimiters, which mark a date
                                     ' literal in Access SQL.
                                     sqlInsert = "INSERT INTO STUDLIST (ClassType,Yr,StudLevel,LanguageCD,StudIndexNo,StudName,StudNRIC,AcademicYr,SchoolName,StudClass,Stream,Org,Centre,DateRecorded) VALUES ('" & _
                                         Replace(.ClassType, "'", "''") & "'," & _
@@ -368,7 +370,7 @@ Public Class StudentImportForm
                                         strStream.Trim.Replace("'", "''") & "','" & _
                                         strOrg.Trim.Replace("'", "''") & "','" & _
                                         strCentre.Trim.Replace("'", "''") & "',#" & _
-                                        Now() & "#) "
+                                        Now().ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#) "
                                     MainModule.MainDb.Execute(sqlInsert)
                                 Else
                                     strErrMsg &= strIndexNo & " Student exists in database for " & strYear & "," & strLevel & "," & strLang & vbCrLf
@@ -546,7 +548,7 @@ Public Class StudentImportForm
 
             If bolCell = False Then
                 strErrMsg = "Cell read undefined. Please contact system administrator."
-                Return strErrMsg
+                Exit For
             End If
 
             ' Check for missing info before end of data
@@ -738,7 +740,7 @@ Public Class StudentImportForm
 
             If bolCell = False Then
                 pErrMsg = "Cell read undefined. Please contact system administrator."
-                Return True
+                Exit For
             End If
 
 
@@ -910,7 +912,7 @@ Public Class StudentImportForm
             ' the page list until the combo is clicked.
             If pageSizeChanged = True Then
                 ' need to recalculate if page size changed
-                PageCount = System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(Val(PageSizeTextBox.Text.Trim()))))
+                PageCount = If(Val(PageSizeTextBox.Text.Trim()) > 0, System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(Val(PageSizeTextBox.Text.Trim())))), 0)
                 loadStuLstPages(1)
             End If
 
@@ -933,7 +935,7 @@ Public Class StudentImportForm
         If MainModule.IsNumericText(PageSizeTextBox.Text.Trim()) Then    ' is number
             If pageSizeChanged = True Then
                 ' need to recalculate if page size changed
-                PageCount = System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(Val(PageSizeTextBox.Text.Trim()))))
+                PageCount = If(Val(PageSizeTextBox.Text.Trim()) > 0, System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(Val(PageSizeTextBox.Text.Trim())))), 0)
                 loadStuLstPages(CurrentPage)
             End If
 
@@ -958,7 +960,7 @@ Public Class StudentImportForm
         If MainModule.IsNumericText(PageSizeTextBox.Text.Trim()) Then    ' is number
             If pageSizeChanged = True Then
                 ' need to recalculate if page size changed
-                PageCount = System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(Val(PageSizeTextBox.Text.Trim()))))
+                PageCount = If(Val(PageSizeTextBox.Text.Trim()) > 0, System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(Val(PageSizeTextBox.Text.Trim())))), 0)
                 loadStuLstPages(CurrentPage)
             End If
 
@@ -984,7 +986,7 @@ Public Class StudentImportForm
         If MainModule.IsNumericText(PageSizeTextBox.Text.Trim()) Then    ' is number
             If pageSizeChanged = True Then
                 ' need to recalculate if page size changed
-                PageCount = System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(Val(PageSizeTextBox.Text.Trim()))))
+                PageCount = If(Val(PageSizeTextBox.Text.Trim()) > 0, System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(Val(PageSizeTextBox.Text.Trim())))), 0)
                 loadStuLstPages(PageCount)
             End If
 
@@ -1029,7 +1031,7 @@ Public Class StudentImportForm
                 pageSizeChanged = True ' resets flag for cbxPages to recal pages
 
                 OldPageSizeLabel.Text = PageSizeTextBox.Text.Trim
-                If TotalRecords > 0 Then
+                If TotalRecords > 0 And iPageSize > 0 Then
                     PageCount = System.Convert.ToInt32(Math.Ceiling(TotalRecords / System.Convert.ToDouble(iPageSize)))
                 Else
                     PageCount = 0
