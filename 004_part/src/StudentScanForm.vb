@@ -442,7 +442,7 @@ Public Class StudentScanForm
                     dateScanned = FormatDateText(Mid(.Item(i).SubItems(ScanListView.Columns.Count - 1).Text, 10).Trim) + " " + Strings.Left(.Item(i).SubItems(ScanListView.Columns.Count - 1).Text, 8).Trim
 
                     ' Question columns start at subitem 5, after the five fixed columns.
-                    For qCOL = 3 To Settings.MaxQuestionsPerForm
+                    For qCOL = 3 To Settings.MaxQuestionsPerForm + 2
                         ' A blank answer is written as a single space so every question keeps its
                         ' slot between pipes: A, blank, C gives "A| |C".
                         If .Item(i).SubItems(qCOL + 2).Text.Trim = "" Then
@@ -457,6 +457,10 @@ Public Class StudentScanForm
 
                     qCOL = ScanControl.setColIdxOffSet(124)
 
+                    ' This must run before the DELETE below, because it finds the old image names
+                    ' in the existing SCANFORM row.
+                    DeleteImages(strRegNo)
+
                     ' The page 1 and page 2 file names sit in the two columns after this offset.
                     For pg = 1 To 2
                         pgFNAME(pg) = ""
@@ -467,10 +471,6 @@ Public Class StudentScanForm
                         ' Blank names are passed through; MoveImageFileToStoreFolder ignores them.
                         MoveImageFileToStoreFolder(pgFNAME(pg))
                     Next
-
-                    ' This must run before the DELETE below, because it finds the old image names
-                    ' in the existing SCANFORM row.
-                    DeleteImages(strRegNo)
 
                     ' Delete-then-insert keeps one SCANFORM row per student number in this class
                     ' and session. Answering "Replace" in ValidateDoc leads to this.
@@ -713,14 +713,14 @@ Public Class StudentScanForm
                         Next
 
                         If .Items.Count > 0 Then
-                            .Items(.FocusedItem.Index).Selected = True
-                            ' The accepted count becomes the number of rows left; the rejected
-                            ' count is unchanged.
-                            Me.AcceptedCountLabel.Text = CStr(.Items.Count)
+                            If .FocusedItem IsNot Nothing Then .Items(.FocusedItem.Index).Selected = True
                         Else
                             Me.KeyComboBox.Enabled = True
 
                         End If
+                        ' The accepted count becomes the number of rows left; the rejected
+                        ' count is unchanged.
+                        Me.AcceptedCountLabel.Text = CStr(.Items.Count)
                     End If
                 Else
                     MsgBox("No Record(s) Selected !!!", MsgBoxStyle.Exclamation)
@@ -825,7 +825,7 @@ Public Class StudentScanForm
 
                                     ' "001" is not treated as a rejection reason.
                                     If resultStr <> "" And resultStr <> "001" Then
-                                        ExamDetails.Subtitle &= "Form " & tempStr & " is " & resultStr.ToLower() & " " & vbCrLf
+                                        ExamDetails.Subtitle &= "Form " & strFNAME.Trim.Split(";"c)(0).Trim & " is " & resultStr.ToLower() & " " & vbCrLf
                                     End If
 
                                     ' ValidateDoc runs only when the file checks found nothing.
@@ -989,7 +989,7 @@ Public Class StudentScanForm
                                     tempStr = bvImport.fileDataValidation(strFNAME, ansStartPos, barStartPos, ";"c)
 
                                     If tempStr <> "" And tempStr <> "001" Then
-                                        ExamDetails.Subtitle &= "Form " & imgFName & " is " & tempStr.ToLower() & " " & vbCrLf
+                                        ExamDetails.Subtitle &= "Form " & strFNAME.Trim.Split(";"c)(0).Trim & " is " & tempStr.ToLower() & " " & vbCrLf
                                     End If
                                     If ExamDetails.Subtitle = "" Then
                                         ExamDetails.Subtitle = ValidateDoc()
