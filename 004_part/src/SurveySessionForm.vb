@@ -65,7 +65,7 @@ Public Class SurveySessionForm
     End Sub
 
     Private Sub lvwSESSION_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SessionListView.MouseUp
-        If SessionListView.Items.Count > 0 Then
+        If SessionListView.Items.Count > 0 AndAlso SessionListView.FocusedItem IsNot Nothing Then
             With SessionListView.FocusedItem
                 SessionNoValueLabel.Text = .Text
                 ' Subitem positions follow LoadLVData: 1 Subject, 2 Yr, 3 MaxQNs, 4 ResponseType,
