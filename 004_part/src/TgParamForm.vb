@@ -104,14 +104,15 @@ Public Class TgParamForm
         isIniSave = False
     End Sub
     Private Sub txt_rowindexF2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles RowIndexF2TextBox.KeyPress
-        ' Any key outside ASCII 48 to 57 ('0' to '9') is replaced with Chr(0), so the text box
-        ' does not insert it. This filters typed keys only, not text set in code.
-        If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Then
+        ' Any key outside ASCII 48 to 57 ('0' to '9'), other than a control key such as Backspace,
+        ' is replaced with Chr(0), so the text box does not insert it. This filters typed keys
+        ' only, not text set in code.
+        If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) AndAlso Not Char.IsControl(e.KeyChar) Then
             e.KeyChar = Chr(0)
         End If
     End Sub
     Private Sub txt_rowindex_KeyPress(sender As Object, e As KeyPressEventArgs) Handles RowIndexTextBox.KeyPress
-        If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Then
+        If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) AndAlso Not Char.IsControl(e.KeyChar) Then
             e.KeyChar = Chr(0)
         End If
     End Sub
@@ -341,13 +342,13 @@ Public Class TgParamForm
     ''' Same digit-only key filter as the row index boxes.
     ''' </summary>
     Private Sub txt_Rowindex_TGName_KeyPress(sender As Object, e As KeyPressEventArgs) Handles RowIndexTgNameTextBox.KeyPress
-        If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Then
+        If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) AndAlso Not Char.IsControl(e.KeyChar) Then
             e.KeyChar = Chr(0)
         End If
     End Sub
 
     Private Sub txt_Rowindex_TGName_F2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles RowIndexTgNameF2TextBox.KeyPress
-        If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Then
+        If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) AndAlso Not Char.IsControl(e.KeyChar) Then
             e.KeyChar = Chr(0)
         End If
     End Sub
