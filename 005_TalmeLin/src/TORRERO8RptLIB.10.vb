@@ -20,6 +20,7 @@ Partial Public Class TORRERO8RptLIB
         Dim rsExcel1 As ADODB.Recordset
         Dim vFullPathFileNameTmp As String
         Dim bGenerate As Boolean
+        Dim bExcelStarted As Boolean
         Dim vMsg As String
         Dim vSheetName As String
 
@@ -33,6 +34,7 @@ Partial Public Class TORRERO8RptLIB
         Dim sItemAnsValue2 As String
 
         Dim iCSum As Integer
+        Dim bCSumDone As Boolean
 
         Dim FlagCSel As Boolean
         Dim FlagBSel As Boolean
@@ -138,6 +140,7 @@ Partial Public Class TORRERO8RptLIB
                 .Refresh()
             End With
             oEXCEL = CreateObject("Excel.Application")
+            bExcelStarted = True
 
             cEXCEL.ExcelOpenWorkBook(vFullPathFileName)
             cEXCEL.SetTopMargin(70)
@@ -248,8 +251,8 @@ Partial Public Class TORRERO8RptLIB
             xCntRecNo = 3
             With _udtPARAMS.oListView.Items
                 ' iCSum starts as every row in the list. In "S" mode it drops by one for each row
-                ' that OKToPrintCB excludes, but only while question 1 is counted, so each
-                ' excluded student is subtracted once.
+                ' that OKToPrintCB excludes, but only during the first question that is counted,
+                ' so each excluded student is subtracted once.
                 iCSum = .Count
                 For _CQNo As Short = 1 To _udtPARAMS.MaxNoOfQns
                     vMsg = ""
@@ -300,10 +303,10 @@ Partial Public Class TORRERO8RptLIB
                                             iResult(7) += 1
                                     End Select
                                 Else
-                                    ' Without the question 1 guard, an excluded row would be
+                                    ' Without the bCSumDone guard, an excluded row would be
                                     ' subtracted once per question and the divisor would shrink
                                     ' far below the student count.
-                                    If _CQNo = 1 Then iCSum = iCSum - 1
+                                    If Not bCSumDone Then iCSum = iCSum - 1
                                 End If
                             Else
                                 sItemAnsValue2 = .Item(iCtrList).SubItems(_CQNo + 6).Text.Trim
@@ -332,6 +335,7 @@ Partial Public Class TORRERO8RptLIB
                                 End Select
                             End If
                         Next
+                        bCSumDone = True
                         For qaCtr = 1 To 5
                             ' Integer / Integer gives a Double in VB, e.g. 12 of 40 gives 30. If
                             ' iCSum is 0 the result is NaN or Infinity, not an exception.
@@ -497,17 +501,17 @@ Partial Public Class TORRERO8RptLIB
                 ' In "S" mode the participant count is the filtered iCSum. Other types use
                 ' TotalRecordCount.
                 cEXCEL.InsertFooter(" Number of Participant(s) : " & iCSum, "Left")
-                cEXCEL.InsertFooter("#" & " " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("#" & " " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
                 oEXCEL.Sheets("IA-Report Order By %").Select()
                 cEXCEL.InsertFooter(" Number of Participant(s) : " & iCSum, "Left")
-                cEXCEL.InsertFooter("#" & " " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("#" & " " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
             Else
                 oEXCEL.Sheets("IA-Report").Select()
                 cEXCEL.InsertFooter(" Number of Participant(s) : " & _udtPARAMS.TotalRecordCount, "Left")
-                cEXCEL.InsertFooter("#" & " " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("#" & " " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
                 oEXCEL.Sheets("IA-Report Order By %").Select()
                 cEXCEL.InsertFooter(" Number of Participant(s) : " & _udtPARAMS.TotalRecordCount, "Left")
-                cEXCEL.InsertFooter("#" & " " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("#" & " " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
             End If
 
             ' Only one chart sheet stays visible. Up to 60 questions uses "Chart", more uses
@@ -540,6 +544,7 @@ Partial Public Class TORRERO8RptLIB
             ' This Excel instance is quit and released before the preview opens the saved file.
             oEXCEL.Quit()
             System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+            bExcelStarted = False
             frmStatus1.Close()
             If pRptPreview Then
                 cEXCEL.PreviewReport(vSheetName, "IA-Report")
@@ -555,6 +560,16 @@ Partial Public Class TORRERO8RptLIB
 
             PlusLog("+TORRERO8:D:TORRERO8RptLIb: PrintIAWPRpt:x")
         Catch excep As Exception
+            If bExcelStarted Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                Catch
+                End Try
+                oEXCEL = Nothing
+            End If
+            If frmStatus1 IsNot Nothing AndAlso Not frmStatus1.IsDisposed Then frmStatus1.Close()
             ' Errors are logged and shown in a message box, and the method returns normally.
             A_log("TORRERO8:D:TORRERO8RptLIb: PrintIAWPRpt: EXerror", excep, True)
             MsgBox(excep.Message, MsgBoxStyle.Information, msgtitle)
