@@ -38,8 +38,9 @@ Partial Public Class TORRERO8RptLIB
         Dim iColIDxSSBand As Integer
         Dim icolIdxSSClass As Integer
 
-        Dim sHighestScore As Integer
-        Dim sLowestScore As Integer
+        Dim sHighestScore As Single
+        Dim sLowestScore As Single
+        Dim bExcelStarted As Boolean = False
 
         Dim rsData As ADODB.Recordset
         Dim strSQL As String
@@ -170,6 +171,7 @@ Partial Public Class TORRERO8RptLIB
             End With
 
             oEXCEL = CreateObject("Excel.Application")
+            bExcelStarted = True
             With cEXCEL
                 .ExcelOpenWorkBook(strTemplateFile)
 
@@ -216,7 +218,7 @@ Partial Public Class TORRERO8RptLIB
                 .WriteCell("B2", strStudGroup)
                 .WriteCell("F1", "Date : " & Format(Now, "dd/MM/yyyy") & " ")
                 .InsertFooter("Number of Student (s) : " & _udtPARAMS.oListView.Items.Count, "Left")
-                .InsertFooter("# " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                .InsertFooter("# " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
 
                 If _udtPARAMS.TotSection > 0 Then
                     Dim rsData1 As New ADODB.Recordset
@@ -438,6 +440,7 @@ Partial Public Class TORRERO8RptLIB
             oEXCEL.Quit()
 
             System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+            bExcelStarted = False
 
             oForm.Close()
 
@@ -448,6 +451,16 @@ Partial Public Class TORRERO8RptLIB
             Call PlusLog("+TORRERO8:D:TORRERO8RptLIb: PrintSecScoreReport:x")
 
         Catch ex As Exception
+            If bExcelStarted Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                Catch
+                End Try
+                bExcelStarted = False
+            End If
+            If oForm IsNot Nothing AndAlso Not oForm.IsDisposed Then oForm.Close()
             Call A_log("TORRERO8:D:TORRERO8RptLIb: PrintSecScoreReport:Exerror", ex, True)
             MsgBox("TORRERO8:D:TORRERO8RptLIb: PrintSecScoreReport:Exerror  " & ex.Message, MsgBoxStyle.Information, msgtitle)
         End Try
