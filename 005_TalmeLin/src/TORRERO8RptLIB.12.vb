@@ -130,7 +130,7 @@ Partial Public Class TORRERO8RptLIB
                         iLowScorNo += rsDI.Fields("CorrectAnsInd").Value
                         t1 = t1 + 1
                     End If
-                    strSQL = "UPDATE DITEMP SET SNo = " & numStud & ",Distribution = " & iDist & " WHERE STUDID = '" & Replace(strStudID, "'", "''") & "'"
+                    strSQL = "UPDATE DITEMP SET SNo = " & numStud & ",Distribution = " & iDist & " WHERE STUDID = '" & Replace(strStudID, "'", "''") & "' AND QNo = '" & intQNo & "' "
                     _adoCONN.Execute(strSQL)
                 Else
                     numStud = IntTotalComparison
@@ -153,7 +153,9 @@ Partial Public Class TORRERO8RptLIB
 
         ' The index is 2 × (correct in high group − correct in low group) / rows in either group.
         ' With 3 high correct, 1 low correct and t1 = 8, the result is 0.5.
-        varA = 2 * ((iHighScoreNo - iLowScorNo) / t1)
+        If t1 <> 0 Then
+            varA = 2 * ((iHighScoreNo - iLowScorNo) / t1)
+        End If
         rsDI.Close()
         rsDI = Nothing
 
@@ -184,7 +186,7 @@ Partial Public Class TORRERO8RptLIB
                 .CursorLocation = CursorLocationEnum.adUseClient
                 .Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _udtPARAMS.PDataBaseName)
             End With
-            result = True
+            result = (_adoCONN.State = ObjectStateEnum.adStateOpen)
             PlusLog("+TORRERO8:D:TORRERO8RptLIb: dBConnect:x")
         Catch ex As Exception
             A_log("Database Not Connected To Print Report !!!")
@@ -360,10 +362,10 @@ Partial Public Class TORRERO8RptLIB
             ' Only the first matching row is used. With no match the fields keep the values set
             ' from pStudNo above.
             If dBRunSQLQuery(rsStudInfo, strSQL) Then
-                ptyStudentRegNo = rsStudInfo.Fields("StudRegNo").Value.Trim
-                ptyStudentIndexNo = rsStudInfo.Fields("StudIndexNo").Value.Trim
-                ptyStudentNRIC = rsStudInfo.Fields("StudNRIC").Value.Trim
-                ptyStudentName = rsStudInfo.Fields("StudName").Value.Trim
+                ptyStudentRegNo = Convert.ToString(rsStudInfo.Fields("StudRegNo").Value).Trim
+                ptyStudentIndexNo = Convert.ToString(rsStudInfo.Fields("StudIndexNo").Value).Trim
+                ptyStudentNRIC = Convert.ToString(rsStudInfo.Fields("StudNRIC").Value).Trim
+                ptyStudentName = Convert.ToString(rsStudInfo.Fields("StudName").Value).Trim
             End If
             rsStudInfo.Close()
 
