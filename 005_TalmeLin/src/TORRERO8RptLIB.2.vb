@@ -26,6 +26,7 @@ Partial Public Class TORRERO8RptLIB
         Dim strStuData() As String
         Dim strRowData As String
         Dim strTemplate As String
+        Dim blnExcelOpen As Boolean = False
 
         '-m Add Template file path here '-a----------new code------------
 
@@ -91,6 +92,7 @@ Partial Public Class TORRERO8RptLIB
 
                 'Excel DOC START 
                 oEXCEL = CreateObject("Excel.Application") '-m
+                blnExcelOpen = True
                 cEXCEL.ExcelOpenWorkBook(strTemplate)
 
                 ' For classes other than "S", column A gets width 0, so field 4 is still pasted
@@ -168,7 +170,7 @@ Partial Public Class TORRERO8RptLIB
                 PlusLog("TORRERO8:D: TORRERO8RptLIb: PrintStudentList: _1")
                 ' 20130711 Add Number of students
                 cEXCEL.InsertFooter("Number of Student (s) : " & UBound(_udtPARAMS.colSTUDINFO, 1), "Left")
-                cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
 
 
                 With oEXCEL
@@ -183,6 +185,7 @@ Partial Public Class TORRERO8RptLIB
                 ' Releasing the COM reference after Quit lets the Excel process exit instead of
                 ' staying in memory.
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                blnExcelOpen = False
                 frmST.Close()
 
                 ' The preview opens the saved file, so it runs only after the workbook is saved
@@ -196,6 +199,21 @@ Partial Public Class TORRERO8RptLIB
             Catch ex As Exception
                 A_log("TORRERO8:D: TORRERO8RptLIb:  PrintStudList:EXerror: ", ex, True)
                 MsgBox("TORRERO8:D: TORRERO8RptLIb:  PrintStudList:EXerror: " & ex.Message, MsgBoxStyle.Information, msgtitle)
+
+                If blnExcelOpen Then
+                    Try
+                        oEXCEL.DisplayAlerts = False
+                        cEXCEL.ExcelCloseWorkBook()
+                    Catch
+                    End Try
+                    Try
+                        oEXCEL.Quit()
+                    Catch
+                    End Try
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                    blnExcelOpen = False
+                End If
+                If frmST IsNot Nothing AndAlso Not frmST.IsDisposed Then frmST.Close()
 
             End Try
 
