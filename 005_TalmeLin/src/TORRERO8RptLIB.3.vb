@@ -32,6 +32,7 @@ Partial Public Class TORRERO8RptLIB
         Dim ClassBand As Boolean = False
         Dim T_PRINT As Int16 = 0
         Dim frmScanDataRptSTATUS As frmStatus
+        Dim bExcelOpen As Boolean = False
 
         Dim XCELAPPEND As Integer
         Dim YCELLAPPEND As Integer
@@ -189,6 +190,7 @@ Partial Public Class TORRERO8RptLIB
 
             With _udtPARAMS
                 oEXCEL = CreateObject("Excel.Application")
+                bExcelOpen = True
                 oEXCEL.ScreenUpdating = 1
                 oEXCEL.EnableEvents = 1
                 oEXCEL.DisplayAlerts = 1
@@ -213,7 +215,7 @@ Partial Public Class TORRERO8RptLIB
                 ' For enhanced virtual classes this total is replaced after the loop by the count
                 ' of students actually copied.
                 cEXCEL.InsertFooter(" Total Number of Response(s) : " & .TotalRecordCount, "Left")
-                cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
                 strDetail = ""
                 ' Each key row always holds exactly 30 tab-separated cells pasted from B across. A
                 ' blank answer shows "-", and questions beyond MaxNoOfQns get an empty cell so the
@@ -294,6 +296,8 @@ Partial Public Class TORRERO8RptLIB
 
                         ' With "-" here the block shows only the student number.
                         If .Item(i).SubItems(YCELLAPPEND).Text.Trim = "-" Then
+                            StudKey = .Item(i).SubItems(1).Text
+                            StudBand = .Item(i).SubItems(2).Text
                             cEXCEL.WriteCell("A1", "Student No. : " & .Item(i).SubItems(3).Text)
                         Else
 
@@ -487,6 +491,7 @@ Partial Public Class TORRERO8RptLIB
 
             End With
             System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+            bExcelOpen = False
 
             frmScanDataRptSTATUS.Close()
 
@@ -500,6 +505,22 @@ Partial Public Class TORRERO8RptLIB
 
             PlusLog("+ TORRERO8:D: TORRERO8RptLIb: PrintScanDataRpt:x")
         Catch ex As Exception
+            If frmScanDataRptSTATUS IsNot Nothing AndAlso Not frmScanDataRptSTATUS.IsDisposed Then
+                frmScanDataRptSTATUS.Close()
+            End If
+            If bExcelOpen AndAlso oEXCEL IsNot Nothing Then
+                Try
+                    oEXCEL.DisplayAlerts = 0
+                    oEXCEL.Quit()
+                Catch
+                End Try
+                Try
+                    Marshal.ReleaseComObject(oEXCEL)
+                Catch
+                End Try
+                oEXCEL = Nothing
+                bExcelOpen = False
+            End If
             A_log("WRL:D: TORRERO8RptLIb: PrintScanDataRpt: ", ex, True)
             MsgBox("WRL:D: TORRERO8RptLIb: PrintScanDataRpt: " & ex.Message, vbInformation, msgtitle)
         End Try
