@@ -26,6 +26,7 @@ Partial Public Class TORRERO8RptLIB
         Dim frmCB As New frmClassBandList
         Dim ofrmCBStudList As New frmCBStudList
         Dim CBPrint = False
+        Dim bExcelOpen As Boolean = False
         Dim SelStudClass As String = ""
         Dim SelStudBand As String = ""
 
@@ -302,6 +303,7 @@ Partial Public Class TORRERO8RptLIB
 
 
                 oEXCEL = CreateObject("Excel.Application")
+                bExcelOpen = True
 
                 ' Output is built in the workbook opened from RptSCORE.xls and saved under
                 ' excelfile0.
@@ -535,6 +537,7 @@ Partial Public Class TORRERO8RptLIB
                 End With
                 ' The COM reference is released after Quit so the Excel process can exit.
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                bExcelOpen = False
 
                 m_Status.Close()
                 ' The preview opens the saved file, after this Excel instance has been closed.
@@ -556,6 +559,21 @@ Partial Public Class TORRERO8RptLIB
             A_log("WRL:D: TORRERO8RptLIb: PrintIndividualImgReport :  ")
 
             A_log(" ", ex, True)
+            If bExcelOpen Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Quit()
+                Catch
+                End Try
+                Try
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                Catch
+                End Try
+                bExcelOpen = False
+            End If
+            If m_Status IsNot Nothing AndAlso Not m_Status.IsDisposed Then
+                m_Status.Close()
+            End If
             m_Status = Nothing
             MsgBox("WRL:D: TORRERO8RptLIb: PrintIndividualImgReport :  " + ex.Message, MsgBoxStyle.Information, msgtitle)
         End Try
