@@ -58,6 +58,7 @@ Partial Public Class TORRERO8RptLIB
 
         Dim intLoop1 As Short
         Dim intLoop2 As Short
+        Dim blnExcelOpen As Boolean = False
 
 
         'Set The Parameters
@@ -212,6 +213,7 @@ Partial Public Class TORRERO8RptLIB
                 End With
 
                 oEXCEL = CreateObject("Excel.Application")
+                blnExcelOpen = True
 
                 cEXCEL.ExcelOpenWorkBook(strTemplateFile)
 
@@ -454,7 +456,7 @@ Partial Public Class TORRERO8RptLIB
 
                 Next
 
-                cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
 
                 With oEXCEL
                     .Range("A1").Select()
@@ -468,6 +470,7 @@ Partial Public Class TORRERO8RptLIB
                 End With
 
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                blnExcelOpen = False
 
                 objStatusFrm.Close()
 
@@ -486,6 +489,16 @@ Partial Public Class TORRERO8RptLIB
         Catch ex As Exception
 
             ' Errors are logged and shown, not rethrown, so strGenerate is left unchanged.
+            If objStatusFrm IsNot Nothing AndAlso Not objStatusFrm.IsDisposed Then objStatusFrm.Close()
+            If blnExcelOpen Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Quit()
+                Catch
+                End Try
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                blnExcelOpen = False
+            End If
             A_log("TORRERO8:D: TORRERO8RptLIb: PrintIAByLevelReport: EXerror", ex, True)
             MsgBox(ex.Message, MsgBoxStyle.Information, msgtitle)
 
