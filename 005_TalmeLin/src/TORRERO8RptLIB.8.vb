@@ -31,11 +31,12 @@ Partial Public Class TORRERO8RptLIB
 
         'PRINT REPORT CLASS
         Dim SLIST() As String, ScanFormID() As String
-        Dim intSumScore As Long = 0, intSumPercent As Long = 0
+        Dim intSumScore As Long = 0, intSumPercent As Double = 0
         Dim totalReportItems As Integer, total_stud_tabs As Integer
         Dim highestScore As Integer = 0
-        ' This is the seed for the minimum. Any score below 100 replaces it.
+        ' This is the seed for the minimum. The first student's score replaces it.
         Dim LowestScore As Integer = 100
+        Dim blnExcelOpen As Boolean = False
         Dim allScore As Boolean = False
         Dim strExcelSheet As String = ""
         Dim strFilePath As String = ""
@@ -210,6 +211,7 @@ Partial Public Class TORRERO8RptLIB
                 '====================================================================================
                 'Create an Excel Object instance:
                 oEXCEL = CreateObject("Excel.Application")
+                blnExcelOpen = True
                 'Open Workbook:
                 cEXCEL.ExcelOpenWorkBook(strTemplateFile)
 
@@ -252,10 +254,10 @@ Partial Public Class TORRERO8RptLIB
 
                 cEXCEL.WriteCell("E1", "Date : ")
                 cEXCEL.WriteCell("F1", Format(Now, "dd/MM/yyyy"))
-                cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
 
                 PlusLog("+ TORRERO8:D: TORRERO8RptLIb: PrintClassReportByLevel --1")
-                Dim iTTLSco As Integer = 0, iPCT As Integer = 0
+                Dim iTTLSco As Integer = 0, iPCT As Double = 0
 
                 For k As Integer = 0 To iBCNT - 1
                     Dim rstScanForm As New Recordset
@@ -289,19 +291,18 @@ Partial Public Class TORRERO8RptLIB
                                 & "WHERE Yr = " & Val(_udtPARAMS.Year) _
                                 & " AND ClassType = 'C' AND StudLevel = '" & Replace(_udtPARAMS.StudentLevel, "'", "''") & "'" _
                                 & " AND StudClass = '" & Replace(abc(k), "'", "''") & "' AND StudRegNo = '" & Replace(rstScanForm.Fields("StudentNo").Value & "", "'", "''") & "'")
-                        ' A matching STUDLIST row is expected. Without one, reading Fields at
-                        ' EOF raises an error and the catch block reports it.
-                        strStudName = rstSTUDLIST.Fields("StudName").Value
+                        ' A matching STUDLIST row is expected. Without one, the name is left
+                        ' blank.
+                        If Not rstSTUDLIST.EOF Then strStudName = rstSTUDLIST.Fields("StudName").Value Else strStudName = ""
                         rstSTUDLIST.Close()
                         rstSTUDLIST = Nothing
 
-                        ' "/" gives a Double, and storing it in an Integer rounds it. For
-                        ' example, 20 * 100 / 30 = 66.67 is stored as 67 and shown as "67.00".
-                        ' If intTotalItems is 0, the result is not finite and the conversion
-                        ' throws.
+                        ' "/" gives a Double, which is kept as is. For example,
+                        ' 20 * 100 / 30 = 66.67 is shown as "66.67".
+                        ' If intTotalItems is 0, the result is not finite.
                         iPCT = (iTTLSco * 100) / intTotalItems
                         If highestScore < iTTLSco Then highestScore = iTTLSco
-                        If LowestScore > iTTLSco Then LowestScore = iTTLSco
+                        If sub_total = 0 OrElse LowestScore > iTTLSco Then LowestScore = iTTLSco
 
                         ' The columns are SNo, class, student no, name, the empty hidden E,
                         ' score and percentage, which matches the header pasted on row 7.
@@ -328,7 +329,7 @@ Partial Public Class TORRERO8RptLIB
                 ' Long / Long yields a Double. With no students this divides by zero in
                 ' floating point instead of throwing.
                 strAllAverage = Format(intSumScore / sub_total, "0.00")
-                ' The class percentage is the mean of the already rounded per-student
+                ' The class percentage is the mean of the per-student
                 ' percentages, not the mean score over intTotalItems.
                 strClass = Format(intSumPercent / sub_total, "0.00")
 
@@ -343,14 +344,14 @@ Partial Public Class TORRERO8RptLIB
                 '====================================================================================
                 Call oEXCEL.Quit()
 
+
+                PlusLog("+TORRERO8:D: TORRERO8RptLIb: PrintClassReportByLevel ---3 ")
+
+                ' Releasing the COM reference after Quit lets the Excel process end.
+                Marshal.ReleaseComObject(oEXCEL)
+                blnExcelOpen = False
+                _frmPRG.Close() : _frmPRG = Nothing
             End If
-
-
-            PlusLog("+TORRERO8:D: TORRERO8RptLIb: PrintClassReportByLevel ---3 ")
-
-            ' Releasing the COM reference after Quit lets the Excel process end.
-            Marshal.ReleaseComObject(oEXCEL)
-            _frmPRG.Close() : _frmPRG = Nothing
 
             ' The preview opens the saved file, so it runs only after the workbook is closed.
             If pRptPreview Then cEXCEL.PreviewReport(strFileName, "CLASS-Report")
@@ -361,6 +362,19 @@ Partial Public Class TORRERO8RptLIB
         Catch exp As Exception
             A_log("TORRERO8:D: TORRERO8RptLIb: PrintClassReportByLevel: EXerror" & vbNewLine, exp, True)
             MsgBox("TORRERO8RptLIB: PrintClassByLevel: ExERROR: " & vbNewLine & exp.Message, MsgBoxStyle.Information, msgtitle)
+            If blnExcelOpen Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    cEXCEL.ExcelCloseWorkBook()
+                Catch
+                End Try
+                Try
+                    oEXCEL.Quit()
+                Catch
+                End Try
+                Marshal.ReleaseComObject(oEXCEL)
+            End If
+            If _frmPRG IsNot Nothing Then _frmPRG.Close() : _frmPRG = Nothing
         End Try
     End Sub
 
