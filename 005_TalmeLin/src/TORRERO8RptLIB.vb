@@ -191,8 +191,8 @@ Partial Public Class TORRERO8RptLIB
                         Case "PrintClassByLevel" : PrintClassByLevel(Bln) : sRptName = "Class Report By Level"
                     End Select
 
-                    ' Rows other than the first add a line to the summary. The first grid row's
-                    ' outcome is never reported.
+                    ' Rows other than the first add a line to the summary. The first grid row is
+                    ' the Select All row, which names no report.
                     If intRow <> 0 Then
                         ' A report that set strGenerateCancel gets no summary line at all, whether
                         ' it succeeded or not.
@@ -229,7 +229,7 @@ Partial Public Class TORRERO8RptLIB
     'to print Answer key report
     Private Sub PrintANSKEYRpt(ByVal pRptPreview As Boolean)
 
-        Dim aPrintStatus As frmStatus
+        Dim aPrintStatus As frmStatus = Nothing
         Dim myPath As String
         Dim pSTRUDTARR As String = ""
         Dim sSubject As String = ""
@@ -337,7 +337,7 @@ Partial Public Class TORRERO8RptLIB
 
             'insert footer
             cEXCEL.InsertFooter("Maximum Scores : " & _udtPARAMS.MaxMarks, "Left")
-            cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+            cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
 
 
             'This is to dismiss the excel.exe
@@ -354,6 +354,7 @@ Partial Public Class TORRERO8RptLIB
             End With
 
             Marshal.ReleaseComObject(oEXCEL)
+            oEXCEL = Nothing
             aPrintStatus.Close()
 
             'For Report Preview
@@ -373,6 +374,19 @@ Partial Public Class TORRERO8RptLIB
             '====================================================
             A_log("TORRERO8:D:" & "  TORRERO8RptLIb: PrintANSKEYRpt:Exerror ", ex, True)
             ' The error is shown but not rethrown, so Print goes on to the next selected row.
+            If Not aPrintStatus Is Nothing Then aPrintStatus.Close()
+            If Not oEXCEL Is Nothing Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Quit()
+                Catch
+                End Try
+                Try
+                    Marshal.ReleaseComObject(oEXCEL)
+                Catch
+                End Try
+                oEXCEL = Nothing
+            End If
             MsgBox("TORRERO8:D:" & "  TORRERO8RptLIb: PrintANSKEYRpt:Exerror " & ex.Message, MsgBoxStyle.Information, msgtitle)
         End Try
         aPrintStatus = Nothing
@@ -412,6 +426,7 @@ Partial Public Class TORRERO8RptLIB
                 nSQLClass.MoveNext()
             Loop
         End If
+        If nSQLClass.State <> ADODB.ObjectStateEnum.adStateClosed Then nSQLClass.Close()
         PlusLog("+TORRERO8:D:" & " " & "TORRERO8RptLIb: GetClassName:x")
         ' Returns "" when the query fails or no column holds a value.
         Return pClassCode
