@@ -29,6 +29,7 @@ Partial Public Class TORRERO8RptLIB
         Dim TemplatePathnyFilename As String
         Dim SavePathnyFilename As String
         Dim MinScore As Integer
+        Dim bExcelOpen As Boolean = False
 
 
         strPrtHDR = ""
@@ -160,6 +161,7 @@ Partial Public Class TORRERO8RptLIB
                 .Refresh()
             End With
             oEXCEL = CreateObject("Excel.Application")
+            bExcelOpen = True
             With cEXCEL
                 .ExcelOpenWorkBook(TemplatePathnyFilename)
             End With
@@ -207,7 +209,7 @@ Partial Public Class TORRERO8RptLIB
                 .WriteCell("B2", pg_SubTestDesc)
                 .WriteCell("F1", "Date : " & Format(Now, "dd/MM/yyyy") & " ")
                 cEXCEL.InsertFooter("Number of Student (s) : " & _udtPARAMS.oListView.Items.Count, "Left")
-                cEXCEL.InsertFooter("# " & Format(Now(), "dd/MM/yyyy hh:mm:ss"), "Right")
+                cEXCEL.InsertFooter("# " & Format(Now(), "dd/MM/yyyy HH:mm:ss"), "Right")
 
             End With
 
@@ -284,7 +286,7 @@ Partial Public Class TORRERO8RptLIB
 
                 PlusLog("TORRERO8:D: TORRERO8RptLIb: PrintClassReport:  __4" & strPrtHDR)
                 If _udtPARAMS.StudentClassType = "S" Then
-                    If OKToPrintCB(PrtStudClass, PrtStudBand, SelCBPrint) = True Then
+                    If OKToPrintCB(_udtPARAMS.oListView.Items(i).SubItems(1).Text, PrtStudBand, SelCBPrint) = True Then
                         ' For "S" reports, rows are numbered by the count of pupils already
                         ' written, starting at row 8, so filtered-out pupils leave no blank rows.
                         cEXCEL.PasteCell("A" & pg_SelectStudTotal + 8, strPrtHDR)
@@ -357,6 +359,7 @@ Partial Public Class TORRERO8RptLIB
 
             End With
             System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+            bExcelOpen = False
             PlusLog("TORRERO8:D: TORRERO8RptLIb: PrintClassReport:  __9  aft Marshal.ReleaseComObject")
             StatusForm.Close()
             If pRptPreview = True Then
@@ -368,6 +371,16 @@ Partial Public Class TORRERO8RptLIB
             Call A_log("TORRERO8:D: TORRERO8RptLIb: PrintClassReport: ")
             Call A_log("", ex, True)
             MsgBox("TORRERO8:D: TORRERO8RptLIb: PrintClassReport: " & ex.Message, MsgBoxStyle.Information, msgtitle)
+            If bExcelOpen Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Quit()
+                Catch
+                End Try
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                bExcelOpen = False
+            End If
+            If StatusForm IsNot Nothing AndAlso StatusForm.Visible Then StatusForm.Close()
 
         End Try
         StatusForm = Nothing
