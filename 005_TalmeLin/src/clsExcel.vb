@@ -10,6 +10,7 @@ Imports Microsoft.Office.Interop
 Public Class clsExcel
     Dim ptyFileExt As String
     Dim ptyFileFormat As Int16
+    Dim mRetrying As Boolean
     Public Property ExcelFileFormat() As Int16
         Get
             Return ptyFileFormat
@@ -47,7 +48,7 @@ Public Class clsExcel
         mVersion = Val(mFormat)
         If mVersion < 12 Then
             ptyFileExt = ".xls"
-            ptyFileFormat = 1
+            ptyFileFormat = -4143
         Else
             ptyFileExt = ".xls"
             ptyFileFormat = Excel.XlFileFormat.xlExcel8
@@ -175,9 +176,16 @@ Public Class clsExcel
             End With
             PlusLog("+TORRERO8:D:CE: CopyPasteCell:x")
         Catch ex As Exception
-            ' A failure retries with the same arguments and has no retry limit. The failure is
-            ' logged only after the retry returns.
-            CopyPasteCell(pSourceSheet, pSourceCellRange, pTargetSheet, pTargetCellRange)
+            ' A failure retries with the same arguments, but not from inside another retry. The
+            ' failure is logged only after the retry returns.
+            If Not mRetrying Then
+                mRetrying = True
+                Try
+                    CopyPasteCell(pSourceSheet, pSourceCellRange, pTargetSheet, pTargetCellRange)
+                Finally
+                    mRetrying = False
+                End Try
+            End If
             A_log("TORRERO8:CE:D: CopyPasteCell: EXError: ")
             A_log("", ex, True)
 
@@ -207,28 +215,38 @@ Public Class clsExcel
             ' IndexOf must be above zero, so the word "failed" at the very start of the message
             ' does not count as a match.
             If ex.Message.ToLower.IndexOf("failed") > 0 Then
-                PasteCell(pCell, pValue)
+                RetryPasteCell(pCell, pValue)
                 A_log("TORRERO8:D: CE:  PasteCell:2Argu: 1st", ex, True)
-            ElseIf CType(ex, System.Runtime.InteropServices.COMException).ErrorCode = -2146827284 Then
+            ElseIf Not TypeOf ex Is System.Runtime.InteropServices.COMException OrElse CType(ex, System.Runtime.InteropServices.COMException).ErrorCode = -2146827284 Then
                 Log("Error Paste Cell..." & ex.Message)
                 A_log("TORRERO8:D:CE: PasteCell: 2Argu: 2nd")
                 A_log("", ex, True)
                 If ex.Message.ToLower.IndexOf("paste") > 0 Then
                     Log("Retrying..")
                     A_log("TORRERO8:D:CE: PasteCell: 2Argu: Retrying: 3rd bef")
-                    PasteCell(pCell, pValue)
+                    RetryPasteCell(pCell, pValue)
                     A_log("TORRERO8:D:CE: PasteCell: 2Argu: Retrying: 3rd aft")
                     A_log("", ex, True)
                 End If
 
             Else
-                PasteCell(pCell, pValue)
+                RetryPasteCell(pCell, pValue)
                 PlusLog("TORRERO8:D:CE: PasteCell: 2Argu: lastelse" & pCell)
             End If
 
 
         End Try
 
+    End Sub
+    ' Retries the two-argument PasteCell once; a retry that fails again does not retry in turn.
+    Private Sub RetryPasteCell(ByVal pCell As String, ByVal pValue As Object)
+        If mRetrying Then Exit Sub
+        mRetrying = True
+        Try
+            PasteCell(pCell, pValue)
+        Finally
+            mRetrying = False
+        End Try
     End Sub
     Public Sub PasteCell(ByVal pTargetSheet As String, ByVal pCell As String, ByVal pValue As Object)
 
@@ -255,7 +273,7 @@ Public Class clsExcel
                 ' sheet is active at that moment.
                 PasteCell(pCell, pValue)
                 A_log("TORRERO8:D: CE: PasteCell:3Argu", ex, True)
-            ElseIf CType(ex, System.Runtime.InteropServices.COMException).ErrorCode = -2146827284 Then
+            ElseIf Not TypeOf ex Is System.Runtime.InteropServices.COMException OrElse CType(ex, System.Runtime.InteropServices.COMException).ErrorCode = -2146827284 Then
                 Log("Error Paste Cell..." & ex.Message)
                 A_log("TORRERO8:D: CE:PasteCell:3Argu: ", ex, True)
                 If ex.Message.ToLower.IndexOf("paste") > 0 Then
@@ -265,7 +283,14 @@ Public Class clsExcel
                 End If
 
             Else
-                PasteCell(pTargetSheet, pCell, pValue)
+                If Not mRetrying Then
+                    mRetrying = True
+                    Try
+                        PasteCell(pTargetSheet, pCell, pValue)
+                    Finally
+                        mRetrying = False
+                    End Try
+                End If
                 PlusLog("TORRERO8:D:CE: PasteCell: 3Argu: lastelse")
             End If
 
@@ -275,10 +300,12 @@ Public Class clsExcel
     'pLoc- Left,Right or Center
     'pHdr- Header string
     Public Sub InsertHeader(ByVal pHdr As String, ByVal pLoc As String)
+        If pHdr <> "" AndAlso Char.IsDigit(pHdr(0)) Then pHdr = " " & pHdr
         With oEXCEL.ActiveSheet.PageSetup
             If pLoc = "Left" Then
                 ' In Excel header codes, &"font,style" sets the font and &10 sets the size in
-                ' points. Header text that begins with a digit is read as part of that size.
+                ' points. Header text that begins with a digit gets a leading space so it is not
+                ' read as part of that size.
                 .LeftHeader = "&""Arial,Bold""&10" & pHdr
             ElseIf pLoc = "Center" Then
                 .CenterHeader = "&""Arial,Bold""&13" & pHdr
@@ -298,6 +325,7 @@ Public Class clsExcel
     'pLoc- Left,Right or Center
     'pFooter- Footer string
     Public Sub InsertFooter(ByVal pFooter As String, ByVal pLoc As String)
+        If pFooter <> "" AndAlso Char.IsDigit(pFooter(0)) Then pFooter = " " & pFooter
 
         With oEXCEL.ActiveSheet.PageSetup
             If pLoc = "Left" Then
@@ -332,7 +360,7 @@ Public Class clsExcel
                     End With
                     If pRotation <> "" Then
                         ' Val turns non-numeric text into 0, which means no rotation.
-                        Sheet.ShapeRange.Rotation = Val(pRotation)
+                        Sheet.Rotation = Val(pRotation)
                     End If
                 End If
             End If
@@ -405,9 +433,13 @@ Public Class clsExcel
     Public Sub SetSheetVisible(ByVal pSheetName As String, ByVal pShow As Boolean)
 
         With oEXCEL
-            ' The sheet must be selected first, because the next line acts on the selected sheets.
-            .Sheets(pSheetName).Select()
-            .ActiveWindow.SelectedSheets.Visible = False
+            If pShow Then
+                .Sheets(pSheetName).Visible = True
+            Else
+                ' The sheet must be selected first, because the next line acts on the selected sheets.
+                .Sheets(pSheetName).Select()
+                .ActiveWindow.SelectedSheets.Visible = False
+            End If
         End With
     End Sub
     Public Sub SetRowHeight(ByVal pCell As String, ByVal pHeight As Double)
@@ -434,6 +466,7 @@ Public Class clsExcel
         ' This new instance also works through the shared oEXCEL, so it operates on the Excel
         ' application created just below.
         Dim xlsRptXL As New clsExcel
+        Dim lCreated As Boolean = False
 
         Try
 
@@ -441,6 +474,7 @@ Public Class clsExcel
             ' This replaces whatever instance oEXCEL held before, and the end of this method
             ' releases the new one.
             oEXCEL = CreateObject("Excel.Application")
+            lCreated = True
             With oEXCEL
                 PlusLog("+TORRERO8:D: PreviewReport: Middle 1")
                 If xlsRptXL.ExcelOpenWorkBook(pRptName) Then
@@ -455,7 +489,7 @@ Public Class clsExcel
                     .WindowState = Excel.XlWindowState.xlMaximized 'Needed
                     ' PrintPreview does not return until the user closes the preview, so the close
                     ' and quit below wait for it.
-                    .Sheets(pSheetName).PrintPreview()
+                    .ActiveSheet.PrintPreview()
                 End If
             End With
             With oEXCEL
@@ -472,6 +506,16 @@ Public Class clsExcel
             Log("PreviewReport failure.." & ex.Message)
             A_log("TORRERO8:D:CE: PreviewReport: ExcepError")
             A_log("", ex, True)
+            If lCreated AndAlso oEXCEL IsNot Nothing Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Workbooks.Close()
+                    oEXCEL.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                Catch
+                End Try
+                oEXCEL = Nothing
+            End If
 
         End Try
 
@@ -513,9 +557,16 @@ Public Class clsExcel
 
             PlusLog("+TORRERO8:D: CE: CopyPasteCellRange:X")
         Catch ex As Exception
-            ' As in CopyPasteCell, a failure retries with the same arguments with no limit, and
-            ' the error is logged after the retry returns.
-            CopyPasteCellRange(strSourceSheet, strSourceCellRange, strTargetWorksheet, strTargetCellRange)
+            ' As in CopyPasteCell, a failure retries with the same arguments, but not from inside
+            ' another retry, and the error is logged after the retry returns.
+            If Not mRetrying Then
+                mRetrying = True
+                Try
+                    CopyPasteCellRange(strSourceSheet, strSourceCellRange, strTargetWorksheet, strTargetCellRange)
+                Finally
+                    mRetrying = False
+                End Try
+            End If
             A_log("TORRERO8:D: CE: CopyPasteCellRange: EXError:")
             A_log("", ex, True)
         End Try
