@@ -57,7 +57,7 @@ Partial Class frmIndividualSC
         ReportDataSource1.Value = Me.PTitleBindingSource
         Me.ReportViewer1.LocalReport.DataSources.Add(ReportDataSource2)
         Me.ReportViewer1.LocalReport.DataSources.Add(ReportDataSource1)
-        Me.ReportViewer1.LocalReport.ReportEmbeddedResource = "TORRERO7ReportLIB.Report2017SC.rdlc"
+        Me.ReportViewer1.LocalReport.ReportEmbeddedResource = "TalmeLin.Report2017SC.rdlc"
         Me.ReportViewer1.Location = New System.Drawing.Point(0, 0)
         Me.ReportViewer1.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.ReportViewer1.Name = "ReportViewer1"
