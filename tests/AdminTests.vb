@@ -293,6 +293,29 @@ Public Class AdminTests
         Assert.Equal(1, Count("SELECT COUNT(*) FROM FORMTYPE WHERE STPAppsNum = 1"))
     End Sub
 
+    ' Picking the default form and then another one, as clicks in the list do, and saving that one
+    ' keeps the default where it was.
+    <Fact>
+    Public Sub FormRegistrationKeepsTheDefaultWhenAnotherFormIsSaved()
+        MainDb.Execute("INSERT INTO FORMTYPE VALUES (7, 'Survey Sheet', '', 2)")
+        Dim registration As New FormRegistration
+        Dim pick = Sub(number As String)
+                       registration.FormListView.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = number).Focused = True
+                       GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(registration.FormListView, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                   End Sub
+        Try
+            Run(registration, Sub(f)
+                                  pick("1")
+                                  pick("7")
+                                  registration.SaveButton.PerformClick()
+                              End Sub)
+            Assert.Equal("1 *;7 ", Rows("SELECT STPAppsNum, SetAsDefault FROM FORMTYPE ORDER BY STPAppsNum"))
+        Finally
+            MainDb.Execute("DELETE FROM FORMTYPE WHERE STPAppsNum = 7")
+            MainDb.Execute("UPDATE FORMTYPE SET SetAsDefault = '*' WHERE STPAppsNum = 1")
+        End Try
+    End Sub
+
     ' J10: a new subject code takes the next number; it keeps its row when renamed to another code's
     ' description, and can be deleted while no session uses it.
     <Fact>
