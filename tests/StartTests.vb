@@ -26,6 +26,22 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub StartMakesAMissingProfilesFolder()
+        Dim saved = ReadIni("STPLink83", "STPProfilesPath")
+        Dim folder = ProgramFixture.Folder & "NewProfiles"
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        WriteIni("STPLink83", "STPProfilesPath", folder)
+        Try
+            ProgramFixture.Start(Settings.ModuleCode)
+            Assert.True(Directory.Exists(folder))
+        Finally
+            WriteIni("STPLink83", "STPProfilesPath", saved)
+            ProgramFixture.Start(Settings.ModuleCode)
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LoginChecksUserAndPassword()
         Dim auth As New UserAuthentication()
         Assert.True(auth.FuncLoginValid("admin", "admin"))
