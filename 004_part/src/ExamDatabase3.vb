@@ -15,7 +15,7 @@ Public Class ExamDatabase3
                     .Execute("DELETE * FROM " & oTable)
                 Next
 
-                If IO.Directory.GetFiles(MainModule.Settings.ImageFolder).Length > 1 Then
+                If IO.Directory.GetFiles(MainModule.Settings.ImageFolder).Length > 0 Then
                     Kill(MainModule.Settings.ImageFolder & "*.jpg")
                 End If
             End With
