@@ -196,7 +196,7 @@ Public Class ScanTests
         Assert.Equal(Settings.ImportPath.Replace("\", "/"), File.ReadAllText(opened).TrimEnd())
         Assert.Equal({"Form import processed successfully."}, Said)
         Assert.Equal(2, Rejected.Count)
-        Assert.StartsWith("Form  is not the correct form scanned.", Rejected(0))
+        Assert.StartsWith("Form s2.jpg is not the correct form scanned.", Rejected(0))
         Assert.Contains("- Question 3 Is Not Shaded.", Rejected(1))
         Assert.EndsWith("[page]", Rejected(1))
         Assert.Equal({"1001A ABCDABCDAB 20"}, Saved())
