@@ -241,6 +241,23 @@ Public Class ModuleScanTests
         Assert.Equal("7 00000042;8 00000044", Rows("SELECT SNo, FormNo FROM SCANDATA WHERE SSID = 931 ORDER BY SNo"))
     End Sub
 
+    ' An enhanced virtual class (class module, class mapping 1 = CLASS A): the student no. at 41-60,
+    ' the answers from 71, the class code at 391; Save saves every answer of the sheet.
+    <Fact>
+    Public Sub TheEnhancedVirtualScanSavesEveryAnswer()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,VirtualClassName,C1) VALUES (935,2093,'S','8','EV','CLASS A')")
+        MainDb.Execute("INSERT INTO STUDLIST (Yr,SSID,ClassType,StudLevel,StudClass,StudRegNo,StudNRIC) VALUES (2093,935,'S','8','A','7','S7')")
+        Dim answers = String.Concat(Enumerable.Repeat("ABCD", 15))
+        Sheet("0001", Space(18) & "001" & Space(19) & "7".PadRight(20) & Space(10) & answers.PadRight(320) & "1 ")
+        Start("2", "Enhanced Virtual/Level 8/935-EV", "60")
+        FormScan(Of StudentScanForm)(Sub(f)
+                                         f.ScanButton.PerformClick()
+                                         f.SaveButton.PerformClick()
+                                         f.CloseButton.PerformClick()
+                                     End Sub)
+        Assert.Equal("7 A " & String.Join("|", answers.Select(Function(c) CStr(c))), Rows("SELECT StudentNo, StudClass, Responses FROM SCANFORM WHERE SSID = 935"))
+    End Sub
+
     ' A bypass for the first form only lets one blank answer through, then blanks are refused again.
     <Fact>
     Public Sub TheFirstFormOnlyBypassEndsWithTheFirstAcceptedSheet()
