@@ -297,6 +297,7 @@ Public Class ScanForm5
             xDialog.Height = Me.Height - 190
             xDialog.MessageBox.Text = vbNewLine & "Last Scanned Form Has The Following Errors :-" & vbNewLine & vbNewLine & ExamDetails.Subtitle & vbNewLine & "Form Rejected !!!"
             xDialog.ShowDialog(Me)
+            xDialog.Dispose()
             'Reject Form count add one
             RejectLabel.Text = Val(RejectLabel.Text) + 1
             ' A rejected sheet on a published exam stops an asynchronous session and marks a close
