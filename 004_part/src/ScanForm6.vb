@@ -339,7 +339,7 @@ Public Class ScanForm6
                 ' The dialog is modal, so this handler returns only after the user dismisses it.
                 .ShowDialog()
             End With
-            frmErr.Close()
+            frmErr.Dispose()
             frmErr = Nothing
         End If
 
