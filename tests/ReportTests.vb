@@ -200,6 +200,21 @@ Public Class ReportTests
         Assert.Equal({"1 (4) 1 0 0 0 0 0 1 4", "5 (2) (1) 0 0 2 0 0 2 3", "Total Student(s) : 5"}, {rows(0), rows(4), rows(5)})
     End Sub
 
+    ' Class report by level, over the classes with the same key: with question 5 worth 1 (the key is
+    ' loaded again) the maximum is 9, so percentages keep their decimals and the class percentage is
+    ' their mean.
+    <Fact>
+    Public Sub ClassReportByLevelKeepsPercentDecimals()
+        Start("2", "Level P5/Class-5A/931-Subject 1-Test 1")
+        MainDb.Execute("UPDATE ANSWERKEY SET CorrectScore = 1 WHERE Yr = 2093 AND QuestionNo = 5")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level P5/Class-5B/932-Subject 1-Test 1")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level P5/Class-5A/931-Subject 1-Test 1")
+        Print("PrintClassByLevel")
+        Dim rows = Cells(Settings.ReportFolder & "Class Report By Level - 2093-P5-Subject 1-Test 1.xls")
+        Assert.Equal({"Class Average  5.20 ( 57.78% )", "Highest Score  8", "Lowest Score  2"}, rows.Skip(2).Take(3))
+        Assert.Equal({"1 5A 1 Ann  8 88.89", "2 5A 2 Ben  6 66.67", "3 5A 3 Cy  4 44.44", "4 5A 4 Dee  2 22.22", "5 5B 6 Fay  6 66.67"}, rows.Skip(6))
+    End Sub
+
     ' The discrimination index of the report library: 2 x (correct in the upper group - correct in
     ' the lower) / students in both.
     <Fact>
