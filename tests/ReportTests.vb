@@ -173,6 +173,20 @@ Public Class ReportTests
         Assert.Equal({"1 Ann P5 5A  10 100", "2 Ben P5 5A  8 80", "3 Cy P5 5A  4 40", "4 Dee P5 5A  2 20"}, rows.Skip(5))
     End Sub
 
+    ' A sheet that names its class list is looked up there: Ann has no NRIC, which reads as blank.
+    <Fact>
+    Public Sub ClassReportTakesAStudentWithoutNric()
+        Start("2", "Level P5/Class-5A/931-Subject 1-Test 1")
+        MainDb.Execute("UPDATE SCANFORM SET RecSourceRef = '2093|P5|5A' WHERE Yr = 2093 AND StudentNo = '1'")
+        MainDb.Execute("UPDATE STUDLIST SET StudNRIC = NULL WHERE Yr = 2093 AND StudRegNo = '1'")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level P5/Class-5B/932-Subject 1-Test 1")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level P5/Class-5A/931-Subject 1-Test 1")
+        Print("PrintClassReport")
+        Assert.Equal({"Class Report Generated Successfully." & vbCrLf}, said)
+        Dim rows = Cells(Settings.ReportFolder & "Class Report - 2093-P5-5A-Subject 1-Test 1.xls")
+        Assert.Equal("1 Ann P5 5A  10 100", rows(5))
+    End Sub
+
     ' The first row and the Select All / Uncheck All buttons tick and untick every report.
     <Fact>
     Public Sub SelectAllTicksEveryReport()
