@@ -390,8 +390,7 @@ Partial Public Class TORRERO8RptLIB
                     .Sheets(INDVsc_RptSheet_60).Select()
                     cEXCEL.InsertHeader("Individual Report " & _udtPARAMS.SchoolLevelPrefix & " (" & _udtPARAMS.Year & ")", "Center")
                     cEXCEL.InsertFooter("Maximum Number of Question(s) : " & _udtPARAMS.MaxActiveQns, "Left")
-                    ' "hh" is the 12-hour clock with no AM/PM marker.
-                    cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy hh:mm:ss") & Space(5), "Right")
+                    cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy HH:mm:ss") & Space(5), "Right")
                     .Range("A1").Select()
                     ' Starts at very top
                     If _udtPARAMS.MaxNoOfQns <= 60 Then
@@ -427,6 +426,18 @@ Partial Public Class TORRERO8RptLIB
             ' Errors are logged and shown but not rethrown, and strGenerate stays False.
             A_log("WRL:D: TORRERO8RptLIb: PrintIndividualReport: ExError  ")
             A_log("", ex, True)
+            If Not oEXCEL Is Nothing Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Quit()
+                Catch
+                End Try
+                Try
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                Catch
+                End Try
+                oEXCEL = Nothing
+            End If
             MsgBox("WRL:D: TORRERO8RptLIb: PrintIndividualReport: ExError  " & ex.Message, MsgBoxStyle.Information, msgtitle)
         End Try
 
