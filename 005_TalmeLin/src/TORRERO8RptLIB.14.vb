@@ -108,7 +108,7 @@ Partial Public Class TORRERO8RptLIB
             Next
 
             cEXCEL.InsertFooter(" Number of Participant(s) : " & lvw.Items.Count, "Left")
-            cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy hh:mm:ss"), "Right")
+            cEXCEL.InsertFooter("# " & Format(Now, "dd/MM/yyyy HH:mm:ss"), "Right")
 
             With oEXCEL
                 .Range("A1").Select()
@@ -126,6 +126,19 @@ Partial Public Class TORRERO8RptLIB
             PlusLog("+TORRERO8:D: TORRERO8RptLIb: PrintIA:x")
         Catch ex As Exception
             A_log("TORRERO8:D: TORRERO8RptLIb: PrintIA: EXerror " & sRptName, ex, True)
+            If Not oSTATUS Is Nothing Then oSTATUS.Close()
+            If Not oEXCEL Is Nothing Then
+                Try
+                    oEXCEL.DisplayAlerts = False
+                    oEXCEL.Quit()
+                Catch
+                End Try
+                Try
+                    Marshal.ReleaseComObject(oEXCEL)
+                Catch
+                End Try
+                oEXCEL = Nothing
+            End If
             MsgBox("TORRERO8:D: TORRERO8RptLIb: PrintIA: EXerror " & ex.Message, MsgBoxStyle.Information, msgtitle)
         End Try
         oSTATUS = Nothing
