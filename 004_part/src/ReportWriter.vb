@@ -398,7 +398,7 @@ Public Class ReportWriter
             clsX.WriteCell("A3", "Subject: " & ClassInfo.LevelCode & " " & ClassInfo.KeyOne)
             clsX.WriteCell("G3", "Date: " & Format(DateTime.Now, "dd/MM/yyyy") & " ")
             clsX.WriteCell("A4", "Type: " & ClassInfo.KeyTwo)
-            clsX.WriteCell("G4", "Time: " & Format(DateTime.Now, "hh:mm:ss") & " ")
+            clsX.WriteCell("G4", "Time: " & Format(DateTime.Now, "HH:mm:ss") & " ")
 
             'Sort Items in List
             Dim lvwColumnSorter As New ListViewColumnSorter
@@ -721,7 +721,7 @@ NextSheet:
 
             clsX.WriteCell("G4", "Date: " & Format(DateTime.Now, "dd/MM/yyyy") & " ")
             clsX.WriteCell("A5", "Type: " & ClassInfo.KeyTwo)
-            clsX.WriteCell("G5", "Time: " & Format(DateTime.Now, "hh:mm:ss") & " ")
+            clsX.WriteCell("G5", "Time: " & Format(DateTime.Now, "HH:mm:ss") & " ")
 
             ' Group Data
             Dim lvwcol As ListView.ListViewItemCollection
@@ -2037,7 +2037,7 @@ NextSheet:
                 clsX.WriteCell("A4", "Group: " & ArchiveRoot.Split("-"c).GetValue(1).ToString)
             End If
 
-            clsX.WriteCell("G4", "Time: " & Format(DateTime.Now, "hh:mm:ss") & " ")
+            clsX.WriteCell("G4", "Time: " & Format(DateTime.Now, "HH:mm:ss") & " ")
 
             clsX.WriteCell("A5", "Type: " & ClassInfo.KeyTwo)
 
@@ -2746,7 +2746,7 @@ NextSheet:
                             iGrpStudCnt = iGrpStudCnt + 1
                         End If
                         strSQL = "UPDATE DITEMP SET SNo = " & iGrpCnt & _
-                                ",Distribution = " & sngAveSc & " WHERE STUDID = '" & Replace(strStudidFile, "'", "''") & "'"
+                                ",Distribution = " & sngAveSc & " WHERE STUDID = '" & Replace(strStudidFile, "'", "''") & "' AND QNo = '" & intQNo & "' "
                         MainDb.Execute(strSQL)
                     Else
                         ' A new score starts a new group. Its fraction is the share of students at
