@@ -160,6 +160,23 @@ Public Class AnswerKeyTests
     End Sub
 
     <Fact>
+    Public Sub RescannedSessionKeyKeepsTheScannedAnswerWhenSet()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (920,2092,'N','920-Physics')")
+        MainDb.Execute("INSERT INTO ANSWERKEY (SSID,ClassType,Yr,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore) VALUES (920,'N',2092,1,'A',1,0,0,0), (920,'N',2092,2,'A',1,0,0,0)")
+        Start("1")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "SESSION/920-Physics")
+        Sheet("key", 51, "BC")
+        Click("mnuSESSANSKEY", Sub(f)
+                                   Dim k = CType(f, ScanAnsKeyForm)
+                                   k.ScanButton.PerformClick()
+                                   k.SetAnswerButton.PerformClick()
+                                   k.SaveButton.PerformClick()
+                                   k.CloseButton.PerformClick()
+                               End Sub)
+        Assert.Equal("1 B;2 C", Rows("SELECT QuestionNo, Answer FROM ANSWERKEY WHERE SSID = 920 ORDER BY QuestionNo"))
+    End Sub
+
+    <Fact>
     Public Sub SessionKeyWithAGapOrABlankAnswerIsRefused()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (922,2092,'N','922-Physics')")
         ' With another session's key stored, closing asks before saving the changes (answered No).
