@@ -308,6 +308,20 @@ Public Class AnswerKeyTests
     End Sub
 
     <Fact>
+    Public Sub Module12KeyShowsTheSumOfItsCorrectScoresAsMaximum()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,CourseType,CourseTitle,CourseDate,Examiner,PaperNo) VALUES (919,2092,'N','B','Fitting','01-01-2092','',0)")
+        MainDb.Execute("INSERT INTO ANSWERKEY (SSID,ClassType,Yr,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore) VALUES (919,'N',2092,1,'A',2,0,0,0), (919,'N',2092,2,'B',1,0,0,0)")
+        Start("12", pMaxQn:="200")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Basic/919-Fitting-01-01-2092")
+        Dim label = ""
+        Click("AnswerKey", Sub(f)
+                               label = CType(f, AnswerKeyForm3).MaxScoreLabel.Text
+                               CType(f, AnswerKeyForm3).CloseButton.PerformClick()
+                           End Sub)
+        Assert.Equal("Maximum Score : 3", label)
+    End Sub
+
+    <Fact>
     Public Sub Paper2SchemeGivesTheScannedKeyItsSectionsAndWeightage()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (925,2092,'N','925-Science')")
         Start("1")
