@@ -188,6 +188,23 @@ Public Class ClassTests
     End Sub
 
     <Fact>
+    Public Sub AnEnhancedVirtualSessionSavedWithoutALevelFirstKeepsTheLevelsSessions()
+        MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, StudClass, StudName, ClassType) VALUES (" & yr & ",'P5','5A','Ann','C')")
+        MainDb.Execute("INSERT INTO TSESSION (Yr, SSID, VirtualClassName, ClassType, StudLevel) VALUES (" & yr & ",1,'Maths','S','P5')")
+        Using f As New ClassManagementForm, w = Answer()
+            f.Show()
+            P(f, "ClassManagementTabs").SelectedIndex = 2
+            P(f, "NewButton").PerformClick()
+            P(f, "SubjectTitleTextBox").Text = "Science"
+            P(f, "SaveButton").PerformClick()
+            P(f, "ClassComboBox").SelectedItem = "P5"
+            P(f, "SaveButton").PerformClick()
+        End Using
+        Assert.Equal({"Data Entry Error !!!"}, shown)
+        Assert.Equal("1,Maths;2,Science", Rows("SELECT SSID, VirtualClassName FROM TSESSION WHERE ClassType = 'S' ORDER BY SSID", 2))
+    End Sub
+
+    <Fact>
     Public Sub ClassListsImportFromATabFileAndACockpitWorkbook()
         File.WriteAllLines(folder & "tabs.txt", {"S1|Ann Lee|" & yr & "|p5|5a|1", "S2|Bob Tan|" & yr & "|P5|5B|1"}.Select(Function(l) l.Replace("|", vbTab)))
         ' The INI's Cockpit layout: year at the end of A1, level in A5, students from row 7 in columns A-D.
@@ -218,6 +235,18 @@ Public Class ClassTests
             P(f, "OkButton").PerformClick()
             Assert.True(CBool(P(f, "ButtonPanel").Visible))
             Assert.Equal({"- Level P2 Class 2A Register No. : 1", "- Level P2 Class 2A Student Name : Gus"}, CStr(P(f, "NoteTextBox").Text).Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+        End Using
+        Assert.Equal("", Rows("SELECT * FROM STUDCLASS", 4) & Rows("SELECT StudName FROM STUDLIST", 1))
+    End Sub
+
+    <Fact>
+    Public Sub ACockpitWorkbookRepeatingAnNricIsNotImported()
+        picked = Workbook("dupnric.xlsx", {{"Class List " & yr, "", "", ""}, {"", "", "", ""}, {"", "", "", ""}, {"", "", "", ""},
+                                           {"Level: P6", "", "", ""}, {"Reg No", "Name", "NRIC", "Class"}, {"1", "Cat Ong", "S3", "6-6A"}, {"2", "Dan Lim", "S3", "6-6A"}})
+        Using f As New ClassManagementForm, w = Answer()
+            f.Show()
+            P(f, "ImportCpkButton").PerformClick()
+            Assert.Equal({"- Level P6 Class 6A NRIC No. : S3"}, CStr(P(f, "NoteTextBox").Text).Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
         End Using
         Assert.Equal("", Rows("SELECT * FROM STUDCLASS", 4) & Rows("SELECT StudName FROM STUDLIST", 1))
     End Sub
