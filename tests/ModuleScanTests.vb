@@ -175,6 +175,21 @@ Public Class ModuleScanTests
         Assert.Equal(1, Main.lvwMAIN.Items.Count)
     End Sub
 
+    ' A matriculation no. scanned twice in one session scan is refused the second time.
+    <Fact>
+    Public Sub TheSessionScanRefusesAMatricNumberScannedTwice()
+        Physics()
+        Sheet("0001", Space(40) & "A1" & "234567   " & "ABC")
+        Sheet("0002", Space(40) & "A1" & "234567   " & "ABD")
+        Start("1", "SESSION/933")
+        FormScan(Of ScanForm5)(Sub(f)
+                                   f.ScanButton.PerformClick()
+                                   f.CloseButton.PerformClick()
+                               End Sub)
+        Assert.Contains("- Matriculation Number (A1234567) Exist In Current Scan Session.", Said.Single())
+        Assert.Equal("A1234567 A|B|C", Rows("SELECT StudentNo, Responses FROM SCANFORM WHERE SSID = 933"))
+    End Sub
+
     ' A session with paper scheme B: the index no. at 41-46, the answers from 47; Save saves the list
     ' into SCANFORM with the student's class.
     <Fact>
