@@ -343,6 +343,22 @@ Public Class ClassTests
                      Rows("SELECT StudIndexNo, StudName, StudClass FROM STUDLIST ORDER BY StudIndexNo", 3))
     End Sub
 
+    ' A page size of 0 lists no page, and the page buttons still work.
+    <Fact>
+    Public Sub StudentListTakesAPageSizeOfZero()
+        ClassInfo.ClassType = "C"
+        For Each idx In {"IDX01", "IDX02"}
+            MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, LanguageCD, StudIndexNo, StudName, StudClass, ClassType) VALUES (" & yr & ",'P5','EN','" & idx & "','Ann','5A','C')")
+        Next
+        Using f As New StudentImportForm
+            f.Show()
+            P(f, "PageSizeTextBox").Text = "0"
+            f.GetType().GetMethod("txtPageSize_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {P(f, "PageSizeTextBox"), New KeyEventArgs(Keys.Enter)})
+            P(f, "btnNext").PerformClick()
+            Assert.Equal("Total No. of Student Record(s) : 2", P(f, "TotalRecordsLabel").Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub TheGridStudentListEditsItsSelectedRowAndRefusesAStudentTwice()
         ClassInfo.ClassType = "C"
