@@ -275,6 +275,24 @@ Public Class ExportTests
                       "Q5" & T & "2" & T & "0" & T & "0" & T & "0" & T & "0" & T & "0" & T & "1"}, File.ReadAllLines(Settings.DataFolder & "Item Analysis-L3-C3A-- Subject 1-Test 1.dif").Skip(3))
     End Sub
 
+    ' A form whose student number was not looked up ("-") keeps its percentage and score under their headings.
+    <Fact>
+    Public Sub ScorePercentageOfAFormWithoutALookedUpStudentStaysUnderItsHeadings()
+        Dim m = ClassSession()
+        MainDb.Execute("UPDATE SCANFORM SET StudentNoType = '-' WHERE Yr = 2099 AND StudentNo = '3'")
+        m.LoadLVData()
+        Using Answer(Sub(f)
+                         Check(f, "PercentageCheckBox")
+                         Part(f, "PercentageTextBox").Text = "60"
+                         Press(f, "EXPORT") : f.Close()
+                     End Sub)
+            Run(m, "mnuExRawData_Click", m, EventArgs.Empty)
+        End Using
+        Dim lines = File.ReadAllLines(Settings.DataFolder & "Score Percentage - L3-C3A-- Subject 1-Test 1.dif")
+        Assert.Contains("Reg.No" & T & "NRIC/BC" & T & "Name" & T & "Score(%)" & T & "Score" & T & "Result", lines)
+        Assert.Equal("3" & T & T & T & "60.00" & T & "6" & T & "P", lines.Last())
+    End Sub
+
     ' Exports the class session, empties it (the student list renamed) and imports the file back.
     Private Function ExportAndEmpty(m As MainForm) As String
         Using Answer()
