@@ -227,11 +227,6 @@ Public Class Shape
             Picture.MoveTo(CInt(value / 0.75), Picture.Top)
         End Set
     End Property
-    Public ReadOnly Property ShapeRange As Shape
-        Get
-            Return Me
-        End Get
-    End Property
 End Class
 
 ' A chart object, the active chart, its chart area and title: all accepted, nothing drawn.
