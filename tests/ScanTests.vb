@@ -296,4 +296,11 @@ Public Class ScanTests
         Dim reader As New OmrProcessor With {.csvHeaderLine = "Image;ControlNo;FormNo;answers;answers;Barcode"}
         Assert.Equal(result, reader.fileDataValidation(line, 4, 6))
     End Sub
+
+    ' A barcode in the first column of the OMR tool's CSV is checked as well.
+    <Fact>
+    Public Sub ABarcodeInTheFirstColumnIsCheckedAgainstTheForm()
+        Dim reader As New OmrProcessor With {.csvHeaderLine = "Barcode;Image;answers;answers"}
+        Assert.Equal("Not the correct form scanned.", reader.fileDataValidation("Form2;i.jpg;A;B", 3, 1))
+    End Sub
 End Class
