@@ -1158,7 +1158,7 @@ Public Class OmrFormProcessor
                         ' The session module deletes by year only when OperatedByYear is set. The
                         ' other module always limits the delete to year, level and class.
                         If Settings.ModuleType.Trim = "Session" Then
-                            DeleteImagesSession(strStudNo)
+                            DeleteImagesSession(strStudNo, strFormPgs)
                             If Settings.OperatedByYear Then
                                 MainDb.Execute("DELETE FROM SCANFORM WHERE " & strImgYrSec & " = " & IIf(blnYrSec, Val(strImgAcadYrSec), "'" & SqlText(strImgAcadYrSec) & "'") & " " & _
                                             "AND SSID = " & ClassInfo.Size & " " & _
@@ -1169,7 +1169,7 @@ Public Class OmrFormProcessor
 
                             End If
                         Else
-                            DeleteImages(strStudNo)
+                            DeleteImages(strStudNo, strFormPgs)
                             MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
                                    "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(strStudNo) & "'")
                         End If
@@ -1303,7 +1303,7 @@ Public Class OmrFormProcessor
 
 
                         If Settings.ModuleType.Trim = "Session" Then
-                            DeleteImagesSession(strStudNo)
+                            DeleteImagesSession(strStudNo, strFormPgs)
                             If Settings.OperatedByYear Then
                                 MainDb.Execute("DELETE FROM SCANFORM WHERE " & strImgYrSec & " = " & IIf(blnYrSec, Val(strImgAcadYrSec), "'" & SqlText(strImgAcadYrSec) & "'") & " " & _
                                             "AND SSID = " & ClassInfo.Size & " " & _
@@ -1314,7 +1314,7 @@ Public Class OmrFormProcessor
 
                             End If
                         Else
-                            DeleteImages(strStudNo)
+                            DeleteImages(strStudNo, strFormPgs)
                             MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
                                    "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(strStudNo) & "'")
                         End If
@@ -2233,7 +2233,7 @@ Public Class OmrFormProcessor
                                 LogMessage(Format(Date.Now, "dd_MM_yyyy hh:mm:ss") & "  OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
                                 ' Answering Yes lets the sheet through. SaveRecord then deletes
                                 ' the stored record and its images before inserting the new one.
-                                If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
+                                If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
                                     LogMessage("MB:->>No")
                                     strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                 Else
@@ -2333,7 +2333,7 @@ Public Class OmrFormProcessor
                                 ' with no prompt, and other models ask.
                                 If Settings.AnswerAutoMarking = 1 Then
                                     LogMessage(Format(Date.Now, "dd_MM_yyyy hh:mm:ss") & "  OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
-                                    If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
+                                    If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
                                         LogMessage("MB:->>No")
                                         strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                     Else
@@ -2346,7 +2346,7 @@ Public Class OmrFormProcessor
                                         strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                     Else
                                         LogMessage("OMRF:Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & "Student No. (" & .YearText & ") Exist In Database. Do You Want To Replace ?", False)
-                                        If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then
+                                        If MsgBox("Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "Student No. (" & .YearText & ") Exist In Database" & vbNewLine & vbNewLine & "Do You Want To Replace ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
                                             LogMessage("MB:->>No")
                                             strMsg = strMsg & "- Student Name : " & ScanControl.StudentName(ExamDetails.YearText, ExamDetails.BatchText, ClassInfo.StdSuffix) & vbNewLine & "- Student No. (" & .YearText & ") Exist In Database" & vbNewLine
                                         Else
@@ -2564,7 +2564,8 @@ Public Class OmrFormProcessor
         Return iQnShaded
     End Function
 
-    Public Sub DeleteImages(ByVal pSTUDNO As String)
+    ' The images named in pKeepNames stay: the row being saved refers to them.
+    Public Sub DeleteImages(ByVal pSTUDNO As String, ByVal pKeepNames As String())
         Dim rs As New ADODB.Recordset
         Try
             ' Uses the same filter as the non-session delete in SaveRecord, so the files removed
@@ -2572,7 +2573,7 @@ Public Class OmrFormProcessor
             If RunQuery(rs, "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
                                     "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(pSTUDNO) & "'") Then
                 While rs.EOF = False
-                    If rs.Fields("FormPg1").Value <> "" Then
+                    If rs.Fields("FormPg1").Value <> "" AndAlso Array.IndexOf(pKeepNames, rs.Fields("FormPg1").Value.ToString) < 0 Then
                         ' A stored name with an extension is used as is. Without one, ".jpg" is
                         ' appended.
                         If rs.Fields("FormPg1").Value.ToString.Trim.IndexOf(".") > 0 Then
@@ -2588,7 +2589,7 @@ Public Class OmrFormProcessor
                             End If
                         End If
                     End If
-                    If rs.Fields("FormPg2").Value <> "" Then
+                    If rs.Fields("FormPg2").Value <> "" AndAlso Array.IndexOf(pKeepNames, rs.Fields("FormPg2").Value.ToString) < 0 Then
                         If rs.Fields("FormPg2").Value.ToString.Trim.IndexOf(".") > 0 Then
                             If File.Exists(Settings.ImageFolder & rs.Fields("FormPg2").Value & "") Then
                                 File.Delete(Settings.ImageFolder & rs.Fields("FormPg2").Value & "")
@@ -2614,7 +2615,7 @@ Public Class OmrFormProcessor
 
     End Sub
 
-    Private Sub DeleteImagesSession(ByVal pSTUDNO As String)
+    Private Sub DeleteImagesSession(ByVal pSTUDNO As String, ByVal pKeepNames As String())
         Dim rs As New ADODB.Recordset
         Dim strSQL As String = ""
         Dim strField As String = ""
@@ -2642,13 +2643,13 @@ Public Class OmrFormProcessor
 
             If RunQuery(rs, strSQL) Then
                 While rs.EOF = False
-                    If rs.Fields("FormPg1").Value <> "" Then
+                    If rs.Fields("FormPg1").Value <> "" AndAlso Array.IndexOf(pKeepNames, rs.Fields("FormPg1").Value.ToString) < 0 Then
                         ' Unlike DeleteImages, ".jpg" is always appended here.
                         If File.Exists(Settings.ImageFolder & rs.Fields("FormPg1").Value & ".jpg") Then
                             File.Delete(Settings.ImageFolder & rs.Fields("FormPg1").Value & ".jpg")
                         End If
                     End If
-                    If rs.Fields("FormPg2").Value <> "" Then
+                    If rs.Fields("FormPg2").Value <> "" AndAlso Array.IndexOf(pKeepNames, rs.Fields("FormPg2").Value.ToString) < 0 Then
                         If File.Exists(Settings.ImageFolder & rs.Fields("FormPg2").Value & ".jpg") Then
                             File.Delete(Settings.ImageFolder & rs.Fields("FormPg2").Value & ".jpg")
                         End If
