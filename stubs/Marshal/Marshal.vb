@@ -14,8 +14,13 @@ Namespace Global.System.Runtime.InteropServices
             Return CInt(Real.GetMethod("ReleaseComObject").Invoke(Nothing, New Object() {o}))
         End Function
 
+        ' Mono has no exception code to give and throws; 0 then stands for "no code".
         Public Function GetExceptionCode() As Integer
-            Return CInt(Real.GetMethod("GetExceptionCode").Invoke(Nothing, Nothing))
+            Try
+                Return CInt(Real.GetMethod("GetExceptionCode").Invoke(Nothing, Nothing))
+            Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is PlatformNotSupportedException
+                Return 0
+            End Try
         End Function
     End Module
 End Namespace
