@@ -387,7 +387,7 @@ Public Class ClassTests
                 MainDb.Execute("INSERT INTO ANSWERKEY (SSID, ClassType, Yr, StudLevel, StudClass, QuestionNo, Answer, CorrectScore, WrongScore, MultipleScore, BlankScore) VALUES (" & ssid & ",'C'," & yr & ",'P5','" & cls & "'," & q & ",'A',1,0,0,0)")
             Next
         Next
-        ClassInfo.SubjectCode = yr : ClassInfo.LevelCode = "P5" : ClassInfo.StdSuffix = "5A" : ClassInfo.Size = 1
+        ClassInfo.SubjectCode = yr : ClassInfo.LevelCode = "P5" : ClassInfo.StdSuffix = "5A" : ClassInfo.SSID = 1
         ClassInfo.KeyOne = "1" : ClassInfo.KeyTwo = "1" : ClassInfo.ClassType = "C" : ClassInfo.Flag = 7
         ScanControl.dBAssignAnsKey()
     End Sub

@@ -118,7 +118,7 @@ Public Class ExportTests
             File.Delete(old)
         Next
         Dim m = Start("11")
-        ClassInfo.Size = 701
+        ClassInfo.SSID = 701
         ExportEngineInstance.GetSSProperties()
         Run(m, "LoadLVDataSCAF")
         Return m

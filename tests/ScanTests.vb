@@ -147,7 +147,7 @@ Public Class ScanTests
     Public Sub J29_TheModule10ScanSavesIntoScanData()
         Settings.ScannerModel = "iNSIGHT 20"
         LoadModuleConfig("10")
-        ClassInfo.Size = 912 : ClassInfo.Total = 912
+        ClassInfo.SSID = 912 : ClassInfo.Total = 912
         Dim key As New ListView
         For q = 1 To 3
             key.Items.Add(CStr(q)).SubItems.AddRange({"ABC"(q - 1), "1", "0", "0", "0"})

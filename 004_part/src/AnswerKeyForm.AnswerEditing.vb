@@ -77,10 +77,10 @@ Partial Public Class AnswerKeyForm
             ElseIf ClassInfo.Flag = 2 Then
                 If IsFirstRun = True Then
                     If AnswerListView.Items.Count > 0 Then
-                        ' For surveys the SSID comes from ClassInfo.Size. vSecClass is still ""
+                        ' For surveys the SSID comes from ClassInfo.SSID. vSecClass is still ""
                         ' here, so image deletion gets an empty class. The DELETE filters only on
                         ' SSID, year and type 'V'.
-                        vSSID = Val(ClassInfo.Size)
+                        vSSID = Val(ClassInfo.SSID)
                         If vSSID > 0 Then
                             c = 0
                             MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & vSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'V'", c)

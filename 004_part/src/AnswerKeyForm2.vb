@@ -43,7 +43,7 @@ Public Class AnswerKeyForm2
         mySCMGR.License = Settings.ProductKey
         ' The session number is padded to three digits, so session 7 "Physics" shows
         ' "007-Physics".
-        Me.SessionLabel.Text = Format(ClassInfo.Size, "000") & "-" & ClassInfo.Title
+        Me.SessionLabel.Text = Format(ClassInfo.SSID, "000") & "-" & ClassInfo.Title
         Me.PassMarkTextBox.Text = Questions.Maximum
         LoadLVAnsKey()
         IsFirstRun = False
@@ -758,7 +758,7 @@ Public Class AnswerKeyForm2
             '------------------------------------------------------------------------------
             blnAssign = False
             Dim lvASH As ListView.ListViewItemCollection = Me.AnswerKeyList.Items
-            If ReportEngineInstance.AnsKeyExist(ClassInfo.Size) = True Then
+            If ReportEngineInstance.AnsKeyExist(ClassInfo.SSID) = True Then
                 If MessageBox.Show("Answer Key Exist In Database." & vbCrLf & vbCrLf & _
                     "Do You Want To Overwrite ?", _
                     "Answer Key Setup", _

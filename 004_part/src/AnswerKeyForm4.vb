@@ -110,7 +110,7 @@ Public Class AnswerKeyForm4
         Dim rs As New ADODB.Recordset
         Dim strSQL As String
 
-        strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S'" & " AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & ClassInfo.LevelCode & "' "
+        strSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S'" & " AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & ClassInfo.LevelCode & "' "
         If RunQuery(rs, strSQL) Then
             While rs.EOF = False
 
@@ -240,7 +240,7 @@ Public Class AnswerKeyForm4
         Dim xIn As Short
         Dim strSQL As String
 
-        strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S'" & " AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & strSESSIONLEVEL & "' ORDER BY QuestionNo"
+        strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S'" & " AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & strSESSIONLEVEL & "' ORDER BY QuestionNo"
 
         With Questions
             For xIn = 1 To Settings.MaxQuestionsPerForm
@@ -315,10 +315,10 @@ Public Class AnswerKeyForm4
         Dim strSQL As String
 
         strSQL = "SELECT DISTINCT StudClass FROM STUDLIST WHERE Yr = " & ClassInfo.SubjectCode & " AND StudLevel = '" & ClassInfo.LevelCode & "' AND ClassType ='S'" _
-        & " AND SSID = " & ClassInfo.Size
+        & " AND SSID = " & ClassInfo.SSID
 
         If RunQuery(rs, strSQL) Then
-            LogMessage("+ frmSAnskey: PopulateClasses1: Year: " & ClassInfo.SubjectCode & "  Level:  " & ClassInfo.LevelCode & " SSID: " & ClassInfo.Size)
+            LogMessage("+ frmSAnskey: PopulateClasses1: Year: " & ClassInfo.SubjectCode & "  Level:  " & ClassInfo.LevelCode & " SSID: " & ClassInfo.SSID)
             Dim rowIndex As Integer
             While Not rs.EOF
                 rowIndex = ClassDataGrid.Rows.Add
@@ -382,7 +382,7 @@ Public Class AnswerKeyForm4
         AnsKeyExist = False
 
         strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & ClassInfo.LevelCode & "'" _
-        & " AND ClassType = 'S' AND SSID = " & ClassInfo.Size
+        & " AND ClassType = 'S' AND SSID = " & ClassInfo.SSID
         If RunQuery(rs, strSQL) Then AnsKeyExist = True
 
         rs.Close()

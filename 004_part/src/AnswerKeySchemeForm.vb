@@ -34,8 +34,8 @@ Public Class AnswerKeySchemeForm
         mclsOMRAnsKeySchemeDS = New OmrFormProcessor
 
         mScanManager.License = MainModule.Settings.ProductKey
-        If MainModule.ClassInfo.Size <> 0 Then
-            SessionInfoLabel.Text = Format(MainModule.ClassInfo.Size, "000") & "-" & _
+        If MainModule.ClassInfo.SSID <> 0 Then
+            SessionInfoLabel.Text = Format(MainModule.ClassInfo.SSID, "000") & "-" & _
                 MainModule.ClassInfo.ExamCode & "-" & _
                 MainModule.ClassInfo.PaperCode & _
                 " (" & _

@@ -684,7 +684,7 @@ Public Class AnswerKeySectionForm2
                     Dim strSSName As String = ""
                     Dim intSSID As Integer
                     ' The SSID is the current session's ID.
-                    intSSID = ClassInfo.Size
+                    intSSID = ClassInfo.SSID
                     'Updating database
                     ExecuteSql("UPDATE TSESSION Set SECID = ?, SECName = ? WHERE ClassType = ? AND SSID = ?", _
                                strSSNo, strSSName, ClassInfo.ClassType, intSSID)
@@ -869,7 +869,7 @@ Public Class AnswerKeySectionForm2
         Dim intTest As Short = 0
         Dim strSec As String = ""
         Dim strSecN As String = ""
-        Dim intSC As Integer = ClassInfo.Size
+        Dim intSC As Integer = ClassInfo.SSID
 
         Dim i As Short
         Dim j As Short

@@ -21,7 +21,7 @@ Partial Public Class ClassManagementForm
             MainModule.ClassInfo.ClassType = classType.Trim()
             MainModule.ClassInfo.LevelCode = strSTUDLEVEL
             MainModule.ClassInfo.StdSuffix = strSTUDCLASS
-            MainModule.ClassInfo.Size = _sessionId
+            MainModule.ClassInfo.SSID = _sessionId
 
             While intCount < frmStudListLV.SelectedItems.Count 'include the current student
                 If strCheckRegNo = "" Then
@@ -79,7 +79,7 @@ Partial Public Class ClassManagementForm
                         ElseIf MainModule.ClassInfo.ClassType = "V" Then
                             'insert record to the student list table
                             sqlstr = "INSERT INTO STUDLIST (Yr,SSID,StudLevel,StudNRIC,StudRegNo,StudIndexNo,StudName,ClassType,Org) VALUES (?,?,?,?,?,?,?,?,?)"
-                            ExecuteInsert(sqlstr, Val(strYear), MainModule.ClassInfo.Size, strSTUDLEVEL, strStudentNRIC, strStudentRegNo, strStudentIndexNo, strStudentName, MainModule.ClassInfo.ClassType, MainModule.ReportDate)
+                            ExecuteInsert(sqlstr, Val(strYear), MainModule.ClassInfo.SSID, strSTUDLEVEL, strStudentNRIC, strStudentRegNo, strStudentIndexNo, strStudentName, MainModule.ClassInfo.ClassType, MainModule.ReportDate)
                             MainModule.IsFirstRun = True
                         ElseIf MainModule.ClassInfo.ClassType = "S" Then
                             'insert record to the student list table
@@ -114,7 +114,7 @@ Partial Public Class ClassManagementForm
 
                             With MainModule.ClassInfo
                                 sqlstr = "INSERT INTO STUDLIST (ClassType,Yr,StudLevel,StudClass,StudNRIC,StudRegNo,StudIndexNo,StudName,SSID,AcademicYr,SubGroupCode,SeqNo,Org) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                                ExecuteInsert(sqlstr, MainModule.ClassInfo.ClassType, Val(.SubjectCode), .LevelCode, strClass, strStudentNRIC, strStudentRegNo, strStudentIndexNo, strStudentName, .Size, MainModule.ClassInfo.Room, strSubjGroupCode, Val(intSeqNo), MainModule.ReportDate)
+                                ExecuteInsert(sqlstr, MainModule.ClassInfo.ClassType, Val(.SubjectCode), .LevelCode, strClass, strStudentNRIC, strStudentRegNo, strStudentIndexNo, strStudentName, .SSID, MainModule.ClassInfo.Room, strSubjGroupCode, Val(intSeqNo), MainModule.ReportDate)
                             End With
                             MainModule.IsFirstRun = True
                         End If

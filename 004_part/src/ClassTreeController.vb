@@ -92,8 +92,8 @@ Public Class ClassTreeController
                 ' nodes (8) carry no session number.
                 If e.Node.ImageIndex <> 0 And e.Node.ImageIndex <> 8 Then
                     ' The first three characters are the zero-padded SSID written by
-                    ' loadTVForYear, so "012-..." gives Size 12.
-                    ClassInfo.Size = Val(Left(e.Node.Text, 3))
+                    ' loadTVForYear, so "012-..." gives SSID 12.
+                    ClassInfo.SSID = Val(Left(e.Node.Text, 3))
                     ClassInfo.Flag = CShort(e.Node.ImageIndex)
                     ClassInfo.SubjectCode = Me.sYear
                     If (e.Node.ImageIndex <> 2) And (e.Node.ImageIndex <> 9) Then '2 virtual class
@@ -115,12 +115,12 @@ Public Class ClassTreeController
                         ClassInfo.ClassType = "C"
                         ' ClassSuffix is rebuilt from the codes, e.g. "012 - Math-T1", rather than
                         ' copied from the node text.
-                        ClassInfo.ClassSuffix = Format(ClassInfo.Size, "000") & " - " & MainModule.ScanControl.CodeName(1, Val(ClassInfo.KeyOne)) & "-" & MainModule.ScanControl.CodeName(2, Val(ClassInfo.KeyTwo))
+                        ClassInfo.ClassSuffix = Format(ClassInfo.SSID, "000") & " - " & MainModule.ScanControl.CodeName(1, Val(ClassInfo.KeyOne)) & "-" & MainModule.ScanControl.CodeName(2, Val(ClassInfo.KeyTwo))
                     ElseIf e.Node.ImageIndex = 9 Then
                         ClassInfo.StdSuffix = ""
                         Dim strItems As String() = e.Node.Text.Split("_"c)
                         ClassInfo.LevelCode = Mid(e.Node.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
-                        ClassInfo.Size = Val(Left(e.Node.Text, 3))
+                        ClassInfo.SSID = Val(Left(e.Node.Text, 3))
                         ClassInfo.ClassType = "S"
                         ClassInfo.ClassSuffix = e.Node.Text
                         ClassInfo.KeyOne = ""
@@ -135,11 +135,11 @@ Public Class ClassTreeController
                         ClassInfo.LevelCode = "V"
                         ClassInfo.ClassType = "V"
                         ' For a virtual class node "005-Survey A", this gives "005-Survey A".
-                        ClassInfo.ClassSuffix = Format(ClassInfo.Size, "000") & "-" & Mid(e.Node.Text, 5).Trim
+                        ClassInfo.ClassSuffix = Format(ClassInfo.SSID, "000") & "-" & Mid(e.Node.Text, 5).Trim
                         ' Priority holds the survey question count for the session. A value above
                         ' zero switches the list to the S/No. column and to survey-style answer
                         ' display, and it replaces MaxNoOfQns in the report.
-                        ClassInfo.Priority = MainModule.ScanControl.GetTotalSurveyQn(ClassInfo.SubjectCode, ClassInfo.Size, ClassInfo.ClassType)
+                        ClassInfo.Priority = MainModule.ScanControl.GetTotalSurveyQn(ClassInfo.SubjectCode, ClassInfo.SSID, ClassInfo.ClassType)
                     End If
                     ' The student list and answer key are loaded before headers and data, because
                     ' loadLVData scores every form against MainModule.Questions.
@@ -166,7 +166,7 @@ Public Class ClassTreeController
                     End If
                     frmMain.LoadLVData()
                 ElseIf e.Node.ImageIndex = 0 Then 'virtul level, not virtual class node, not clickable
-                    ClassInfo.Size = 0
+                    ClassInfo.SSID = 0
                     ClassInfo.Flag = CShort(e.Node.ImageIndex)
                     ClassInfo.StdSuffix = ""
                     ClassInfo.SubjectCode = Me.sYear
@@ -217,24 +217,24 @@ Public Class ClassTreeController
                     ' A class under a level takes its class code after the first "-" and its level
                     ' code from the parent.
                     If ((e.Node.Parent.Text <> "Virtual") And (e.Node.Parent.Text <> "Enhanced Virtual")) Then
-                        ClassInfo.Size = 0
+                        ClassInfo.SSID = 0
                         ClassInfo.StdSuffix = Mid(e.Node.Text, InStr(e.Node.Text, "-", CompareMethod.Text) + 1).Trim
                         ClassInfo.LevelCode = Mid(e.Node.Parent.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                         ClassInfo.ClassType = "C"
                         ClassInfo.ClassSuffix = ""
                     ElseIf e.Node.Parent.Text = "Enhanced Virtual" Then
                         ' A level under Enhanced Virtual takes its level code from its own text.
-                        ClassInfo.Size = 0
+                        ClassInfo.SSID = 0
                         ClassInfo.LevelCode = Mid(e.Node.Text, MainModule.Settings.SchoolLevelPrefix.Trim.Length + 1).Trim
                         ClassInfo.ClassType = "S"
                         ClassInfo.ClassSuffix = ""
                     Else
-                        ClassInfo.Size = Val(Left(e.Node.Text, 3))
+                        ClassInfo.SSID = Val(Left(e.Node.Text, 3))
                         ClassInfo.StdSuffix = Mid(e.Node.Text, 5).Trim
                         ClassInfo.LevelCode = "V"
                         ClassInfo.ClassType = "V"
-                        ClassInfo.ClassSuffix = Format(ClassInfo.Size, "000") & "-" & ClassInfo.StdSuffix
-                        ClassInfo.Priority = MainModule.ScanControl.GetTotalSurveyQn(ClassInfo.SubjectCode, ClassInfo.Size, ClassInfo.ClassType)
+                        ClassInfo.ClassSuffix = Format(ClassInfo.SSID, "000") & "-" & ClassInfo.StdSuffix
+                        ClassInfo.Priority = MainModule.ScanControl.GetTotalSurveyQn(ClassInfo.SubjectCode, ClassInfo.SSID, ClassInfo.ClassType)
                         frmMain.ResetColumnWidth()
                     End If
 
@@ -493,9 +493,9 @@ Public Class ClassTreeController
             .Term = ""
             .Batch = ""
             .Seq = 0
-            ' Size is above zero only for session nodes, since root, class and level selections
+            ' SSID is above zero only for session nodes, since root, class and level selections
             ' set it to 0.
-            If .Size > 0 Then
+            If .SSID > 0 Then
                 If .ClassType = "C" Then
                     stbMAIN.Panels(0).Text = MainModule.Settings.SchoolLevelPrefix & " " & .LevelCode & " | " & MainModule.Settings.SchoolClassPrefix & "-" & .StdSuffix & " | " & .ClassSuffix
                 Else
@@ -665,7 +665,7 @@ Public Class ClassTreeController
                 For j As Int16 = 1 To 2 'student no, stuname, type
                     objRecordset = New Recordset
                     strSQL = "SELECT * FROM SCANFORM " & _
-                             "WHERE SSID = " & ClassInfo.Size & " AND Yr = " & Val(sYear) & " "
+                             "WHERE SSID = " & ClassInfo.SSID & " AND Yr = " & Val(sYear) & " "
                     With .Items
                         If j = 1 Then '
                             ' Enhanced virtual sessions mix classes, so rows there are ordered by
@@ -1172,7 +1172,7 @@ Public Class ClassTreeController
                 Next
                 totSection = 0
                 ' ClassInfo.SubjectCode holds the year here, set from sYear on selection.
-                totSection = MainModule.ScanControl.GetTotSection(CShort(ClassInfo.Size), CShort(Val(ClassInfo.SubjectCode)), ClassInfo.LevelCode, ClassInfo.StdSuffix, CShort(Val(ClassInfo.KeyOne)), _
+                totSection = MainModule.ScanControl.GetTotSection(CShort(ClassInfo.SSID), CShort(Val(ClassInfo.SubjectCode)), ClassInfo.LevelCode, ClassInfo.StdSuffix, CShort(Val(ClassInfo.KeyOne)), _
                                                 CShort(Val(ClassInfo.KeyTwo)), ClassInfo.ClassType)
 
                 iTotMergeClass = 0
@@ -1194,7 +1194,7 @@ Public Class ClassTreeController
                     .ImageStorePath = MainModule.Settings.ImageFolder
 
                     .Year = ClassInfo.SubjectCode
-                    .SessionNo = ClassInfo.Size
+                    .SessionNo = ClassInfo.SSID
                     .SessionName = ClassInfo.ClassSuffix
 
                     .colSTUDINFO = colSTUDINFO

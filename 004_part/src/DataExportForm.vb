@@ -18,7 +18,7 @@ Public Class DataExportForm
         End If
 
         With MainModule.ClassInfo
-            If (Not MainModule.ScanControl.StudentListExist(.Size, .SubjectCode, .LevelCode, .StdSuffix, .ClassType)) Then
+            If (Not MainModule.ScanControl.StudentListExist(.SSID, .SubjectCode, .LevelCode, .StdSuffix, .ClassType)) Then
                 Me.StudentListCheckBox.Enabled = False
                 Me.StudentListLabel.ForeColor = Color.Gray
             End If

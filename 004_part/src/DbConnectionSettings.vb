@@ -60,7 +60,7 @@ Public Class DbConnectionSettings
         Dim oScores As New Dictionary(Of String, Single)
         Dim aSessions As New List(Of Integer)
         Dim sClass As String = IIf(pClass.StartsWith("<ALL>"), "", pClass)
-        Dim nSSID As Integer = MainModule.ClassInfo.Size
+        Dim nSSID As Integer = MainModule.ClassInfo.SSID
         Dim sngMax As Single = 0
         Dim nCol As Integer = 0
         Dim sTitle As String = pTitle & " - " & pForm.SessionTextBox.Text & " Paper " & pForm.PaperTextBox.Text
@@ -75,7 +75,7 @@ Public Class DbConnectionSettings
         Try
             For Each nSession As Integer In aSessions
                 ' The answer key and GetScore act on ClassInfo's session.
-                MainModule.ClassInfo.Size = nSession
+                MainModule.ClassInfo.SSID = nSession
                 MainModule.ScanControl.dBAssignAnsKey()
                 Dim oDone As New List(Of String)
                 Dim rs As Recordset = pForm.OpenQuery("SELECT * FROM SCANFORM WHERE SSID = ? AND ClassType = ? AND (StudClass = ? OR ? = '') ORDER BY StudentNo", _
@@ -141,8 +141,8 @@ Public Class DbConnectionSettings
             FillReport = True
         Finally
             ' The current session's key is loaded again after a merge session's.
-            If MainModule.ClassInfo.Size <> nSSID Then
-                MainModule.ClassInfo.Size = nSSID
+            If MainModule.ClassInfo.SSID <> nSSID Then
+                MainModule.ClassInfo.SSID = nSSID
                 MainModule.ScanControl.dBAssignAnsKey()
             End If
             pForm.ProgressMessageLabel.Text = ""

@@ -9,7 +9,7 @@ Public Class ExamDatabase
         Dim strSQLStmt As String
         Dim intQn As Integer
         'get all answers
-        strSQLStmt = "SELECT * FROM ANSWERKEY WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' ORDER BY QuestionNo"
+        strSQLStmt = "SELECT * FROM ANSWERKEY WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' ORDER BY QuestionNo"
         ' Cursor type 1 is a keyset cursor, so RecordCount below gives the real row count.
         objCmd.Open(strSQLStmt, MainDb, 1, 3)
         'initialize database to false
@@ -123,9 +123,9 @@ Public Class ExamDatabase
         Dim objCmd As New ADODB.Recordset
         Dim strSQLStmt As String
         Dim strRet As String = ""
-        ' ClassInfo.Size is matched against SSID as the session number. An empty string is
+        ' ClassInfo.SSID is matched against SSID as the session number. An empty string is
         ' returned when no session is found.
-        strSQLStmt = "SELECT Description FROM TSESSION WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+        strSQLStmt = "SELECT Description FROM TSESSION WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
         objCmd.Open(strSQLStmt, MainDb, 1, 3)
         'if session found then read its description
         If Not objCmd.EOF Then
@@ -140,7 +140,7 @@ Public Class ExamDatabase
         Dim objCmd As New ADODB.Recordset
         Dim strSQLStmt As String
         Dim strRet As String = ""
-        strSQLStmt = "SELECT Scheme FROM TSESSION WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+        strSQLStmt = "SELECT Scheme FROM TSESSION WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
         objCmd.Open(strSQLStmt, MainDb, 1, 3)
         'if session found then read its scheme
         If Not objCmd.EOF Then
@@ -248,7 +248,7 @@ Public Class ExamDatabase
             strSQLStmt = "SELECT * FROM " & pTable & " WHERE Yr = " & Val(pYr) & " AND StudLevel = '" & SqlText(pLevel) & "' AND LanguageCD = '" & SqlText(pLanguage) & "' AND StudIndexNo = '" & SqlText(pIndexNo) & "' AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
         ElseIf (pTable = "SCANFORM") Then
             ' Scan forms are matched on the current session and the student number only.
-            strSQLStmt = "SELECT * FROM " & pTable & " WHERE SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(pIndexNo) & "' AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+            strSQLStmt = "SELECT * FROM " & pTable & " WHERE SSID = " & ClassInfo.SSID & " AND StudentNo = '" & SqlText(pIndexNo) & "' AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
         End If
 
         ' Any pTable other than STUDLIST or SCANFORM leaves the statement empty, so Open raises an
@@ -329,7 +329,7 @@ ErrHandle:
         Dim strSQLStmt As String
         Dim bExist As Boolean = False
         'check if question exist
-        strSQLStmt = "SELECT QuestionNo FROM ANSWERKEY WHERE SSID = " & ClassInfo.Size & " AND QuestionNo = " & pintQn & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+        strSQLStmt = "SELECT QuestionNo FROM ANSWERKEY WHERE SSID = " & ClassInfo.SSID & " AND QuestionNo = " & pintQn & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
         objCmd.Open(strSQLStmt, MainDb, 1, 3)
         'if not exist  then quit
         If objCmd.RecordCount > 0 Then bExist = True
@@ -344,7 +344,7 @@ ErrHandle:
         Dim strSQLStmt As String
         Dim bExist As Boolean = True
         'check if answer key exist
-        strSQLStmt = "SELECT COUNT(*) FROM ANSWERKEY WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+        strSQLStmt = "SELECT COUNT(*) FROM ANSWERKEY WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
         objCmd.Open(strSQLStmt, MainDb, 1, 3)
         'if not exist  then quit
         If IsDBNull(objCmd(0).Value) Or objCmd(0).Value = 0 Then bExist = False

@@ -163,16 +163,16 @@ Public Class ExamDatabase4
             ' Branch order matters. A "C" key with Flag 0 is matched on year, type and session
             ' only, and never reaches the level and class filter in the last branch.
             If ClassInfo.Flag = 0 And ClassInfo.ClassType = "C" Then
-                strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " "
+                strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " "
             ElseIf ClassInfo.ClassType = "S" Then
-                strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' "
+                strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' "
             ElseIf Settings.ModuleType.Trim = "Session" Then
-                strSQL = "SELECT * FROM ANSWERKEY WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+                strSQL = "SELECT * FROM ANSWERKEY WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
                 ' In the Session module Yr is not fixed, and the year condition is added only when
                 ' OperatedByYear is on.
                 If Settings.OperatedByYear Then strSQL = strSQL & "AND " & strSubField & " = " & IIf(IsIntegar, Val(strSubValue), "'" & SqlText(strSubValue) & "'") & " "
             Else
-                strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " "
+                strSQL = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " "
                 If ClassInfo.ClassType = "C" Then strSQL = strSQL & "AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' "
             End If
             strSQL = strSQL & "ORDER BY QuestionNo"
@@ -180,7 +180,7 @@ Public Class ExamDatabase4
                 Dim bTotSurveyQnNotSet As Boolean = False
                 Dim sTotalSurveyQn As String = "0"
                 If ClassInfo.ClassType.ToUpper = "V" Then
-                    sTotalSurveyQn = ScanControl.GetTotalSurveyQn(ClassInfo.SubjectCode, ClassInfo.Size, ClassInfo.ClassType)
+                    sTotalSurveyQn = ScanControl.GetTotalSurveyQn(ClassInfo.SubjectCode, ClassInfo.SSID, ClassInfo.ClassType)
                     If Val(sTotalSurveyQn) > 0 Then bTotSurveyQnNotSet = True
                 End If
 
@@ -312,7 +312,7 @@ Public Class ExamDatabase4
     Public Function AnsKeyExist() As Boolean
         Dim rsTMP As New Recordset
         Dim strSQL As String, blnIsANSKEY As Boolean = True
-        strSQL = "SELECT COUNT(*) FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & Val(ClassInfo.Size) & " "
+        strSQL = "SELECT COUNT(*) FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & Val(ClassInfo.SSID) & " "
         Try
             If ClassInfo.ClassType = "C" Then
                 strSQL = strSQL & "AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "'"
@@ -449,7 +449,7 @@ Public Class ExamDatabase4
             End If
             mHasDeleted = False
             With ClassInfo
-                strSQL = "DELETE FROM SCANFORM WHERE StudentNo = '" & SqlText(.Year) & "' AND SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+                strSQL = "DELETE FROM SCANFORM WHERE StudentNo = '" & SqlText(.Year) & "' AND SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
                 If Settings.OperatedByYear Then
                     strSQL = strSQL & "AND " & strSubField & " = " & IIf(IsIntegar, Val(strSubValue), "'" & SqlText(strSubValue) & "'") & " "
                 End If
@@ -642,12 +642,12 @@ Public Class ExamDatabase4
                 strSubValue = ClassInfo.SubjectCode.Trim
             End If
             If ClassInfo.ClassType = "C" Then
-                strSQL = "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(pSTUDNO) & "'"
+                strSQL = "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & SqlText(pSTUDNO) & "'"
             ElseIf ClassInfo.ClassType = "V" Then
-                strSQL = "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " AND RecSourceRef = ''" & _
+                strSQL = "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " AND RecSourceRef = ''" & _
                          "AND StudentNo = '" & SqlText(pSTUDNO) & "'"
             ElseIf Settings.ModuleType.Trim = "Session" Then
-                strSQL = "SELECT * FROM SCANFORM WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(pSTUDNO) & "' "
+                strSQL = "SELECT * FROM SCANFORM WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & SqlText(pSTUDNO) & "' "
                 If Settings.OperatedByYear Then strSQL = strSQL & "AND " & strSubField & " = " & IIf(IsIntegar, Val(strSubValue), "'" & SqlText(strSubValue) & "'") & " "
                 If Settings.RoundScan Then strSQL = strSQL & "AND RoundNo = " & Val(ClassInfo.Pages) & " "
             End If
@@ -675,9 +675,9 @@ Public Class ExamDatabase4
             If ClassInfo.ClassType = "C" Then
                 strSQL = "SELECT * FROM STUDLIST WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' "
             ElseIf ClassInfo.ClassType = "V" Then
-                strSQL = "SELECT * FROM STUDLIST WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " "
+                strSQL = "SELECT * FROM STUDLIST WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " "
             ElseIf Settings.ModuleType.Trim = "Session" Then
-                strSQL = "SELECT * FROM STUDLIST WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " "
+                strSQL = "SELECT * FROM STUDLIST WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " "
                 If Settings.OperatedByYear Then strSQL = strSQL & "AND Yr = " & Val(ClassInfo.SubjectCode) & " "
             End If
 
@@ -712,8 +712,8 @@ Public Class ExamDatabase4
             If ClassInfo.ClassType = "S" Then
                 WriteDebugLog("+ %%%%%%%%%%%%%    clsTORRERO8: StudentNoExistInEStudList: STUDNO: " & pSTUDNO & "  STUDNOTYPE:  " & _
                               pSTUDNOTYPE & "   Class: " & pStudClass & "   Year: " & Val(ClassInfo.SubjectCode) & "  ClassType" & ClassInfo.ClassType & _
-                              " Level:  " & ClassInfo.LevelCode & "  SessionNo: " & ClassInfo.Size & "%%%%%%%%%%%%%%%" & vbCrLf)
-                strSQL = "SELECT * FROM STUDLIST WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(pStudClass) & "' AND SSID = " & ClassInfo.Size & " "
+                              " Level:  " & ClassInfo.LevelCode & "  SessionNo: " & ClassInfo.SSID & "%%%%%%%%%%%%%%%" & vbCrLf)
+                strSQL = "SELECT * FROM STUDLIST WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(pStudClass) & "' AND SSID = " & ClassInfo.SSID & " "
             End If
             If pSTUDNOTYPE = "N" Then
                 strSQL = strSQL & "AND StudNRIC = '" & SqlText(pSTUDNO.Trim) & "'"
@@ -851,18 +851,18 @@ Public Class ExamDatabase4
                         If .ClassType = "C" Then
                             strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND StudClass = '" & SqlText(.StdSuffix) & "' AND ISNUMERIC(StudRegNo) ORDER BY VAL(StudRegNo)"
                         ElseIf .ClassType = "S" Then
-                            strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND ISNUMERIC(StudRegNo) AND SSID = " & .Size & " AND StudLevel = '" & SqlText(.LevelCode) & "' " & _
+                            strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND ISNUMERIC(StudRegNo) AND SSID = " & .SSID & " AND StudLevel = '" & SqlText(.LevelCode) & "' " & _
                              "ORDER BY StudClass,VAL(StudRegNo)"
                         Else
-                            strSQL = strSQL & "AND SSID = " & .Size & " AND ISNUMERIC(StudRegNo) ORDER BY VAL(StudRegNo)"
+                            strSQL = strSQL & "AND SSID = " & .SSID & " AND ISNUMERIC(StudRegNo) ORDER BY VAL(StudRegNo)"
                         End If
                     ElseIf intX = 2 Then
                         If .ClassType = "C" Then
                             strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND StudClass = '" & SqlText(.StdSuffix) & "' AND NOT ISNUMERIC(StudRegNo) ORDER BY StudName,StudRegNo"
                         ElseIf .ClassType = "S" Then
-                            strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND NOT ISNUMERIC(StudRegNo) AND SSID = " & .Size & " AND StudLevel = '" & SqlText(.LevelCode) & "' ORDER BY StudClass,StudRegNo"
+                            strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND NOT ISNUMERIC(StudRegNo) AND SSID = " & .SSID & " AND StudLevel = '" & SqlText(.LevelCode) & "' ORDER BY StudClass,StudRegNo"
                         Else
-                            strSQL = strSQL & "AND SSID = " & .Size & " AND NOT ISNUMERIC(StudRegNo) ORDER BY StudName,StudRegNo"
+                            strSQL = strSQL & "AND SSID = " & .SSID & " AND NOT ISNUMERIC(StudRegNo) ORDER BY StudName,StudRegNo"
                         End If
                     End If
 
@@ -911,7 +911,7 @@ Public Class ExamDatabase4
         Dim rsTMP As New Recordset
         Dim strTEMP As String = ""
         Try
-            If RunQuery(rsTMP, "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND SSID = " & ClassInfo.Size & " AND ClassType = 'S'") = True Then
+            If RunQuery(rsTMP, "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND SSID = " & ClassInfo.SSID & " AND ClassType = 'S'") = True Then
                 strTEMP = rsTMP!StudLevel.Value
             End If
             rsTMP.Close()
@@ -1193,9 +1193,9 @@ Public Class ExamDatabase4
                     strSQL = "SELECT * FROM STUDLIST WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
                     rsTMP = New Recordset
                     If intX = 1 Then
-                        strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND SSID = " & .Size & " AND ISNUMERIC(StudRegNo) ORDER BY VAL(StudRegNo)"
+                        strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND SSID = " & .SSID & " AND ISNUMERIC(StudRegNo) ORDER BY VAL(StudRegNo)"
                     ElseIf intX = 2 Then
-                        strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND SSID = " & .Size & " AND NOT ISNUMERIC(StudRegNo) ORDER BY StudName,StudRegNo"
+                        strSQL = strSQL & "AND StudLevel = '" & SqlText(.LevelCode) & "' AND SSID = " & .SSID & " AND NOT ISNUMERIC(StudRegNo) ORDER BY StudName,StudRegNo"
                     End If
                     LogMessage("+ clsTORRERO8: LoadSStudentList: " & vbCrLf)
                     If RunQuery(rsTMP, strSQL) = True Then
@@ -1225,7 +1225,7 @@ Public Class ExamDatabase4
 
         Try
             Dim intX As Short
-            Dim strSQL As String = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' ORDER BY QuestionNo"
+            Dim strSQL As String = "SELECT * FROM ANSWERKEY WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' ORDER BY QuestionNo"
 
             With Questions
                 For intX = 1 To Settings.MaxQuestionsPerForm
@@ -1296,7 +1296,7 @@ Public Class ExamDatabase4
         Dim rsTMP As New Recordset
         Try
             WriteDebugLog("+ clsTORRERO8: GetSubjAndTest: " & vbCrLf)
-            If RunQuery(rsTMP, "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' ") = True Then
+            If RunQuery(rsTMP, "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' ") = True Then
                 With ClassInfo
                     Do While Not rsTMP.EOF
                         If Not IsDBNull(rsTMP!Subject.Value) Then
@@ -1613,7 +1613,7 @@ Public Class ExamDatabase4
 
             tblSession = New Recordset
             With ClassInfo
-                wStr = "SELECT * FROM TSESSION WHERE SSID=" & .Size & " AND ClassType='" & SqlText(.ClassType) & "' "
+                wStr = "SELECT * FROM TSESSION WHERE SSID=" & .SSID & " AND ClassType='" & SqlText(.ClassType) & "' "
                 If Settings.OperatedByYear Then wStr = wStr & "AND " & strSubField & " = " & IIf(IsIntegar, Val(strSubValue), "'" & SqlText(strSubValue) & "'") & " "
 
                 tblSession.Open(wStr, MainDb, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -1747,7 +1747,7 @@ Public Class ExamDatabase4
             rsTMP = New Recordset
             strNewANS = ""
             intRound = IIf(ClassInfo.Pages = 1, 2, 1)
-            strSQL = "SELECT * FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND RoundNo = " & Val(intRound) & " AND StudentNo = '" & SqlText(pstrMatricNo) & "' "
+            strSQL = "SELECT * FROM SCANFORM WHERE SSID = " & ClassInfo.SSID & " AND RoundNo = " & Val(intRound) & " AND StudentNo = '" & SqlText(pstrMatricNo) & "' "
             If Settings.OperatedByYear Then strSQL = strSQL & "AND " & strSubField & " = " & IIf(IsIntegar, Val(strSubValue), "'" & SqlText(strSubValue) & "'") & " "
             rsTMP.Open(strSQL, MainDb, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If Not rsTMP.EOF Then
@@ -1793,7 +1793,7 @@ Public Class ExamDatabase4
             rsTMP = New Recordset
             bytTotCnt = 0
             intRound = IIf(ClassInfo.Pages = 1, 2, 1)
-            strSQL = "SELECT COUNT(*) FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND RoundNo = " & Val(intRound) & " "
+            strSQL = "SELECT COUNT(*) FROM SCANFORM WHERE SSID = " & ClassInfo.SSID & " AND RoundNo = " & Val(intRound) & " "
             If Settings.OperatedByYear Then strSQL = strSQL & "AND " & strSubField & " = " & IIf(IsIntegar, Val(strSubValue), "'" & SqlText(strSubValue) & "'") & " "
             rsTMP.Open(strSQL, MainDb, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If Not IsDBNull(rsTMP.Fields(0).Value) Or rsTMP.Fields(0).Value > 0 Then bytTotCnt = rsTMP.Fields(0).Value
@@ -1829,7 +1829,7 @@ Public Class ExamDatabase4
             End If
             intRound = IIf(ClassInfo.Pages = 1, 2, 1)
             rsTMP = New Recordset
-            strSQL = "SELECT * FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND RoundNo = " & Val(intRound) & " "
+            strSQL = "SELECT * FROM SCANFORM WHERE SSID = " & ClassInfo.SSID & " AND RoundNo = " & Val(intRound) & " "
             If Settings.OperatedByYear Then strSQL = strSQL & "AND " & strSubField & " = " & IIf(IsIntegar, Val(strSubValue), "'" & SqlText(strSubValue) & "'") & " "
             strSQL = strSQL & "ORDER BY StudentNo "
             rsTMP.Open(strSQL, MainDb, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -2001,7 +2001,7 @@ Public Class ExamDatabase4
                 strSubValue = ClassInfo.SubjectCode.Trim
             End If
             If lvwStudList.Items.Count > 0 Then
-                strSQL = "DELETE FROM STUDLIST WHERE SSID=" & Val(ClassInfo.Size) & " AND ClassType='" & SqlText(ClassInfo.ClassType) & "' "
+                strSQL = "DELETE FROM STUDLIST WHERE SSID=" & Val(ClassInfo.SSID) & " AND ClassType='" & SqlText(ClassInfo.ClassType) & "' "
                 If Settings.OperatedByYear Then strSQL = strSQL & "AND " & strSubField & " = " & IIf(IsIntegar, Val(strSubValue), "'" & SqlText(strSubValue) & "'") & " "
                 MainDb.Execute(strSQL)
                 lvwStudList.Items.Clear()
@@ -2114,7 +2114,7 @@ Public Class ExamDatabase4
             If pTable = "STUDLIST" Then
                 sqlStr = "SELECT * FROM " & pTable & " WHERE Yr = " & Val(pYr) & " AND StudLevel = '" & SqlText(pLevel) & "' AND LanguageCD = '" & SqlText(pLanguage) & "' AND StudIndexNo = '" & SqlText(pIndexNo) & "' AND ClassType = '" & SqlText(ClassInfo.ClassType) & "'"
             ElseIf pTable = "SCANFORM" Then
-                sqlStr = "SELECT * FROM " & pTable & " WHERE SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(pIndexNo) & "' AND ClassType = '" & SqlText(ClassInfo.ClassType) & "'"
+                sqlStr = "SELECT * FROM " & pTable & " WHERE SSID = " & ClassInfo.SSID & " AND StudentNo = '" & SqlText(pIndexNo) & "' AND ClassType = '" & SqlText(ClassInfo.ClassType) & "'"
             End If
 
             rs.Open(sqlStr, MainDb, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -2137,7 +2137,7 @@ Public Class ExamDatabase4
             Dim strSQL As String
             Dim strScheme As String = ""
 
-            strSQL = "SELECT Scheme FROM TSESSION WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+            strSQL = "SELECT Scheme FROM TSESSION WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
             Rs.Open(strSQL, MainDb, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
             If Not Rs.EOF Then
@@ -2237,7 +2237,7 @@ Public Class ExamDatabase4
             Dim rsTMP As New Recordset
             Dim mReturnValue As Long = 0
 
-            Dim strSQL As String = "SELECT MAX(SNo) FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
+            Dim strSQL As String = "SELECT MAX(SNo) FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
             rsTMP.Open(strSQL, MainDb, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
             If (Not rsTMP.EOF AndAlso Not IsDBNull(rsTMP.Fields(0).Value)) Then

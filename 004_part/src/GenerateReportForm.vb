@@ -91,7 +91,7 @@ Public Class GenerateReportForm
         ' the sheet has no gaps.
         Dim rowCount As Integer = 4
         Dim rptTitleRow As Integer = 2
-        Dim strProjNo As String = MainModule.ClassInfo.Size
+        Dim strProjNo As String = MainModule.ClassInfo.SSID
         Dim iStartDateNo As Integer = 0
         Dim iEndDateNo As Integer = 0
         Dim bHaveData As Boolean = False
@@ -110,8 +110,8 @@ Public Class GenerateReportForm
 
         With MainModule.ClassInfo
             ' Pads the project number to three digits, for example 7 becomes "007".
-            If .Size < 999 Then
-                strProjNo = Format(.Size, "000")
+            If .SSID < 999 Then
+                strProjNo = Format(.SSID, "000")
             End If
 
             ' Example: DataFolder & "Scanned Data - 007-" & suffix & "- Scanffolding_Report_110215" &

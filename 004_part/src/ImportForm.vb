@@ -11,12 +11,12 @@ Public Class ImportForm
     Private Sub frmImport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         oExclUtil = New ExcelHelper
 
-        ' Size is zero-padded to three digits, e.g. "7" gives "007". A suffix already starting
+        ' SSID is zero-padded to three digits, e.g. "7" gives "007". A suffix already starting
         ' with "007" is shown as is; "ABC" becomes "007-ABC".
-        If Microsoft.VisualBasic.Left(MainModule.ClassInfo.ClassSuffix, 3) = Microsoft.VisualBasic.Format(Val(MainModule.ClassInfo.Size), "000") Then
+        If Microsoft.VisualBasic.Left(MainModule.ClassInfo.ClassSuffix, 3) = Microsoft.VisualBasic.Format(Val(MainModule.ClassInfo.SSID), "000") Then
             Me.SessionValueLabel.Text = MainModule.ClassInfo.ClassSuffix
         Else
-            Me.SessionValueLabel.Text = Microsoft.VisualBasic.Format(Val(MainModule.ClassInfo.Size), "000") + "-" + MainModule.ClassInfo.ClassSuffix
+            Me.SessionValueLabel.Text = Microsoft.VisualBasic.Format(Val(MainModule.ClassInfo.SSID), "000") + "-" + MainModule.ClassInfo.ClassSuffix
         End If
 
         Call LoadLVWHeader()
@@ -105,9 +105,9 @@ Public Class ImportForm
 
         rc = New ADODB.Recordset
 
-        ' Single quotes are doubled so the text stays inside its SQL literal. Size is concatenated
+        ' Single quotes are doubled so the text stays inside its SQL literal. SSID is concatenated
         ' unquoted as a number.
-        sql = "SELECT * FROM STUDLIST WHERE SSID = " & MainModule.ClassInfo.Size & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & _
+        sql = "SELECT * FROM STUDLIST WHERE SSID = " & MainModule.ClassInfo.SSID & " AND ClassType = '" & Replace(MainModule.ClassInfo.ClassType, "'", "''") & _
               "' "
         If MainModule.Settings.OperatedByYear Then
             ' The same year filter is built in LoadLVWData and in both DELETEs of
@@ -180,13 +180,13 @@ Public Class ImportForm
         ' failure message below.
         If ValidateExcelFile(ErrMsg, BK) = "" Then
             'Warning: if existing scanned data exists, ask and clear it
-            If (MainModule.ScanControl.ScanDataExist(CType(MainModule.ClassInfo.Size, Short), MainModule.ClassInfo.SubjectCode, MainModule.ClassInfo.ClassType)) Then
+            If (MainModule.ScanControl.ScanDataExist(CType(MainModule.ClassInfo.SSID, Short), MainModule.ClassInfo.SubjectCode, MainModule.ClassInfo.ClassType)) Then
                 ' Declining leaves both the scan data and the student list untouched, and the
                 ' function returns an empty message without importing.
                 If MessageBox.Show("Scanned data already exist for this session! Existing scanned data will be cleared. " & vbCrLf & vbCrLf & "Do You Want To Proceed?", "New Student List", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
 
                     With MainModule.ClassInfo
-                        strSQL = "DELETE FROM SCANFORM WHERE SSID=" & .Size & _
+                        strSQL = "DELETE FROM SCANFORM WHERE SSID=" & .SSID & _
                                 " AND ClassType='" & Replace(.ClassType, "'", "''") & "' "
                         If MainModule.Settings.OperatedByYear Then
                             strSQL = strSQL & "AND " & strAcademicYr & " = " & IIf(boolIsNumericValue, Val(strAcademicYrValue), "'" & Replace(strAcademicYrValue, "'", "''") & "'") & " "
@@ -227,7 +227,7 @@ Public Class ImportForm
                         ' The existing student list is deleted before any row is read. If the
                         ' import then aborts, the old list is gone and only the rows inserted so
                         ' far remain.
-                        strSQL = "DELETE FROM STUDLIST WHERE SSID=" & .Size & _
+                        strSQL = "DELETE FROM STUDLIST WHERE SSID=" & .SSID & _
                                 " AND ClassType='" & Replace(.ClassType, "'", "''") & "' "
                         If MainModule.Settings.OperatedByYear Then
                             strSQL = strSQL & "AND " & strAcademicYr & " = " & IIf(boolIsNumericValue, Val(strAcademicYrValue), "'" & Replace(strAcademicYrValue, "'", "''") & "'") & " "
@@ -314,7 +314,7 @@ Public Class ImportForm
                                     ' rows be found again. SeqNo is stored as Val, so "12" sorts
                                     ' as 12.
                                     strSQL = "INSERT INTO STUDLIST (SSID,ClassType,Yr,StudIndexNo,StudName,StudNRIC,StudRegNo,SeqNo,AcademicYr,SubGroupCode) " & _
-                                             "VALUES (" & .Size & "," & _
+                                             "VALUES (" & .SSID & "," & _
                                                     "'" & Replace(.ClassType, "'", "''") & "'," & _
                                                     Val(.SubjectCode) & ",'" & _
                                                     Replace(cellStudIndexNo, "'", "''") & "','" & _
@@ -385,7 +385,7 @@ Public Class ImportForm
 
         Dim isValidFormat As Boolean = True
         ' With header validation on, a non-empty session label must equal ClassSuffix exactly.
-        ' Load only shows ClassSuffix unchanged when it already begins with the padded Size, so a
+        ' Load only shows ClassSuffix unchanged when it already begins with the padded SSID, so a
         ' prefixed label such as "007-ABC" fails here and validation stops before any row is read.
         If strErrMsg.Trim() = "" AndAlso MainModule.Settings.IsSessionImport AndAlso (SessionValueLabel.Text.Trim() <> "" And Me.SessionValueLabel.Text.Trim() <> MainModule.ClassInfo.ClassSuffix) Then
             strErrMsg = strErrMsg + "Invalid Student List File, session not matched." & vbCrLf

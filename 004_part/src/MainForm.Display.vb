@@ -23,9 +23,9 @@ Partial Public Class MainForm
         ' With no copied key, or with empty clipboard text, the method does nothing and shows no
         ' message.
         If copiedRecordKey <> "" Then
-            ' The key joins SubjectCode, LevelCode, StdSuffix and Size padded to three digits
-            ' (Size 7 gives "007"). A match with copiedRecordKey blocks the paste.
-            If copiedRecordKey = ClassInfo.SubjectCode.ToString + ClassInfo.LevelCode + ClassInfo.StdSuffix + Format(ClassInfo.Size, "000") Then
+            ' The key joins SubjectCode, LevelCode, StdSuffix and SSID padded to three digits
+            ' (SSID 7 gives "007"). A match with copiedRecordKey blocks the paste.
+            If copiedRecordKey = ClassInfo.SubjectCode.ToString + ClassInfo.LevelCode + ClassInfo.StdSuffix + Format(ClassInfo.SSID, "000") Then
                 MsgBox("Paste Failed - Data Cannot Be Pasted Within The Same Session !!!", MsgBoxStyle.Exclamation)
                 LogMessage("MB:-PasteFromClipboard: Paste Failed - Data Cannot Be Pasted Within The Same Session !!!")
                 Exit Sub
@@ -78,14 +78,14 @@ Partial Public Class MainForm
                                             tmpSaveImgExt = GetFileExtension(tmpSaveImgFilename)
                                             strClipScannedFilenames(ctr) = tmpSaveImgFilename.Replace(tmpSaveImgExt, "") + "-Copy-" + strClipSchID + tmpSaveImgExt
                                         Else
-                                            ' Example: Size 7, counter 42 and a cell ending "P1"
+                                            ' Example: SSID 7, counter 42 and a cell ending "P1"
                                             ' give "007" + "0000000042" + "P1" =
                                             ' "0070000000042P1". The generated name carries no
                                             ' extension.
-                                            strClipScannedFilenames(ctr) = Format(Val(ClassInfo.Size), "000") + Format(Settings.Ticks, "0000000000") + Microsoft.VisualBasic.Right(strClipContentCols(ctr + 123), 2).Trim
+                                            strClipScannedFilenames(ctr) = Format(Val(ClassInfo.SSID), "000") + Format(Settings.Ticks, "0000000000") + Microsoft.VisualBasic.Right(strClipContentCols(ctr + 123), 2).Trim
                                         End If
                                     Else
-                                        strClipScannedFilenames(ctr) = Format(Val(ClassInfo.Size), "000") + Format(Settings.Ticks, "0000000000") + Microsoft.VisualBasic.Right(strClipContentCols(ctr + 123), 2).Trim
+                                        strClipScannedFilenames(ctr) = Format(Val(ClassInfo.SSID), "000") + Format(Settings.Ticks, "0000000000") + Microsoft.VisualBasic.Right(strClipContentCols(ctr + 123), 2).Trim
                                     End If
                                 End If
                             Next
@@ -133,7 +133,7 @@ Partial Public Class MainForm
                             ' the clipboard.
                             strSQL = "INSERT INTO SCANFORM " & _
                                      "(Yr,StudLevel,StudClass,SSID,StudentNo,StudentNoType,Responses,ClassType,FormPg1,FormPg2,FormNo,RecSourceRef,DateScanned,RoundNo) " & _
-                                     "VALUES (" & Val(strClipSaveToSessionYr) & ",'" & Replace(strClipSaveToSessionLevel, "'", "''") & "','" & Replace(strClipSaveToSessionClass, "'", "''") & "'," & Val(ClassInfo.Size) & ",'" & Replace(strClipSchID, "'", "''") & "','" & Replace(strClipStudNoType, "'", "''") & "','" & Replace(strClipResponses, "'", "''") & "','V','" & Replace(strClipScannedFilenames(1), "'", "''") & "','" & Replace(strClipScannedFilenames(2), "'", "''") & "'," & Val(strClipRoundNo) & ",'" & Replace(strRecSourceRef, "'", "''") & "',#" & Replace(strClipDateScanned, "#", "") & "#," & ClassInfo.Pages & ")"
+                                     "VALUES (" & Val(strClipSaveToSessionYr) & ",'" & Replace(strClipSaveToSessionLevel, "'", "''") & "','" & Replace(strClipSaveToSessionClass, "'", "''") & "'," & Val(ClassInfo.SSID) & ",'" & Replace(strClipSchID, "'", "''") & "','" & Replace(strClipStudNoType, "'", "''") & "','" & Replace(strClipResponses, "'", "''") & "','V','" & Replace(strClipScannedFilenames(1), "'", "''") & "','" & Replace(strClipScannedFilenames(2), "'", "''") & "'," & Val(strClipRoundNo) & ",'" & Replace(strRecSourceRef, "'", "''") & "',#" & Replace(strClipDateScanned, "#", "") & "#," & ClassInfo.Pages & ")"
                             ' Each row is executed on its own. An exception on a later row leaves
                             ' the earlier rows in SCANFORM and leaves the copy state not reset.
                             MainDb.Execute(strSQL)

@@ -197,18 +197,18 @@ Partial Public Class MainForm
         Try
             With ClassInfo
                 ' Flag 8 needs class type "C" and a student list. In VB, And binds tighter than
-                ' Or, so flags 2, 3, 7 and 9 pass on (Size>0 And Seq>0) or on either key or list
+                ' Or, so flags 2, 3, 7 and 9 pass on (SSID>0 And Seq>0) or on either key or list
                 ' existing. And/Or do not short-circuit, so StudentListExist is always called. Any
                 ' other flag never shows the dialog.
                 Select Case .Flag
                     Case 8
                         If ClassInfo.ClassType = "C" Then
-                            If ScanControl.StudentListExist(.Size, .SubjectCode, .LevelCode, .StdSuffix, .ClassType) Then
+                            If ScanControl.StudentListExist(.SSID, .SubjectCode, .LevelCode, .StdSuffix, .ClassType) Then
                                 ok = True
                             End If
                         End If
                     Case 2, 3, 7, 9
-                        If .Size > 0 And .Seq > 0 Or (ScanControl.AnsKeyExist Or ScanControl.StudentListExist(.Size, .SubjectCode, .LevelCode, .StdSuffix, .ClassType)) Then
+                        If .SSID > 0 And .Seq > 0 Or (ScanControl.AnsKeyExist Or ScanControl.StudentListExist(.SSID, .SubjectCode, .LevelCode, .StdSuffix, .ClassType)) Then
                             ok = True
                         End If
                 End Select
@@ -230,7 +230,7 @@ Partial Public Class MainForm
         Dim FRM As New SessionExporter
 
         Try
-            If ClassInfo.Size > 0 And lvwMAIN.Items.Count > 0 Then
+            If ClassInfo.SSID > 0 And lvwMAIN.Items.Count > 0 Then
 
                 ' Scheme "11" uses the SCAF survey export and every other scheme uses the standard
                 ' one.
@@ -254,7 +254,7 @@ Partial Public Class MainForm
         Dim FRM As New SessionExporter
 
         Try
-            If ClassInfo.Size > 0 Then
+            If ClassInfo.SSID > 0 Then
                 Call FRM.dBExport(lvwMAIN)
             End If
 
@@ -363,7 +363,7 @@ Partial Public Class MainForm
                 With ClassInfo
                     .ClassName = ""
                     .SubjectCode = ""
-                    .Size = 0
+                    .SSID = 0
                     .ClassSuffix = ""
                     .StdSuffix = ""
                     .LevelCode = ""
@@ -608,12 +608,12 @@ Partial Public Class MainForm
         Try
             Select Case Settings.ModuleCode.Trim
                 Case "10"
-                    ClassInfo.Size = Val(Strings.Left(e.Node.Text, 3))
-                    ClassInfo.Total = ClassInfo.Size
+                    ClassInfo.SSID = Val(Strings.Left(e.Node.Text, 3))
+                    ClassInfo.Total = ClassInfo.SSID
                     ReportEngineInstance.GetSSProperties()
                     ReportEngineInstance.dBAssignAnsKey()
                 Case "11"
-                    ClassInfo.Size = Val(Strings.Left(e.Node.Text, 3))
+                    ClassInfo.SSID = Val(Strings.Left(e.Node.Text, 3))
                     ExportEngineInstance.GetSSProperties()
                     Call LoadLVDataSCAF()
                 Case "12"
@@ -621,8 +621,8 @@ Partial Public Class MainForm
                     ' hold no session and leave the list as it is.
                     ClassInfo.Flag = e.Node.ImageIndex
                     If e.Node.Parent IsNot Nothing Then
-                        ClassInfo.Size = Val(Strings.Left(e.Node.Text, 3))
-                        ClassInfo.Total = ClassInfo.Size
+                        ClassInfo.SSID = Val(Strings.Left(e.Node.Text, 3))
+                        ClassInfo.Total = ClassInfo.SSID
                         ClassInfo.Reference = Strings.Left(e.Node.Parent.Text, 1)
                         PrintEngineInstance.GetSSProperties()
                         PrintEngineInstance.dBAssignAnsKey()
@@ -751,7 +751,7 @@ Partial Public Class MainForm
             Case "StudentList"
                 If Settings.ModuleType.Trim = "Class" Then
                     ShowFormModal(New StudentImportForm)
-                ElseIf ClassInfo.Size > 0 Then
+                ElseIf ClassInfo.SSID > 0 Then
                     ShowFormModal(New ImportForm)
                 End If
             Case "Session"
@@ -772,13 +772,13 @@ Partial Public Class MainForm
                         mnuANSKEYSTA_Click(sender, e)
                     Case Else
                         ShowFormModal(If(ClassInfo.ClassType = "S", CType(AnswerKeyForm4, Form), AnswerKeyForm))
-                        If IsFirstRun And ClassInfo.Size > 0 Then ScanControl.dBAssignAnsKey()
+                        If IsFirstRun And ClassInfo.SSID > 0 Then ScanControl.dBAssignAnsKey()
                 End Select
-                If IsFirstRun And ClassInfo.Size > 0 Then Call LoadLVData()
+                If IsFirstRun And ClassInfo.SSID > 0 Then Call LoadLVData()
             Case "FormScan"
                 If Settings.ModuleCode.Trim = "12" Then
                     mnuFORMSCANSTA_Click(sender, e)
-                ElseIf ClassInfo.Size > 0 Then
+                ElseIf ClassInfo.SSID > 0 Then
                     ShowFormModal(ModuleScanForm())
                     If Settings.ModuleCode.Trim = "11" Then Call LoadLVDataSCAF() Else Call LoadLVData()
                 End If
@@ -916,7 +916,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub mnuAnsKeyScheme_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If ClassInfo.Size > 0 Then
+        If ClassInfo.SSID > 0 Then
             ShowFormModal(New AnswerKeySchemeForm)
             If IsFirstRun Then Call LoadLVData()
         End If

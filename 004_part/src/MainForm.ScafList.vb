@@ -152,8 +152,8 @@ Partial Public Class MainForm
     Private Sub RefreshDisplaySCAF()
         With ClassInfo
             stbMAIN.Panels(0).Text = ""
-            If .Size > 0 Then
-                stbMAIN.Panels(0).Text = " SESSION : " & Format(.Size, "000") & " - " & .ClassSuffix & " - " & .Target
+            If .SSID > 0 Then
+                stbMAIN.Panels(0).Text = " SESSION : " & Format(.SSID, "000") & " - " & .ClassSuffix & " - " & .Target
             End If
 
             stbMAIN.Panels(1).Text = "S/No. : "
@@ -212,8 +212,8 @@ Partial Public Class MainForm
     Private Sub LoadLVDataSCAF()
         Dim rsTemp As New Recordset
 
-        ' ClassInfo.Size is the session ID and is concatenated unquoted, so it must be numeric.
-        Dim sSQL As String = "SELECT * FROM SCANDATA WHERE SSID = " & ClassInfo.Size & " ORDER BY SNo"
+        ' ClassInfo.SSID is the session ID and is concatenated unquoted, so it must be numeric.
+        Dim sSQL As String = "SELECT * FROM SCANDATA WHERE SSID = " & ClassInfo.SSID & " ORDER BY SNo"
         Dim saResponse() As String
 
         lvwMAIN.Visible = False
@@ -465,19 +465,19 @@ Partial Public Class MainForm
 
         copyFormNo = ClassInfo.StdSuffix
 
-        ' Type C keys on StdSuffix, while types V and S key on Size. Any other type keeps the
+        ' Type C keys on StdSuffix, while types V and S key on SSID. Any other type keeps the
         ' previous copyKey.
         If ClassInfo.ClassType = "C" Then
             copyKey = ClassInfo.SubjectCode & "|" & ClassInfo.LevelCode & "|" & ClassInfo.StdSuffix
         Else
             If ClassInfo.ClassType = "V" Or ClassInfo.ClassType = "S" Then
-                copyKey = ClassInfo.SubjectCode & "|" & ClassInfo.LevelCode & "|" & ClassInfo.Size
+                copyKey = ClassInfo.SubjectCode & "|" & ClassInfo.LevelCode & "|" & ClassInfo.SSID
             End If
         End If
 
         If lvwMAIN.Items.Count > 0 Then
-            ' The session number is padded to three digits, e.g. Size 7 ends the key with "007".
-            copiedRecordKey = ClassInfo.SubjectCode.ToString & ClassInfo.LevelCode & ClassInfo.StdSuffix & Format(Val(ClassInfo.Size), "000")
+            ' The session number is padded to three digits, e.g. SSID 7 ends the key with "007".
+            copiedRecordKey = ClassInfo.SubjectCode.ToString & ClassInfo.LevelCode & ClassInfo.StdSuffix & Format(Val(ClassInfo.SSID), "000")
 
             hasCopyData = True
 

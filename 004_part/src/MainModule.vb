@@ -1794,7 +1794,7 @@ Module MainModule
         Public ClassName As String
         Public ClassCode As String
         Public SubjectCode As String
-        Public Size As Integer
+        Public SSID As Integer
         Public ClassSuffix As String
         Public LevelCode As String
         Public StdSuffix As String

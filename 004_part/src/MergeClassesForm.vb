@@ -181,8 +181,8 @@ Public Class MergeClassesForm
                 Dim lmSECNAME As String = ""
                 ' Section ID and name come from the "~"-separated result for the selected class.
                 ' With no sections, both stay empty in TSESSION.
-                If ScanControl.GetTotSection(Val(ClassInfo.Size), Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType) > 0 Then
-                    Dim lsSECTION() As String = Split(ScanControl.GetSecNoAndName(Val(ClassInfo.Size), Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType), "~", -1, CompareMethod.Text)
+                If ScanControl.GetTotSection(Val(ClassInfo.SSID), Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType) > 0 Then
+                    Dim lsSECTION() As String = Split(ScanControl.GetSecNoAndName(Val(ClassInfo.SSID), Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType), "~", -1, CompareMethod.Text)
                     lmSECNO = lsSECTION(0)
                     lmSECNAME = lsSECTION(1)
                 End If

@@ -240,8 +240,8 @@ Public Class OmrFormProcessor
         ' sub-group, from characters 41 to 51, then the session group. Otherwise Coordinator is
         ' blank.
         If Settings.SubGroupCellColumn.Trim <> "" Then
-            strGroupNo = objSession.GetStudSubGroup(ClassInfo.Size, Mid(strNCS, 41, 11))
-            If strGroupNo.Trim = "" Then strGroupNo = objSession.GetSessionGroup(ClassInfo.Size)
+            strGroupNo = objSession.GetStudSubGroup(ClassInfo.SSID, Mid(strNCS, 41, 11))
+            If strGroupNo.Trim = "" Then strGroupNo = objSession.GetSessionGroup(ClassInfo.SSID)
             objSession = Nothing
         End If
 
@@ -977,7 +977,7 @@ Public Class OmrFormProcessor
             If lvwData.Count > 0 Then
                 ' Replaces the key for the whole session, with no year or class filter, and then
                 ' stores the pass mark on the session row.
-                MainDb.Execute("DELETE * FROM ANSWERKEY WHERE SSID = " & ClassInfo.Size)
+                MainDb.Execute("DELETE * FROM ANSWERKEY WHERE SSID = " & ClassInfo.SSID)
 
                 For iIdx As Short = 0 To lvwData.Count - 1
                     strStudNo = ""
@@ -990,9 +990,9 @@ Public Class OmrFormProcessor
 
                     MainDb.Execute("INSERT INTO ANSWERKEY " & _
                                         "(SSID,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,FormPg1) VALUES (" & _
-                                        ClassInfo.Size & "," & iQnNo & ",'" & SqlText(strStudNo) & "'," & nCorrectScore & "," & nWrongScore & "," & nMultipleScore & "," & nBlankScore & ",'" & SqlText(strAnskeyPg1Img) & "')")
+                                        ClassInfo.SSID & "," & iQnNo & ",'" & SqlText(strStudNo) & "'," & nCorrectScore & "," & nWrongScore & "," & nMultipleScore & "," & nBlankScore & ",'" & SqlText(strAnskeyPg1Img) & "')")
                 Next
-                MainDb.Execute("UPDATE TSESSION SET PassMark = " & pPASSMARK & " WHERE SSID = " & ClassInfo.Size)
+                MainDb.Execute("UPDATE TSESSION SET PassMark = " & pPASSMARK & " WHERE SSID = " & ClassInfo.SSID)
 
                 If pPrompt Then
                     MessageBox.Show(" Answer Key Saved.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -1026,7 +1026,7 @@ Public Class OmrFormProcessor
             End If
             Dim lvwData As System.Windows.Forms.ListView.ListViewItemCollection = pFORM.AnswerList.Items
             If lvwData.Count > 0 Then
-                MainDb.Execute("DELETE * FROM ANSWERKEY WHERE SSID = " & ClassInfo.Size)
+                MainDb.Execute("DELETE * FROM ANSWERKEY WHERE SSID = " & ClassInfo.SSID)
                 For iIdx As Short = 0 To lvwData.Count - 1
                     strStudNo = ""
                     iQnNo = Val(lvwData(iIdx).Text)
@@ -1037,7 +1037,7 @@ Public Class OmrFormProcessor
                     nBlankScore = lvwData(iIdx).SubItems(5).Text
                     MainDb.Execute("INSERT INTO ANSWERKEY " & _
                         "(SSID,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore) VALUES (" & _
-                        ClassInfo.Size & "," & _
+                        ClassInfo.SSID & "," & _
                         iQnNo & ",'" & _
                         SqlText(strStudNo) & "'," & _
                         nCorrectScore & "," & _
@@ -1047,7 +1047,7 @@ Public Class OmrFormProcessor
                 Next
                 ' ClassInfo.Code is updated too, because ValidateDocSTA compares each sheet's
                 ' paper number against it.
-                MainDb.Execute("UPDATE TSESSION SET PaperNo = " & iPaperNo & " WHERE SSID = " & ClassInfo.Size)
+                MainDb.Execute("UPDATE TSESSION SET PaperNo = " & iPaperNo & " WHERE SSID = " & ClassInfo.SSID)
                 ClassInfo.Code = iPaperNo
                 If pPrompt Then
                     MessageBox.Show(" Answer Key Saved.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -1161,17 +1161,17 @@ Public Class OmrFormProcessor
                             DeleteImagesSession(strStudNo, strFormPgs)
                             If Settings.OperatedByYear Then
                                 MainDb.Execute("DELETE FROM SCANFORM WHERE " & strImgYrSec & " = " & IIf(blnYrSec, Val(strImgAcadYrSec), "'" & SqlText(strImgAcadYrSec) & "'") & " " & _
-                                            "AND SSID = " & ClassInfo.Size & " " & _
+                                            "AND SSID = " & ClassInfo.SSID & " " & _
                                             "AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                                             "AND StudentNo = '" & SqlText(strStudNo) & "'")
                             Else
-                                MainDb.Execute("DELETE FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(strStudNo) & "'")
+                                MainDb.Execute("DELETE FROM SCANFORM WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(strStudNo) & "'")
 
                             End If
                         Else
                             DeleteImages(strStudNo, strFormPgs)
                             MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
-                                   "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(strStudNo) & "'")
+                                   "AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & SqlText(strStudNo) & "'")
                         End If
 
                     End If
@@ -1183,7 +1183,7 @@ Public Class OmrFormProcessor
                     sSQL = "INSERT INTO SCANFORM " & _
                             "(Yr,SSID,StudentNo,StudLevel,StudClass,StudentNoType,ClassType,Responses,FormPg1,FormPg2,FormNo,RecSourceRef,DateScanned,AcademicYr,GroupNo,SNo) VALUES (" & _
                             Val(ClassInfo.SubjectCode) & "," & _
-                            Val(ClassInfo.Size) & ",'" & _
+                            Val(ClassInfo.SSID) & ",'" & _
                             SqlText(strStudNo) & "','" & _
                             SqlText(ClassInfo.LevelCode) & "','" & _
                             SqlText(ClassInfo.StdSuffix) & "','" & _
@@ -1306,17 +1306,17 @@ Public Class OmrFormProcessor
                             DeleteImagesSession(strStudNo, strFormPgs)
                             If Settings.OperatedByYear Then
                                 MainDb.Execute("DELETE FROM SCANFORM WHERE " & strImgYrSec & " = " & IIf(blnYrSec, Val(strImgAcadYrSec), "'" & SqlText(strImgAcadYrSec) & "'") & " " & _
-                                            "AND SSID = " & ClassInfo.Size & " " & _
+                                            "AND SSID = " & ClassInfo.SSID & " " & _
                                             "AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                                             "AND StudentNo = '" & SqlText(strStudNo) & "'")
                             Else
-                                MainDb.Execute("DELETE FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(strStudNo) & "'")
+                                MainDb.Execute("DELETE FROM SCANFORM WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(strStudNo) & "'")
 
                             End If
                         Else
                             DeleteImages(strStudNo, strFormPgs)
                             MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
-                                   "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(strStudNo) & "'")
+                                   "AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & SqlText(strStudNo) & "'")
                         End If
 
                     End If
@@ -1324,7 +1324,7 @@ Public Class OmrFormProcessor
                     sSQL = "INSERT INTO SCANFORM " & _
                             "(Yr,SSID,StudentNo,StudLevel,StudClass,StudentNoType,ClassType,Responses,FormPg1,FormPg2,FormNo,RecSourceRef,DateScanned,AcademicYr,GroupNo,SNo) VALUES (" & _
                             Val(ClassInfo.SubjectCode) & "," & _
-                            Val(ClassInfo.Size) & ",'" & _
+                            Val(ClassInfo.SSID) & ",'" & _
                             SqlText(strStudNo) & "','" & _
                             SqlText(ClassInfo.LevelCode) & "','" & _
                             SqlText(ClassInfo.StdSuffix) & "','" & _
@@ -1417,7 +1417,7 @@ Public Class OmrFormProcessor
                     "(Yr,ClassType,SSID,StudentNo,Responses,FormPg1,FormPg2,ScannerType,DateScanned,StudentNoType,SNo) VALUES (" & _
                     Val(ClassInfo.SubjectCode) & ",'" & _
                     SqlText(ClassInfo.ClassType) & "'," & _
-                    Val(ClassInfo.Size) & ",'" & _
+                    Val(ClassInfo.SSID) & ",'" & _
                     SqlText(strStudNo) & "','" & _
                     SqlText(strResponses) & "','" & _
                     SqlText(strFormImgs(1)) & "','" & _
@@ -1488,7 +1488,7 @@ Public Class OmrFormProcessor
                     ' no scan time for this form.
                     sSQL = "INSERT INTO SCANDATA " & _
                            "(SSID,NRIC,FormNo,Responses,DateScanned,FormPg1,FormPg2) VALUES (" & _
-                           Val(ClassInfo.Size) & ",'" & _
+                           Val(ClassInfo.SSID) & ",'" & _
                            SqlText(strNRIC) & "'," & _
                            Val(strFormNo) & ",'" & _
                            SqlText(strResponses) & "',#" & _
@@ -1565,7 +1565,7 @@ Public Class OmrFormProcessor
                     sSQL = "INSERT INTO SCANDATA " & _
                     "(Yr,SSID,SNo,FormNo,IndexNo,Responses,ScannerType,DateScanned) VALUES (" & _
                     Val(ClassInfo.SubjectCode) & "," & _
-                    Val(ClassInfo.Size) & ",'" & _
+                    Val(ClassInfo.SSID) & ",'" & _
                     SqlText(strSNo) & "','" & _
                     SqlText(strFormNo) & "','" & _
                     SqlText(strIndexNo) & "','" & _
@@ -1795,7 +1795,7 @@ Public Class OmrFormProcessor
         Dim strDTF As String = ""
         Dim rsValSCAF As New ADODB.Recordset
 
-        If RunQuery(rsValSCAF, "SELECT * FROM TSESSION WHERE SSID = " & ClassInfo.Size) Then
+        If RunQuery(rsValSCAF, "SELECT * FROM TSESSION WHERE SSID = " & ClassInfo.SSID) Then
             If rsValSCAF.EOF = False Then
                 ' The date goes through dd-MMM-yyyy and back to give an 8-digit year-month-day
                 ' string. GetMonthNo knows only English month names, so another culture's
@@ -1924,7 +1924,7 @@ Public Class OmrFormProcessor
         Dim rs As New ADODB.Recordset
         Dim strSQL As String = ""
 
-        strSQL = "SELECT * FROM SCANDATA WHERE SSID = " & ClassInfo.Size & " AND FormNo = '" & SqlText(pFormNo) & "'"
+        strSQL = "SELECT * FROM SCANDATA WHERE SSID = " & ClassInfo.SSID & " AND FormNo = '" & SqlText(pFormNo) & "'"
         If RunQuery(rs, strSQL) Then
             blnExistInDB = True
         End If
@@ -1946,7 +1946,7 @@ Public Class OmrFormProcessor
         If pFName.Trim <> "" Then
             ' Year 2024, session 5, pSNo 42 and "...A1" give "2024005000042A1". A blank pFName
             ' returns an empty string.
-            strImageFName = ClassInfo.SubjectCode & Format(ClassInfo.Size, "000") & Format(pSNo, "000000") & Right(pFName, 2)
+            strImageFName = ClassInfo.SubjectCode & Format(ClassInfo.SSID, "000") & Format(pSNo, "000000") & Right(pFName, 2)
             If Mid(pFName, 1, 1) = "R" Then
                 RotateImage(Settings.ImagePath & Mid(pFName, 2, pFName.Length - 1) & ".jpg", Settings.ImagePath & strImageFName & ".jpg", pRotate)
             Else
@@ -2096,7 +2096,7 @@ Public Class OmrFormProcessor
             ScanControl.SaveSystemControlSetting()
 
             If pFNAME.Trim <> "" Then
-                strImageFName = Format(ClassInfo.Size, "000") & Format(Settings.Ticks, "0000000000") & Right(pFNAME, 2)
+                strImageFName = Format(ClassInfo.SSID, "000") & Format(Settings.Ticks, "0000000000") & Right(pFNAME, 2)
 
                 If Mid(pFNAME, 1, 1) = "R" Then
                     RotateImage(Settings.ImagePath & Mid(pFNAME, 2, pFNAME.Length - 1) & ".jpg", Settings.ImagePath & strImageFName & ".jpg")
@@ -2130,7 +2130,7 @@ Public Class OmrFormProcessor
             If pFNAME.Trim <> "" Then
                 ' The name is the academic year, a time stamp to the millisecond and the session,
                 ' joined by hyphens. "hh" in the format is the 12-hour clock.
-                strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.Size, "000")
+                strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.SSID, "000")
 
                 If Mid(pFNAME, 1, 1) = "R" Then
                     RotateImage(Settings.ImagePath & Mid(pFNAME, 2, pFNAME.Length - 1) & pFNAMEExt, Settings.ImagePath & strImageFName & pFNAMEExt)
@@ -2166,7 +2166,7 @@ Public Class OmrFormProcessor
                 strStudNo = pStudType.Trim & pStudNo.Trim
                 If pStudType.Trim = "N" Then strStudNo = "N" & Right(pStudNo.Trim, 4)
 
-                strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.Size, "000") & "-" & strStudNo
+                strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.SSID, "000") & "-" & strStudNo
 
                 If Not HasNoAsterisk(strImageFName) Then
                     WriteSupportLog("Image file rename..Invalid filename characters for " & strImageFName)
@@ -2175,7 +2175,7 @@ Public Class OmrFormProcessor
                     ' "*" and ends in "Error", so "A12*45" becomes "A12Error". Substring throws if
                     ' the "*" is not in strStudNo, and that ends in the catch.
                     strStudNo = strStudNo.Substring(0, strStudNo.IndexOf("*")) & "Error"
-                    strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.Size, "000") & "-" & strStudNo
+                    strImageFName = ClassInfo.SubjectCode & "-" & Now.ToString("yyMMddhhmmssfff") & "-" & Format(ClassInfo.SSID, "000") & "-" & strStudNo
                 End If
 
                 If Mid(pFNAME, 1, 1) = "R" Then
@@ -2571,7 +2571,7 @@ Public Class OmrFormProcessor
             ' Uses the same filter as the non-session delete in SaveRecord, so the files removed
             ' match the rows about to be deleted.
             If RunQuery(rs, "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "' " & _
-                                    "AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & SqlText(pSTUDNO) & "'") Then
+                                    "AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & SqlText(pSTUDNO) & "'") Then
                 While rs.EOF = False
                     If rs.Fields("FormPg1").Value <> "" AndAlso Array.IndexOf(pKeepNames, rs.Fields("FormPg1").Value.ToString) < 0 Then
                         ' A stored name with an extension is used as is. Without one, ".jpg" is
@@ -2634,11 +2634,11 @@ Public Class OmrFormProcessor
 
             If Settings.OperatedByYear Then
                 strSQL = "SELECT * FROM SCANFORM WHERE " & strField & " = " & IIf(blnYrSec, Val(strValue), "'" & SqlText(strValue) & "'") & " " & _
-                         "AND SSID = " & ClassInfo.Size & " " & _
+                         "AND SSID = " & ClassInfo.SSID & " " & _
                          "AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' " & _
                          "AND StudentNo = '" & SqlText(pSTUDNO) & "' "
             Else
-                strSQL = "SELECT * FROM SCANFORM WHERE SSID = " & ClassInfo.Size & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(pSTUDNO) & "' "
+                strSQL = "SELECT * FROM SCANFORM WHERE SSID = " & ClassInfo.SSID & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND StudentNo = '" & SqlText(pSTUDNO) & "' "
             End If
 
             If RunQuery(rs, strSQL) Then

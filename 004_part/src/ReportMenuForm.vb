@@ -143,7 +143,7 @@ Public Class ReportMenuForm
                     Do While Not rs_RPTCTRL.EOF
 
                         If rs_RPTCTRL.Fields("RptName").Value = "Section Score Report" Then
-                            If MainModule.ScanControl.GetTotSection(MainModule.ClassInfo.Size, Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, MainModule.ClassInfo.StdSuffix, Val(MainModule.ClassInfo.KeyOne), Val(MainModule.ClassInfo.KeyTwo), MainModule.ClassInfo.ClassType) = 0 Then
+                            If MainModule.ScanControl.GetTotSection(MainModule.ClassInfo.SSID, Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, MainModule.ClassInfo.StdSuffix, Val(MainModule.ClassInfo.KeyOne), Val(MainModule.ClassInfo.KeyTwo), MainModule.ClassInfo.ClassType) = 0 Then
                                 rs_RPTCTRL.MoveNext()
                             Else
                                 .Add(rs_RPTCTRL.Fields("RptName").Value & "")
@@ -221,7 +221,7 @@ Public Class ReportMenuForm
                     Else
                         Do While Not rs_RPTCTRL.EOF
                             If rs_RPTCTRL.Fields("RptName").Value = "Section Score Report" Then
-                                If MainModule.ScanControl.GetTotSection(MainModule.ClassInfo.Size, Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, MainModule.ClassInfo.StdSuffix, Val(MainModule.ClassInfo.KeyOne), Val(MainModule.ClassInfo.KeyTwo), MainModule.ClassInfo.ClassType) = 0 Then
+                                If MainModule.ScanControl.GetTotSection(MainModule.ClassInfo.SSID, Val(MainModule.ClassInfo.SubjectCode), MainModule.ClassInfo.LevelCode, MainModule.ClassInfo.StdSuffix, Val(MainModule.ClassInfo.KeyOne), Val(MainModule.ClassInfo.KeyTwo), MainModule.ClassInfo.ClassType) = 0 Then
                                     rs_RPTCTRL.MoveNext()
                                 Else
                                     Row = .Add()

@@ -12,7 +12,7 @@ Public Class ReportSchemeForm
         Dim mergeScheme As String
         Try
             With MainModule.ClassInfo
-                SessionTextBox.Text = Format(.Size, "000") + "-" + .LevelCode + "-" + .Remarks + " (" + .SubjectCode + ")"
+                SessionTextBox.Text = Format(.SSID, "000") + "-" + .LevelCode + "-" + .Remarks + " (" + .SubjectCode + ")"
                 ' Scheme "A" is shown as paper 2 and "B" as paper 3. Any other label leaves the
                 ' paper blank.
                 If .Label = "A" Then
@@ -85,7 +85,7 @@ Public Class ReportSchemeForm
         Dim rs As Recordset
         Dim sSql As String
         sSql = "SELECT DISTINCT StudClass FROM SCANFORM WHERE SSID = ? AND ClassType = ? ORDER BY StudClass"
-        rs = OpenQuery(sSql, MainModule.ClassInfo.Size, MainModule.ClassInfo.ClassType)
+        rs = OpenQuery(sSql, MainModule.ClassInfo.SSID, MainModule.ClassInfo.ClassType)
 
         ' With no rows the list is left as it was and gets no "<ALL>" entry.
         If Not rs.EOF Then

@@ -308,7 +308,7 @@ Public Class ReportWriter
 
             ' Quotes in the NRIC are doubled so the value stays a single SQL string literal. Only
             ' the first matching row is read.
-            If RunQuery(rsDest, "SELECT * FROM STUDLIST WHERE SSID = " & Val(ClassInfo.Size) & " AND NRIC = '" & Replace(pNRIC, "'", "''") & "'") Then
+            If RunQuery(rsDest, "SELECT * FROM STUDLIST WHERE SSID = " & Val(ClassInfo.SSID) & " AND NRIC = '" & Replace(pNRIC, "'", "''") & "'") Then
                 m_sOrg = CStr(rsDest.Fields("Organization").Value)
                 m_sEngName = CStr(rsDest.Fields("StudName").Value)
                 m_sWeek = CStr(rsDest.Fields("CourseDate").Value)
@@ -346,10 +346,10 @@ Public Class ReportWriter
 
         Try
             ' The module code is the session number padded to three digits, a dash and
-            ' ClassSuffix, unless ClassSuffix already starts with that number. Example: Size 7 and
+            ' ClassSuffix, unless ClassSuffix already starts with that number. Example: SSID 7 and
             ' suffix "ABC" give "007-ABC", while suffix "007-ABC" is used as it is.
-            If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.Size), "000") Then
-                strModCode = Format(Val(ClassInfo.Size), "000") & "-" & ClassInfo.ClassSuffix
+            If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.SSID), "000") Then
+                strModCode = Format(Val(ClassInfo.SSID), "000") & "-" & ClassInfo.ClassSuffix
             Else
                 strModCode = ClassInfo.ClassSuffix
             End If
@@ -550,8 +550,8 @@ Public Class ReportWriter
             Dim strNextSheet As String
 
             Try
-                If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.Size), "000") Then
-                    strModCode = Format(Val(ClassInfo.Size), "000") & "-" & ClassInfo.ClassSuffix
+                If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.SSID), "000") Then
+                    strModCode = Format(Val(ClassInfo.SSID), "000") & "-" & ClassInfo.ClassSuffix
                 Else
                     strModCode = ClassInfo.ClassSuffix
                 End If
@@ -637,7 +637,7 @@ Public Class ReportWriter
 
             rst = New ADODB.Recordset
             If RunQuery(rst, "SELECT GroupNo FROM SCANFORM" & _
-                " WHERE SSID = " & Val(ClassInfo.Size) & " GROUP BY GroupNo ") Then
+                " WHERE SSID = " & Val(ClassInfo.SSID) & " GROUP BY GroupNo ") Then
                 ' The group sheets are copied from "Summary" before anything is written to it, so
                 ' each copy starts as an empty template.
                 Dim objWorkBook As Excel.Workbook = CType(clsX.ExcelGetWorkBook(), Excel.Workbook)
@@ -709,7 +709,7 @@ NextSheet:
                 End If
             End If
 
-            clsX.WriteCell("A2", ClassInfo.SubjectCode & "-" & CStr(ClassInfo.Size) & " (" & ClassInfo.StdSuffix & ")")
+            clsX.WriteCell("A2", ClassInfo.SubjectCode & "-" & CStr(ClassInfo.SSID) & " (" & ClassInfo.StdSuffix & ")")
             clsX.WriteCell("A3", "Subject: " & ClassInfo.LevelCode & " " & ClassInfo.KeyOne)
             ' The all-groups sheet is named "Summary". Every other sheet name carries its group
             ' code after the dash.
@@ -839,9 +839,9 @@ NextSheet:
                 Dim rsAbs As ADODB.Recordset = New ADODB.Recordset
                 If ArchiveRoot = "Summary" Then
                     If RunQuery(rsAbs, "SELECT StudIndexNo,StudName,SubGroupCode FROM STUDLIST WHERE SSID = " & _
-                        Val(ClassInfo.Size) & _
+                        Val(ClassInfo.SSID) & _
                         " AND StudIndexNo NOT IN (SELECT StudentNo FROM SCANFORM WHERE SSID = " & _
-                        Val(ClassInfo.Size) & ") ORDER BY StudIndexNo ") Then
+                        Val(ClassInfo.SSID) & ") ORDER BY StudIndexNo ") Then
                         Dim intAbsRow As Integer = CInt(lngLastRow)
                         Dim strAbsGrp As String = ""
                         Dim strAbsName As String = ""
@@ -870,9 +870,9 @@ NextSheet:
                 Else
                     strGrpCode = ArchiveRoot.Split("-"c).GetValue(1).ToString.Trim
                     If RunQuery(rsAbs, "SELECT StudIndexNo,StudName,SubGroupCode FROM STUDLIST WHERE SSID = " & _
-                        Val(ClassInfo.Size) & _
+                        Val(ClassInfo.SSID) & _
                         " AND SubGroupCode = '" & Replace(strGrpCode, "'", "''") & "' AND StudIndexNo NOT IN " & _
-                        "(SELECT StudentNo FROM SCANFORM WHERE SSID = " & Val(ClassInfo.Size) & _
+                        "(SELECT StudentNo FROM SCANFORM WHERE SSID = " & Val(ClassInfo.SSID) & _
                         " AND GroupNo = '" & Replace(strGrpCode, "'", "''") & "') ORDER BY StudIndexNo ") Then
                         Dim intAbsRow As Integer = CInt(lngLastRow)
                         Dim strAbsGrp As String = ""
@@ -1041,7 +1041,7 @@ NextSheet:
             ' then one answer per question from ListView column 6. Joining DataDir with an extra
             ' backslash and then collapsing "\\" gives one separator whether or not DataDir
             ' already ends with one.
-            strDirName = Settings.DataFolder & "\" & CStr(ClassInfo.Size) & "-" & _
+            strDirName = Settings.DataFolder & "\" & CStr(ClassInfo.SSID) & "-" & _
                         ClassInfo.LevelCode & "-Rawdata.dif"
 
             strDirName = strDirName.Replace("\\", "\")
@@ -1130,9 +1130,9 @@ NextSheet:
                 With ClassInfo
                     ' Only report id 10 puts ClassInfo.Year in the file name.
                     If pRptID = 10 Then
-                        strRptFile = Settings.DataFolder & "\" & CStr(.Size) & "-" & .LevelCode & "-" & .Year.Trim & "-Individual Report" & clsX.FileExtension
+                        strRptFile = Settings.DataFolder & "\" & CStr(.SSID) & "-" & .LevelCode & "-" & .Year.Trim & "-Individual Report" & clsX.FileExtension
                     Else
-                        strRptFile = Settings.DataFolder & "\" & CStr(.Size) & "-" & .LevelCode & "-Individual Report" & clsX.FileExtension
+                        strRptFile = Settings.DataFolder & "\" & CStr(.SSID) & "-" & .LevelCode & "-Individual Report" & clsX.FileExtension
                     End If
                 End With
 
@@ -1368,7 +1368,7 @@ NextSheet:
                 rsSelect = New ADODB.Recordset
 
                 'List sorted by SeqNo
-                strSQL = "SELECT StudIndexNo,SeqNo FROM STUDLIST WHERE SSID = " & CStr(ClassInfo.Size) & _
+                strSQL = "SELECT StudIndexNo,SeqNo FROM STUDLIST WHERE SSID = " & CStr(ClassInfo.SSID) & _
                             " AND ClassType = '" & Replace(ClassInfo.ClassType, "'", "''") & "' ORDER BY SeqNo "
                 ' Quotes in ClassType are doubled so the value stays a single SQL string literal.
                 rsSelect.Open(strSQL, MainDb, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -1386,7 +1386,7 @@ NextSheet:
                     'Delete Report File If Exists
                     Dim strNRICIDStr As String
                     With ClassInfo
-                        strClsRptFile = Settings.DataFolder & "\" & CStr(.Size) & "-" & .LevelCode & _
+                        strClsRptFile = Settings.DataFolder & "\" & CStr(.SSID) & "-" & .LevelCode & _
                                          "-Class Report" & clsX.FileExtension
                     End With
                     strClsRptFile = strClsRptFile.Replace("\\", "\")
@@ -1565,8 +1565,8 @@ NextSheet:
                 Else
                     ' With no STUDLIST rows for the session, no Excel instance is started and no
                     ' file is written.
-                    MessageBox.Show("Student List For Session (" & CStr(ClassInfo.Size) & ") Not Found !!!" & vbCrLf & vbCrLf & "Class Report Cannot Be Generated.", "Report Generation", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    LogMessage("MB:-Student List For Session (" & CStr(ClassInfo.Size) & ") Not Found !!! Class Report Cannot Be Generated.")
+                    MessageBox.Show("Student List For Session (" & CStr(ClassInfo.SSID) & ") Not Found !!!" & vbCrLf & vbCrLf & "Class Report Cannot Be Generated.", "Report Generation", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    LogMessage("MB:-Student List For Session (" & CStr(ClassInfo.SSID) & ") Not Found !!! Class Report Cannot Be Generated.")
                 End If
                 rsSelect.Close()
                 rsSelect = Nothing
@@ -1647,7 +1647,7 @@ NextSheet:
             If strDupData = "" Then
                 System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-                strIASavePath = Settings.DataFolder & "\" & CStr(ClassInfo.Size) & "-" & _
+                strIASavePath = Settings.DataFolder & "\" & CStr(ClassInfo.SSID) & "-" & _
                                 ClassInfo.LevelCode & "-Analysis Report" & clsX.FileExtension
                 strIASavePath = strIASavePath.Replace("\\", "\")
                 If FileIO.FileSystem.FileExists(strIASavePath) Then
@@ -1913,8 +1913,8 @@ NextSheet:
         Dim blnAbsentee As Boolean = False
 
         Try
-            If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.Size), "000") Then
-                strModCode = Format(Val(ClassInfo.Size), "000") & "-" & ClassInfo.ClassSuffix
+            If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.SSID), "000") Then
+                strModCode = Format(Val(ClassInfo.SSID), "000") & "-" & ClassInfo.ClassSuffix
             Else
                 strModCode = ClassInfo.ClassSuffix
             End If
@@ -1967,7 +1967,7 @@ NextSheet:
 
             rst = New ADODB.Recordset
             If RunQuery(rst, "SELECT GroupNo FROM SCANFORM" & _
-                " WHERE SSID = " & Val(ClassInfo.Size) & " GROUP BY GroupNo ") Then
+                " WHERE SSID = " & Val(ClassInfo.SSID) & " GROUP BY GroupNo ") Then
                 ' As in the summary report, the group sheets are copied before "Analysis" is
                 ' filled, so each starts as the empty template.
                 objWorkBook = CType(clsX.ExcelGetWorkBook(), Excel.Workbook)
@@ -2025,7 +2025,7 @@ NextSheet:
                     clsX.WriteCell("A1", ClassInfo.SubjectCode & "-" & strModCode & "-Analysis")
                 End If
             End If
-            clsX.WriteCell("A2", ClassInfo.SubjectCode & "-" & CStr(ClassInfo.Size) & " (" & _
+            clsX.WriteCell("A2", ClassInfo.SubjectCode & "-" & CStr(ClassInfo.SSID) & " (" & _
                            ClassInfo.StdSuffix & ")")
             clsX.WriteCell("A3", "Subject: " & ClassInfo.LevelCode & " " & _
                            ClassInfo.KeyOne)
@@ -2049,9 +2049,9 @@ NextSheet:
 
                 If ArchiveRoot = "Analysis" Then
                     If RunQuery(rsTemp, "SELECT StudIndexNo,StudName,SubGroupCode FROM STUDLIST WHERE SSID = " & _
-                        Val(ClassInfo.Size) & _
+                        Val(ClassInfo.SSID) & _
                         " AND StudIndexNo NOT IN (SELECT StudentNo FROM SCANFORM WHERE SSID = " & _
-                        Val(ClassInfo.Size) & ") ORDER BY StudIndexNo ") Then
+                        Val(ClassInfo.SSID) & ") ORDER BY StudIndexNo ") Then
                         Dim iCustCnt As Integer = lvwTemp.Items.Count - 1
                         Dim strCustNo As String = CStr(Val(lvwTemp.Items(lvwTemp.Items.Count - 1).Text) + 1)
                         Dim itmNew As ListViewItem = Nothing
@@ -2102,9 +2102,9 @@ NextSheet:
                 Else
                     strGrpNo = ArchiveRoot.Split("-"c).GetValue(1).ToString
                     If RunQuery(rsTemp, "SELECT StudIndexNo,StudName,SubGroupCode FROM STUDLIST WHERE SSID = " & _
-                        Val(ClassInfo.Size) & _
+                        Val(ClassInfo.SSID) & _
                         " AND SubGroupCode='" & Replace(strGrpNo, "'", "''") & "' AND StudIndexNo NOT IN " & _
-                        "(SELECT StudentNo FROM SCANFORM WHERE SSID = " & Val(ClassInfo.Size) & _
+                        "(SELECT StudentNo FROM SCANFORM WHERE SSID = " & Val(ClassInfo.SSID) & _
                         " AND GroupNo='" & Replace(strGrpNo, "'", "''") & "') ORDER BY StudIndexNo ") Then
 
                         Dim iCustCnt As Integer = lvwTemp.Items.Count - 1
@@ -2169,7 +2169,7 @@ NextSheet:
                 ' count returned by GetScanGroupCount for that group.
                 lngTotalStud = lvwTemp.Items.Count
             Else
-                lngTotalStud = clsDB.GetScanGroupCount(CStr(ClassInfo.Size), ArchiveRoot.Split("-"c).GetValue(1).ToString)
+                lngTotalStud = clsDB.GetScanGroupCount(CStr(ClassInfo.SSID), ArchiveRoot.Split("-"c).GetValue(1).ToString)
 
                 If blnAbsentee Then
                     lngTotalStud = lngTotalStud + lALLCnt
@@ -2493,8 +2493,8 @@ NextSheet:
         Dim blnAbsentee As Boolean = incAbsentee
         Try
 
-            If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.Size), "000") Then
-                strModCode = Format(Val(ClassInfo.Size), "000") & "-" & ClassInfo.ClassSuffix
+            If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.SSID), "000") Then
+                strModCode = Format(Val(ClassInfo.SSID), "000") & "-" & ClassInfo.ClassSuffix
             Else
                 strModCode = ClassInfo.ClassSuffix
             End If
@@ -2575,7 +2575,7 @@ NextSheet:
                     fExcel.MessageLabel.Refresh()
                     If Settings.ModuleType.Trim = "Session" Then
                         If Settings.SubGroupCellColumn.Trim <> "" Then
-                            strSubgName = New ExamDatabase4().GetStudSubGroup(CStr(ClassInfo.Size), .Items(iCnt).SubItems(2).Text.Trim)
+                            strSubgName = New ExamDatabase4().GetStudSubGroup(CStr(ClassInfo.SSID), .Items(iCnt).SubItems(2).Text.Trim)
                             strData = .Items(iCnt).SubItems(2).Text.Trim & strDel & _
                             .Items(iCnt).SubItems(4).Text.Trim & strDel & strSubgName
                         Else
@@ -2596,9 +2596,9 @@ NextSheet:
                 If blnAbsentee Then
                     Dim rsExpo As New ADODB.Recordset
                     If RunQuery(rsExpo, "SELECT StudIndexNo,SubGroupCode FROM STUDLIST WHERE SSID = " & _
-                                     Val(ClassInfo.Size) & _
+                                     Val(ClassInfo.SSID) & _
                                      " AND StudIndexNo NOT IN (SELECT StudentNo FROM SCANFORM WHERE SSID = " & _
-                                     Val(ClassInfo.Size) & ") ORDER BY StudIndexNo ") Then
+                                     Val(ClassInfo.SSID) & ") ORDER BY StudIndexNo ") Then
                         Do While Not rsExpo.EOF
                             If Settings.SubGroupCellColumn.Trim <> "" Then
                                 strData = rsExpo.Fields("StudIndexNo").Value.Trim & strDel & _

@@ -84,13 +84,13 @@ Public Class ScanForm
                 SkipLabel.Font = New System.Drawing.Font("Calibri", 12, FontStyle.Bold)
             End If
             With MainModule.ClassInfo
-                ' A suffix that already starts with the three-digit Size is shown as is. Otherwise
-                ' it is prefixed. Example: Size 7 with suffix "A" shows "007-A", and suffix
+                ' A suffix that already starts with the three-digit SSID is shown as is. Otherwise
+                ' it is prefixed. Example: SSID 7 with suffix "A" shows "007-A", and suffix
                 ' "007-A" shows "007-A".
-                If Strings.Left(.ClassSuffix, 3) = Format(Val(.Size), "000") Then
+                If Strings.Left(.ClassSuffix, 3) = Format(Val(.SSID), "000") Then
                     SsNoLabel.Text = .ClassSuffix
                 Else
-                    SsNoLabel.Text = Format(Val(.Size), "000") + "-" + .ClassSuffix
+                    SsNoLabel.Text = Format(Val(.SSID), "000") + "-" + .ClassSuffix
                 End If
             End With
             ' With Batch "-", no index is selected, so BatchText is not set here.
@@ -256,9 +256,9 @@ Public Class ScanForm
 
             With MainModule.ClassInfo
                 If MainModule.Settings.ModuleType.Trim = "Session" Then
-                    ' Text values have single quotes doubled. Size and Val(...) are concatenated
+                    ' Text values have single quotes doubled. SSID and Val(...) are concatenated
                     ' without quoting.
-                    sql = "SELECT * FROM STUDLIST WHERE SSID = " & .Size & " AND ClassType = '" & Replace(.ClassType, "'", "''") & "' "
+                    sql = "SELECT * FROM STUDLIST WHERE SSID = " & .SSID & " AND ClassType = '" & Replace(.ClassType, "'", "''") & "' "
                     If MainModule.Settings.OperatedByYear Then
                         ' IIf picks quoting by the year column. Val turns a non-numeric
                         ' AcademicYr-style value into 0 for the numeric column.
@@ -268,7 +268,7 @@ Public Class ScanForm
                 ElseIf .ClassType <> "V" Then
                     sql = "SELECT * FROM STUDLIST WHERE Yr = " & Val(.SubjectCode) & " AND StudLevel = '" & Replace(.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(.StdSuffix, "'", "''") & "' AND ClassType = '" & Replace(.ClassType, "'", "''") & "' ORDER BY StudRegNo"
                 Else
-                    sql = "SELECT * FROM STUDLIST WHERE Yr = " & Val(.SubjectCode) & " AND SSID = " & .Size & " AND ClassType = '" & Replace(.ClassType, "'", "''") & "' ORDER BY StudRegNo"
+                    sql = "SELECT * FROM STUDLIST WHERE Yr = " & Val(.SubjectCode) & " AND SSID = " & .SSID & " AND ClassType = '" & Replace(.ClassType, "'", "''") & "' ORDER BY StudRegNo"
                 End If
             End With
             If MainModule.RunQuery(rs, sql) Then

@@ -76,7 +76,7 @@ Public Class ScanForm3
 
         sSQL = "SELECT *" & _
                " FROM SCANSHEET " & _
-               " WHERE SSID = " & ClassInfo.Size & "  And ClassType  = '" & Replace(ClassInfo.ClassType, "'", "''") & "' " & _
+               " WHERE SSID = " & ClassInfo.SSID & "  And ClassType  = '" & Replace(ClassInfo.ClassType, "'", "''") & "' " & _
                " ORDER BY SeqNo DESC;"
 
         If RunQuery(ds_rs, sSQL) = True Then
@@ -209,12 +209,12 @@ Public Class ScanForm3
             '------------------------------------------------
             With ClassInfo
                 ' The label shows ClassSuffix alone if it already starts with the three-digit
-                ' Size. Otherwise it shows Size, "-" and the suffix, so Size 7 with suffix "A"
+                ' SSID. Otherwise it shows SSID, "-" and the suffix, so SSID 7 with suffix "A"
                 ' gives "007-A".
-                If Strings.Left(.ClassSuffix, 3) = Format(Val(.Size), "000") Then
+                If Strings.Left(.ClassSuffix, 3) = Format(Val(.SSID), "000") Then
                     SsNoLabel.Text = .ClassSuffix
                 Else
-                    SsNoLabel.Text = Format(Val(.Size), "000") + "-" + .ClassSuffix
+                    SsNoLabel.Text = Format(Val(.SSID), "000") + "-" + .ClassSuffix
                 End If
             End With
 
@@ -496,7 +496,7 @@ Public Class ScanForm3
 
                     ' Single quotes in text values are doubled so they stay inside the SQL
                     ' literal.
-                    sSQL = "SELECT * FROM STUDLIST WHERE SSID = " & .Size & " And ClassType = '" & Replace(.ClassType, "'", "''") & "' "
+                    sSQL = "SELECT * FROM STUDLIST WHERE SSID = " & .SSID & " And ClassType = '" & Replace(.ClassType, "'", "''") & "' "
                     LogMessage("FS: Scan~" & ssIDPar & ", " & ssIDVal & _
                                   ", CT " & .ClassType & ", " & .ClassSuffix)
 
@@ -514,7 +514,7 @@ Public Class ScanForm3
                      " AND ClassType = '" & Replace(.ClassType, "'", "''") & "' ORDER BY StudRegNo"
                 Else
                     sSQL = "SELECT * FROM STUDLIST WHERE Yr = " & CStr(Val(.SubjectCode)) & _
-                         " AND SSID = " & .Size & _
+                         " AND SSID = " & .SSID & _
                          " AND ClassType = '" & Replace(.ClassType, "'", "''") & "' ORDER BY StudRegNo"
                 End If
 

@@ -28,10 +28,10 @@ Partial Public Class ScanForm4
             YearLabel.Text = .SubjectCode
             ' Sizes up to 999 are padded to three digits, so 7 shows as "007". Larger sizes are
             ' shown as they are.
-            If .Size <= 999 Then
-                SessionValueLabel.Text = Format(MainModule.ClassInfo.Size, "000") + " - " + MainModule.ClassInfo.ClassSuffix + " - " + MainModule.ClassInfo.Target
+            If .SSID <= 999 Then
+                SessionValueLabel.Text = Format(MainModule.ClassInfo.SSID, "000") + " - " + MainModule.ClassInfo.ClassSuffix + " - " + MainModule.ClassInfo.Target
             Else
-                SessionValueLabel.Text = CStr(MainModule.ClassInfo.Size) + " - " + MainModule.ClassInfo.ClassSuffix + " - " + MainModule.ClassInfo.Target
+                SessionValueLabel.Text = CStr(MainModule.ClassInfo.SSID) + " - " + MainModule.ClassInfo.ClassSuffix + " - " + MainModule.ClassInfo.Target
             End If
             MaxQnLabel.Text = .Level
             ' The last used serial is shown with six digits, so 41 becomes "000041".

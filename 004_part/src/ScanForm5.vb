@@ -41,12 +41,12 @@ Public Class ScanForm5
             SessionTitleLabel.Width = ScanListView.Width - SessionCaption.Width - 5
         End If
         With ClassInfo
-            ' The size is padded to three digits before the prefix is compared. For Size 7, suffix
+            ' The SSID is padded to three digits before the prefix is compared. For SSID 7, suffix
             ' "007-A" is shown as is and suffix "A" becomes "007-A".
-            If Strings.Left(.ClassSuffix, 3) = Format(Val(.Size), "000") Then
+            If Strings.Left(.ClassSuffix, 3) = Format(Val(.SSID), "000") Then
                 SessionTitleLabel.Text = .ClassSuffix
             Else
-                SessionTitleLabel.Text = Format(Val(.Size), "000") & "-" & .ClassSuffix
+                SessionTitleLabel.Text = Format(Val(.SSID), "000") & "-" & .ClassSuffix
             End If
             RoundLabel.Text = CStr(.Pages)
         End With

@@ -102,7 +102,7 @@ Partial Public Class ScanForm8
 
 
         sCOLID = ""
-        sSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' "
+        sSQL = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' "
         If RunQuery(rsT, sSQL) Then
             Do While rsT.EOF <> True
 
@@ -223,7 +223,7 @@ Partial Public Class ScanForm8
                 sCLASS = Mid(SideGrid(0, iROW).Value, 7, Len(sCLASSnName)).Trim
 
                 With ClassInfo
-                    sSQL = "SELECT * FROM STUDLIST WHERE Yr = " & Val(.SubjectCode) & " AND SSID = " & .Size &
+                    sSQL = "SELECT * FROM STUDLIST WHERE Yr = " & Val(.SubjectCode) & " AND SSID = " & .SSID &
                             " AND ClassType = 'S' AND StudClass = '" & Replace(sCLASS, "'", "''") & "' AND StudLevel = '" & Replace(.LevelCode, "'", "''") & "' ORDER BY StudRegNo"
                 End With
                 LogMessage("+ frmSScanPro: ctnSCAN_Click : bef_dBRunSQLQuery call")
@@ -406,10 +406,10 @@ Partial Public Class ScanForm8
                         sKeepImageNames = New String() {}
                         ' Deleting the student's row before inserting makes a repeat save replace
                         ' the record rather than add a second one.
-                        MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(sSTUDCLASS, "'", "''") & "' AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & Replace(sSTUDNO, "'", "''") & "'")
+                        MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(sSTUDCLASS, "'", "''") & "' AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & Replace(sSTUDNO, "'", "''") & "'")
 
                         sSQL = "INSERT INTO SCANFORM (Yr,SSID,StudentNo,StudLevel,StudClass,StudentNoType,ClassType,Responses,FormPg1,FormPg2,FormNo,RecSourceRef,DateScanned,StudBand, GroupNo)" &
-                                     " VALUES (" & Val(ClassInfo.SubjectCode) & "," & Val(ClassInfo.Size) & ",'" & Replace(sSTUDNO, "'", "''") & "','" & Replace(ClassInfo.LevelCode, "'", "''") & "','" & Replace(sSTUDCLASS, "'", "''") & "','" & Replace(sSTUDNOTYPE, "'", "''") & "','" & Replace(ClassInfo.ClassType, "'", "''") & "','" & Replace(sOMR, "'", "''") & "','" & Replace(sREFWRDNAM(1), "'", "''") & "','" & Replace(sREFWRDNAM(2), "'", "''") & "'," &
+                                     " VALUES (" & Val(ClassInfo.SubjectCode) & "," & Val(ClassInfo.SSID) & ",'" & Replace(sSTUDNO, "'", "''") & "','" & Replace(ClassInfo.LevelCode, "'", "''") & "','" & Replace(sSTUDCLASS, "'", "''") & "','" & Replace(sSTUDNOTYPE, "'", "''") & "','" & Replace(ClassInfo.ClassType, "'", "''") & "','" & Replace(sOMR, "'", "''") & "','" & Replace(sREFWRDNAM(1), "'", "''") & "','" & Replace(sREFWRDNAM(2), "'", "''") & "'," &
                                      Val(sFORMPG1ID) & ",'',#" & sDATESCANNED & "#,'" & Replace(sSTUDBAND, "'", "''") & "','" & Replace(sGROUPNO, "'", "''") & "')"
 
                         MainDb.Execute(sSQL)
@@ -470,7 +470,7 @@ Partial Public Class ScanForm8
         Dim rsT As New Recordset
 
         Try
-            If RunQuery(rsT, "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(ClassInfo.StdSuffix, "'", "''") & "' AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & Replace(pSTUDNO, "'", "''") & "'") Then
+            If RunQuery(rsT, "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(ClassInfo.StdSuffix, "'", "''") & "' AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & Replace(pSTUDNO, "'", "''") & "'") Then
                 Do While rsT.EOF <> True
                     If rsT.Fields("FormPg1").Value <> "" AndAlso Array.IndexOf(sKeepImageNames, rsT.Fields("FormPg1").Value.ToString) < 0 Then
                         ' Same extension rule as MoveImageFileToStoreFolder: a name without a dot

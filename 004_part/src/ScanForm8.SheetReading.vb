@@ -448,7 +448,7 @@ Partial Public Class ScanForm8
         Try
             ' Quotes in text values are doubled. Yr goes through Val, and SessionId is inserted as
             ' it stands.
-            strSQLStmt = "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(pCNAME, "'", "''") & "' AND SSID = " & ClassInfo.Size & " AND StudentNo = '" & Replace(pSTUDNO, "'", "''") & "'"
+            strSQLStmt = "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(pCNAME, "'", "''") & "' AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & Replace(pSTUDNO, "'", "''") & "'"
 
             LogMessage("+ frmSScanPro: StudentNoExist: dBRunSQLQuery")
 
@@ -478,7 +478,7 @@ Partial Public Class ScanForm8
             Dim strStudClass As String = ""
             WriteDebugLog("+ frmSScanPro: GetStudClass : dBRunSQLQuery")
             Try
-                If MainModule.RunQuery(rs, "SELECT " & strGetField & " FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND SSID = " & ClassInfo.Size & " ") Then
+                If MainModule.RunQuery(rs, "SELECT " & strGetField & " FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND SSID = " & ClassInfo.SSID & " ") Then
                     strStudClass = CStr(rs.Fields(strGetField).Value)
                     If strStudClass <> "" Then strStudClass = Mid(strStudClass, 7)
                 End If

@@ -45,10 +45,10 @@ Partial Public Class ScanSchemeForm
         With MainModule.ClassInfo
             ' If the suffix already begins with the zero-padded size, it is shown as is. For
             ' example, size 7 gives "007". Otherwise the title is built from its parts.
-            If Microsoft.VisualBasic.Left(.ClassSuffix, 3) = Microsoft.VisualBasic.Format(Val(.Size), "000") Then
+            If Microsoft.VisualBasic.Left(.ClassSuffix, 3) = Microsoft.VisualBasic.Format(Val(.SSID), "000") Then
                 SessionTitleLabel.Text = .ClassSuffix & " (" & MainModule.ClassInfo.SubjectCode & ")"
             Else
-                SessionTitleLabel.Text = Microsoft.VisualBasic.Format(MainModule.ClassInfo.Size, "000") & "-" & MainModule.ClassInfo.LevelCode & "-" & MainModule.ClassInfo.Remarks & " (" & MainModule.ClassInfo.SubjectCode & ")"
+                SessionTitleLabel.Text = Microsoft.VisualBasic.Format(MainModule.ClassInfo.SSID, "000") & "-" & MainModule.ClassInfo.LevelCode & "-" & MainModule.ClassInfo.Remarks & " (" & MainModule.ClassInfo.SubjectCode & ")"
             End If
         End With
         ' Label A shows scheme 2 and label B shows scheme 3. Any other label shows blank, and

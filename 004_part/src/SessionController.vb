@@ -244,11 +244,11 @@ Public Class SessionController
                         ' The leading space added above shifts the node text one place right, so
                         ' position 5 tests the fourth character of the node text. Node
                         ' "012-Algebra" gives " 012-Algebra", position 5 is "-", and Substring(0,
-                        ' 3) then yields Size 12. The first three characters must be digits or the
+                        ' 3) then yields SSID 12. The first three characters must be digits or the
                         ' conversion throws. A node without a dash there takes the reset branch.
                         If Mid(stbMain.Panels(0).Text, 5, 1) = "-" Then
                             ' Get SSID and ClassType
-                            .Size = CType(e.Node.Text.Substring(0, 3), Integer)
+                            .SSID = CType(e.Node.Text.Substring(0, 3), Integer)
                             .ClassType = Me.ClassType
                             ' SubjectCode receives the year, as in ClassTreeController, and is later
                             ' used as the numeric year in loadLVData and in the save methods.
@@ -280,7 +280,7 @@ Public Class SessionController
                             End If
                             ' Display the total Max Score on the Status Bar
                             If Settings.NoOfChoice = 1 Then
-                                stbMain.Panels(0).Text = Format(.Size, "000") & "-" & .LevelCode _
+                                stbMain.Panels(0).Text = Format(.SSID, "000") & "-" & .LevelCode _
                                                         & "-" & .Remarks & " (" & .SubjectCode & ") - " _
                                                         & .KeyOne
                             Else
@@ -298,9 +298,9 @@ Public Class SessionController
                             stbMain.Panels(0).Text = ""
 
                             .ClassType = Me.ClassType
-                            ' Size 0 marks that no session is selected. refreshStatusBar shows
-                            ' student detail only when Size is above 0.
-                            .Size = 0
+                            ' SSID 0 marks that no session is selected. refreshStatusBar shows
+                            ' student detail only when SSID is above 0.
+                            .SSID = 0
                             .LevelCode = ""
                             .KeyOne = ""
                             .Remarks = ""
@@ -331,7 +331,7 @@ Public Class SessionController
                         Next
 
                         .ClassType = Me.ClassType
-                        .Size = 0
+                        .SSID = 0
                         .LevelCode = ""
                         .Remarks = ""
                         .Label = ""
@@ -602,7 +602,7 @@ Public Class SessionController
                             ' Catch, is logged, and the later panels keep their old text.
                             .Year = lvwMainListView.FocusedItem.SubItems(3).Text
                             ' Record Count and DBCnt
-                            If ClassInfo.Size > 0 Then
+                            If ClassInfo.SSID > 0 Then
                                 stbMAIN.Panels(1).Text = "Record Count : " & .Seq _
                                             & "     Student : " & ClassInfo.Year _
                                             & " - " & lvwMainListView.FocusedItem.SubItems(2).Text
@@ -835,7 +835,7 @@ Public Class SessionController
         rs = New Recordset
 
         strSQL = "SELECT * FROM SCANFORM" _
-               & " WHERE SSID = " & ClassInfo.Size _
+               & " WHERE SSID = " & ClassInfo.SSID _
                & " AND ClassType = '" & SqlText(Me.ClassType) & "' "
 
         ' Multi year database
@@ -1246,7 +1246,7 @@ Public Class SessionController
                 ' Clear the listview
                 frmMain.lvwMain.Items.Clear()
                 ClassInfo.ClassType = Me.ClassType
-                ClassInfo.Size = 0
+                ClassInfo.SSID = 0
                 ClassInfo.ClassSuffix = ""
                 ' PageCount 100 is the default base percentage that scales marks in loadLVData,
                 ' and Pages 1 selects round 1.
@@ -1279,7 +1279,7 @@ Public Class SessionController
                 ' Clear the listview
                 frmMain.lvwMain.Items.Clear()
                 ClassInfo.ClassType = Me.ClassType
-                ClassInfo.Size = 0
+                ClassInfo.SSID = 0
                 ClassInfo.ClassSuffix = ""
                 ClassInfo.PageCount = 100
                 ClassInfo.Pages = 1
@@ -1310,7 +1310,7 @@ Public Class SessionController
                 ' Clear the listview
                 frmMain.lvwMain.Items.Clear()
                 ClassInfo.ClassType = Me.ClassType
-                ClassInfo.Size = 0
+                ClassInfo.SSID = 0
                 ClassInfo.ClassSuffix = ""
                 ClassInfo.PageCount = 100
                 ClassInfo.Pages = 1
@@ -1354,11 +1354,11 @@ Public Class SessionController
             .BasePercentBox.Enabled = True
 
             ' Shows the padded SSID and a dash unless the suffix already starts with the SSID.
-            ' Size 7 with "Algebra" shows "007-Algebra".
-            If Left(ClassInfo.ClassSuffix, 3) = Format(Val(ClassInfo.Size), "000") Then
+            ' SSID 7 with "Algebra" shows "007-Algebra".
+            If Left(ClassInfo.ClassSuffix, 3) = Format(Val(ClassInfo.SSID), "000") Then
                 .SessionLabel.Text = ClassInfo.ClassSuffix
             Else
-                .SessionLabel.Text = Format(Val(ClassInfo.Size), "000") & "-" & ClassInfo.ClassSuffix
+                .SessionLabel.Text = Format(Val(ClassInfo.SSID), "000") & "-" & ClassInfo.ClassSuffix
             End If
             .ScanButton.Enabled = True
             .SaveButton.Enabled = False
@@ -1402,10 +1402,10 @@ Public Class SessionController
             .ToQuestionLabel.Enabled = True
             .BasePercentBox.Enabled = True
 
-            If Left(ClassInfo.ClassSuffix, 3) = Format(Val(ClassInfo.Size), "000") Then
+            If Left(ClassInfo.ClassSuffix, 3) = Format(Val(ClassInfo.SSID), "000") Then
                 .SessionLabel.Text = ClassInfo.ClassSuffix
             Else
-                .SessionLabel.Text = Format(Val(ClassInfo.Size), "000") & "-" & ClassInfo.ClassSuffix
+                .SessionLabel.Text = Format(Val(ClassInfo.SSID), "000") & "-" & ClassInfo.ClassSuffix
             End If
 
             .ScanButton.Enabled = True
@@ -1457,10 +1457,10 @@ Public Class SessionController
             .ToQuestionLabel.Enabled = True
             .BasePercentBox.Enabled = True
 
-            If Left(ClassInfo.ClassSuffix, 3) = Format(Val(ClassInfo.Size), "000") Then
+            If Left(ClassInfo.ClassSuffix, 3) = Format(Val(ClassInfo.SSID), "000") Then
                 .SessionLabel.Text = ClassInfo.ClassSuffix
             Else
-                .SessionLabel.Text = Format(Val(ClassInfo.Size), "000") & "-" & ClassInfo.ClassSuffix
+                .SessionLabel.Text = Format(Val(ClassInfo.SSID), "000") & "-" & ClassInfo.ClassSuffix
             End If
 
             ' This dialog edits weightage only, so scanning is disabled.
@@ -1539,7 +1539,7 @@ Public Class SessionController
                     '   New data for Answer Key Setup and delete old
                     '   data for Scan Answer Key
                     strSQL = "DELETE * FROM ANSWERKEY" _
-                           & " WHERE SSID = " & ClassInfo.Size _
+                           & " WHERE SSID = " & ClassInfo.SSID _
                            & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
                     If Settings.OperatedByYear = True Then
@@ -1569,7 +1569,7 @@ Public Class SessionController
                                     & ",WrongScore = " & intWrong _
                                     & ",MultipleScore = " & intMulti _
                                     & ",BlankScore = " & intBlank _
-                                    & " WHERE SSID = " & ClassInfo.Size _
+                                    & " WHERE SSID = " & ClassInfo.SSID _
                                     & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "'" _
                                     & " AND QuestionNo = " & intQn
 
@@ -1581,7 +1581,7 @@ Public Class SessionController
                     Else
                         ' Add AcademicYr column values into parameter setting
                         strSQL = "INSERT INTO ANSWERKEY (SSID,ClassType,Yr,AcademicYr,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,DateScanned) VALUES (" _
-                                & ClassInfo.Size & ",'" _
+                                & ClassInfo.SSID & ",'" _
                                 & SqlText(ClassInfo.ClassType) & "'," _
                                 & Val(ClassInfo.SubjectCode) & ",'" _
                                 & SqlText(Trim(ClassInfo.Room)) & "','" _
@@ -1598,7 +1598,7 @@ Public Class SessionController
 
                 ' Val of an empty box gives 0, which is then stored as PageCount.
                 strSQL = "UPDATE TSESSION SET BasePercent = " & Val(pForm.BasePercentBox.Text) _
-                    & " WHERE SSID = " & ClassInfo.Size _
+                    & " WHERE SSID = " & ClassInfo.SSID _
                     & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
                 If Settings.OperatedByYear = True Then
                     strSQL = strSQL & "AND " & strFldName & " = " & IIf(booIsNumeric, Val(strCriteria), "'" & SqlText(strCriteria) & "'") & " "
@@ -1632,7 +1632,7 @@ Public Class SessionController
 
         '   Get active student list for FOCUSED subject
         strSQL = "SELECT QuestionNo FROM ANSWERKEY" _
-               & " WHERE SSID = " & ClassInfo.Size _
+               & " WHERE SSID = " & ClassInfo.SSID _
                & " AND ClassType = '" & SqlText(Me.ClassType) & "'" _
                & " AND QuestionNo = " & pintQn
 
@@ -1800,7 +1800,7 @@ Public Class SessionController
 
         '   Get Session Class Level
         dtmDateTimeScanned = Now
-        strSSID = CStr(ClassInfo.Size)
+        strSSID = CStr(ClassInfo.SSID)
         ' Check the Max No of Qns from score setup
         ' if not then refer to the default max qn
         Dim intMaxQn As Short = Settings.MaxQuestionsPerForm
@@ -1837,7 +1837,7 @@ Public Class SessionController
                         & "'" & SqlText(Trim(ClassInfo.Room)) & "'," _
                         & Val(ClassInfo.SubjectCode) & ",'" _
                         & SqlText(ClassInfo.ClassType) & "'," _
-                        & Val(ClassInfo.Size) & "," _
+                        & Val(ClassInfo.SSID) & "," _
                         & Val(ClassInfo.Pages) & ",'" _
                         & SqlText(strStudentNo) & "','" _
                         & SqlText(ClassInfo.LevelCode) & "','" _
@@ -1855,7 +1855,7 @@ Public Class SessionController
                            & "Responses = '" & SqlText(strResponse) & "'," _
                            & "DateScanned = #" & dtmDateTimeScanned & "#" _
                            & " WHERE StudentNo = '" & SqlText(strStudentNo) & "'" _
-                           & " AND SSID = " & Val(ClassInfo.Size) _
+                           & " AND SSID = " & Val(ClassInfo.SSID) _
                            & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
                     ' Add Academic Year into the update condition
                     If Settings.OperatedByYear = True Then
@@ -2054,13 +2054,13 @@ Public Class SessionController
                     rptParams(intStudInfo) = CStr(ClassInfo.Entries.Item(intStudInfo))
                 Next
 
-                ' Every argument below goes through CShort, so Size, the year and both keys must
+                ' Every argument below goes through CShort, so SSID, the year and both keys must
                 ' fit in a Short (at most 32767). Otherwise an OverflowException is logged and
                 ' nothing prints.
                 IntSection = 0
 
                 ' With Master Session (Subject)
-                IntSection = ScanControl.GetTotSection(CShort(ClassInfo.Size), _
+                IntSection = ScanControl.GetTotSection(CShort(ClassInfo.SSID), _
                             CShort(Val(ClassInfo.SubjectCode)), ClassInfo.LevelCode, _
                             ClassInfo.StdSuffix, CShort(Val(ClassInfo.KeyOne)), CShort(Val(ClassInfo.KeyTwo)), _
                             ClassInfo.ClassType)
@@ -2080,7 +2080,7 @@ Public Class SessionController
                     .ReportPath = Settings.ReportFolder
                     .ImageStorePath = Settings.ImagePath
                     .Year = ClassInfo.SubjectCode
-                    .SessionNo = ClassInfo.Size
+                    .SessionNo = ClassInfo.SSID
                     .SessionName = ClassInfo.ClassSuffix
                     .colSTUDINFO = rptParams
                     .SchoolLevelPrefix = Settings.SchoolLevelPrefix
@@ -2525,7 +2525,7 @@ Public Class SessionController
                 ' when the list repeats a question number already inserted earlier in this loop,
                 ' so normally every row is inserted.
                 strSQL = "DELETE * FROM ANSWERKEY" _
-                        & " WHERE SSID = " & ClassInfo.Size _
+                        & " WHERE SSID = " & ClassInfo.SSID _
                         & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
                 ' Add Academic year into the query criteria for delete
@@ -2552,7 +2552,7 @@ Public Class SessionController
                                 & ",MultipleScore = " & intMulti _
                                 & ",BlankScore = " & intBlank _
                                 & ",SECID = " & intSECID _
-                                & " WHERE SSID = " & ClassInfo.Size _
+                                & " WHERE SSID = " & ClassInfo.SSID _
                                 & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "'" _
                                 & " AND QuestionNo = " & intQn
 
@@ -2565,7 +2565,7 @@ Public Class SessionController
                     Else
                         ' Add AcademicYr column values into parameter setting
                         strSQL = "INSERT INTO ANSWERKEY (SSID,ClassType,Yr,AcademicYr,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,DateScanned,SECID) VALUES (" _
-                                & ClassInfo.Size & ",'" _
+                                & ClassInfo.SSID & ",'" _
                                 & SqlText(ClassInfo.ClassType) & "'," _
                                 & Val(ClassInfo.SubjectCode) & ",'" _
                                 & SqlText(Trim(ClassInfo.Room)) & "','" _
@@ -2589,14 +2589,14 @@ Public Class SessionController
                 ' scheme is kept.
                 If oUtil.GetScheme().Trim = "" Then
                     strSQL = "UPDATE TSESSION SET Scheme = '" & SqlText(Questions.Grade) & "'" _
-                    & " WHERE SSID = " & ClassInfo.Size _
+                    & " WHERE SSID = " & ClassInfo.SSID _
                     & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
                     MainDb.Execute(strSQL)
                 End If
 
                 strSQL = "UPDATE TSESSION SET BasePercent = " & Val(pForm.BasePercentTextBox.Text) _
-                    & " WHERE SSID = " & ClassInfo.Size _
+                    & " WHERE SSID = " & ClassInfo.SSID _
                     & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
                 ' Add Academic Year into update condition
@@ -2647,7 +2647,7 @@ Public Class SessionController
 
         '   Get Session Class Level
         dtmDateTimeScanned = Now
-        strSSID = CStr(ClassInfo.Size)
+        strSSID = CStr(ClassInfo.SSID)
         ' Check the Max No of Qns from score setup
         ' if not then refer to the default max qn
         Dim intMaxQn As Short = Settings.MaxQuestionsPerForm
@@ -2675,7 +2675,7 @@ Public Class SessionController
                         & "'" & SqlText(Trim(ClassInfo.Room)) & "'," _
                         & Val(ClassInfo.SubjectCode) & ",'" _
                         & SqlText(ClassInfo.ClassType) & "'," _
-                        & Val(ClassInfo.Size) & "," _
+                        & Val(ClassInfo.SSID) & "," _
                         & Val(ClassInfo.Pages) & ",'" _
                         & SqlText(strStudentNo) & "','" _
                         & SqlText(ClassInfo.LevelCode) & "','" _
@@ -2693,7 +2693,7 @@ Public Class SessionController
                            & "Responses = '" & SqlText(strResponse) & "'," _
                            & "DateScanned = #" & dtmDateTimeScanned & "#" _
                            & " WHERE StudentNo = '" & SqlText(strStudentNo) & "'" _
-                           & " AND SSID = " & Val(ClassInfo.Size) _
+                           & " AND SSID = " & Val(ClassInfo.SSID) _
                            & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
 
 

@@ -332,7 +332,7 @@ Public Class SessionExporter
             End If
             stw.WriteLine("Subject : " & ScanControl.CodeName(1, Val(ClassInfo.KeyOne)))
             stw.WriteLine("Test :" & ScanControl.CodeName(2, Val(ClassInfo.KeyTwo)) & vbCrLf)
-            If ScanControl.GetTotSection(ClassInfo.Size, Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType) = 0 Then '[rev.V3.0.1.416]
+            If ScanControl.GetTotSection(ClassInfo.SSID, Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType) = 0 Then '[rev.V3.0.1.416]
                 stw.WriteLine("Question No." & vbTab & "Answer" & vbTab & "Correct" & vbTab & "Wrong" & vbTab & "Multiple" & vbTab & "Blank") ' [rev.V3.0.1.315]
                 For i As Short = 1 To acc
                     strLINE = ""
@@ -363,7 +363,7 @@ Public Class SessionExporter
         Dim strCLASS As String = ""
         Dim rs As New Recordset
         Dim ST As String
-        ST = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " '[rev.V3.0.1.22]
+        ST = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " '[rev.V3.0.1.22]
         If RunQuery(rs, ST) Then
             Do While rs.EOF = False
                 For l As Short = 1 To 20
@@ -524,17 +524,17 @@ Public Class SessionExporter
                 stw = File.CreateText(strDBFILENAME)
                 Try
                 Dim iTot_Sec As Integer = 0
-                iTot_Sec = ScanControl.GetTotSection(ClassInfo.Size, Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType)
+                iTot_Sec = ScanControl.GetTotSection(ClassInfo.SSID, Val(ClassInfo.SubjectCode), ClassInfo.LevelCode, ClassInfo.StdSuffix, Val(ClassInfo.KeyOne), Val(ClassInfo.KeyTwo), ClassInfo.ClassType)
                 ' S1 and S2 stay empty when the session has no sections. The type-1 lines below
                 ' then carry empty section fields.
                 If iTot_Sec > 0 Then
                     With ClassInfo
                         If .ClassType = "C" Then ' [rev.V3.0.1.525]
-                            strRS = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND StudLevel = '" & SqlText(.LevelCode) & "' AND SSID = " & .Size & " AND StudClass = '" & SqlText(.StdSuffix) & "' AND Subject = '" & Val(.KeyOne) & "' AND Test = '" & Val(.KeyTwo) & "' "
+                            strRS = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND StudLevel = '" & SqlText(.LevelCode) & "' AND SSID = " & .SSID & " AND StudClass = '" & SqlText(.StdSuffix) & "' AND Subject = '" & Val(.KeyOne) & "' AND Test = '" & Val(.KeyTwo) & "' "
                         ElseIf .ClassType = "S" Then ' [rev.V3.0.1.525]
-                            strRS = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND StudLevel = '" & SqlText(.LevelCode) & "' AND SSID = " & .Size ' [rev.V3.0.1.525]
+                            strRS = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND StudLevel = '" & SqlText(.LevelCode) & "' AND SSID = " & .SSID ' [rev.V3.0.1.525]
                         Else
-                            strRS = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & .Size ' [rev.V3.0.1.525]
+                            strRS = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & ClassInfo.ClassType & "' AND SSID = " & .SSID ' [rev.V3.0.1.525]
                         End If
                     End With
                     If RunQuery(rs, strRS) Then
@@ -560,9 +560,9 @@ Public Class SessionExporter
                 With ClassInfo
                     If .ClassType = "V" Then ' [rev.V3.0.1.525]
                         ' The folder name doubles as the import file's signature. For SubjectCode
-                        ' "2023" and Size 7 it is "2023-007", and ValidatedBImportFile requires
+                        ' "2023" and SSID 7 it is "2023-007", and ValidatedBImportFile requires
                         ' this shape on the type-0 line.
-                        strFOLDER = .SubjectCode & "-" & Format(.Size, "000")
+                        strFOLDER = .SubjectCode & "-" & Format(.SSID, "000")
                         If Not FolderExists(EnsureTrailingSlash(strReourcesFiles) & strFOLDER) Then Directory.CreateDirectory(EnsureTrailingSlash(strReourcesFiles) & strFOLDER)
                         ' The first tab field of every line is the record type that dBImport
                         ' dispatches on. 0 is the image folder, 1 the session, 2 a student, 3 an
@@ -573,28 +573,28 @@ Public Class SessionExporter
                             ' The type-1 line always has 11 fields (indexes 0 to 10). Without
                             ' sections the two trailing tabs still produce empty fields 9 and 10,
                             ' so dBImport's Length = 11 check holds either way.
-                            stw.WriteLine("1" & vbTab & .Size & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & Mid(.ClassSuffix, 5).Trim() & vbTab & vbTab) ' [rev.V2.12.07] [rev.V3.0.1.525]
+                            stw.WriteLine("1" & vbTab & .SSID & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & Mid(.ClassSuffix, 5).Trim() & vbTab & vbTab) ' [rev.V2.12.07] [rev.V3.0.1.525]
                         Else
-                            stw.WriteLine("1" & vbTab & .Size & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & Mid(.ClassSuffix, 5).Trim() & vbTab & S1 & vbTab & S2) ' [rev.V3.0.1.525]
+                            stw.WriteLine("1" & vbTab & .SSID & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & Mid(.ClassSuffix, 5).Trim() & vbTab & S1 & vbTab & S2) ' [rev.V3.0.1.525]
                         End If
                     ElseIf .ClassType = "C" Then
-                        strFOLDER = .SubjectCode & "-" & .LevelCode & "-" & .StdSuffix & "-" & Format(.Size, "000")
+                        strFOLDER = .SubjectCode & "-" & .LevelCode & "-" & .StdSuffix & "-" & Format(.SSID, "000")
                         If Not FolderExists(EnsureTrailingSlash(strReourcesFiles) & strFOLDER) Then Directory.CreateDirectory(EnsureTrailingSlash(strReourcesFiles) & strFOLDER)
                         stw.WriteLine("0" & vbTab & strFOLDER)
                         If iTot_Sec = 0 Then
                             ' For "C" the class-name field 8 is left empty. The three trailing
                             ' tabs keep the line at 11 fields, the same as the sectioned form
                             ' below.
-                            stw.WriteLine("1" & vbTab & .Size & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & vbTab & vbTab) ' [rev.V1.2.07] [rev.V3.0.1.525]
+                            stw.WriteLine("1" & vbTab & .SSID & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & vbTab & vbTab) ' [rev.V1.2.07] [rev.V3.0.1.525]
                         Else
-                            stw.WriteLine("1" & vbTab & .Size & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & vbTab & S1 & vbTab & S2) ' [rev.V3.0.1.525]
+                            stw.WriteLine("1" & vbTab & .SSID & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & vbTab & S1 & vbTab & S2) ' [rev.V3.0.1.525]
                         End If
                     ElseIf .ClassType = "S" Then ' [rev.V3.0.1.525]
-                        strFOLDER = .SubjectCode & "-" & .LevelCode & "-" & Format(.Size, "000")
+                        strFOLDER = .SubjectCode & "-" & .LevelCode & "-" & Format(.SSID, "000")
                         If Not FolderExists(EnsureTrailingSlash(strReourcesFiles) & strFOLDER) Then Directory.CreateDirectory(EnsureTrailingSlash(strReourcesFiles) & strFOLDER)
                         stw.WriteLine("0" & vbTab & strFOLDER)
                         Dim rsB As New Recordset
-                        Dim strRSB As String = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " '[rev.V3.0.1.22]
+                        Dim strRSB As String = "SELECT * FROM TSESSION WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' " '[rev.V3.0.1.22]
                         If RunQuery(rsB, strRSB) Then
                             ' S4 and S5 collect values over every matching row. dBImport maps
                             ' positions 11 to 38 only, so anything beyond the first row's 28
@@ -628,9 +628,9 @@ Public Class SessionExporter
                             ' B8) and 19 to 38 from S5 (C1 to C20). dBImport reads those exact
                             ' indexes for B1 to C20, so the two loops above must keep their 8 and
                             ' 20 counts.
-                            stw.WriteLine("1" & vbTab & .Size & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & Mid(.ClassSuffix, 5).Trim() & vbTab & vbTab & vbTab & S4 & S5) ' [rev.V1.2.07] [rev.V3.0.1.40] [rev.V3.0.1.525]
+                            stw.WriteLine("1" & vbTab & .SSID & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & Mid(.ClassSuffix, 5).Trim() & vbTab & vbTab & vbTab & S4 & S5) ' [rev.V1.2.07] [rev.V3.0.1.40] [rev.V3.0.1.525]
                         Else
-                            stw.WriteLine("1" & vbTab & .Size & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & Mid(.ClassSuffix, 5).Trim() & vbTab & S1 & vbTab & S2 & vbTab & S4 & S5) ' [rev.V3.0.1.525]
+                            stw.WriteLine("1" & vbTab & .SSID & vbTab & .SubjectCode & vbTab & .LevelCode & vbTab & .StdSuffix & vbTab & .KeyOne & vbTab & .KeyTwo & vbTab & .ClassType & vbTab & Mid(.ClassSuffix, 5).Trim() & vbTab & S1 & vbTab & S2 & vbTab & S4 & S5) ' [rev.V3.0.1.525]
                         End If
                     End If
                 End With

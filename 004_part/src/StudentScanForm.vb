@@ -167,9 +167,9 @@ Public Class StudentScanForm
         rsTSession = New ADODB.Recordset
         strSQL = "SELECT * FROM TSESSION " & _
                  "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' " & _
-                 "AND SSID = " & ClassInfo.Size & " AND StudLevel = '" & SqlQuote(ClassInfo.LevelCode) & "' "
+                 "AND SSID = " & ClassInfo.SSID & " AND StudLevel = '" & SqlQuote(ClassInfo.LevelCode) & "' "
 
-        Call LogMessage("+ frmSScan: LoadCBMap: Year: " + ClassInfo.SubjectCode + "  Level:  " + ClassInfo.LevelCode + " SSID: " + CStr(ClassInfo.Size))
+        Call LogMessage("+ frmSScan: LoadCBMap: Year: " + ClassInfo.SubjectCode + "  Level:  " + ClassInfo.LevelCode + " SSID: " + CStr(ClassInfo.SSID))
 
         If RunQuery(rsTSession, strSQL) Then
 
@@ -298,7 +298,7 @@ Public Class StudentScanForm
             With ClassInfo
 
                 strSQL = "SELECT * FROM STUDLIST " & _
-                                     "WHERE Yr = " & Val(.SubjectCode) & " AND SSID = " & .Size & " " & _
+                                     "WHERE Yr = " & Val(.SubjectCode) & " AND SSID = " & .SSID & " " & _
                                      "AND ClassType = 'S' AND StudClass = '" & SqlQuote(stud_col) & "' AND StudLevel = '" & SqlQuote(.LevelCode) & "' " & _
                                      "ORDER BY StudRegNo"
             End With
@@ -477,7 +477,7 @@ Public Class StudentScanForm
                     MainDb.Execute("DELETE FROM SCANFORM " & _
                                           "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " " & _
                                           "AND ClassType = 'S' AND StudLevel = '" & SqlQuote(ClassInfo.LevelCode) & "' " & _
-                                          "AND StudClass = '" & SqlQuote(strCLASS) & "' AND SSID = " & ClassInfo.Size & " " & _
+                                          "AND StudClass = '" & SqlQuote(strCLASS) & "' AND SSID = " & ClassInfo.SSID & " " & _
                                           "AND StudentNo = '" & SqlQuote(strRegNo) & "'")
 
                     ' The date goes in as a #...# literal and the form number through Val, so
@@ -485,7 +485,7 @@ Public Class StudentScanForm
                     sqlSTR = "INSERT INTO SCANFORM " & _
           "(Yr,SSID,StudentNo,StudLevel,StudClass,StudentNoType,ClassType,Responses,FormPg1,FormPg2,FormNo,RecSourceRef,DateScanned,StudBand) VALUES (" & _
                              Val(ClassInfo.SubjectCode) & "," & _
-                             Val(ClassInfo.Size) & ",'" & _
+                             Val(ClassInfo.SSID) & ",'" & _
                              SqlQuote(strRegNo) & "','" & _
                              SqlQuote(ClassInfo.LevelCode) & "','" & _
                              SqlQuote(strCLASS) & "','" & _
@@ -552,7 +552,7 @@ Public Class StudentScanForm
 
         If RunQuery(temprs1, "SELECT * FROM SCANFORM " & _
                          "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & SqlQuote(ClassInfo.LevelCode) & "' " & _
-                         "AND StudClass = '" & SqlQuote(ClassInfo.StdSuffix) & "' AND SSID = " & ClassInfo.Size & " " & _
+                         "AND StudClass = '" & SqlQuote(ClassInfo.StdSuffix) & "' AND SSID = " & ClassInfo.SSID & " " & _
                          "AND StudentNo = '" & SqlQuote(pSTUDNO) & "'") Then
 
             Do Until temprs1.EOF
@@ -1558,7 +1558,7 @@ Public Class StudentScanForm
 
         strSQL = "SELECT * FROM SCANFORM " & _
                          "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & SqlQuote(ClassInfo.LevelCode) & "' " & _
-                         "AND StudClass = '" & SqlQuote(pCNAME) & "' AND SSID = " & ClassInfo.Size & " " & _
+                         "AND StudClass = '" & SqlQuote(pCNAME) & "' AND SSID = " & ClassInfo.SSID & " " & _
                          "AND StudentNo = '" & SqlQuote(pSTUDNO) & "'"
 
         If RunQuery(sID, strSQL) = True Then
@@ -1587,7 +1587,7 @@ Public Class StudentScanForm
         If RunQuery(rsStud, "SELECT " & FName & _
                 " FROM TSESSION " & _
                 "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & SqlQuote(ClassInfo.LevelCode) & "' " & _
-                "AND SSID = " & ClassInfo.Size & " ") Then
+                "AND SSID = " & ClassInfo.SSID & " ") Then
             cRet = CStr(rsStud.Fields(FName).Value)
             If cRet <> "" Then
                 cRet = Mid(cRet, 7)

@@ -53,8 +53,8 @@ Public Class DatabaseManager
 
         Dim k As Boolean
 
-        ' The session is looked up by ClassInfo.Size, and only the first row returned is read.
-        k = RunQuery(rs, "SELECT * FROM TSESSION WHERE SSID = " & ClassInfo.Size)
+        ' The session is looked up by ClassInfo.SSID, and only the first row returned is read.
+        k = RunQuery(rs, "SELECT * FROM TSESSION WHERE SSID = " & ClassInfo.SSID)
         If k Then
             If rs.EOF = False Then
 
@@ -176,7 +176,7 @@ Public Class DatabaseManager
 
         SNo = 0
 
-        pstrSQL = "SELECT MAX(SNo) FROM SCANDATA WHERE SSID = " & ClassInfo.Size
+        pstrSQL = "SELECT MAX(SNo) FROM SCANDATA WHERE SSID = " & ClassInfo.SSID
 
         ' MAX returns one row holding NULL when the session has no scans, so the result is then 0.
         rsSno.Open(pstrSQL, MainDb, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
