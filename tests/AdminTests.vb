@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 Imports ADODB
 Imports DMClsLibrary
 
-' J04-J13, the administration jobs: login and passwords, program settings, archive settings, about,
+' The administration jobs: login and passwords, program settings, archive settings, about,
 ' database initialisation, form registration, code maintenance, class list conversion settings,
 ' scanner configuration and diagnose, logs. The dialogs are shown as the main window's menus show them.
 <Collection("Program")>
@@ -66,7 +66,7 @@ Public Class AdminTests
         rs.Close()
     End Function
 
-    ' J04: the login dialog's entries go to UserAuthentication as Main passes them; the password is
+    ' The login dialog's entries go to UserAuthentication as Main passes them; the password is
     ' changed for the logged-in user.
     <Fact>
     Public Sub LogInAndChangePassword()
@@ -96,7 +96,7 @@ Public Class AdminTests
         End Try
     End Sub
 
-    ' J04: the password dialog opens the class list conversion settings for the support password only.
+    ' The password dialog opens the class list conversion settings for the support password only.
     <Theory>
     <InlineData("0407", True)>
     <InlineData("0408", False)>
@@ -110,7 +110,7 @@ Public Class AdminTests
         Assert.Equal(opens, opened.Any())
     End Sub
 
-    ' J05: each module family's settings dialog (the main window's menus open SettingsForm for the class
+    ' Each module family's settings dialog (the main window's menus open SettingsForm for the class
     ' module and 8, 2 for 10, 3 for 11, 4 for 12, 5 for 1) names its OK button and writes what is typed
     ' into the settings file on OK.
     <Theory>
@@ -181,7 +181,7 @@ Public Class AdminTests
         Assert.Equal({True, True, True, False, True}, Answers.IsSkipped)
     End Sub
 
-    ' J06: the archive credentials are kept encrypted in docArchive.config; the connection test logs
+    ' The archive credentials are kept encrypted in docArchive.config; the connection test logs
     ' in at the configured address, here the archive service's stand-in (stubs/archive-service) on a free port.
     <Fact>
     Public Sub ArchiveSettingsKeepTheCredentialsAndTestTheConnection()
@@ -216,7 +216,7 @@ Public Class AdminTests
         Assert.Equal("False", GetAppCfg("ArcDisable"))
     End Sub
 
-    ' J07: the about box names the module and the licensee; the STA one the application.
+    ' The about box names the module and the licensee; the STA one the application.
     <Fact>
     Public Sub AboutShowsTheModuleAndTheLicensee()
         Settings.InstitutionName = "Example School"
@@ -230,7 +230,7 @@ Public Class AdminTests
         Run(about2, Sub(f) Assert.Equal(Settings.AppTitle, about2.TitleLabel.Text))
     End Sub
 
-    ' J08: initialising the database empties, once confirmed, the tables of the module family's routine
+    ' Initialising the database empties, once confirmed, the tables of the module family's routine
     ' (sessions always, students and classes for the class module) and the main window.
     <Theory>
     <InlineData("InitialiseDB", 0, 0)>
@@ -259,7 +259,7 @@ Public Class AdminTests
         Assert.Equal(classes, Count("SELECT COUNT(*) FROM STUDCLASS"))
     End Sub
 
-    ' J09: a form is registered, listed and deleted again.
+    ' A form is registered, listed and deleted again.
     <Fact>
     Public Sub FormRegistrationAddsAndDeletesAForm()
         Dim registration As New FormRegistration
@@ -316,7 +316,7 @@ Public Class AdminTests
         End Try
     End Sub
 
-    ' J10: a new subject code takes the next number; it keeps its row when renamed to another code's
+    ' A new subject code takes the next number; it keeps its row when renamed to another code's
     ' description, and can be deleted while no session uses it.
     <Fact>
     Public Sub CodeMaintenanceAddsAndDeletesASubject()
@@ -359,7 +359,7 @@ Public Class AdminTests
         Assert.Equal(1, Count("SELECT COUNT(*) FROM CODES WHERE CodeType = 1"))
     End Sub
 
-    ' J11: the class list columns are kept in the user settings, saved only when the names differ.
+    ' The class list columns are kept in the user settings, saved only when the names differ.
     <Fact>
     Public Sub ConversionSettingsAreSavedWhenTheColumnsDiffer()
         Dim names = {"Num", "Name", "NRIC", "Subclass", "Mainclass", "Num_F2", "Name_F2", "NRIC_F2", "Subclass_F2", "Mainclass_F2"}
@@ -388,7 +388,7 @@ Public Class AdminTests
         End Try
     End Sub
 
-    ' J12: the scanner configuration goes to [SCANNER]; the diagnose configures the scanner from it.
+    ' The scanner configuration goes to [SCANNER]; the diagnose configures the scanner from it.
     ' Modules 8 and 10 list the form types.
     <Fact>
     Public Sub ScannerConfigurationAndDiagnose()
@@ -425,7 +425,7 @@ Public Class AdminTests
         End Try
     End Sub
 
-    ' J13: an entry logged encrypted reads back in clear through DecryptLogFile.
+    ' An entry logged encrypted reads back in clear through DecryptLogFile.
     <Fact>
     Public Sub EncryptedLogEntriesDecrypt()
         Try

@@ -2,7 +2,7 @@ Imports System.Collections.Generic
 Imports System.Linq
 Imports System.Windows.Forms
 
-' J24-J27: exam sessions, answer keys, their weightage, schemes and sections, through the main window
+' Exam sessions, answer keys, their weightage, schemes and sections, through the main window
 ' behind the licence check. Keys are scanned off sheets put into the scanner stand-in's hopper. The
 ' tests' sessions are in the year 2092 (SSID 92x), or this year where the form numbers them itself.
 <Collection("Program")>

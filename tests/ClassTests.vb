@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports ClosedXML.Excel
 
-' J19-J23: classes, sessions and students through Class Management, the student list forms and
+' Classes, sessions and students through Class Management, the student list forms and
 ' Merge Classes, checked in STUDCLASS, STUDLIST, TSESSION, SCANFORM and the class tree.
 <Collection("Program")>
 Public Class ClassTests

@@ -2,7 +2,7 @@ Imports System.Collections
 Imports System.Data
 Imports clsUtilities
 
-' J42: clsDatabase over ODBC against the MariaDB server, user and DSN (OmrTest) that .ci/run sets up.
+' clsDatabase over ODBC against the MariaDB server, user and DSN (OmrTest) that .ci/run sets up.
 Public Class DatabaseTests
     Private Const Driver = "MariaDB Unicode"
     Private Const Host = "localhost"

@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports ClosedXML.Excel
 
-' J35-J40: the STA reports, the SCAF raw data workbook, the report scheme, the .dif exports, session
+' The STA reports, the SCAF raw data workbook, the report scheme, the .dif exports, session
 ' export and import and the survey exports, on sessions the tests put into the database, opened in the
 ' main window of the module that has them. Modules 11 and 12 load a session's list as their tree would.
 <Collection("Program")>

@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports DSLib8
 
-' J01, J02: the licence check shows the DSLib8 forms and refuses; frmPrompt installs a licence file.
+' The licence check shows the DSLib8 forms and refuses; frmPrompt installs a licence file.
 Public Class LicenceTests
 
     <Fact>

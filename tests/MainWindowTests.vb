@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports System.Linq
 Imports System.Windows.Forms
 
-' J14-J18, the main window: browse, display options, copy / paste / delete, page images, user guide.
+' The main window: browse, display options, copy / paste / delete, page images, user guide.
 ' The window is shown as Main shows it behind the licence check (class module, 60 questions), over a
 ' level with two classes, a virtual class and scanned forms that the tests put into the year 2090.
 <Collection("Program")>

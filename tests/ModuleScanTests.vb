@@ -2,7 +2,7 @@ Imports System.Collections.Generic
 Imports System.Linq
 Imports System.Windows.Forms
 
-' J29, the module scans: <Form Scan> in the main window opens the scan form of the module and session
+' The module scans: <Form Scan> in the main window opens the scan form of the module and session
 ' (ScanForm4 for module 11, ScanForm6 for module 12, ScanSchemeForm for a paper scheme, ScanSurveyForm
 ' for a survey, ScanForm5 for a session); it reads the sheets of the scanner stand-in, rejects what is
 ' not valid and saves the rest. The tests' sessions are 931-935 of the year 2093.
@@ -114,7 +114,7 @@ Public Class ModuleScanTests
 
     ' Module 11: the project number (question 1) must be the session's, a form number is taken once.
     <Fact>
-    Public Sub J29_TheModule11ScanSavesNumberedRequestsIntoScanData()
+    Public Sub TheModule11ScanSavesNumberedRequestsIntoScanData()
         Dim answers = Requests()
         Sheet("0001", Space(40) & "00000042  " & answers)
         Sheet("0002", Space(40) & "00000043  " & answers.Replace("B1234", "B9999"))
@@ -133,7 +133,7 @@ Public Class ModuleScanTests
 
     ' Module 12: paper no. at 41, employee no. 42-49, foreign no. 50-61, form no. 62-71, answers from 72.
     <Fact>
-    Public Sub J29_TheModule12ScanSavesTheEmployeesFormsIntoScanData()
+    Public Sub TheModule12ScanSavesTheEmployeesFormsIntoScanData()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,CourseType,CourseTitle,CourseDate,Examiner,PaperNo) VALUES (932,2093,'B','Safety','01/01/2093','Lee',1)")
         Key(932, "ABC")
         Sheet("0001", Space(40) & "1" & "00001234" & Space(12) & "101".PadLeft(10, "0"c) & "ABD")
@@ -155,7 +155,7 @@ Public Class ModuleScanTests
     ' A session (module 1): the matriculation no. at 41-51, the answers from 52; the list of the form
     ' scores each sheet, and closing the form saves it into SCANFORM.
     <Fact>
-    Public Sub J29_TheSessionScanSavesTheListedSheetsOnClose()
+    Public Sub TheSessionScanSavesTheListedSheetsOnClose()
         Physics()
         Sheet("0001", Space(40) & "A1" & "234567   " & "ABD")
         Sheet("0002", Space(40) & "A7" & "654321   " & "A*C")
@@ -193,7 +193,7 @@ Public Class ModuleScanTests
     ' A session with paper scheme B: the index no. at 41-46, the answers from 47; Save saves the list
     ' into SCANFORM with the student's class.
     <Fact>
-    Public Sub J29_TheSchemeScanSavesTheIndexNumbersWithTheirClass()
+    Public Sub TheSchemeScanSavesTheIndexNumbersWithTheirClass()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName,StudLevel,LanguageCD,Scheme,STPAppsNum) VALUES (934,2093,'N','934-Science','P6','EL','B',1)")
         MainDb.Execute("INSERT INTO STUDLIST (Yr,SSID,ClassType,StudLevel,LanguageCD,StudClass,StudIndexNo,StudNRIC) VALUES (2093,934,'N','P6','EL','6A','000101','S1')")
         Key(934, "ABCD")
@@ -217,7 +217,7 @@ Public Class ModuleScanTests
     ' A virtual class with 3 survey questions (class module): the answers from 41; each accepted sheet
     ' takes the next serial number, and its page goes to the image folder.
     <Fact>
-    Public Sub J29_TheSurveyScanNumbersTheSheetsAndKeepsTheirPages()
+    Public Sub TheSurveyScanNumbersTheSheetsAndKeepsTheirPages()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,VirtualClassName,SurveyQn,STPAppsNum) VALUES (935,2093,'V','Survey',3,1)")
         Sheet("0001", Space(40) & "ABC", True)
         Sheet("0002", Space(40) & "A C")

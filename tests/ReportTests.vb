@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Windows.Forms
 Imports ClosedXML.Excel
 
-' J33 and J34: the main window's reports (Export menu) and the report menu (toolbar "Report") with the
+' The main window's reports (Export menu) and the report menu (toolbar "Report") with the
 ' session reports and the report library's, on sessions the tests put into the year 2093: class 5A
 ' (931) with five students, four scanned, key A B C D AB worth 2 each in two sections, and class 5B
 ' (932) with the same key and one scan.

@@ -2,7 +2,7 @@ Imports System.Collections.Generic
 Imports System.Linq
 Imports System.Windows.Forms
 
-' J28-J32, scanning: <Form Scan> in the main window opens the scan form of the module and scanner model;
+' Scanning: <Form Scan> in the main window opens the scan form of the module and scanner model;
 ' it reads the sheets of the scanner stand-in, or the CSV of the OMR tool stand-in, rejects what is not
 ' valid, saves the rest into SCANFORM (SCANDATA for module 10) with their page images, and the forms are
 ' scored against the answer key the program saved. Class 1-A's session 911 of the year 2091.
@@ -121,7 +121,7 @@ Public Class ScanTests
     End Function
 
     <Fact>
-    Public Sub J28_TheScanFormRejectsBlankDoubleAndUnknownSheetsAndSavesTheOthersScored()
+    Public Sub TheScanFormRejectsBlankDoubleAndUnknownSheetsAndSavesTheOthersScored()
         Settings.ScannerModel = "iNSIGHT 20"
         Sheet("0001", "1001A", "ABCDABCDAB")
         Sheet("0002", "1002A", "AB DABCDAB")
@@ -144,7 +144,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Public Sub J29_TheModule10ScanSavesIntoScanData()
+    Public Sub TheModule10ScanSavesIntoScanData()
         Settings.ScannerModel = "iNSIGHT 20"
         LoadModuleConfig("10")
         ClassInfo.SSID = 912 : ClassInfo.Total = 912
@@ -174,7 +174,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Public Sub J30_DocumentImportReadsTheCsvOfTheOmrTool()
+    Public Sub DocumentImportReadsTheCsvOfTheOmrTool()
         Settings.ScannerModel = "Document - Import" : Settings.UseStdScan = "1"
         Page("s1", "1001;A;A;B;C;D;A;B;C;D;A;B;Form1")
         Page("s2", "1002;A;A;B;C;D;A;B;C;D;A;B;Form2")
@@ -204,7 +204,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Public Sub J31_ReviewHoldsTheBatchUntilErrorRowsAreBypassedOrDeleted()
+    Public Sub ReviewHoldsTheBatchUntilErrorRowsAreBypassedOrDeleted()
         Settings.ScannerModel = "Document - Import"
         Page("s1", "1001;A;A;B;C;D;A;B;C;D;A;B;Form1")
         Page("s2", "1002;A;A;B; ;D;A;B;C;D;A;B;Form1")
@@ -233,7 +233,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Public Sub J32_PdfFilesAreConvertedToPagesBeforeTheImport()
+    Public Sub PdfFilesAreConvertedToPagesBeforeTheImport()
         Settings.ScannerModel = "Document - Import" : EnablePdf = "True"
         Dim here = Directory.GetCurrentDirectory()
         For Each tool In {"cmd.exe", "pdfutilities.exe", "pdfutil.dll"}

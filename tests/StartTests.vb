@@ -1,6 +1,6 @@
 Imports ADODB
 
-' J03 and the program's data layer: the start behind the licence check against the shipped
+' The start and the program's data layer: the start behind the licence check against the shipped
 ' settings and databases, the INI through the kernel32 stand-in, and Jet's SQL on SQLite.
 <Collection("Program")>
 Public Class StartTests

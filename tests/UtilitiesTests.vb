@@ -1,6 +1,6 @@
 Imports clsUtilities
 
-' J41, J43, J44: the library part 002_clsUtilities through its public calls.
+' The library part 002_clsUtilities through its public calls.
 Public Class UtilitiesTests
 
     Private Shared Function NewFolder() As String
