@@ -8,8 +8,8 @@ Partial Public Class ClassManagementForm
 
     ''' <summary>
     ''' Rebuilds the tree for the chosen year: level roots holding classes and sessions, then
-    ''' Virtual and, unless acs is 1, Enhanced Virtual. Later steps and the click handler read node
-    ''' text and image indexes back, so both must stay as built here.
+    ''' Virtual and, unless ClassMode is 1, Enhanced Virtual. Later steps and the click handler
+    ''' read node text and image indexes back, so both must stay as built here.
     ''' </summary>
     Private Sub LoadTVWContent()
         Dim rsTemp As ADODB.Recordset
@@ -100,7 +100,7 @@ Partial Public Class ClassManagementForm
         rsTemp = New ADODB.Recordset
         If RunQuery(rsTemp, "SELECT SSID,VirtualClassName FROM TSESSION WHERE ClassType = 'V' AND Yr = " & Val(YearChoiceListBox.Text) & " ORDER BY SSID") Then
             Do While rsTemp.EOF = False
-                ' With acs = 1 there is no Enhanced Virtual root, so Virtual is the last root.
+                ' With ClassMode 1 there is no Enhanced Virtual root, so Virtual is the last root.
                 ' Otherwise it is second to last.
                 If MainModule.Settings.ClassMode = 1 Then
                     With NodeTreeView.Nodes(NodeTreeView.Nodes.Count - 1).Nodes
