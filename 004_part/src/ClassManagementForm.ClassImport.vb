@@ -28,7 +28,7 @@ Partial Public Class ClassManagementForm
 
         If Settings.FileExtension = ".xls" Or Settings.FileExtension = ".xlsx" Then
             Try
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
                 cb = New ExcelHelper
                 cb.ExcelOpenWorkBook(Settings.FilePath)
 
@@ -111,15 +111,15 @@ Partial Public Class ClassManagementForm
                 cb.ExcelCloseWorkBook(Settings.FilePath)
                 ' Quit alone can leave Excel running while .NET still holds references. Releasing
                 ' the object and collecting let the process end.
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 WriteDebugLog("+ CM:ValidateDuplicate: bef_GC.Collect")
                 GC.Collect()
                 WriteDebugLog("+ CM:ValidateDuplicate: aft_GC.Collect")
 
                 cb = Nothing
-                PendingState = Nothing
+                ExcelApp = Nothing
 
             Catch ex As Exception
                 details = "Error In Excel File, Please check your excel file or report this error."
@@ -127,17 +127,17 @@ Partial Public Class ClassManagementForm
                 LogMessage("-@- CM:ValidateDupFile:   ", ex, True)
                 ' Cleanup repeats here so Excel is closed when reading fails partway through.
                 If cb IsNot Nothing Then cb.ExcelCloseWorkBook(Settings.FilePath)
-                If PendingState IsNot Nothing Then
-                    PendingState.Workbooks.Close()
-                    PendingState.Quit()
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                If ExcelApp IsNot Nothing Then
+                    ExcelApp.Workbooks.Close()
+                    ExcelApp.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 End If
                 WriteDebugLog("+ CM:ValidateDuplicate:2 bef_GC.Collect")
                 GC.Collect()
                 WriteDebugLog("+ CM:ValidateDuplicate:2 aft_GC.Collect")
 
                 cb = Nothing
-                PendingState = Nothing
+                ExcelApp = Nothing
 
             End Try
         Else
@@ -261,7 +261,7 @@ Partial Public Class ClassManagementForm
 
             If Settings.FileExtension = ".xls" Or Settings.FileExtension = ".xlsx" Then
 
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
                 cb = New ExcelHelper
                 cb.ExcelOpenWorkBook(Settings.FilePath)
                 datayear = Microsoft.VisualBasic.Right(cb.ReadCell("A1").ToString.Trim, 4)
@@ -317,15 +317,15 @@ Partial Public Class ClassManagementForm
                 Next
 
                 cb.ExcelCloseWorkBook(Settings.FilePath)
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 WriteDebugLog("+ CM:ImportClassList:  bef GC.Collect")
                 GC.Collect()
                 WriteDebugLog("+ CM:ImportClassList:  aft GC.Collect")
 
                 cb = Nothing
-                PendingState = Nothing
+                ExcelApp = Nothing
 
             Else
                 DataFromFile = File.OpenText(Settings.FilePath)
@@ -386,12 +386,12 @@ Partial Public Class ClassManagementForm
             ' The message is shown and ImportSucceeded is cleared; the exception goes no further.
             MessageBox.Show(ex.Message)
             ImportSucceeded = False
-            If PendingState IsNot Nothing Then
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            If ExcelApp IsNot Nothing Then
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 GC.Collect()
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
         Finally
             If DataFromFile IsNot Nothing Then DataFromFile.Close()
@@ -451,7 +451,7 @@ Partial Public Class ClassManagementForm
         Dim f() As String
         Settings.ExistingKeys = New Collection
         If Settings.FileExtension = ".xls" Or Settings.FileExtension = ".xlsx" Then
-            PendingState = CreateObject("Excel.Application")
+            ExcelApp = CreateObject("Excel.Application")
             cb = New ExcelHelper
             cb.ExcelOpenWorkBook(Settings.FilePath)
             Dim sYear As String = Microsoft.VisualBasic.Right(cb.ReadCell("A1").ToString.Trim, 4)
@@ -463,10 +463,10 @@ Partial Public Class ClassManagementForm
                 If Not FoundKey(Settings.ExistingKeys, sYear, sLevel, sClass) Then Settings.ExistingKeys.Add(sYear & "|" & sLevel & "|" & sClass)
             Next
             cb.ExcelCloseWorkBook(Settings.FilePath)
-            PendingState.Workbooks.Close()
-            PendingState.Quit()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
-            PendingState = Nothing
+            ExcelApp.Workbooks.Close()
+            ExcelApp.Quit()
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
+            ExcelApp = Nothing
         Else
             For Each line As String In File.ReadAllLines(Settings.FilePath)
                 If line <> "" Then

@@ -60,7 +60,7 @@ Partial Public Class ClassManagementForm
                             ' Every exit path closes, quits and releases this instance and then
                             ' calls GC.Collect. Without that, the COM reference stays alive and
                             ' the Excel process keeps running.
-                            PendingState = CreateObject("Excel.Application")
+                            ExcelApp = CreateObject("Excel.Application")
                             excelmng = New ExcelHelper
                             excelmng.ExcelOpenWorkBook(Settings.FilePath)
                             Dim CheckSource As String
@@ -68,23 +68,23 @@ Partial Public Class ClassManagementForm
                             CheckSource = Strings.Left(excelmng.ReadCell("A1").ToString.Trim, 5)
                             If CheckSource = "OFFIC" Then
                                 excelmng.ExcelCloseWorkBook(Settings.FilePath)
-                                PendingState.Workbooks.Close()
-                                PendingState.Quit()
-                                ReleaseComObject(PendingState)
+                                ExcelApp.Workbooks.Close()
+                                ExcelApp.Quit()
+                                ReleaseComObject(ExcelApp)
                                 GC.Collect()
                                 excelmng = Nothing
-                                PendingState = Nothing
+                                ExcelApp = Nothing
                                 Return "OFFIC"
                             End If
 
                             If CheckSource = "Class" Then
                                 excelmng.ExcelCloseWorkBook(Settings.FilePath)
-                                PendingState.Workbooks.Close()
-                                PendingState.Quit()
-                                ReleaseComObject(PendingState)
+                                ExcelApp.Workbooks.Close()
+                                ExcelApp.Quit()
+                                ReleaseComObject(ExcelApp)
                                 GC.Collect()
                                 excelmng = Nothing
-                                PendingState = Nothing
+                                ExcelApp = Nothing
                                 ' Because the function returns String, False comes back as the
                                 ' string "False".
                                 Return False
@@ -557,12 +557,12 @@ Partial Public Class ClassManagementForm
 Err:
                             excelmng.ExcelCloseWorkBook(Settings.FilePath)
 
-                            PendingState.Workbooks.Close()
-                            PendingState.Quit()
-                            ReleaseComObject(PendingState)
+                            ExcelApp.Workbooks.Close()
+                            ExcelApp.Quit()
+                            ReleaseComObject(ExcelApp)
                             GC.Collect()
                             excelmng = Nothing
-                            PendingState = Nothing
+                            ExcelApp = Nothing
                         Catch ex As Exception
                             ' Shows a message box, so this path needs the UI thread.
                             MsgBox("Error In Excel File, Please check your excel file or report this error.")
@@ -575,12 +575,12 @@ Err:
 
                             excelmng.ExcelCloseWorkBook(Settings.FilePath)
 
-                            PendingState.Workbooks.Close()
-                            PendingState.Quit()
-                            ReleaseComObject(PendingState)
+                            ExcelApp.Workbooks.Close()
+                            ExcelApp.Quit()
+                            ReleaseComObject(ExcelApp)
                             GC.Collect()
                             excelmng = Nothing
-                            PendingState = Nothing
+                            ExcelApp = Nothing
                         End Try
                     Else
                         ' A file that is not .xls or .xlsx gives the string "False".

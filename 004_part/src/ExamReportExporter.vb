@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' Builds the four exam reports from the Excel templates under Settings.ReportTemplatePath.
-''' Each report drives its own Excel instance through the shared PendingState and is saved to
+''' Each report drives its own Excel instance through the shared ExcelApp and is saved to
 ''' Settings.ReportFolder.
 ''' </summary>
 Public Class ExamReportExporter
@@ -53,7 +53,7 @@ Public Class ExamReportExporter
                 .Show()
                 .Refresh()
 
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
 
                 If Not utilFunction.ExcelOpenWorkBook(lTEMPLATE) Then
                     lFRM.Close()
@@ -99,16 +99,16 @@ Public Class ExamReportExporter
 
                 Next
 
-                PendingState.Range("A1").Select()
+                ExcelApp.Range("A1").Select()
 
                 utilFunction.ExcelSaveWorkBook(lEXCELFILE)
                 utilFunction.ExcelCloseWorkBook(lEXCELFILE)
 
                 ' Excel is quit before its COM reference is released, and GC.Collect then
                 ' finalizes any leftover runtime wrappers so the Excel process can exit.
-                PendingState.Quit()
+                ExcelApp.Quit()
 
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
 
                 System.GC.Collect()
 
@@ -121,7 +121,7 @@ Public Class ExamReportExporter
             If lFRM IsNot Nothing Then
                 lFRM.Close()
                 utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
-                PendingState.Quit()
+                ExcelApp.Quit()
             End If
         End Try
         lFRM = Nothing
@@ -160,7 +160,7 @@ Public Class ExamReportExporter
                 .Show()
                 .Refresh()
 
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
 
                 If Not utilFunction.ExcelOpenWorkBook(lTEMPLATE) Then
                     lFRM.Close()
@@ -224,14 +224,14 @@ Public Class ExamReportExporter
 
                 Next
 
-                PendingState.Range("A1").Select()
+                ExcelApp.Range("A1").Select()
 
                 utilFunction.ExcelSaveWorkBook(lEXCELFILE)
                 utilFunction.ExcelCloseWorkBook(lEXCELFILE)
 
-                PendingState.Quit()
+                ExcelApp.Quit()
 
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
 
                 System.GC.Collect()
 
@@ -244,7 +244,7 @@ Public Class ExamReportExporter
             If lFRM IsNot Nothing Then
                 lFRM.Close()
                 utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
-                PendingState.Quit()
+                ExcelApp.Quit()
             End If
         End Try
 
@@ -277,7 +277,7 @@ Public Class ExamReportExporter
                 .Show()
                 .Refresh()
 
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
 
                 If Not utilFunction.ExcelOpenWorkBook(lTEMPLATE) Then
                     lFRM.Close()
@@ -326,14 +326,14 @@ Public Class ExamReportExporter
 
                 Next
 
-                PendingState.Range("A1").Select()
+                ExcelApp.Range("A1").Select()
 
                 utilFunction.ExcelSaveWorkBook(lEXCELFILE)
                 utilFunction.ExcelCloseWorkBook(lEXCELFILE)
 
-                PendingState.Quit()
+                ExcelApp.Quit()
 
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
 
                 ' GC.Collect is logged before and after so a failure during collection shows up in
                 ' the log.
@@ -355,7 +355,7 @@ Public Class ExamReportExporter
             If lFRM IsNot Nothing Then
                 lFRM.Close()
                 utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
-                PendingState.Quit()
+                ExcelApp.Quit()
             End If
         End Try
 
@@ -385,7 +385,7 @@ Public Class ExamReportExporter
                 .Show()
                 .Refresh()
 
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
 
                 If Not utilFunction.ExcelOpenWorkBook(lTEMPLATE) Then
                     lFRM.Close()
@@ -410,7 +410,7 @@ Public Class ExamReportExporter
 
                         With utilFunction
 
-                            PendingState.Sheets("Report").Select()
+                            ExcelApp.Sheets("Report").Select()
 
                             lCELL_CNT = lCELL_CNT + 1
                             .WriteCell("A" + CStr(lCELL_CNT), "Individual Report")
@@ -441,12 +441,12 @@ Public Class ExamReportExporter
                             ' The Page2 headers are written before Page1 is selected, so Page1 is
                             ' the selected sheet when the OutputLine calls below run.
                             If Questions.Pages > 50 Then
-                                PendingState.Sheets("Page2").Select()
+                                ExcelApp.Sheets("Page2").Select()
                                 .WriteCell("A1", "Employee No. : " + pLVW.Items(lSNO).SubItems(1).Text)
                                 .WriteCell("F1", "Foreign No. : " + pLVW.Items(lSNO).SubItems(2).Text)
                             End If
 
-                            PendingState.Sheets("Page1").Select()
+                            ExcelApp.Sheets("Page1").Select()
                             .WriteCell("A1", "Employee No. : " + pLVW.Items(lSNO).SubItems(1).Text)
                             .WriteCell("F1", "Foreign No. : " + pLVW.Items(lSNO).SubItems(2).Text)
                             .WriteCell("K1", "Score : " + pLVW.Items(lSNO).SubItems(5).Text)
@@ -479,7 +479,7 @@ Public Class ExamReportExporter
 
                             lCELL_CNT = lCELL_CNT + 1
 
-                            PendingState.Sheets("Page2").Select()
+                            ExcelApp.Sheets("Page2").Select()
 
                             OutputLine(pLVW, lSNO, 51, 65, "A3")
                             OutputLine(pLVW, lSNO, 66, 80, "A5")
@@ -511,15 +511,15 @@ Public Class ExamReportExporter
                 utilFunction.SetSheetVisible("Page1", False)
                 utilFunction.SetSheetVisible("Page2", False)
 
-                PendingState.Sheets("Report").Select()
-                PendingState.Range("A1").Select()
+                ExcelApp.Sheets("Report").Select()
+                ExcelApp.Range("A1").Select()
 
                 utilFunction.ExcelSaveWorkBook(lEXCELFILE)
                 utilFunction.ExcelCloseWorkBook(lEXCELFILE)
 
-                PendingState.Quit()
+                ExcelApp.Quit()
 
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
 
                 System.GC.Collect()
 
@@ -534,7 +534,7 @@ Public Class ExamReportExporter
             If lFRM IsNot Nothing Then
                 lFRM.Close()
                 utilFunction.ExcelCloseWorkBookNoSave(lEXCELFILE)
-                PendingState.Quit()
+                ExcelApp.Quit()
             End If
         End Try
 

@@ -8,7 +8,7 @@ Imports DSLib
 
 
 ''' <summary>
-''' All members work on the shared PendingState and mostly on the active workbook, the active sheet and
+''' All members work on the shared ExcelApp and mostly on the active workbook, the active sheet and
 ''' the current selection. The order of calls therefore decides which sheet and cell are affected.
 ''' </summary>
 Public Class ExcelHelper
@@ -70,18 +70,18 @@ Public Class ExcelHelper
     ' PURPOSE : Detect Excel Application in existence?
     '-------------------------------------------------------------------------------------------------------
     Public Function ExcelAppsExist() As Boolean
-        ' Returns False only when creating, closing or quitting Excel throws. PendingState is always
+        ' Returns False only when creating, closing or quitting Excel throws. ExcelApp is always
         ' Nothing afterwards.
         ExcelAppsExist = True
         Try
             WriteDebugLog("+ clsExcel : ExcelAppsExist~")
-            PendingState = CreateObject("Excel.Application")
-            If Not PendingState.Workbooks Is Nothing Then
-                PendingState.Workbooks.Close()
+            ExcelApp = CreateObject("Excel.Application")
+            If Not ExcelApp.Workbooks Is Nothing Then
+                ExcelApp.Workbooks.Close()
             End If
             WriteDebugLog("+ clsExcel : ExcelAppsExist:inMiddle@1")
-            If Not PendingState Is Nothing Then
-                PendingState.Quit()
+            If Not ExcelApp Is Nothing Then
+                ExcelApp.Quit()
                 WriteDebugLog("+clsExcel : ExcelAppsExist:inMiddle@2")
             End If
             WriteDebugLog("+ clsExcel : ExcelAppsExist: b4 Catch")
@@ -90,15 +90,15 @@ Public Class ExcelHelper
             ExcelAppsExist = False
 
         Finally
-            If Not PendingState Is Nothing Then
+            If Not ExcelApp Is Nothing Then
                 WriteDebugLog("+clsExcel : ExcelAppsExist: bef_ReleaseComObject")
                 ' Releasing the COM reference and then collecting lets the runtime wrapper let go
                 ' of Excel, so the process can exit.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 WriteDebugLog("+clsExcel : ExcelAppsExist: bef_Collect")
                 System.GC.Collect()
                 WriteDebugLog("+clsExcel : ExcelAppsExist: aft_GC.Collect()")
-                PendingState = Nothing
+                ExcelApp = Nothing
                 WriteDebugLog("+clsExcel : ExcelAppsExist: AFT_objExcel = Nothing")
             End If
         End Try
@@ -111,22 +111,22 @@ Public Class ExcelHelper
         WriteDebugLog("+clsExcel : ExcelOpenWorkBook~")
         ExcelOpenWorkBook = False
         Try
-            ' PendingState must already be set. When it is Nothing, nothing is opened, yet the
+            ' ExcelApp must already be set. When it is Nothing, nothing is opened, yet the
             ' function still returns True.
-            If Not PendingState Is Nothing Then
-                PendingState.Workbooks.Open(FileName:=wkBookName)
+            If Not ExcelApp Is Nothing Then
+                ExcelApp.Workbooks.Open(FileName:=wkBookName)
             End If
             ExcelOpenWorkBook = True
         Catch ex As Exception
             LogMessage("-@- ExcelOpenWorkBook: " & wkBookName, ex, True)
-            ' After a failed open, the whole application is closed, quit and released, so PendingState
+            ' After a failed open, the whole application is closed, quit and released, so ExcelApp
             ' must be created again before further calls.
-            If Not PendingState Is Nothing Then
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            If Not ExcelApp Is Nothing Then
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 System.GC.Collect()
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
             WriteSupportLog("-@- Error Open Workbook.." & ex.Message)
             LogMessage("-@- Open wb Err", ex, True)
@@ -141,8 +141,8 @@ Public Class ExcelHelper
         WriteDebugLog("+clsExcel : ExcelSaveWorkBook~")
         ExcelSaveWorkBook = True
         Try
-            If Not PendingState Is Nothing Then
-                PendingState.ActiveWorkbook.SaveAs(FileName:=mFilename, FileFormat:=FileFormat, PassWord:="", WriteResPassword:="", ReadOnlyRecommended:=False, CreateBackup:=False)
+            If Not ExcelApp Is Nothing Then
+                ExcelApp.ActiveWorkbook.SaveAs(FileName:=mFilename, FileFormat:=FileFormat, PassWord:="", WriteResPassword:="", ReadOnlyRecommended:=False, CreateBackup:=False)
             End If
             WriteDebugLog("+ clsExcel : ExcelSaveWorkBook:x")
         Catch ex As Exception
@@ -156,8 +156,8 @@ Public Class ExcelHelper
     Public Sub ExcelCloseWorkBook(strWkBook As String)
         Try
             LogMessage("+clsExcel : ExcelCloseWorkBook~")
-            If Not PendingState Is Nothing Then
-                With PendingState
+            If Not ExcelApp Is Nothing Then
+                With ExcelApp
                     ' The name is only checked for being non-empty; the workbook closed is always
                     ' the active one.
                     If strWkBook.Length > 0 Then
@@ -175,8 +175,8 @@ Public Class ExcelHelper
     Public Sub ExcelCloseWorkBookNoSave(strWkBook As String)
         LogMessage("+clsExcel : ExcelCloseWorkBookNoSave~")
         Try
-            If Not PendingState Is Nothing Then
-                With PendingState
+            If Not ExcelApp Is Nothing Then
+                With ExcelApp
                     If strWkBook.Length > 0 Then
                         .ActiveWorkbook.Close(savechanges:=False)
                     End If
@@ -191,7 +191,7 @@ Public Class ExcelHelper
     Public Function ReadCell(strCell As String) As Object
         ReadCell = ""
         Try
-            With PendingState
+            With ExcelApp
                 .Range(strCell).Select()
                 ' Text returns the cell's displayed, formatted text rather than its value. On any
                 ' error the result is "".
@@ -203,7 +203,7 @@ Public Class ExcelHelper
     End Function
     Public Sub WriteCell(strCell As String, varValue As Object)
         Try
-            With PendingState
+            With ExcelApp
                 .Range(strCell).Select()
                 ' A value starting with "=" is taken as a formula in R1C1 notation, for example
                 ' "=R1C1+1". Other values are stored as constants.
@@ -216,11 +216,11 @@ Public Class ExcelHelper
     Public Sub CopyPasteCell(strSourceCellRange As String, strTargetCellRange As String)
         Try
             Clipboard.Clear()
-            PendingState.Range(strSourceCellRange).Select()
-            PendingState.Selection.Copy()
-            PendingState.Range(strTargetCellRange).Select()
+            ExcelApp.Range(strSourceCellRange).Select()
+            ExcelApp.Selection.Copy()
+            ExcelApp.Range(strTargetCellRange).Select()
             Thread.Sleep(100)
-            PendingState.ActiveSheet.Paste()
+            ExcelApp.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- CopyPasteCell", ex, True)
             If Not pRetrying Then
@@ -246,9 +246,9 @@ Public Class ExcelHelper
             ' above. Pasting text lets Excel split it like typed input, so tab-separated text
             ' fills adjacent columns.
             Clipboard.SetText(varValue)
-            PendingState.Range(strCell).Select()
+            ExcelApp.Range(strCell).Select()
             Thread.Sleep(100)
-            PendingState.ActiveSheet.Paste()
+            ExcelApp.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- PasteCell:2", ex, True)
             If Not pRetrying Then
@@ -271,10 +271,10 @@ Public Class ExcelHelper
                 Exit Sub
             End If
             Clipboard.SetText(pValue)
-            PendingState.Sheets(pTargetSheet).Select()
-            PendingState.Range(pCell).Select()
+            ExcelApp.Sheets(pTargetSheet).Select()
+            ExcelApp.Range(pCell).Select()
             Thread.Sleep(100)
-            PendingState.ActiveSheet.Paste()
+            ExcelApp.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- PasteCell:3:", ex, True)
             If Not pRetrying Then
@@ -288,7 +288,7 @@ Public Class ExcelHelper
         End Try
     End Sub
     Public Sub InsertPageBreak(pCellRange As String)
-        With PendingState
+        With ExcelApp
             ' The page break goes above the top row of the given range.
             .ActiveSheet.HPageBreaks.Add(.Range(pCellRange))
         End With
@@ -296,7 +296,7 @@ Public Class ExcelHelper
 
     Public Sub SetCellFont(strCell As String, strFontName As String, intFontSize As Integer, blnBold As Boolean, intColorIdx As Integer)
         Try
-            With PendingState
+            With ExcelApp
                 .Range(strCell).Select()
                 With .Selection.Font
                     .Name = strFontName
@@ -313,12 +313,12 @@ Public Class ExcelHelper
     End Sub
     Public Sub AddChartTitle(pChartName As String, pTitle As String)
 
-        With PendingState.ActiveSheet.ChartObjects(pChartName)
+        With ExcelApp.ActiveSheet.ChartObjects(pChartName)
             ' The chart must be activated so that ActiveChart refers to it.
             .Activate()
         End With
-        PendingState.ActiveChart.ChartArea.Select()
-        With PendingState.ActiveChart
+        ExcelApp.ActiveChart.ChartArea.Select()
+        With ExcelApp.ActiveChart
             .HasTitle = True
             .ChartTitle.Characters.Text = pTitle
         End With
@@ -330,11 +330,11 @@ Public Class ExcelHelper
 
 
         Try
-            ' A new application replaces whatever PendingState held. The Finally block quits and
-            ' releases it, so PendingState is Nothing after this method returns, whether it succeeds
+            ' A new application replaces whatever ExcelApp held. The Finally block quits and
+            ' releases it, so ExcelApp is Nothing after this method returns, whether it succeeds
             ' or fails.
-            PendingState = CreateObject("Excel.Application")
-            With PendingState
+            ExcelApp = CreateObject("Excel.Application")
+            With ExcelApp
                 If ExcelOpenWorkBook(strRptName) = True Then
                     Dim I As Integer = 1
                     Dim pSheetExists As Boolean = False
@@ -373,25 +373,25 @@ Public Class ExcelHelper
             ' Only the message is rethrown; the original exception type and stack trace are lost.
             Throw New Exception(ex.Message)
         Finally
-            If Not PendingState Is Nothing Then
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            If Not ExcelApp Is Nothing Then
+                ExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 System.GC.Collect()
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
         End Try
 
 
     End Sub
     Public Sub SetColumnWidth(pColumn As String, pWidth As Double)
-        With PendingState
+        With ExcelApp
             .Range(pColumn).Select()
             .Selection.ColumnWidth = pWidth
         End With
     End Sub
     Public Sub InsertHeader(pHDR As String, pLOC As String)
         If pHDR <> "" AndAlso Char.IsDigit(pHDR(0)) Then pHDR = " " & pHDR
-        With PendingState.ActiveSheet.PageSetup
+        With ExcelApp.ActiveSheet.PageSetup
             If pLOC = "Left" Then
                 ' &"Arial,Bold" sets the font and style, and &10 sets 10 pt. For example, "Report"
                 ' becomes &"Arial,Bold"&10Report. pLOC must be exactly "Left", "Center" or
@@ -408,7 +408,7 @@ Public Class ExcelHelper
         If pFOOTER <> "" AndAlso Char.IsDigit(pFOOTER(0)) Then pFOOTER = " " & pFOOTER
         LogMessage("+clsExcel :  InsertFooter~")
 
-        With PendingState.ActiveSheet.PageSetup
+        With ExcelApp.ActiveSheet.PageSetup
             If pLOC = "Left" Then
                 .LeftFooter = "&" & Chr(34) & "Arial,Bold" & Chr(34) & "&9" & pFOOTER
             ElseIf pLOC = "Center" Then
@@ -422,7 +422,7 @@ Public Class ExcelHelper
     Public Sub InsertPicture(pCellRange As String, pFName As String, pRotation As String, pWidth As Integer, pHeight As Integer)
         LogMessage("+clsExcel :  InsertPicture~")
         Dim NewImage
-        With PendingState
+        With ExcelApp
             If TypeName(.ActiveSheet) = "Worksheet" Then
                 If File.Exists(pFName) Then
                     ' The picture is placed at 0,0 at the given size and then moved. It is
@@ -445,7 +445,7 @@ Public Class ExcelHelper
         LogMessage("+clsExcel :  InsertPicture:x")
     End Sub
     Public Sub SetRowHeight(pCell As String, pHeight As Double)
-        With PendingState
+        With ExcelApp
             .Range(pCell).Select()
             .Selection.RowHeight = pHeight
         End With
@@ -453,7 +453,7 @@ Public Class ExcelHelper
     Public Sub CopyPasteCellRange(strSourceCellRange As String, strTargetCellRange As String)
         Try
             Clipboard.Clear()
-            Dim oxlSheet As Excel.Worksheet = PendingState.ActiveSheet
+            Dim oxlSheet As Excel.Worksheet = ExcelApp.ActiveSheet
             Dim currentsheet As Excel.Range = oxlSheet.Range(strSourceCellRange)
             Thread.Sleep(100)
             Dim targetrange As Excel.Range = Nothing
@@ -476,33 +476,33 @@ Public Class ExcelHelper
     Public Function ExcelGetWorkBook() As Object
         LogMessage("+clsExcel :  ExcelGetWorkBook~")
         ExcelGetWorkBook = Nothing
-        If Not PendingState.Workbooks Is Nothing Then
-            ExcelGetWorkBook = PendingState.ActiveWorkbook
+        If Not ExcelApp.Workbooks Is Nothing Then
+            ExcelGetWorkBook = ExcelApp.ActiveWorkbook
         End If
         LogMessage("+clsExcel :  ExcelGetWorkBook:x")
         ExcelGetWorkBook = ExcelGetWorkBook
     End Function
     Public Sub ExcelCloseWorkBook()
         ' Closes every open workbook, whereas the no-save overload closes only the active one.
-        PendingState.Workbooks.Close()
+        ExcelApp.Workbooks.Close()
     End Sub
     Public Sub ExcelCloseWorkBookNoSave()
-        PendingState.ActiveWorkbook.Close(savechanges:=False)
+        ExcelApp.ActiveWorkbook.Close(savechanges:=False)
     End Sub
     Public Sub MergeCell(pCell As String)
-        With PendingState
+        With ExcelApp
             .Range(pCell).Select()
             .Selection.Merge()
         End With
     End Sub
     Public Sub DeleteCell(pCellRange As String)
-        With PendingState
+        With ExcelApp
             .Range(pCellRange).Select()
             .Selection.ClearContents()
         End With
     End Sub
     Public Sub DeleteWorkSheet(pWKSHEETNAME As String)
-        With PendingState
+        With ExcelApp
             ' Alerts are turned off to suppress Excel's delete confirmation, then turned back on.
             .Application.DisplayAlerts = False
             .Worksheets(pWKSHEETNAME).Delete()
@@ -511,7 +511,7 @@ Public Class ExcelHelper
 
     End Sub
     Public Sub AddWorkSheet(pWKNAME As String)
-        With PendingState
+        With ExcelApp
             .Sheets.Add()
             ' The added sheet becomes the active sheet, and that sheet is the one renamed.
             .ActiveSheet.Select()
@@ -526,7 +526,7 @@ Public Class ExcelHelper
     ''' </summary>
     Public Sub CopyPasteCell(pSourceSheet As String, pSourceCellRange As String, pTargetSheet As String, pTargetCellRange As String)
         Clipboard.Clear()
-        With PendingState
+        With ExcelApp
             .Sheets(pSourceSheet).Select()
             .Range(pSourceCellRange).Select()
             .Selection.Copy()
@@ -536,7 +536,7 @@ Public Class ExcelHelper
         End With
     End Sub
     Public Sub AutoFitCell(pSheetName As String)
-        With PendingState
+        With ExcelApp
             .Sheets(pSheetName).Select()
             .Cells.Select()
             ' Autofits every column on the sheet.
@@ -558,14 +558,14 @@ Public Class ExcelHelper
             Case "RIGHT", "R"
                 I = -4152
         End Select
-        With PendingState
+        With ExcelApp
             .Range(pCell).Select()
             .Selection.HorizontalAlignment = I
         End With
 
     End Sub
     Public Sub SetCellColor(pCell As String, pForeColor As Integer, pBackColor As Integer)
-        With PendingState
+        With ExcelApp
             .Range(pCell).Select()
             With .Selection.Font
                 ' Color takes an RGB long computed as R + G*256 + B*65536. For example, pure red
@@ -585,7 +585,7 @@ Public Class ExcelHelper
 
     End Sub
     Public Sub SetSheetVisible(pSheetName As String, pShow As Boolean)
-        With PendingState
+        With ExcelApp
             .Sheets(pSheetName).Select()
             ' Excel refuses to hide the last visible sheet of a workbook.
             .ActiveWindow.SelectedSheets.Visible = pShow

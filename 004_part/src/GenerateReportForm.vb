@@ -187,17 +187,17 @@ Public Class GenerateReportForm
                     .Refresh()
                 End With
 
-                ' Paste1Cell writes through PendingState, so it must be set before any cell is
+                ' Paste1Cell writes through ExcelApp, so it must be set before any cell is
                 ' written.
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
                 clsMenu.ExcelOpenWorkBook(strExcelFile)
-                PendingState.sheets("Data").Select()
+                ExcelApp.sheets("Data").Select()
 
                 With My.Forms.MainForm.lvwMAIN.Items
                     For i = 0 To My.Forms.MainForm.lvwMAIN.Items.Count - 1
                         ' Application.Range works on the active sheet, so "Data" is selected again
                         ' before each row is written.
-                        PendingState.sheets("Data").Select()
+                        ExcelApp.sheets("Data").Select()
                         frmPrint.MessageLabel.Text = "Generating Raw Data Report, Please Wait .... "
 
                         frmPrint.MessageLabel.Refresh()
@@ -274,7 +274,7 @@ Public Class GenerateReportForm
                     Next
                 End With
 
-                With PendingState
+                With ExcelApp
                     .Sheets("Data").Select()
                     .Range("A1").Select()
 
@@ -292,8 +292,8 @@ Public Class GenerateReportForm
                 bReturn = False
                 If frmPrint IsNot Nothing Then frmPrint.Close()
                 Try
-                    PendingState.DisplayAlerts = False
-                    PendingState.Quit()
+                    ExcelApp.DisplayAlerts = False
+                    ExcelApp.Quit()
                 Catch quitEx As Exception
                     LogMessage("SCAF RptMenu PrintRawData Quit, ", quitEx, True)
                 End Try
@@ -306,10 +306,10 @@ Public Class GenerateReportForm
                 MainModule.WriteSupportLog("SCAF RptMenu PrintRawData_finally here ")
                 LogMessage("SCAF RptMenu PrintRawData_finally here ")
 
-                If PendingState IsNot Nothing Then
+                If ExcelApp IsNot Nothing Then
                     ' Releasing the reference and collecting lets the Excel process exit instead
                     ' of lingering.
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 End If
                 System.GC.Collect()
 
@@ -431,7 +431,7 @@ Public Class GenerateReportForm
 
             ' Errors are caught per cell, so one bad value is logged with its address and does not
             ' stop the report.
-            PendingState.Range(pCell).value = pValue
+            ExcelApp.Range(pCell).value = pValue
 
         Catch existingEx As Exception
             WriteSupportLog("localcatch " & pCell & ": " & pValue)

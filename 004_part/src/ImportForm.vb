@@ -219,7 +219,7 @@ Public Class ImportForm
                 Dim isValidFormat As Boolean
 
                 Try
-                    MainModule.PendingState = CreateObject("Excel.Application")
+                    MainModule.ExcelApp = CreateObject("Excel.Application")
 
                     oExclUtil.ExcelOpenWorkBook(BK)
 
@@ -340,15 +340,15 @@ Public Class ImportForm
                 Finally
                     ' The Excel instance is quit and its COM reference released. GC.Collect lets
                     ' other runtime wrappers for it be finalized so the Excel process can exit.
-                    If MainModule.PendingState Is Nothing = False Then
-                        MainModule.PendingState.Workbooks.Close()
-                        MainModule.PendingState.Quit()
-                        Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+                    If MainModule.ExcelApp Is Nothing = False Then
+                        MainModule.ExcelApp.Workbooks.Close()
+                        MainModule.ExcelApp.Quit()
+                        Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
                         MainModule.WriteDebugLog("+ frmImport:ImportStudentList: aft_GC.Collect")
                         System.GC.Collect()
                         MainModule.WriteDebugLog("+ frmImport:ImportStudentList: aft_GC.Collect")
                         oExclUtil = Nothing
-                        MainModule.PendingState = Nothing
+                        MainModule.ExcelApp = Nothing
                     End If
                 End Try
             End If
@@ -374,7 +374,7 @@ Public Class ImportForm
         ' checked.
         Dim tagStart As Integer = MainModule.Settings.SessionImpStartIndex
 
-        MainModule.PendingState = CreateObject("Excel.Application")
+        MainModule.ExcelApp = CreateObject("Excel.Application")
 
         oExclUtil.ExcelOpenWorkBook(pstrFile)
 
@@ -547,25 +547,25 @@ Public Class ImportForm
             End If
         Next
         oExclUtil.ExcelCloseWorkBook(pstrFile)
-        MainModule.PendingState.Workbooks.Close()
-        MainModule.PendingState.Quit()
-        Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+        MainModule.ExcelApp.Workbooks.Close()
+        MainModule.ExcelApp.Quit()
+        Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
         MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: bef_GC.Collect")
         System.GC.Collect()
         MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: aft_GC.Collect")
         oExclUtil = Nothing
-        MainModule.PendingState = Nothing
+        MainModule.ExcelApp = Nothing
         Return strErrMsg
     End Function
 
     Private Sub CloseValidationExcel(ByVal pstrFile As String)
         oExclUtil.ExcelCloseWorkBook(pstrFile)
-        MainModule.PendingState.Workbooks.Close()
-        MainModule.PendingState.Quit()
-        Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+        MainModule.ExcelApp.Workbooks.Close()
+        MainModule.ExcelApp.Quit()
+        Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
         System.GC.Collect()
         oExclUtil = Nothing
-        MainModule.PendingState = Nothing
+        MainModule.ExcelApp = Nothing
     End Sub
 
     Private Sub ClearStudentList()

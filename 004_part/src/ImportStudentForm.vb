@@ -260,9 +260,9 @@ Public Class ImportStudentForm
                     MessageLabel.Text = "Extracting Student List, Please Wait ...."
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
                     Try
-                        ' The Excel instance is held in MainModule.PendingState for the whole
+                        ' The Excel instance is held in MainModule.ExcelApp for the whole
                         ' import and is released in Finally.
-                        MainModule.PendingState = CreateObject("Excel.Application")
+                        MainModule.ExcelApp = CreateObject("Excel.Application")
                         objExcelRoles.ExcelOpenWorkBook(strFile)
 
                         Dim sChar As String = ""
@@ -412,15 +412,15 @@ Public Class ImportStudentForm
                         ' Finally ensures Excel is quit and its COM object released even when the
                         ' import throws. GC.Collect lets any remaining wrappers go so the Excel
                         ' process can exit.
-                        If MainModule.PendingState IsNot Nothing Then
-                            MainModule.PendingState.Workbooks.Close()
-                            MainModule.PendingState.Quit()
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+                        If MainModule.ExcelApp IsNot Nothing Then
+                            MainModule.ExcelApp.Workbooks.Close()
+                            MainModule.ExcelApp.Quit()
+                            System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
                             MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: bef_GC.Collect")
                             GC.Collect()
                             MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: aft_GC.Collect")
                             objExcelRoles = Nothing
-                            MainModule.PendingState = Nothing
+                            MainModule.ExcelApp = Nothing
                         End If
                     End Try
                 End If
@@ -446,7 +446,7 @@ Public Class ImportStudentForm
 
         Dim intMaxRows As Integer = MainModule.Settings.SessionImpStartIndex
 
-        MainModule.PendingState = CreateObject("Excel.Application")
+        MainModule.ExcelApp = CreateObject("Excel.Application")
         objExcelRoles = New ExcelHelper
         objExcelRoles.ExcelOpenWorkBook(pstrFile)
 
@@ -618,14 +618,14 @@ Public Class ImportStudentForm
         ' The workbook and the Excel instance opened for validation are closed before returning,
         ' so the import step can open its own.
         objExcelRoles.ExcelCloseWorkBook(pstrFile)
-        MainModule.PendingState.Workbooks.Close()
-        MainModule.PendingState.Quit()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+        MainModule.ExcelApp.Workbooks.Close()
+        MainModule.ExcelApp.Quit()
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
         MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: bef_GC.Collect")
         GC.Collect()
         MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: aft_GC.Collect")
         objExcelRoles = Nothing
-        MainModule.PendingState = Nothing
+        MainModule.ExcelApp = Nothing
         Return strErrMsg
     End Function
 
@@ -725,7 +725,7 @@ Public Class ImportStudentForm
 
         Dim iNdx As Integer
 
-        MainModule.PendingState = CreateObject("Excel.Application")
+        MainModule.ExcelApp = CreateObject("Excel.Application")
         ' This relies on objExcelRoles having been created by the caller. The workbook and Excel
         ' instance opened here are closed at the end of the loop.
         objExcelRoles.ExcelOpenWorkBook(pFile)
@@ -807,14 +807,14 @@ Public Class ImportStudentForm
         Next
 
         objExcelRoles.ExcelCloseWorkBook(pFile)
-        MainModule.PendingState.Workbooks.Close()
-        MainModule.PendingState.Quit()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+        MainModule.ExcelApp.Workbooks.Close()
+        MainModule.ExcelApp.Quit()
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
         MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: bef_GC.Collect")
         GC.Collect()
         MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: aft_GC.Collect")
         objExcelRoles = Nothing
-        MainModule.PendingState = Nothing
+        MainModule.ExcelApp = Nothing
 
         If pErrMsg.Trim <> "" Then
             Return True

@@ -18,7 +18,7 @@ Module MainModule
     Private WithEvents StpManager As Scantools.ScanningManager
     Public IsLicensed As Boolean
     Public IsInitialised As Boolean
-    Public PendingState As Object
+    Public ExcelApp As Object
 
     Public Const ScanStatusIdle As Short = 0
     Public Const ScanStatusDone As Short = 8

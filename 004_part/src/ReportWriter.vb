@@ -2,7 +2,7 @@ Imports System.IO
 
 ''' <summary>
 ''' Builds the Excel and text reports from the scanned-results ListView. Each Excel report starts
-''' its own instance in PendingState, fills a template from Settings.ReportTemplatePath, saves the result
+''' its own instance in ExcelApp, fills a template from Settings.ReportTemplatePath, saves the result
 ''' under Settings.DataDir and releases the instance. ListView column positions differ between
 ''' reports and with Settings.SourceType and SubGroupCellColumn, so each method sets its own indexes.
 ''' </summary>
@@ -17,13 +17,13 @@ Public Class ReportWriter
     Private m_sWeek As String = ""
 
     ''' <summary>
-    ''' Releases any Excel instance still held in PendingState and forces a collection so the COM
+    ''' Releases any Excel instance still held in ExcelApp and forces a collection so the COM
     ''' reference is dropped.
     ''' </summary>
     Public Sub Dispose()
         clsX = Nothing
-        If Not PendingState Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+        If Not ExcelApp Is Nothing Then
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
             GC.Collect()
         End If
     End Sub
@@ -106,7 +106,7 @@ Public Class ReportWriter
                 .Refresh()
             End With
 
-            PendingState = CreateObject("Excel.Application")
+            ExcelApp = CreateObject("Excel.Application")
 
             clsX.ExcelOpenWorkBook(strRptTemplate)
 
@@ -115,10 +115,10 @@ Public Class ReportWriter
             For iCnt = 1 To Questions.Pages
                 strHeader = strHeader & "MCQ" & CStr(iCnt) & vbTab
             Next
-            PendingState.Sheets("Rawdata").Select()
+            ExcelApp.Sheets("Rawdata").Select()
             clsX.PasteCell("G1", strHeader)
 
-            PendingState.Sheets("Result").Select()
+            ExcelApp.Sheets("Result").Select()
 
             clsX.WriteCell("A1", ClassInfo.Title)
             clsX.WriteCell("A2", "Run No. : " & ClassInfo.Description)
@@ -147,7 +147,7 @@ Public Class ReportWriter
                 ' These six fields fill A to F, so the raw answers start in G under the header
                 ' pasted at G1.
                 strLine = CStr(iCnt + 1) & vbTab & m_sEngName & vbTab & pLVW.Items(iCnt).SubItems(1).Text & vbTab & m_sOrg & vbTab & pLVW.Items(iCnt).SubItems(4).Text & vbTab & pLVW.Items(iCnt).SubItems(2).Text & vbTab
-                PendingState.Sheets("Result").Select()
+                ExcelApp.Sheets("Result").Select()
                 strData = ""
                 For j As Integer = 1 To Questions.Pages
                     ' Each answer maps to one of four per-question scores: blank to ScoreD, "*" to
@@ -165,7 +165,7 @@ Public Class ReportWriter
                 Next
                 clsX.PasteCell("A" & CStr(iCnt + 6), strResult & strData)
 
-                PendingState.Sheets("Rawdata").Select()
+                ExcelApp.Sheets("Rawdata").Select()
                 strData = ""
                 For j As Integer = 1 To Questions.Pages
                     strData = strData & pLVW.Items(iCnt).SubItems(j + 5).Text & vbTab
@@ -173,22 +173,22 @@ Public Class ReportWriter
                 clsX.PasteCell("A" & CStr(iCnt + 2), strLine & strData)
             Next
 
-            With PendingState
+            With ExcelApp
                 ' Leaving A1 selected on each sheet makes the saved file open at the top.
-                PendingState.Sheets("Result").Select()
+                ExcelApp.Sheets("Result").Select()
                 .Range("A1").Select()
-                PendingState.Sheets("Rawdata").Select()
+                ExcelApp.Sheets("Rawdata").Select()
                 .Range("A1").Select()
 
                 clsX.ExcelSaveWorkBook(strRptFile)
                 clsX.ExcelCloseWorkBook(strRptTemplate)
 
-                PendingState.Workbooks.Close()
+                ExcelApp.Workbooks.Close()
                 .Quit()
             End With
             ' Releasing the COM reference and forcing a collection lets the Excel process end once
             ' nothing else holds it.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
             GC.Collect()
             Call WriteDebugLog("+ clsReport:PrintDataRpt: aft_ GC.Collect")
 
@@ -241,7 +241,7 @@ Public Class ReportWriter
                 .Refresh()
             End With
 
-            PendingState = CreateObject("Excel.Application")
+            ExcelApp = CreateObject("Excel.Application")
             clsX.ExcelOpenWorkBook(strRptTemplate)
 
             clsX.WriteCell("A1", ClassInfo.Title)
@@ -268,7 +268,7 @@ Public Class ReportWriter
             clsX.WriteCell("B6", CStr(iPass) & " (" & Format(iPass / pLVW.Items.Count * 100, "###") & "%)")
             clsX.WriteCell("B7", CStr(iFail) & " (" & Format(iFail / pLVW.Items.Count * 100, "###") & "%)")
 
-            With PendingState
+            With ExcelApp
                 .Range("A1").Select()
 
                 clsX.ExcelSaveWorkBook(strRptFile)
@@ -277,7 +277,7 @@ Public Class ReportWriter
                 .Quit()
             End With
             Call WriteDebugLog("+ clsReport:PrintSummaryRpt: bef_ReleaseComObject")
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
             Call WriteDebugLog("+ clsReport:PrintSummaryRpt: bef_GC.Collect")
 
             GC.Collect()
@@ -387,11 +387,11 @@ Public Class ReportWriter
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
             'Open Excel WorkBook
-            PendingState = CreateObject("Excel.Application")
+            ExcelApp = CreateObject("Excel.Application")
             clsX.ExcelOpenWorkBook(strRptTemplate)
 
             strWSheetName = "Summary"
-            PendingState.Sheets(strWSheetName).Select()
+            ExcelApp.Sheets(strWSheetName).Select()
 
             clsX.WriteCell("A1", "Report Title")
             clsX.WriteCell("A2", strModuleName & " (" & ClassInfo.StdSuffix & ")")
@@ -410,7 +410,7 @@ Public Class ReportWriter
             Dim mItems As ListView.ListViewItemCollection
             mItems = pLVW.Items
 
-            PendingState.Sheets("Summary").Select()
+            ExcelApp.Sheets("Summary").Select()
 
             'count number of students in listview
             strWSheetName = "Summary"
@@ -447,25 +447,25 @@ Public Class ReportWriter
             clsX.WriteCell("I" & CStr(lngIndx + 2), Format(sngAveNt / ScorList.Items.Count, "0.00"))
             ScorList = Nothing
 
-            With PendingState
-                PendingState.Sheets(strWSheetName).Select()
+            With ExcelApp
+                ExcelApp.Sheets(strWSheetName).Select()
                 .Range("A1").Select()
             End With
 
             clsX.ExcelSaveWorkBook(strRptFile)
             clsX.ExcelCloseWorkBook(strRptTemplate)
 
-            PendingState.Workbooks.Close()
-            PendingState.Quit()
+            ExcelApp.Workbooks.Close()
+            ExcelApp.Quit()
 
             WriteDebugLog("+ clsReport:PrintSummaryRpt2: nef ReleaseComObject")
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
             WriteDebugLog("+ clsReport:PrintSummaryRpt2: bef_GC.Collect")
             GC.Collect()
             WriteDebugLog("+ clsReport:PrintSummaryRpt2: aft_GC.Collect")
-            ' Clearing PendingState keeps the Finally block from releasing the same instance a
+            ' Clearing ExcelApp keeps the Finally block from releasing the same instance a
             ' second time.
-            PendingState = Nothing
+            ExcelApp = Nothing
 
             fExcel.Close()
             fExcel = Nothing
@@ -489,13 +489,13 @@ Public Class ReportWriter
                 fExcel.Close()
             End If
             clsX.ExcelCloseWorkBookNoSave(strRptFile)
-            PendingState.Quit()
+            ExcelApp.Quit()
         Finally
-            If Not PendingState Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            If Not ExcelApp Is Nothing Then
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 GC.Collect()
                 WriteDebugLog("+ clsReport:PrintSummaryRpt3: aft_ GC.Collect()")
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
                 clsX = Nothing
@@ -627,12 +627,12 @@ Public Class ReportWriter
             End With
 
             'Open Excel WorkBook
-            PendingState = CreateObject("Excel.Application")
+            ExcelApp = CreateObject("Excel.Application")
             clsX.ExcelOpenWorkBook(strRptTemplate)
 
             ArchiveRoot = "Summary"
 
-            PendingState.Sheets(ArchiveRoot).Select()
+            ExcelApp.Sheets(ArchiveRoot).Select()
             lstSheet.Add(ArchiveRoot)
 
             rst = New ADODB.Recordset
@@ -641,7 +641,7 @@ Public Class ReportWriter
                 ' The group sheets are copied from "Summary" before anything is written to it, so
                 ' each copy starts as an empty template.
                 Dim objWorkBook As Excel.Workbook = CType(clsX.ExcelGetWorkBook(), Excel.Workbook)
-                Dim objWorkSheet As Excel.Worksheet = CType(PendingState.Sheets(ArchiveRoot), Excel.Worksheet)
+                Dim objWorkSheet As Excel.Worksheet = CType(ExcelApp.Sheets(ArchiveRoot), Excel.Worksheet)
                 Do While Not rst.EOF
                     objWorkBook.Sheets(ArchiveRoot).Copy(After:=objWorkSheet)
                     ' Each copy is placed after the previous one. Taking the last worksheet as the
@@ -665,7 +665,7 @@ Public Class ReportWriter
 
             iSheetNo = 0
 
-            PendingState.Sheets(ArchiveRoot).Select()
+            ExcelApp.Sheets(ArchiveRoot).Select()
 
             ' Assigning the sorter sorts the caller's ListView in place, and that order remains
             ' after the report.
@@ -943,7 +943,7 @@ NextSheet:
             ' workbook is saved.
             For iNext As Short = iSheetNo To lstSheet.Count - 1
                 strNextSheet = lstSheet(iNext)
-                PendingState.Sheets(strNextSheet).Select()
+                ExcelApp.Sheets(strNextSheet).Select()
                 ArchiveRoot = strNextSheet
                 GoTo NextSheet
             Next
@@ -952,13 +952,13 @@ NextSheet:
             ' "Summary".
             ArchiveRoot = lstSheet.Item(0).ToString
 
-            With PendingState
-                PendingState.Sheets(ArchiveRoot).Select()
+            With ExcelApp
+                ExcelApp.Sheets(ArchiveRoot).Select()
                 .Range("A1").Select()
                 clsX.ExcelSaveWorkBook(strRptFile)
                 clsX.ExcelCloseWorkBook(strRptFile)
 
-                PendingState.Quit()
+                ExcelApp.Quit()
             End With
 
             fExcel.Close()
@@ -992,17 +992,17 @@ NextSheet:
             End If
 
             clsX.ExcelCloseWorkBookNoSave(strRptFile)
-            If PendingState IsNot Nothing Then
-                PendingState.Quit()
+            If ExcelApp IsNot Nothing Then
+                ExcelApp.Quit()
             End If
         Finally
-            If Not PendingState Is Nothing Then
+            If Not ExcelApp Is Nothing Then
                 Call WriteDebugLog("+ clsReport:PrintSummStudGRpRpt: bef_ReleaseComObject")
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 Call WriteDebugLog("+ clsReport:PrintSummStudGRpRpt: bef_GC.Collect")
                 GC.Collect()
                 Call WriteDebugLog("+ clsReport:PrintSummStudGRpRpt: aft_GC.Collect")
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
                 clsX = Nothing
@@ -1141,7 +1141,7 @@ NextSheet:
                     FileIO.FileSystem.DeleteFile(strRptFile)
                 End If
 
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
 
                 fExcel = New StatusForm
                 fExcel.Top = pLVW.Top + 45
@@ -1267,10 +1267,10 @@ NextSheet:
                 clsX.ExcelSaveWorkBook(strRptFile)
                 clsX.ExcelCloseWorkBookNoSave(Settings.ReportTemplatePath & "\IndvRpt.xls")
 
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
 
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 WriteDebugLog("+ clsReport:PrintIndvReport: bef_GC.Collect")
                 GC.Collect()
                 WriteDebugLog("+ clsReport:PrintIndvReport: aft_GC.Collect")
@@ -1298,14 +1298,14 @@ NextSheet:
             ' them.
             Throw New Exception("Error! " & ex.Message)
         Finally
-            If PendingState IsNot Nothing Then
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            If ExcelApp IsNot Nothing Then
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 WriteDebugLog("+ clsReport:PrintClassReport: bef_collect")
                 GC.Collect()
                 WriteDebugLog("+ clsReport:PrintClassReport: aft_collect")
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
                 clsX = Nothing
@@ -1394,11 +1394,11 @@ NextSheet:
                         FileIO.FileSystem.DeleteFile(strClsRptFile)
                     End If
 
-                    PendingState = CreateObject("Excel.Application")
+                    ExcelApp = CreateObject("Excel.Application")
 
                     With clsX
                         .ExcelOpenWorkBook(Settings.ReportTemplatePath & "\ClassRpt.xls")
-                        PendingState.Sheets("Report").Select()
+                        ExcelApp.Sheets("Report").Select()
                         .WriteCell("A2", lTitle & " : " & ClassInfo.KeyOne)
                         .WriteCell("D2", "Date : " & Now.ToString("dd/MM/yyyy"))
                         .WriteCell("D3", "Time : " & Now.ToString("hh:mm:ss tt"))
@@ -1501,8 +1501,8 @@ NextSheet:
                         rsSelect.MoveNext()
                     Loop
 
-                    PendingState.Range("A" & CStr(iRowCnt + 1) & ":A" & CStr(iRowCnt + 11)).Select()
-                    PendingState.Selection.HorizontalAlignment = -4131 'xlLeft
+                    ExcelApp.Range("A" & CStr(iRowCnt + 1) & ":A" & CStr(iRowCnt + 11)).Select()
+                    ExcelApp.Selection.HorizontalAlignment = -4131 'xlLeft
                     With clsX
                         .SetCellFont("A" & CStr(iRowCnt + 1), "Arial", 10, True, 0)
                         .WriteCell("A" & CStr(iRowCnt + 1), "Raw Score")
@@ -1518,7 +1518,7 @@ NextSheet:
                         .WriteCell("A" & CStr(iRowCnt + 10), "Median Score       : " & Format(CalculateMedian(pLVW, 1), "##0.00"))
                         .WriteCell("A" & CStr(iRowCnt + 11), "Lowest Score       : " & Format(sngPctMin, "##0.00"))
                     End With
-                    PendingState.Sheets("Chart").Select()
+                    ExcelApp.Sheets("Chart").Select()
                     ' Math.Max keeps the padding count from going negative when Room is longer
                     ' than 15 characters or LevelCode longer than 10, because New String throws on
                     ' a negative count. The module title is cut to 40 characters.
@@ -1530,16 +1530,16 @@ NextSheet:
                         clsX.WriteCell(Chr(64 + iCnt) & "2", iMarkFreq(iCnt))
                     Next
 
-                    PendingState.Sheets("Report").Select()
-                    PendingState.Range("A1").Select()
+                    ExcelApp.Sheets("Report").Select()
+                    ExcelApp.Range("A1").Select()
 
                     clsX.ExcelSaveWorkBook(strClsRptFile)
                     clsX.ExcelCloseWorkBook(Settings.ReportTemplatePath & "\ClassRpt.xls")
 
-                    PendingState.Workbooks.Close()
-                    PendingState.Quit()
+                    ExcelApp.Workbooks.Close()
+                    ExcelApp.Quit()
 
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                     WriteDebugLog("+ clsReport:PrintClassReport: bef_collect")
                     GC.Collect()
                     WriteDebugLog("+ clsReport:PrintClassReport: aft_collect")
@@ -1579,12 +1579,12 @@ NextSheet:
             LogMessage("PrintClassReport:3:", ex, True)
             Throw New Exception("Error! " & ex.Message)
         Finally
-            If PendingState IsNot Nothing Then
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            If ExcelApp IsNot Nothing Then
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 GC.Collect()
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
                 clsX = Nothing
@@ -1654,7 +1654,7 @@ NextSheet:
                     FileIO.FileSystem.DeleteFile(strIASavePath)
                 End If
                 WriteDebugLog("+ clsReport: PrintIAReport:2 ")
-                PendingState = CreateObject("Excel.Application")
+                ExcelApp = CreateObject("Excel.Application")
 
                 fExcel = New StatusForm
                 fExcel.Top = lvw.Top + 45
@@ -1820,22 +1820,22 @@ NextSheet:
                     End If
                 Next
 
-                PendingState.Range("A" & CStr(iRowCnt + 2)).Select()
-                PendingState.Selection.HorizontalAlignment = -4131 'xlLeft
+                ExcelApp.Range("A" & CStr(iRowCnt + 2)).Select()
+                ExcelApp.Selection.HorizontalAlignment = -4131 'xlLeft
                 clsX.SetCellFont("A" & CStr(iRowCnt + 2), "Arial", 9, True, 0)
                 clsX.WriteCell("A" & CStr(iRowCnt + 2), "No. of participant(s) : " & _
                                CStr(lvw.Items.Count))
 
-                PendingState.Range("A1").Select()
+                ExcelApp.Range("A1").Select()
                 clsX.ExcelSaveWorkBook(strIASavePath)
                 clsX.ExcelCloseWorkBook(Settings.ReportTemplatePath & "\IARpt.xls")
 
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
 
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 GC.Collect()
-                PendingState = Nothing
+                ExcelApp = Nothing
 
                 fExcel.Close()
                 fExcel = Nothing
@@ -1862,12 +1862,12 @@ NextSheet:
             LogMessage("PrintIAReport", ex, True)
             Throw New Exception("Error! " & ex.Message)
         Finally
-            If PendingState IsNot Nothing Then
-                PendingState.Workbooks.Close()
-                PendingState.Quit()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            If ExcelApp IsNot Nothing Then
+                ExcelApp.Workbooks.Close()
+                ExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 GC.Collect()
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
                 clsX = Nothing
@@ -1957,12 +1957,12 @@ NextSheet:
                 .Show()
                 .Refresh()
             End With
-            PendingState = CreateObject("Excel.Application")
+            ExcelApp = CreateObject("Excel.Application")
             clsX.ExcelOpenWorkBook(strRptTemplate)
 
             ArchiveRoot = "Analysis"
 
-            PendingState.Sheets(ArchiveRoot).Select()
+            ExcelApp.Sheets(ArchiveRoot).Select()
             lstSheet.Add(ArchiveRoot)
 
             rst = New ADODB.Recordset
@@ -1971,7 +1971,7 @@ NextSheet:
                 ' As in the summary report, the group sheets are copied before "Analysis" is
                 ' filled, so each starts as the empty template.
                 objWorkBook = CType(clsX.ExcelGetWorkBook(), Excel.Workbook)
-                objWorkSheet = CType(PendingState.Sheets(ArchiveRoot), Excel.Worksheet)
+                objWorkSheet = CType(ExcelApp.Sheets(ArchiveRoot), Excel.Worksheet)
                 Do While Not rst.EOF
                     fExcel.MessageLabel.Text = "Generating Item Analysis Report, Please Wait.... "
                     fExcel.MessageLabel.Refresh()
@@ -1993,7 +1993,7 @@ NextSheet:
             rst.Close()
             rst = Nothing
             iSheetNo = 0
-            PendingState.Sheets(ArchiveRoot).Select()
+            ExcelApp.Sheets(ArchiveRoot).Select()
             'Loop through each WorkSheet 
 NextSheet:
             iSheetNo = iSheetNo + 1S
@@ -2379,18 +2379,18 @@ NextSheet:
             ' This uses the same one-jump-per-pass sheet loop as the summary report.
             For iNext As Short = iSheetNo To lstSheet.Count - 1
                 strNextSheet = lstSheet(iNext)
-                PendingState.Sheets(strNextSheet).Select()
+                ExcelApp.Sheets(strNextSheet).Select()
                 ArchiveRoot = strNextSheet
                 GoTo NextSheet
             Next
 
             ArchiveRoot = lstSheet.Item(0).ToString
 
-            PendingState.Sheets(ArchiveRoot).Select()
-            PendingState.Range("A1").Select()
+            ExcelApp.Sheets(ArchiveRoot).Select()
+            ExcelApp.Range("A1").Select()
             clsX.ExcelSaveWorkBook(strRptFile)
             clsX.ExcelCloseWorkBook(strRptFile)
-            PendingState.Quit()
+            ExcelApp.Quit()
             fExcel.Close()
 
             'Show the Item Analysis Report in MS-Excel Application
@@ -2417,12 +2417,12 @@ NextSheet:
                 fExcel.Close()
             End If
             clsX.ExcelCloseWorkBookNoSave(strRptFile)
-            PendingState.Quit()
+            ExcelApp.Quit()
         Finally
-            If Not PendingState Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(PendingState)
+            If Not ExcelApp Is Nothing Then
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
                 GC.Collect()
-                PendingState = Nothing
+                ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
                 clsX = Nothing

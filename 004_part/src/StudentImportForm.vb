@@ -261,7 +261,7 @@ Public Class StudentImportForm
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
                     Try
-                        MainModule.PendingState = CreateObject("Excel.Application")
+                        MainModule.ExcelApp = CreateObject("Excel.Application")
                         xlHelper.ExcelOpenWorkBook(ExcelFile)
                         Dim StartCell As String = ""
                         Dim EndCell As String = ""
@@ -403,19 +403,19 @@ Public Class StudentImportForm
                     Finally
                         ' Runs on success, on an exception and on the early return alike. It is
                         ' the only place this pass quits its Excel instance.
-                        If MainModule.PendingState Is Nothing = False Then
-                            MainModule.PendingState.Workbooks.Close()
-                            MainModule.PendingState.Quit()
+                        If MainModule.ExcelApp Is Nothing = False Then
+                            MainModule.ExcelApp.Workbooks.Close()
+                            MainModule.ExcelApp.Quit()
                             ' ReleaseComObject drops this wrapper's reference at once. GC.Collect
                             ' is there for other wrappers still holding Excel, such as the one
                             ' from Workbooks.
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+                            System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
                             MainModule.WriteDebugLog("+ frmImportAll: ImportStudentListAll: bef_GC.Collect")
                             GC.Collect()
                             MainModule.WriteDebugLog("+ frmImportAll: ImportStudentListAll: aft_GC.Collect")
                             ' cmdIMPORT0_Click makes a new helper when it finds this Nothing.
                             xlHelper = Nothing
-                            MainModule.PendingState = Nothing
+                            MainModule.ExcelApp = Nothing
                         End If
                     End Try
                 End If
@@ -451,7 +451,7 @@ Public Class StudentImportForm
         Dim intRow As Integer
         Dim intMaxRow As Integer = MainModule.Settings.SessionImpStartIndex
 
-        MainModule.PendingState = CreateObject("Excel.Application")
+        MainModule.ExcelApp = CreateObject("Excel.Application")
         xlHelper = New ExcelHelper
         xlHelper.ExcelOpenWorkBook(pstrFile)
         strErrMsg = ""
@@ -582,14 +582,14 @@ Public Class StudentImportForm
         Next intRow
 
         xlHelper.ExcelCloseWorkBook(pstrFile)
-        MainModule.PendingState.Workbooks.Close()
-        MainModule.PendingState.Quit()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+        MainModule.ExcelApp.Workbooks.Close()
+        MainModule.ExcelApp.Quit()
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
         MainModule.WriteDebugLog("+ frmImportAll: ValidateExcelFile: bef_GC.Collect")
         GC.Collect()
         MainModule.WriteDebugLog("+ frmImportAll: ValidateExcelFile: bef_GC.Collect")
         xlHelper = Nothing
-        MainModule.PendingState = Nothing
+        MainModule.ExcelApp = Nothing
         Return strErrMsg
 
     End Function
@@ -693,7 +693,7 @@ Public Class StudentImportForm
         Dim colKey As New Collection
         Dim ictr As Integer
 
-        MainModule.PendingState = CreateObject("Excel.Application")
+        MainModule.ExcelApp = CreateObject("Excel.Application")
         xlHelper.ExcelOpenWorkBook(pFile)
         Dim bolExists As Boolean = False
         TotalRecordsLabel.Text = "Checking Duplicate Student Data, Please Wait ...."
@@ -783,14 +783,14 @@ Public Class StudentImportForm
         Next intRow
 
         xlHelper.ExcelCloseWorkBook(pFile)
-        MainModule.PendingState.Workbooks.Close()
-        MainModule.PendingState.Quit()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.PendingState)
+        MainModule.ExcelApp.Workbooks.Close()
+        MainModule.ExcelApp.Quit()
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
         MainModule.WriteDebugLog("+ frmImportAll: ImportStudentListAll: bef_GC.Collect")
         GC.Collect()
         MainModule.WriteDebugLog("+ frmImportAll: ImportStudentListAll: aft_GC.Collect")
         xlHelper = Nothing
-        MainModule.PendingState = Nothing
+        MainModule.ExcelApp = Nothing
         ' The result comes from pErrMsg alone, so any message set above returns True.
         If pErrMsg.Trim <> "" Then
             Return True
