@@ -372,12 +372,7 @@ Partial Public Class TORRERO8RptLIB
             Call A_log("", ex, True)
             MsgBox("TORRERO8:D: TORRERO8RptLIb: PrintClassReport: " & ex.Message, MsgBoxStyle.Information, msgtitle)
             If bExcelOpen Then
-                Try
-                    oEXCEL.DisplayAlerts = False
-                    oEXCEL.Quit()
-                Catch
-                End Try
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                QuitExcel()
                 bExcelOpen = False
             End If
             If StatusForm IsNot Nothing AndAlso StatusForm.Visible Then StatusForm.Close()

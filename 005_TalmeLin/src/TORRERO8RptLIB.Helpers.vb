@@ -459,4 +459,18 @@ Partial Public Class TORRERO8RptLIB
         setColIdxOffSet = retIterator
     End Function
 
+    ' After a report's error: quits the Excel it opened, dropping unsaved work, and releases it.
+    Private Sub QuitExcel()
+        Try
+            oEXCEL.DisplayAlerts = False
+            oEXCEL.Quit()
+        Catch
+        End Try
+        Try
+            Marshal.ReleaseComObject(oEXCEL)
+        Catch
+        End Try
+        oEXCEL = Nothing
+    End Sub
+
 End Class

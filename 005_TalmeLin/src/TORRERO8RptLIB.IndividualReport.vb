@@ -426,18 +426,7 @@ Partial Public Class TORRERO8RptLIB
             ' Errors are logged and shown but not rethrown, and strGenerate stays False.
             A_log("WRL:D: TORRERO8RptLIb: PrintIndividualReport: ExError  ")
             A_log("", ex, True)
-            If Not oEXCEL Is Nothing Then
-                Try
-                    oEXCEL.DisplayAlerts = False
-                    oEXCEL.Quit()
-                Catch
-                End Try
-                Try
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
-                Catch
-                End Try
-                oEXCEL = Nothing
-            End If
+            If Not oEXCEL Is Nothing Then QuitExcel()
             MsgBox("WRL:D: TORRERO8RptLIb: PrintIndividualReport: ExError  " & ex.Message, MsgBoxStyle.Information, msgtitle)
         End Try
 

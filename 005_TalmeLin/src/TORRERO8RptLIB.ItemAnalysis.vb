@@ -127,18 +127,7 @@ Partial Public Class TORRERO8RptLIB
         Catch ex As Exception
             A_log("TORRERO8:D: TORRERO8RptLIb: PrintIA: EXerror " & sRptName, ex, True)
             If Not oSTATUS Is Nothing Then oSTATUS.Close()
-            If Not oEXCEL Is Nothing Then
-                Try
-                    oEXCEL.DisplayAlerts = False
-                    oEXCEL.Quit()
-                Catch
-                End Try
-                Try
-                    Marshal.ReleaseComObject(oEXCEL)
-                Catch
-                End Try
-                oEXCEL = Nothing
-            End If
+            If Not oEXCEL Is Nothing Then QuitExcel()
             MsgBox("TORRERO8:D: TORRERO8RptLIb: PrintIA: EXerror " & ex.Message, MsgBoxStyle.Information, msgtitle)
         End Try
         oSTATUS = Nothing

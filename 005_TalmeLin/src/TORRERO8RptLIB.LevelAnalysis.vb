@@ -491,12 +491,7 @@ Partial Public Class TORRERO8RptLIB
             ' Errors are logged and shown, not rethrown, so strGenerate is left unchanged.
             If objStatusFrm IsNot Nothing AndAlso Not objStatusFrm.IsDisposed Then objStatusFrm.Close()
             If blnExcelOpen Then
-                Try
-                    oEXCEL.DisplayAlerts = False
-                    oEXCEL.Quit()
-                Catch
-                End Try
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                QuitExcel()
                 blnExcelOpen = False
             End If
             A_log("TORRERO8:D: TORRERO8RptLIb: PrintIAByLevelReport: EXerror", ex, True)

@@ -368,11 +368,7 @@ Partial Public Class TORRERO8RptLIB
                     cEXCEL.ExcelCloseWorkBook()
                 Catch
                 End Try
-                Try
-                    oEXCEL.Quit()
-                Catch
-                End Try
-                Marshal.ReleaseComObject(oEXCEL)
+                QuitExcel()
             End If
             If _frmPRG IsNot Nothing Then _frmPRG.Close() : _frmPRG = Nothing
         End Try

@@ -560,15 +560,7 @@ Partial Public Class TORRERO8RptLIB
 
             PlusLog("+TORRERO8:D:TORRERO8RptLIb: PrintIAWPRpt:x")
         Catch excep As Exception
-            If bExcelStarted Then
-                Try
-                    oEXCEL.DisplayAlerts = False
-                    oEXCEL.Quit()
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
-                Catch
-                End Try
-                oEXCEL = Nothing
-            End If
+            If bExcelStarted Then QuitExcel()
             If frmStatus1 IsNot Nothing AndAlso Not frmStatus1.IsDisposed Then frmStatus1.Close()
             ' Errors are logged and shown in a message box, and the method returns normally.
             A_log("TORRERO8:D:TORRERO8RptLIb: PrintIAWPRpt: EXerror", excep, True)

@@ -509,16 +509,7 @@ Partial Public Class TORRERO8RptLIB
                 frmScanDataRptSTATUS.Close()
             End If
             If bExcelOpen AndAlso oEXCEL IsNot Nothing Then
-                Try
-                    oEXCEL.DisplayAlerts = 0
-                    oEXCEL.Quit()
-                Catch
-                End Try
-                Try
-                    Marshal.ReleaseComObject(oEXCEL)
-                Catch
-                End Try
-                oEXCEL = Nothing
+                QuitExcel()
                 bExcelOpen = False
             End If
             A_log("WRL:D: TORRERO8RptLIb: PrintScanDataRpt: ", ex, True)

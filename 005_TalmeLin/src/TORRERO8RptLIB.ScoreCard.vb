@@ -560,15 +560,7 @@ Partial Public Class TORRERO8RptLIB
 
             A_log(" ", ex, True)
             If bExcelOpen Then
-                Try
-                    oEXCEL.DisplayAlerts = False
-                    oEXCEL.Quit()
-                Catch
-                End Try
-                Try
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
-                Catch
-                End Try
+                QuitExcel()
                 bExcelOpen = False
             End If
             If m_Status IsNot Nothing AndAlso Not m_Status.IsDisposed Then

@@ -452,12 +452,7 @@ Partial Public Class TORRERO8RptLIB
 
         Catch ex As Exception
             If bExcelStarted Then
-                Try
-                    oEXCEL.DisplayAlerts = False
-                    oEXCEL.Quit()
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
-                Catch
-                End Try
+                QuitExcel()
                 bExcelStarted = False
             End If
             If oForm IsNot Nothing AndAlso Not oForm.IsDisposed Then oForm.Close()

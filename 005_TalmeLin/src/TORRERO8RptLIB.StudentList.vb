@@ -206,11 +206,7 @@ Partial Public Class TORRERO8RptLIB
                         cEXCEL.ExcelCloseWorkBook()
                     Catch
                     End Try
-                    Try
-                        oEXCEL.Quit()
-                    Catch
-                    End Try
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(oEXCEL)
+                    QuitExcel()
                     blnExcelOpen = False
                 End If
                 If frmST IsNot Nothing AndAlso Not frmST.IsDisposed Then frmST.Close()

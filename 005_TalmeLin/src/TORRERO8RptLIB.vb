@@ -375,18 +375,7 @@ Partial Public Class TORRERO8RptLIB
             A_log("TORRERO8:D:" & "  TORRERO8RptLIb: PrintANSKEYRpt:Exerror ", ex, True)
             ' The error is shown but not rethrown, so Print goes on to the next selected row.
             If Not aPrintStatus Is Nothing Then aPrintStatus.Close()
-            If Not oEXCEL Is Nothing Then
-                Try
-                    oEXCEL.DisplayAlerts = False
-                    oEXCEL.Quit()
-                Catch
-                End Try
-                Try
-                    Marshal.ReleaseComObject(oEXCEL)
-                Catch
-                End Try
-                oEXCEL = Nothing
-            End If
+            If Not oEXCEL Is Nothing Then QuitExcel()
             MsgBox("TORRERO8:D:" & "  TORRERO8RptLIb: PrintANSKEYRpt:Exerror " & ex.Message, MsgBoxStyle.Information, msgtitle)
         End Try
         aPrintStatus = Nothing
