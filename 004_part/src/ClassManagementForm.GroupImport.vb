@@ -42,7 +42,6 @@ Partial Public Class ClassManagementForm
                 ' IsLogEnabled acts as the subclass-enabled flag here. It starts True and is
                 ' cleared wherever the subclass column is disabled.
                 IsLogEnabled = True
-                ReportDate = ""
                 ' Cleared so the year|level|group keys collected below come from this file only.
                 .ExistingKeys.Clear()
                 ' If the path is empty or the file does not exist, no return value is assigned and
@@ -550,7 +549,6 @@ Partial Public Class ClassManagementForm
                                 ReDim Preserve ClassCells(_lastUpdateTicks)
                                 ReDim Preserve NricCells(_lastUpdateTicks)
                                 ReDim Preserve columnTitles(_lastUpdateTicks)
-                                timeoutTicks = _lastUpdateTicks
 
                             End If
                             ValidateFile4TG = result
