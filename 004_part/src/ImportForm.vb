@@ -546,15 +546,7 @@ Public Class ImportForm
                 End If
             End If
         Next
-        oExclUtil.ExcelCloseWorkBook(pstrFile)
-        MainModule.ExcelApp.Workbooks.Close()
-        MainModule.ExcelApp.Quit()
-        Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
-        MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: bef_GC.Collect")
-        System.GC.Collect()
-        MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: aft_GC.Collect")
-        oExclUtil = Nothing
-        MainModule.ExcelApp = Nothing
+        Call CloseValidationExcel(pstrFile)
         Return strErrMsg
     End Function
 
@@ -563,7 +555,9 @@ Public Class ImportForm
         MainModule.ExcelApp.Workbooks.Close()
         MainModule.ExcelApp.Quit()
         Runtime.InteropServices.Marshal.ReleaseComObject(MainModule.ExcelApp)
+        MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: bef_GC.Collect")
         System.GC.Collect()
+        MainModule.WriteDebugLog("+ frmImport:ValidateExcelFile: aft_GC.Collect")
         oExclUtil = Nothing
         MainModule.ExcelApp = Nothing
     End Sub
