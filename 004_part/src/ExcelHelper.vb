@@ -223,14 +223,7 @@ Public Class ExcelHelper
             ExcelApp.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- CopyPasteCell", ex, True)
-            If Not pRetrying Then
-                pRetrying = True
-                Try
-                    Call CopyPasteCell(strSourceCellRange, strTargetCellRange)
-                Finally
-                    pRetrying = False
-                End Try
-            End If
+            RetryOnce(Sub() CopyPasteCell(strSourceCellRange, strTargetCellRange))
         End Try
     End Sub
     Public Sub PasteCell(strCell As String, varValue As Object)
@@ -251,14 +244,7 @@ Public Class ExcelHelper
             ExcelApp.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- PasteCell:2", ex, True)
-            If Not pRetrying Then
-                pRetrying = True
-                Try
-                    Call PasteCell(strCell, varValue)
-                Finally
-                    pRetrying = False
-                End Try
-            End If
+            RetryOnce(Sub() PasteCell(strCell, varValue))
         End Try
     End Sub
     Public Sub PasteCell(pTargetSheet As String, pCell As String, pValue As Object)
@@ -277,14 +263,17 @@ Public Class ExcelHelper
             ExcelApp.ActiveSheet.Paste()
         Catch ex As Exception
             LogMessage("-@- PasteCell:3:", ex, True)
-            If Not pRetrying Then
-                pRetrying = True
-                Try
-                    Call PasteCell(pTargetSheet, pCell, pValue)
-                Finally
-                    pRetrying = False
-                End Try
-            End If
+            RetryOnce(Sub() PasteCell(pTargetSheet, pCell, pValue))
+        End Try
+    End Sub
+    ' Runs a failed paste once more; a retry that fails again is not retried in turn.
+    Private Sub RetryOnce(ByVal pPaste As Action)
+        If pRetrying Then Exit Sub
+        pRetrying = True
+        Try
+            pPaste()
+        Finally
+            pRetrying = False
         End Try
     End Sub
     Public Sub InsertPageBreak(pCellRange As String)
@@ -463,14 +452,7 @@ Public Class ExcelHelper
             Clipboard.Clear()
         Catch ex As Exception
             LogMessage("-@- CopyPasteCellRange:", ex, True)
-            If Not pRetrying Then
-                pRetrying = True
-                Try
-                    Call CopyPasteCellRange(strSourceCellRange, strTargetCellRange)
-                Finally
-                    pRetrying = False
-                End Try
-            End If
+            RetryOnce(Sub() CopyPasteCellRange(strSourceCellRange, strTargetCellRange))
         End Try
     End Sub
     Public Function ExcelGetWorkBook() As Object
