@@ -178,14 +178,7 @@ Public Class clsExcel
         Catch ex As Exception
             ' A failure retries with the same arguments, but not from inside another retry. The
             ' failure is logged only after the retry returns.
-            If Not mRetrying Then
-                mRetrying = True
-                Try
-                    CopyPasteCell(pSourceSheet, pSourceCellRange, pTargetSheet, pTargetCellRange)
-                Finally
-                    mRetrying = False
-                End Try
-            End If
+            RetryOnce(Sub() CopyPasteCell(pSourceSheet, pSourceCellRange, pTargetSheet, pTargetCellRange))
             A_log("TORRERO8:CE:D: CopyPasteCell: EXError: ")
             A_log("", ex, True)
 
@@ -215,7 +208,7 @@ Public Class clsExcel
             ' IndexOf must be above zero, so the word "failed" at the very start of the message
             ' does not count as a match.
             If ex.Message.ToLower.IndexOf("failed") > 0 Then
-                RetryPasteCell(pCell, pValue)
+                RetryOnce(Sub() PasteCell(pCell, pValue))
                 A_log("TORRERO8:D: CE:  PasteCell:2Argu: 1st", ex, True)
             ElseIf Not TypeOf ex Is System.Runtime.InteropServices.COMException OrElse CType(ex, System.Runtime.InteropServices.COMException).ErrorCode = -2146827284 Then
                 Log("Error Paste Cell..." & ex.Message)
@@ -224,13 +217,13 @@ Public Class clsExcel
                 If ex.Message.ToLower.IndexOf("paste") > 0 Then
                     Log("Retrying..")
                     A_log("TORRERO8:D:CE: PasteCell: 2Argu: Retrying: 3rd bef")
-                    RetryPasteCell(pCell, pValue)
+                    RetryOnce(Sub() PasteCell(pCell, pValue))
                     A_log("TORRERO8:D:CE: PasteCell: 2Argu: Retrying: 3rd aft")
                     A_log("", ex, True)
                 End If
 
             Else
-                RetryPasteCell(pCell, pValue)
+                RetryOnce(Sub() PasteCell(pCell, pValue))
                 PlusLog("TORRERO8:D:CE: PasteCell: 2Argu: lastelse" & pCell)
             End If
 
@@ -238,12 +231,12 @@ Public Class clsExcel
         End Try
 
     End Sub
-    ' Retries the two-argument PasteCell once; a retry that fails again does not retry in turn.
-    Private Sub RetryPasteCell(ByVal pCell As String, ByVal pValue As Object)
+    ' Runs a failed paste once more; a retry that fails again is not retried in turn.
+    Private Sub RetryOnce(ByVal pPaste As Action)
         If mRetrying Then Exit Sub
         mRetrying = True
         Try
-            PasteCell(pCell, pValue)
+            pPaste()
         Finally
             mRetrying = False
         End Try
@@ -283,14 +276,7 @@ Public Class clsExcel
                 End If
 
             Else
-                If Not mRetrying Then
-                    mRetrying = True
-                    Try
-                        PasteCell(pTargetSheet, pCell, pValue)
-                    Finally
-                        mRetrying = False
-                    End Try
-                End If
+                RetryOnce(Sub() PasteCell(pTargetSheet, pCell, pValue))
                 PlusLog("TORRERO8:D:CE: PasteCell: 3Argu: lastelse")
             End If
 
@@ -559,14 +545,7 @@ Public Class clsExcel
         Catch ex As Exception
             ' As in CopyPasteCell, a failure retries with the same arguments, but not from inside
             ' another retry, and the error is logged after the retry returns.
-            If Not mRetrying Then
-                mRetrying = True
-                Try
-                    CopyPasteCellRange(strSourceSheet, strSourceCellRange, strTargetWorksheet, strTargetCellRange)
-                Finally
-                    mRetrying = False
-                End Try
-            End If
+            RetryOnce(Sub() CopyPasteCellRange(strSourceSheet, strSourceCellRange, strTargetWorksheet, strTargetCellRange))
             A_log("TORRERO8:D: CE: CopyPasteCellRange: EXError:")
             A_log("", ex, True)
         End Try
