@@ -401,9 +401,7 @@ Partial Public Class ScanForm8
 
                         ' DeleteImages must run before the DELETE, because it reads the
                         ' FormPg1/FormPg2 names of the existing rows to remove their image files.
-                        sKeepImageNames = sREFWRDNAM
-                        Call DeleteImages(sSTUDNO)
-                        sKeepImageNames = New String() {}
+                        Call DeleteImages(sSTUDNO, sREFWRDNAM)
                         ' Deleting the student's row before inserting makes a repeat save replace
                         ' the record rather than add a second one.
                         MainDb.Execute("DELETE FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'S' AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(sSTUDCLASS, "'", "''") & "' AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & Replace(sSTUDNO, "'", "''") & "'")
@@ -463,16 +461,14 @@ Partial Public Class ScanForm8
         End Try
     End Sub
 
-    ' Image names that DeleteImages leaves in place because the row being saved refers to them.
-    Private sKeepImageNames As String() = New String() {}
-
-    Private Sub DeleteImages(pSTUDNO As String)
+    ' The images named in pKeepNames stay: the row being saved refers to them.
+    Private Sub DeleteImages(pSTUDNO As String, pKeepNames As String())
         Dim rsT As New Recordset
 
         Try
             If RunQuery(rsT, "SELECT * FROM SCANFORM WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND StudLevel = '" & Replace(ClassInfo.LevelCode, "'", "''") & "' AND StudClass = '" & Replace(ClassInfo.StdSuffix, "'", "''") & "' AND SSID = " & ClassInfo.SSID & " AND StudentNo = '" & Replace(pSTUDNO, "'", "''") & "'") Then
                 Do While rsT.EOF <> True
-                    If rsT.Fields("FormPg1").Value <> "" AndAlso Array.IndexOf(sKeepImageNames, rsT.Fields("FormPg1").Value.ToString) < 0 Then
+                    If rsT.Fields("FormPg1").Value <> "" AndAlso Array.IndexOf(pKeepNames, rsT.Fields("FormPg1").Value.ToString) < 0 Then
                         ' Same extension rule as MoveImageFileToStoreFolder: a name without a dot
                         ' after its first character gets ".jpg".
                         If rsT.Fields("FormPg1").Value.ToString.Trim.IndexOf(".") > 0 Then
@@ -486,7 +482,7 @@ Partial Public Class ScanForm8
                         End If
                     End If
 
-                    If rsT.Fields("FormPg2").Value <> "" AndAlso Array.IndexOf(sKeepImageNames, rsT.Fields("FormPg2").Value.ToString) < 0 Then
+                    If rsT.Fields("FormPg2").Value <> "" AndAlso Array.IndexOf(pKeepNames, rsT.Fields("FormPg2").Value.ToString) < 0 Then
                         If rsT.Fields("FormPg2").Value.ToString.Trim.IndexOf(".") > 0 Then
                             If System.IO.File.Exists(Settings.ImageFolder & rsT.Fields("FormPg2").Value & "") Then
                                 System.IO.File.Delete(Settings.ImageFolder & rsT.Fields("FormPg2").Value & "")
