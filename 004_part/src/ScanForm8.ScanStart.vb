@@ -130,11 +130,10 @@ Partial Public Class ScanForm8
                         ' The count is updated. When rows remain, the current row is reselected.
                         ' When none remain, TypeCombo is re-enabled, the same rule SetButton
                         ' applies.
+                        CountLabel.Text = Obj.Rows.Count
                         If Obj.Rows.Count > 0 Then
                             Obj.Rows(Obj.CurrentRow.Index).Selected = True
-                            CountLabel.Text = Obj.Rows.Count
                         Else
-                            CountLabel.Text = Obj.Rows.Count
                             TypeCombo.Enabled = True
                         End If
 
