@@ -91,8 +91,9 @@ Public Class AdminTests
                                    End Sub)
             Assert.Equal({"Retype Password not the same with New Password.", "The password is changed successfully. Please exit application and login again."}, said)
             Assert.True((New UserAuthentication).FuncLoginValid("admin", "new"))
+            Assert.NotEqual("new", Rows("SELECT Password FROM TUser WHERE UserID = 'admin'"))
         Finally
-            MainDb.Execute("UPDATE TUser SET [Password] = 'admin' WHERE UserID = 'admin'")
+            MainDb.Execute("UPDATE TUser SET [Password] = '" & UserAuthentication.HashPassword("admin", "admin") & "' WHERE UserID = 'admin'")
         End Try
     End Sub
 

@@ -47,6 +47,7 @@ Public Class StartTests
         Assert.True(auth.FuncLoginValid("admin", "admin"))
         Assert.False(auth.FuncLoginValid("admin", "wrong"))
         Assert.False(auth.FuncLoginValid("nobody", "admin"))
+        Assert.NotEqual("admin", Rows("SELECT Password FROM TUser WHERE UserID = 'admin'"))
     End Sub
 
     <Fact>

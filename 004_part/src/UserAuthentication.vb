@@ -1,6 +1,20 @@
 Imports ADODB
+Imports System.Security.Cryptography
+Imports System.Text
 
 Public Class UserAuthentication
+
+    ''' <summary>
+    ''' The form a password is stored and compared in, so the table holds no password: PBKDF2 with
+    ''' SHA-256 and 10000 rounds, salted with the SHA-256 of the user ID (trimmed and lower-cased,
+    ''' as the UserID column ignores case), as 64 hex digits.
+    ''' </summary>
+    Public Shared Function HashPassword(pstrUserID As String, pstrPassword As String) As String
+        Dim salt As Byte() = SHA256.Create().ComputeHash(Encoding.UTF8.GetBytes((pstrUserID & "").Trim.ToLowerInvariant))
+        Using kdf As New Rfc2898DeriveBytes(pstrPassword & "", salt, 10000, HashAlgorithmName.SHA256)
+            Return BitConverter.ToString(kdf.GetBytes(32)).Replace("-", "")
+        End Using
+    End Function
 
     Public Function FuncLoginValid(pstrUserID As String, pstrPassword As String) As Boolean
         '
@@ -18,7 +32,7 @@ Public Class UserAuthentication
             cmdData.CommandType = CommandTypeEnum.adCmdText
             cmdData.CommandText = strSQL
             cmdData.Parameters.Append(cmdData.CreateParameter("UserID", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Len(pstrUserID) + 1, If(pstrUserID, "")))
-            cmdData.Parameters.Append(cmdData.CreateParameter("Password", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Len(pstrPassword) + 1, If(pstrPassword, "")))
+            cmdData.Parameters.Append(cmdData.CreateParameter("Password", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 65, HashPassword(pstrUserID, pstrPassword)))
 
             rsData = New ADODB.Recordset
             rsData.Open(cmdData, , CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -65,7 +79,7 @@ Public Class UserAuthentication
             cmdUpdate.ActiveConnection = MainDb
             cmdUpdate.CommandType = CommandTypeEnum.adCmdText
             cmdUpdate.CommandText = strSQL
-            cmdUpdate.Parameters.Append(cmdUpdate.CreateParameter("Password", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Len(strNewPwd) + 1, If(strNewPwd, "")))
+            cmdUpdate.Parameters.Append(cmdUpdate.CreateParameter("Password", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 65, HashPassword(strUserID, strNewPwd)))
             cmdUpdate.Parameters.Append(cmdUpdate.CreateParameter("UserID", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Len(strUserID) + 1, strUserID))
 
             cmdUpdate.Execute(RowsAffected)

@@ -55,7 +55,8 @@ CREATE TABLE DITEMP (SNO INTEGER, STUDID TEXT COLLATE NOCASE, SCORE REAL, DISTRI
 -- Nothing writes YEARLIST: it is the years that hold classes or sessions.
 CREATE VIEW YEARLIST AS SELECT Yr FROM STUDCLASS UNION SELECT Yr FROM TSESSION;
 
-INSERT INTO TUser VALUES ('admin', 'admin', 'apptn');
+-- The password is kept as UserAuthentication.HashPassword gives it; the one shipped is 'admin'.
+INSERT INTO TUser VALUES ('admin', '4849471DDF6C3E2FF6CB898B5269BDB7532C2A32523291E361E593A45A277CED', 'apptn');
 INSERT INTO SYSCTRL VALUES (0);
 INSERT INTO CODES VALUES (1, 1, 'Subject 1', 'Y'), (2, 1, 'Test 1', 'Y');
 INSERT INTO FORMTYPE VALUES (1, 'Answer Sheet', '*', 1);
