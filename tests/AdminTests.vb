@@ -111,6 +111,18 @@ Public Class AdminTests
         Assert.Equal(opens, opened.Any())
     End Sub
 
+    ' That password is the settings file's, not one built into the program.
+    <Fact>
+    Public Sub PasswordDialogTakesThePasswordOfTheSettingsFile()
+        WriteIni("MAIN", "SupportPassword", "5150")
+        Try
+            PasswordDialogOpensTheConversionSettings("0407", False)
+            PasswordDialogOpensTheConversionSettings("5150", True)
+        Finally
+            WriteIni("MAIN", "SupportPassword", "0407")
+        End Try
+    End Sub
+
     ' Each module family's settings dialog (the main window's menus open SettingsForm for the class
     ' module and 8, 2 for 10, 3 for 11, 4 for 12, 5 for 1) names its OK button and writes what is typed
     ' into the settings file on OK.

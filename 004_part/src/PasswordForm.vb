@@ -9,11 +9,12 @@ Public Class PasswordForm
 
     ''' <summary>
     ''' Runs on every close, including the title bar, so the typed text is checked however the form
-    ''' is dismissed.
+    ''' is dismissed. The password is the settings file's [MAIN] SupportPassword; without one, no
+    ''' text opens the settings.
     ''' </summary>
     Private Sub frmLoginPassword_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ReportMessage = PasswordTextBox.Text
-        If ReportMessage = "0407" Then
+        If ReportMessage <> "" AndAlso ReportMessage = ReadIni("MAIN", "SupportPassword") Then
             TgParamForm.Show()
         End If
     End Sub
