@@ -290,6 +290,20 @@ Public Class ModuleScanTests
         Assert.Equal("A1234567 A| |C", Rows("SELECT StudentNo, Responses FROM SCANFORM WHERE SSID = 933"))
     End Sub
 
+    ' Module 12's list takes forms saved without answers (null or blank) with empty scores, and the
+    ' first row's page names still come from the columns after the Q columns.
+    <Fact>
+    Public Sub Module12ListsFormsSavedWithoutAnswers()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,CourseType,CourseTitle,CourseDate,Examiner,PaperNo) VALUES (932,2093,'B','Safety','01/01/2093','Lee',1)")
+        Key(932, "ABC")
+        MainDb.Execute("INSERT INTO SCANDATA (SSID,Yr,EmployeeNo,FormNo,Responses,FormPg1,FormPg2,DateScanned) VALUES " &
+                       "(932,2093,'1','101',NULL,'p1','',#12/01/2093 09:00:00#), (932,2093,'2','102','','p2','',#12/01/2093 09:00:00#), " &
+                       $"(932,2093,'3','103','A|B|C{New String("|"c, 197)}','p3','',#12/01/2093 09:00:00#)")
+        Start("12", "Basic/932", "200")
+        Assert.Equal({"1 ", "2 ", "3 3"}, Main.lvwMAIN.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text & " " & i.SubItems(5).Text))
+        Assert.Equal("p1", ClassInfo.Columns(1))
+    End Sub
+
     ' Module 12 scans only for a session with an answer key.
     <Fact>
     Public Sub Module12FormScanNeedsTheSessionsAnswerKey()

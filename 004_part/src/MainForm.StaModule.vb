@@ -430,7 +430,9 @@ Partial Public Class MainForm
                     'Date scanned
                     .SubItems.Add(Microsoft.VisualBasic.Format(rsxs.Fields("DateScanned").Value, "yyyyMMdd HHmmss") & "")
 
-                    If Not IsDBNull(rsxs.Fields("Responses").Value) Or Microsoft.VisualBasic.Trim(rsxs.Fields("Responses").Value) <> "" Then
+                    ' A null Responses is not trimmed and a blank one is not split: neither
+                    ' holds answers to score.
+                    If Not IsDBNull(rsxs.Fields("Responses").Value) AndAlso Microsoft.VisualBasic.Trim(rsxs.Fields("Responses").Value) <> "" Then
                         'convert string to arrays
                         arrARes = Microsoft.VisualBasic.Split(rsxs.Fields("Responses").Value, "|", -1, CompareMethod.Text)
 
@@ -458,6 +460,12 @@ Partial Public Class MainForm
 
                         For ic As Short = 0 To Settings.MaxQuestionsPerForm - 1
                             .SubItems.Add(arrARes(ic) & "")
+                        Next
+                    Else
+                        ' Such a row gets empty score, percent and Q cells, so its page names
+                        ' still land after the Q columns.
+                        For ic As Short = 1 To Settings.MaxQuestionsPerForm + 2
+                            .SubItems.Add("")
                         Next
                     End If
 
