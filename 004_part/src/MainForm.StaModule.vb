@@ -235,14 +235,13 @@ Partial Public Class MainForm
                         If PrintEngineInstance.dBDeleteRecord(Val(lstLVItems(i).Text)) Then
                             ' Delete page images
                             For ii As Int16 = 1 To 2
-                                ' ii + 206 gives indexes 207 and 208. Those are the Form Page 1
-                                ' and 2 columns only when MaxQuestionsPerForm is 200, since seven
-                                ' leading columns come before the Q columns.
-                                If lstLVItems(i).SubItems(ii + 206).Text.Trim.Length > 0 Then
+                                ' ii + MaxQuestionsPerForm + 6 gives the Form Page 1 and 2
+                                ' columns, since seven leading columns come before the Q columns.
+                                If lstLVItems(i).SubItems(ii + Settings.MaxQuestionsPerForm + 6).Text.Trim.Length > 0 Then
                                     ' ImageFolder is joined to the page name with no separator, so
                                     ' it must already end in a slash.
-                                    If File.Exists(Settings.ImageFolder & lstLVItems(i).SubItems(ii + 206).Text.Trim & ".jpg") Then
-                                        File.Delete(Settings.ImageFolder & lstLVItems(i).SubItems(ii + 206).Text.Trim & ".jpg")
+                                    If File.Exists(Settings.ImageFolder & lstLVItems(i).SubItems(ii + Settings.MaxQuestionsPerForm + 6).Text.Trim & ".jpg") Then
+                                        File.Delete(Settings.ImageFolder & lstLVItems(i).SubItems(ii + Settings.MaxQuestionsPerForm + 6).Text.Trim & ".jpg")
                                     End If
                                 End If
                             Next
@@ -510,10 +509,9 @@ Partial Public Class MainForm
         lstvItem = Me.lvwMAIN
         If lstvItem.Items.Count > 0 Then
             lstItem = lstvItem.FocusedItem
-            ' Indexes 207 and 208 are the page columns only when MaxQuestionsPerForm is 200 (page
-            ' 1 sits at MaxQuestionsPerForm + 7).
-            ClassInfo.Columns(1) = lstItem.SubItems(207).Text.Trim
-            ClassInfo.Columns(2) = lstItem.SubItems(208).Text.Trim
+            ' The page columns follow the Q columns: page 1 sits at MaxQuestionsPerForm + 7.
+            ClassInfo.Columns(1) = lstItem.SubItems(Settings.MaxQuestionsPerForm + 7).Text.Trim
+            ClassInfo.Columns(2) = lstItem.SubItems(Settings.MaxQuestionsPerForm + 8).Text.Trim
             lstItem = Nothing
         End If
         lstvItem = Nothing
