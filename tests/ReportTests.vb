@@ -147,6 +147,26 @@ Public Class ReportTests
                      Cells(Settings.DataFolder & "2093-931-Maths-Summary.xlsx", 2).Skip(7).Take(3))
     End Sub
 
+    ' In a session the first row ticks every report, and Print prints the first of them.
+    <Fact>
+    Public Sub ReportMenuPrintsTheFirstReportWhenAllAreTicked()
+        Start("1", "SESSION/931-Maths")
+        Using Watch(Sub(f)
+                        If TypeOf f Is ReportMenuForm Then
+                            Dim grid = DirectCast(f, ReportMenuForm).SectionGrid
+                            grid(0, 0).Value = True
+                            For Each row As DataGridViewRow In grid.Rows : row.Cells(4).Value = False : Next
+                            DirectCast(f, ReportMenuForm).PrintButton.PerformClick()
+                            f.Close()
+                        Else
+                            Answer(f)
+                        End If
+                    End Sub)
+            ClickReport()
+        End Using
+        Assert.Equal({"Individual Report Generated."}, said)
+    End Sub
+
     ' The score file is sorted by the list's group column whatever sort the dialog asks for; absentees
     ' follow in index number order.
     <Fact>

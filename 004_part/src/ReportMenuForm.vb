@@ -101,7 +101,8 @@ Public Class ReportMenuForm
             Next
 
             If MainModule.Settings.ModuleType.Trim = "Session" Then
-                For Row As Integer = 0 To SectionGrid.RowCount - 1
+                ' Row 0 is the Select All row, which names no report, so the search starts at row 1.
+                For Row As Integer = 1 To SectionGrid.RowCount - 1
                     If SectionGrid.Item(0, Row).Value = True Then
                         strRptTitle = SectionGrid.Item(3, Row).Value
                         If SectionGrid.Item(4, Row).Value = True Then
