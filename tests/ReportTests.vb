@@ -167,6 +167,18 @@ Public Class ReportTests
         Assert.Equal({"Individual Report Generated."}, said)
     End Sub
 
+    ' One report writer prints one report after another.
+    <Fact>
+    Public Sub OneReportWriterPrintsTwoReports()
+        Start("1", "SESSION/931-Maths")
+        Dim writer As New ReportWriter
+        Using Watch(AddressOf Answer)
+            writer.PrintIndvReport(Main.lvwMAIN, 14)
+            writer.PrintClassReport(Main.lvwMAIN, 15, Main)
+        End Using
+        Assert.Equal({"Individual Report Generated.", "Class Report Generated."}, said)
+    End Sub
+
     ' The score file is sorted by the list's group column whatever sort the dialog asks for; absentees
     ' follow in index number order.
     <Fact>

@@ -1308,7 +1308,8 @@ NextSheet:
                 ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
-                clsX = Nothing
+                ' A fresh helper, as New makes, so the next report of this writer has one.
+                clsX = New ExcelHelper()
             End If
             If fExcel IsNot Nothing Then
                 fExcel.Close()
@@ -1587,7 +1588,8 @@ NextSheet:
                 ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
-                clsX = Nothing
+                ' A fresh helper, as New makes, so the next report of this writer has one.
+                clsX = New ExcelHelper()
             End If
             If fExcel IsNot Nothing Then
                 fExcel.Close()
@@ -1870,7 +1872,8 @@ NextSheet:
                 ExcelApp = Nothing
             End If
             If clsX IsNot Nothing Then
-                clsX = Nothing
+                ' A fresh helper, as New makes, so the next report of this writer has one.
+                clsX = New ExcelHelper()
             End If
             If fExcel IsNot Nothing Then
                 fExcel.Close()
