@@ -535,13 +535,13 @@ Public Class ReportPrinter
         ByVal nCopies As Integer) As Integer
 
     ''' <summary>
-    ''' Left, Top, Width, Height, Style and PWindow are declared as Long, which is a 64-bit type in
-    ''' VB.NET.
+    ''' Left, Top, Width, Height, Style and PWindow are declared as Integer, the 32-bit type the
+    ''' engine takes, since Long is a 64-bit type in VB.NET.
     ''' </summary>
     Private Declare Function PEOutputToWindow Lib "crpe32.dll" (ByVal printJob As Integer, _
-        ByVal Title As String, ByVal Left As Long, ByVal Top As Long, _
-        ByVal Width As Long, ByVal Height As Long, ByVal Style As Long, _
-        ByVal PWindow As Long) As Integer
+        ByVal Title As String, ByVal Left As Integer, ByVal Top As Integer, _
+        ByVal Width As Integer, ByVal Height As Integer, ByVal Style As Integer, _
+        ByVal PWindow As Integer) As Integer
 
     Private Declare Function PEPrintControlsShowing Lib "crpe32.dll" (ByVal printJob As Integer, _
         ByVal ControlsShowing As Integer) As Integer
@@ -549,7 +549,7 @@ Public Class ReportPrinter
     Private Declare Function PEPrintReport Lib "crpe32.dll" (ByVal RptName As String, _
         ByVal Printer As Integer, ByVal Window As Integer, ByVal Title As String, _
         ByVal Left As Integer, ByVal Top As Integer, ByVal Width As Integer, _
-        ByVal Height As Integer, ByVal Style As Long, ByVal ParentWindow As Long) As Integer
+        ByVal Height As Integer, ByVal Style As Integer, ByVal ParentWindow As Integer) As Integer
 
 
     Private Declare Function PEPrintWindow Lib "crpe32.dll" (ByVal printJob As Integer, _
