@@ -11,7 +11,9 @@ Public Class frmIndividualQ120
     Private Sub frmIndividualQ120_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ReportViewer1.LocalReport.EnableExternalImages = True
 
-        ' Rows must be filled before RefreshReport, or the report renders with no data.
+        ' Both tables the report binds must be filled before RefreshReport, or the report renders
+        ' with no data.
+        Me.PTitleTableAdapter.Fill(Me.rptSchDataSet.PTitle)
         Me.PIndividualTableAdapter.Fill(Me.rptSchDataSet.PIndividual)
 
         ReportViewer1.SetDisplayMode(DisplayMode.PrintLayout)
