@@ -304,14 +304,14 @@ Public Class ModuleScanTests
         Assert.Equal("p1", ClassInfo.Columns(1))
     End Sub
 
-    ' With 250 questions a form, module 12's page names are the two columns after the 250 Q columns:
+    ' With 100 questions a form, module 12's page names are the two columns after the 100 Q columns:
     ' the first row's are taken, and deleting the row deletes its page images.
     <Fact>
     Public Sub Module12PageNamesFollowTheQuestionColumns()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,CourseType,CourseTitle,CourseDate,Examiner,PaperNo) VALUES (932,2093,'B','Safety','01/01/2093','Lee',1)")
         Key(932, "ABC")
-        MainDb.Execute($"INSERT INTO SCANDATA (SSID,Yr,EmployeeNo,FormNo,Responses,FormPg1,FormPg2,DateScanned) VALUES (932,2093,'1','101','A|B|C{New String("|"c, 247)}','p1','p2',#12/01/2093 09:00:00#)")
-        Start("12", "Basic/932", "250")
+        MainDb.Execute($"INSERT INTO SCANDATA (SSID,Yr,EmployeeNo,FormNo,Responses,FormPg1,FormPg2,DateScanned) VALUES (932,2093,'1','101','A|B|C{New String("|"c, 97)}','p1','p2',#12/01/2093 09:00:00#)")
+        Start("12", "Basic/932", "100")
         Assert.Equal({"p1", "p2"}, {ClassInfo.Columns(1), ClassInfo.Columns(2)})
         For Each page In {"p1", "p2"} : File.WriteAllText(Settings.ImageFolder & page & ".jpg", "page") : Next
         Main.lvwMAIN.Items(0).Selected = True

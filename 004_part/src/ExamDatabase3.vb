@@ -31,7 +31,7 @@ Public Class ExamDatabase3
         Dim X As Short
 
         With MainModule.Questions
-            For X = 1 To 200
+            For X = 1 To MainModule.Settings.MaxQuestionsPerForm
                 .Ids(X) = 0
                 .ScoreA(X) = 0
                 .ScoreB(X) = 0

@@ -464,11 +464,11 @@ Public Class ExamReportExporter
 
                         lCELL_CNT = lCELL_CNT + 10
 
-                        ' SubItem 207 holds the image name for answer page one without its ".jpg"
-                        ' extension, and SubItem 208 holds the one for page two. A blank name
+                        ' SubItem MaxQuestionsPerForm + 7 holds the image name for answer page one
+                        ' without its ".jpg" extension, and the next one holds page two's. A blank name
                         ' skips the picture but still reserves its rows.
-                        If pLVW.Items(lSNO).SubItems(207).Text.Trim <> "" Then
-                            utilFunction.InsertPicture("A" + CStr(lCELL_CNT), Settings.ImageFolder + pLVW.Items(lSNO).SubItems(207).Text.Trim + ".jpg", "", 470, 520)
+                        If pLVW.Items(lSNO).SubItems(Settings.MaxQuestionsPerForm + 7).Text.Trim <> "" Then
+                            utilFunction.InsertPicture("A" + CStr(lCELL_CNT), Settings.ImageFolder + pLVW.Items(lSNO).SubItems(Settings.MaxQuestionsPerForm + 7).Text.Trim + ".jpg", "", 470, 520)
                         End If
 
                         ' 40 rows are reserved for the 520-high picture on page one, and 34 rows
@@ -495,8 +495,8 @@ Public Class ExamReportExporter
                             utilFunction.CopyPasteCell("Page2", "A1:O21", "Report", "A" + CStr(lCELL_CNT) + ":O" + CStr(lCELL_CNT + 20))
                             lCELL_CNT = lCELL_CNT + 22
 
-                            If pLVW.Items(lSNO).SubItems(208).Text.Trim <> "" Then
-                                utilFunction.InsertPicture("A" + CStr(lCELL_CNT), Settings.ImageFolder + pLVW.Items(lSNO).SubItems(208).Text.Trim + ".jpg", "", 470, 440)
+                            If pLVW.Items(lSNO).SubItems(Settings.MaxQuestionsPerForm + 8).Text.Trim <> "" Then
+                                utilFunction.InsertPicture("A" + CStr(lCELL_CNT), Settings.ImageFolder + pLVW.Items(lSNO).SubItems(Settings.MaxQuestionsPerForm + 8).Text.Trim + ".jpg", "", 470, 440)
                             End If
 
                             lCELL_CNT = lCELL_CNT + 34
