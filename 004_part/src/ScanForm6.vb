@@ -170,7 +170,7 @@ Public Class ScanForm6
                         Next
 
                         If .Count > 0 Then
-                            .Item(ScanListView.FocusedItem.Index).Selected = True
+                            If ScanListView.FocusedItem IsNot Nothing Then .Item(ScanListView.FocusedItem.Index).Selected = True
                         End If
                     End If
                 Else
