@@ -1,5 +1,6 @@
 Imports System.Collections.Generic
 Imports System.Linq
+Imports System.Reflection
 Imports System.Windows.Forms
 
 ' Exam sessions, answer keys, their weightage, schemes and sections, through the main window
@@ -30,6 +31,7 @@ Public Class AnswerKeyTests
         If Main IsNot Nothing Then Main.Close()
         Global.My.MyProject.Forms.MainForm = Nothing
         File.WriteAllText(Settings.IniPath, Ini)
+        MainDb.Execute("DELETE FROM FORMTYPE WHERE Description = 'AKT Sheet'")
         If Settings.ModuleCode <> "2" Then Start("2").Close()
     End Sub
 
@@ -125,6 +127,23 @@ Public Class AnswerKeyTests
                          End Sub)
         Assert.Contains("-UserID (admin), Project Number (B1234), Description (hall a) Exist In Database.", Said.Single())
         Assert.Equal("admin HALL A", Rows("SELECT UserID, Location FROM TSESSION WHERE Description = 'B1234'"))
+    End Sub
+
+    ' Clicking a session in the list shows its form type (STPAppsNum - FormOrder - Description).
+    <Fact>
+    Public Sub ClickingASessionShowsItsFormType()
+        MainDb.Execute("INSERT INTO FORMTYPE VALUES (3, 'AKT Sheet', '', 2)")
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,Description,Location,UserID,DateStarted,MaxQNs,ResponseType,STPAppsNum,FormOrder) VALUES (921,2092,'B1234','HALL A','admin',#1/2/2092#,20,2,3,2)")
+        Dim shown = ""
+        Start("11")
+        Click("Session", Sub(f)
+                             Dim s = CType(f, SessionForm3)
+                             s.SessionList.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "921").Focused = True
+                             GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s.SessionList, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                             shown = s.FormTypeComboBox.Text
+                             s.CloseButton.PerformClick()
+                         End Sub)
+        Assert.Equal("3 - 2 - AKT Sheet", shown)
     End Sub
 
     <Fact>

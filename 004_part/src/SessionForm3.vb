@@ -65,7 +65,7 @@ Partial Public Class SessionForm3
                 UserIdTextBox.Text = .SubItems(4).Text
                 MaxQnTextBox.Text = .SubItems(6).Text
                 MaxQnTextBox.BackColor = Color.WhiteSmoke
-                FormTypeComboBox.Text = .SubItems(7).Text & " - " & .SubItems(8).Text & " - " & GetFormTypeName(Val(.SubItems(7).Text), Val(.SubItems(8).Text))
+                FormTypeComboBox.Text = .SubItems(8).Text & " - " & .SubItems(9).Text & " - " & GetFormTypeName(Val(.SubItems(8).Text), Val(.SubItems(9).Text))
                 ' Once scan data exists for the session, the project letter, project number and
                 ' settings group are locked.
                 If ExportEngineInstance.ScanDataExist(Val(SessionList.FocusedItem.SubItems(4).Text), Val(SessionNoValueLabel.Text)) Then
