@@ -12,6 +12,7 @@ Public Class ScanTests
 
     Private Shared ReadOnly Hopper As String = ProgramFixture.Hopper
     Private ReadOnly Model As String = Settings.ScannerModel, Pages As String = Settings.ImagePath
+    Private ReadOnly MaxQn As Short = Settings.MaxQuestionsPerForm
     Private ReadOnly Said As New List(Of String)
     Private ReadOnly Rejected As New List(Of String)
     Private Failure As Exception
@@ -39,6 +40,7 @@ Public Class ScanTests
         If Main IsNot Nothing Then Main.Close()
         Global.My.MyProject.Forms.MainForm = Nothing
         Settings.ScannerModel = Model : Settings.ImagePath = Pages : Settings.UseStdScan = "0" : EnablePdf = ""
+        If Settings.MaxQuestionsPerForm <> MaxQn Then Settings.MaxQuestionsPerForm = MaxQn : ProgramFixture.LoggedIn()
         LoadModuleConfig(Settings.ModuleCode)
     End Sub
 
@@ -141,6 +143,20 @@ Public Class ScanTests
                      Rejected.Select(Function(r) r.Replace(vbCrLf & vbCrLf & "*** Form Rejected ****[page]", "")))
         Assert.Equal({"1001A ABCDABCDAB 20", "1003A ABCDABCDBA 16"}, Saved())
         Assert.Empty(Directory.GetFiles(Hopper, "*.txt"))
+    End Sub
+
+    ' With 59 questions a form, the index the save reads the second page from equals a row's count of
+    ' sub-items: the forms are still saved when the scan form closes.
+    <Fact>
+    Public Sub A59QuestionFormIsSavedOnClose()
+        Settings.ScannerModel = "iNSIGHT 20" : Settings.MaxQuestionsPerForm = 59
+        ProgramFixture.LoggedIn()
+        Sheet("0001", "1001A", "ABCDABCDAB")
+        Scan(Sub(f)
+                 CType(f, ScanForm).ScanButton.PerformClick()
+                 CType(f, ScanForm).CloseButton.PerformClick()
+             End Sub)
+        Assert.StartsWith("1001A A|B|C|D|A|B|C|D|A|B| |", Rows("SELECT StudentNo, Responses FROM SCANFORM WHERE Yr = 2091"))
     End Sub
 
     <Fact>

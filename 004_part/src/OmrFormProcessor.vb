@@ -1124,7 +1124,7 @@ Public Class OmrFormProcessor
                     For iFileCnt As Int16 = 1 To 2
                         strFormPgs(iFileCnt) = ""
 
-                        If lvwData(iRowIdx).SubItems.Count >= iFileCnt + iSubCol Then
+                        If lvwData(iRowIdx).SubItems.Count > iFileCnt + iSubCol Then
 
                             If lvwData(iRowIdx).SubItems(iFileCnt + iSubCol).Text.Trim <> "" Then
                                 strFormPgs(iFileCnt) = lvwData(iRowIdx).SubItems(iFileCnt + iSubCol).Text
@@ -1474,7 +1474,7 @@ Public Class OmrFormProcessor
                     setColIdxOffSet = ScanControl.setColIdxOffSet(121)
                     For iFileCnt As Int16 = 1 To 2
                         strFormImgs(iFileCnt) = ""
-                        If lvwData(iRowIdx).SubItems.Count >= iFileCnt + setColIdxOffSet Then
+                        If lvwData(iRowIdx).SubItems.Count > iFileCnt + setColIdxOffSet Then
                             If lvwData(iRowIdx).SubItems(iFileCnt + setColIdxOffSet).Text.Trim <> "" Then
                                 strFormImgs(iFileCnt) = lvwData(iRowIdx).SubItems(iFileCnt + setColIdxOffSet).Text
                             End If
