@@ -108,7 +108,7 @@ Public Class PageViewerForm
             End If
         End If
         Try
-            If Index > 0 And MainModule.ClassInfo.ExtraKeys.Length > Index Then
+            If Index > 0 And MainModule.ClassInfo.ExtraKeys.Length >= Index Then
                 With MainModule.ClassInfo
                     If .ExtraKeys(Index - 1).ToString.Trim <> "" Then
                         ' A key with a dot after its first character already has an extension and
