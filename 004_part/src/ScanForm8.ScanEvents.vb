@@ -118,18 +118,18 @@ Partial Public Class ScanForm8
                         End If
                     End If
 
-                    ' RetryCount fixes the tail columns. RetryCount-2 gets a non-empty image name,
-                    ' with Address in front when one is set. RetryCount-1 gets an empty one.
-                    ' RetryCount gets the timestamp.
+                    ' RetryCount fixes the tail columns. Page j's image name goes to RetryCount-3+j
+                    ' (page 1 to RetryCount-2, page 2 to RetryCount-1), with Address in front when
+                    ' the name is non-empty and one is set. RetryCount gets the timestamp.
                     For j As Int16 = 1 To 2
                         If ExamDetails.Teachers(j).Trim <> "" Then
                             If ExamDetails.Address <> "" Then
-                                .Item(RetryCount - 2, i).Value = ExamDetails.Address & ExamDetails.Teachers(j) & ""
+                                .Item(RetryCount - 3 + j, i).Value = ExamDetails.Address & ExamDetails.Teachers(j) & ""
                             Else
-                                .Item(RetryCount - 2, i).Value = ExamDetails.Teachers(j) & ""
+                                .Item(RetryCount - 3 + j, i).Value = ExamDetails.Teachers(j) & ""
                             End If
                         Else
-                            .Item(RetryCount - 1, i).Value = ExamDetails.Teachers(j) & ""
+                            .Item(RetryCount - 3 + j, i).Value = ExamDetails.Teachers(j) & ""
                         End If
                     Next
 
