@@ -1548,9 +1548,9 @@ Public Class ScanForm3
                 End If
             End If
 
-            ' ExtraKeys must be longer than Index. A key with a dot past its first character is
+            ' ExtraKeys must hold at least Index keys. A key with a dot past its first character is
             ' used as the full file name; otherwise "." and Settings.DefaultImage are added.
-            If Index > 0 And ClassInfo.ExtraKeys.Length > Index Then
+            If Index > 0 And ClassInfo.ExtraKeys.Length >= Index Then
                 With ClassInfo
                     If .ExtraKeys(Index - 1).ToString.Trim <> "" Then
 

@@ -152,7 +152,7 @@ Public Class ScanForm5
             ' Only the focused row is removed. The accepted count is not decreased.
             ScanListView.FocusedItem.Remove()
             If LVitems.Count > 0 Then
-                LVitems.Item(ScanListView.FocusedItem.Index).Selected = True
+                If ScanListView.FocusedItem IsNot Nothing Then LVitems.Item(ScanListView.FocusedItem.Index).Selected = True
             End If
             ScanListView.Focus()
         End If
