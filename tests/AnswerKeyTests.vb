@@ -306,6 +306,24 @@ Public Class AnswerKeyTests
         Assert.Equal("4", Rows("SELECT PassMark FROM TSESSION WHERE SSID = 924"))
     End Sub
 
+    ' A stored key shows its Multiple and Blank marks in their own boxes and keeps them when saved again.
+    <Fact>
+    Public Sub Module10KeyKeepsItsMultipleAndBlankMarks()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName,Description,RunNo,ExamDate,PassMark) VALUES (918,2092,'N','918-Lab','Lab','1','1/1/2092',4)")
+        MainDb.Execute("INSERT INTO ANSWERKEY (SSID,ClassType,Yr,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore) VALUES (918,'N',2092,1,'A',2,0,1,0.5)")
+        Start("10")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "SESSION/918-Lab")
+        Dim shown = ""
+        Click("AnswerKey", Sub(f)
+                               Dim k = CType(f, AnswerKeyForm2)
+                               shown = k.MultipleTextBox.Text & " " & k.BlankTextBox.Text
+                               k.SaveButton.PerformClick()
+                               k.CloseButton.PerformClick()
+                           End Sub)
+        Assert.Equal("1.00 0.50", shown)
+        Assert.Equal("1 0.5", Rows("SELECT MultipleScore, BlankScore FROM ANSWERKEY WHERE SSID = 918"))
+    End Sub
+
     <Fact>
     Public Sub Module12KeyIsSavedForTheSelectedCourseAndItsPaper()
         MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = 929")

@@ -339,8 +339,8 @@ Public Class AnswerKeyForm2
                     .Add(Questions.LabelList(i))
                     .Add(Format(Questions.ScoreA(i), "0.00"))
                     .Add(Format(Questions.ScoreB(i), "0.00"))
-                    .Add(Format(Questions.ScoreD(i), "0.00"))
                     .Add(Format(Questions.ScoreC(i), "0.00"))
+                    .Add(Format(Questions.ScoreD(i), "0.00"))
                 End With
                 Me.FromQuestionComboBox.Items.Add(i)
                 Me.ToQuestionComboBox.Items.Add(i)
@@ -783,8 +783,8 @@ Public Class AnswerKeyForm2
                         .Add(Questions.LabelList(i))
                         .Add(Questions.ScoreA(i))
                         .Add(Questions.ScoreB(i))
-                        .Add(Questions.ScoreD(i))
                         .Add(Questions.ScoreC(i))
+                        .Add(Questions.ScoreD(i))
                     End With
                 Next i
 
