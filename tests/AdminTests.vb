@@ -372,6 +372,25 @@ Public Class AdminTests
         Assert.Equal(1, Count("SELECT COUNT(*) FROM CODES WHERE CodeType = 1"))
     End Sub
 
+    ' The first code of an empty list is saved, as number 001.
+    <Fact>
+    Public Sub CodeMaintenanceSavesTheFirstCodeOfAnEmptyList()
+        MainDb.Execute("DELETE FROM CODES WHERE CodeType = 2")
+        Dim codes As New CodeMaintenanceForm
+        Try
+            Run(codes, Sub(f)
+                           codes.TestRadio.Checked = True
+                           codes.NewButton.PerformClick()
+                           codes.DescriptionBox.Text = "Quiz"
+                           codes.SaveButton.PerformClick()
+                       End Sub)
+            Assert.Equal(1, Count("SELECT COUNT(*) FROM CODES WHERE CodeType = 2 AND CodeNo = 1 AND Description = 'Quiz'"))
+        Finally
+            MainDb.Execute("DELETE FROM CODES WHERE CodeType = 2")
+            MainDb.Execute("INSERT INTO CODES VALUES (2, 1, 'Test 1', 'Y')")
+        End Try
+    End Sub
+
     ' The class list columns are kept in the user settings, saved only when the names differ.
     <Fact>
     Public Sub ConversionSettingsAreSavedWhenTheColumnsDiffer()

@@ -142,8 +142,8 @@ Public Class CodeMaintenanceForm
         Dim CurrentDesc As String
 
         ' Keeps the stored description so the box can be put back when an edit of a standard code
-        ' is refused.
-        CurrentDesc = Me.CodesListView.FocusedItem.SubItems(1).Text
+        ' is refused. An empty list has no focused row; its first new code is never a standard one.
+        If Me.CodesListView.FocusedItem IsNot Nothing Then CurrentDesc = Me.CodesListView.FocusedItem.SubItems(1).Text
         If Me.CodeValueLabel.Text <> "" Then
             If Me.DescriptionBox.Text.Trim <> "" Then
                 If HasNoInvalidFileChars(Me.DescriptionBox.Text) Then
