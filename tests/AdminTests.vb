@@ -175,6 +175,23 @@ Public Class AdminTests
         Assert.Equal("Navy", ReadIni("MAIN", "ColorScheme").Split("|"c)(1))
     End Sub
 
+    ' The background colour picked in the settings goes to the main window on OK, and the dialog
+    ' opens on it again.
+    <Theory>
+    <InlineData("SettingsForm3", "BackgroundColorButton")>
+    Public Sub PickedBackgroundGoesToTheMainWindow(dialog As String, button As String)
+        Dim shown As Drawing.Color
+        Global.My.MyProject.Forms.MainForm.BackColor = Drawing.Color.WhiteSmoke
+        Run(CType(Activator.CreateInstance(GetType(MainForm).Assembly.GetType(dialog)), Form),
+            Sub(f)
+                Part(f, button).BackColor = Drawing.Color.Navy
+                Click(f, "OkButton")
+            End Sub)
+        Assert.Equal(Drawing.Color.Navy, Global.My.MyProject.Forms.MainForm.BackColor)
+        Run(CType(Activator.CreateInstance(GetType(MainForm).Assembly.GetType(dialog)), Form), Sub(f) shown = Part(f, button).BackColor)
+        Assert.Equal(Drawing.Color.Navy, shown)
+    End Sub
+
     ' The column chooser lists the form pages, the scan date and each question; a cleared tick hides it.
     <Fact>
     Public Sub ColumnChooserKeepsTheTicks()

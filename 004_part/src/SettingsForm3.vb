@@ -341,7 +341,7 @@ Public Class SettingsForm3
 
         mBG = False
 
-        My.Forms.MainForm.BackColor = Color.White
+        My.Forms.MainForm.BackColor = BackgroundColorButton.BackColor
         My.Forms.MainForm.tvwMAIN.BackColor = PanelColorButton.BackColor
 
         With My.Forms.MainForm.lvwMAIN.Items
