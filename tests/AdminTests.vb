@@ -178,6 +178,7 @@ Public Class AdminTests
     ' The background colour picked in the settings goes to the main window on OK, and the dialog
     ' opens on it again.
     <Theory>
+    <InlineData("SettingsForm", "ColorBackgroundButton")>
     <InlineData("SettingsForm3", "BackgroundColorButton")>
     Public Sub PickedBackgroundGoesToTheMainWindow(dialog As String, button As String)
         Dim shown As Drawing.Color

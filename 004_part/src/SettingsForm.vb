@@ -363,8 +363,9 @@ Partial Public Class SettingsForm
 
         blnFound = False
         '
-        'Set Panel Backcolor
+        'Set Background and Panel Backcolor
         '
+        My.Forms.MainForm.BackColor = ColorBackgroundButton.BackColor
         My.Forms.MainForm.tvwMAIN.BackColor = ColorPanelButton.BackColor
         '
         'Set Panel and List Back Color
