@@ -179,6 +179,7 @@ Public Class AdminTests
     ' opens on it again.
     <Theory>
     <InlineData("SettingsForm", "ColorBackgroundButton")>
+    <InlineData("SettingsForm2", "BackgroundColorButton")>
     <InlineData("SettingsForm3", "BackgroundColorButton")>
     Public Sub PickedBackgroundGoesToTheMainWindow(dialog As String, button As String)
         Dim shown As Drawing.Color

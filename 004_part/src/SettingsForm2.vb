@@ -302,6 +302,7 @@ Public Class SettingsForm2
         'set color
         IsPaleColor = False
 
+        MainForm.BackColor = BackgroundColorButton.BackColor
         MainForm.tvwMAIN.BackColor = PanelColorButton.BackColor
         Dim ltvPANEL As ListView.ListViewItemCollection
         ltvPANEL = MainForm.lvwMAIN.Items
