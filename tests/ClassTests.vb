@@ -305,6 +305,32 @@ Public Class ClassTests
         Assert.Equal("5A,1,Ann;5B,1,Cat;5B,2,Ann", Rows("SELECT StudClass, StudRegNo, StudName FROM STUDLIST ORDER BY StudClass, StudRegNo", 3))
     End Sub
 
+    ' The class student list's students, all selected, pasted into a class or session of Class Management's tree.
+    Private Sub PasteAllInto(node As String)
+        Using list As New StudentListForm2, w = Answer(Sub(f)
+                                                           Click(f, node)
+                                                           P(f, "ReshuffleMenuItem").PerformClick()
+                                                           f.Close()
+                                                       End Sub)
+            list.Show()
+            For Each item As ListViewItem In list.ImportListView.Items
+                item.Selected = True
+            Next
+            list.PasteButton.PerformClick()
+        End Using
+    End Sub
+
+    ' Pasting Ann and then Cat, who is already in 5B: Ann joins the class, Cat is refused and not added twice.
+    <Fact>
+    Public Sub AStudentAlreadyInTheClassIsNotPastedAgain()
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (" & yr & ",'P5','5A','C'), (" & yr & ",'P5','5B','C')")
+        MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, StudClass, StudNRIC, StudRegNo, StudName, ClassType) VALUES (" & yr & ",'P5','5A','S1','1','Ann','C'), (" & yr & ",'P5','5B','S3','1','Cat','C')")
+        PasteAllInto("Class-5B")
+        Assert.Equal({"Manage Class: This student already exist in this class student list, process aborted :-" & vbCrLf & vbCrLf & "S3-Cat-",
+                      "Class assign successful for 1 of 2 selected student(s)."}, shown)
+        Assert.Equal("5A,1,Ann;5B,1,Cat;5B,2,Ann", Rows("SELECT StudClass, StudRegNo, StudName FROM STUDLIST ORDER BY StudClass, StudRegNo", 3))
+    End Sub
+
     <Fact>
     Public Sub StudentListImportsPagesAddsEditsAndDeletesStudents()
         ClassInfo.ClassType = "C"
@@ -489,17 +515,7 @@ Public Class ClassTests
         MainDb.Execute("INSERT INTO TSESSION (Yr, SSID, VirtualClassName, ClassType, StudLevel) VALUES (" & yr & ",1,'MATH1','S','P5_TG')")
         MainDb.Execute("INSERT INTO STUDLIST (Yr, SSID, StudLevel, StudClass, StudRegNo, StudName, SeqNo, ClassType) VALUES (" & yr & ",1,'P5_TG','5A','1','Ann',1,'S')")
         MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, StudClass, StudNRIC, StudRegNo, StudIndexNo, StudName, ClassType) VALUES (" & yr & ",'P5','5B','S2','1','I2','Bob','C'), (" & yr & ",'P5','5B','S3','2','I3','Cat','C')")
-        Using list As New StudentListForm2, w = Answer(Sub(f)
-                                                           Click(f, "001-MATH1")
-                                                           P(f, "ReshuffleMenuItem").PerformClick()
-                                                           f.Close()
-                                                       End Sub)
-            list.Show()
-            For Each item As ListViewItem In list.ImportListView.Items
-                item.Selected = True
-            Next
-            list.PasteButton.PerformClick()
-        End Using
+        PasteAllInto("001-MATH1")
         Assert.Equal({"Class assign successful for 2 of 2 selected student(s)."}, shown)
         Assert.Equal("1,5A,1,Ann,1;1,,2,Bob,2;1,,3,Cat,3", Rows("SELECT SSID, StudClass, StudRegNo, StudName, SeqNo FROM STUDLIST WHERE ClassType = 'S' AND StudLevel = 'P5_TG' ORDER BY SeqNo", 5))
     End Sub

@@ -51,7 +51,9 @@ Partial Public Class ClassManagementForm
                     End If
 
                     'check for duplicact and if increase the sequence number
+                    ' The list is rebuilt from the first entry for every student.
                     strListTable.Clear()
+                    intNewCount = 1
                     While intNewCount <= MainModule.ClassInfo.Entries.Count
                         ' Each entry must hold at least four "|"-separated fields; it is stored
                         ' here as field1|field0|field3. A shorter entry throws and ends the whole
@@ -62,7 +64,9 @@ Partial Public Class ClassManagementForm
                         intNewCount += 1
                     End While
 
-                    If "000" = "000" Then
+                    ' The student is saved only when no entry of the list holds the same NRIC and
+                    ' name (its fields 1 and 2); otherwise the run stops at this student.
+                    If Not strListTable.Cast(Of String)().Any(Function(s) s.Split("|"c)(1) = strStudentNRIC And s.Split("|"c)(2) = strStudentName) Then
                         'save
                         Dim sqlstr As String = ""
 
