@@ -403,6 +403,35 @@ Public Class ClassTests
         Assert.Equal("IDX01,Anne,5C", Rows("SELECT StudIndexNo, StudName, StudClass FROM STUDLIST", 3))
     End Sub
 
+    ' A sheet in the fixed columns (A the academic year, then index no., school, NRIC, name, year, level, language and
+    ' class) imports into the grid student list; with StudImpCellSeq's three entries placing index no. and name, into
+    ' both student lists.
+    <Fact>
+    Public Sub StudentListsImportASheetAlsoWithConfiguredColumns()
+        ClassInfo.ClassType = "C"
+        Dim saved = Settings.StudImpCellSeq
+        Try
+            Using f As New ImportStudentForm, w = Answer()
+                f.Show()
+                picked = Workbook("grid1.xlsx", {{"AY1", "IDX01", "School", "S1", "Ann", yr, "P5", "EN", "5A"}})
+                P(f, "ImportButton").PerformClick()
+                Settings.StudImpCellSeq = "B|E|D"
+                picked = Workbook("grid2.xlsx", {{"AY2", "IDX02", "School", "S2", "Bob", yr, "P6", "MA", "6B"}})
+                P(f, "ImportButton").PerformClick()
+            End Using
+            Using f As New StudentImportForm, w = Answer()
+                f.Show()
+                picked = Workbook("list3.xlsx", {{"", "IDX03", "School", "S3", "Cat", yr, "P4", "TA", "4C"}})
+                P(f, "ImportButton").PerformClick()
+            End Using
+        Finally
+            Settings.StudImpCellSeq = saved
+        End Try
+        Assert.Equal({"Import Student List Completed Successfully", "Import Student List Completed Successfully", "Import Student List Completed"}, shown)
+        Assert.Equal("IDX01,Ann," & yr & ",P5,EN,5A;IDX02,Bob," & yr & ",P6,MA,6B;IDX03,Cat," & yr & ",P4,TA,4C",
+                     Rows("SELECT StudIndexNo, StudName, Yr, StudLevel, LanguageCD, StudClass FROM STUDLIST ORDER BY StudIndexNo", 6))
+    End Sub
+
     ' Two classes of a level with the same answer key and a scanned sheet each; the main window has the first one selected.
     Private Sub TwoScannedClasses()
         For Each c In {"1,5A", "2,5B"}

@@ -301,6 +301,12 @@ Public Class ImportStudentForm
                                     'read index no. and student name
                                     strStudNRIC = CStr(objExcelRoles.ReadCell(id_strChar & iNdx))
                                     strStudName = CStr(objExcelRoles.ReadCell(name_strChar & iNdx))
+                                    ' Year, level, language and class come from F to I, as without
+                                    ' configured columns.
+                                    strYear = CStr(objExcelRoles.ReadCell("F" & iNdx))
+                                    strLevel = CStr(objExcelRoles.ReadCell("G" & iNdx))
+                                    strLanguage = CStr(objExcelRoles.ReadCell("H" & iNdx))
+                                    strClass = CStr(objExcelRoles.ReadCell("I" & iNdx))
 
                                 Catch ex As Exception
                                     ' A read failure aborts the import at the check below. Rows
@@ -534,7 +540,8 @@ Public Class ImportStudentForm
             If MainModule.Settings.StudImpCellSeq.Trim() <> "" Then
                 Try
                     ' Here StudImpCellSeq must have exactly three entries. Any other count stops
-                    ' validation with the cell-read message.
+                    ' validation with the cell-read message. The entries place index no. and name;
+                    ' year, level, language and class are read from F to I as without them.
                     If MainModule.Settings.StudImpCellSeq.Trim().Split("|").Count = 3 Then
                         sChar = "A"
                         hdr_strChar = MainModule.Settings.StudImpCellSeq.Trim().Split("|").GetValue(0).ToString
@@ -543,6 +550,10 @@ Public Class ImportStudentForm
                         strYear = CStr(objExcelRoles.ReadCell(sChar & iNdx))
                         strStudID = CStr(objExcelRoles.ReadCell(hdr_strChar & iNdx))
                         strStudName = CStr(objExcelRoles.ReadCell(det_strChar & iNdx))
+                        strStudNRIC = CStr(objExcelRoles.ReadCell("F" & iNdx))
+                        strLevel = CStr(objExcelRoles.ReadCell("G" & iNdx))
+                        strLanguage = CStr(objExcelRoles.ReadCell("H" & iNdx))
+                        strClass = CStr(objExcelRoles.ReadCell("I" & iNdx))
                     Else
                         blnReadCellSuccess = False
                     End If

@@ -296,6 +296,12 @@ Public Class StudentImportForm
                                     strItemCD = CStr(xlHelper.ReadCell(StartCell & intRow))
                                     strIndexNo = CStr(xlHelper.ReadCell(EndCell & intRow))
                                     strCandName = CStr(xlHelper.ReadCell(Cell & intRow))
+                                    ' Year, level, language and class come from F to I, as
+                                    ' without the setting.
+                                    strYear = CStr(xlHelper.ReadCell("F" & intRow))
+                                    strLevel = CStr(xlHelper.ReadCell("G" & intRow))
+                                    strLang = CStr(xlHelper.ReadCell("H" & intRow))
+                                    strClass = CStr(xlHelper.ReadCell("I" & intRow))
                                 Catch ex As Exception
                                     MainModule.LogMessage("ImportStudentListAll ", ex, True)
                                     bolCell = False
@@ -515,7 +521,7 @@ Public Class StudentImportForm
 
         ' With StudImpCellSeq set, exactly three parts are needed: A is the registration no., then
         ' the index no. and name columns. Any other count stops validation. Year, level, language
-        ' and class are then not read and keep their empty starting values.
+        ' and class are then read from F to I, as without the setting.
         For intRow = MainModule.Settings.ImpStudStartIndex To 16000
             If MainModule.Settings.StudImpCellSeq.Trim <> "" Then
                 Try
@@ -526,6 +532,10 @@ Public Class StudentImportForm
                         strRegNo = CStr(xlHelper.ReadCell(StartCell & intRow))
                         strIndexNo = CStr(xlHelper.ReadCell(EndCell & intRow))
                         strName = CStr(xlHelper.ReadCell(Cell & intRow))
+                        strYr = CStr(xlHelper.ReadCell("F" & intRow))
+                        strLevel = CStr(xlHelper.ReadCell("G" & intRow))
+                        strLang = CStr(xlHelper.ReadCell("H" & intRow))
+                        strClass = CStr(xlHelper.ReadCell("I" & intRow))
                     Else
                         bolCell = False
                     End If
