@@ -409,14 +409,14 @@ Public Class ClassTests
     <Fact>
     Public Sub StudentListsImportASheetAlsoWithConfiguredColumns()
         ClassInfo.ClassType = "C"
-        Dim saved = Settings.StudImpCellSeq
+        Dim saved = Settings.StudImpCellSeq, ay = yr & "/" & (Year(Now) + 1)
         Try
             Using f As New ImportStudentForm, w = Answer()
                 f.Show()
-                picked = Workbook("grid1.xlsx", {{"AY1", "IDX01", "School", "S1", "Ann", yr, "P5", "EN", "5A"}})
+                picked = Workbook("grid1.xlsx", {{ay, "IDX01", "School", "S1", "Ann", yr, "P5", "EN", "5A"}})
                 P(f, "ImportButton").PerformClick()
                 Settings.StudImpCellSeq = "B|E|D"
-                picked = Workbook("grid2.xlsx", {{"AY2", "IDX02", "School", "S2", "Bob", yr, "P6", "MA", "6B"}})
+                picked = Workbook("grid2.xlsx", {{ay, "IDX02", "School", "S2", "Bob", yr, "P6", "MA", "6B"}})
                 P(f, "ImportButton").PerformClick()
             End Using
             Using f As New StudentImportForm, w = Answer()
@@ -430,6 +430,8 @@ Public Class ClassTests
         Assert.Equal({"Import Student List Completed Successfully", "Import Student List Completed Successfully", "Import Student List Completed"}, shown)
         Assert.Equal("IDX01,Ann," & yr & ",P5,EN,5A;IDX02,Bob," & yr & ",P6,MA,6B;IDX03,Cat," & yr & ",P4,TA,4C",
                      Rows("SELECT StudIndexNo, StudName, Yr, StudLevel, LanguageCD, StudClass FROM STUDLIST ORDER BY StudIndexNo", 6))
+        ' The grid list keeps each row's academic year.
+        Assert.Equal(ay & ";" & ay, Rows("SELECT AcademicYr FROM STUDLIST WHERE StudIndexNo < 'IDX03' ORDER BY StudIndexNo", 1))
     End Sub
 
     ' Two classes of a level with the same answer key and a scanned sheet each; the main window has the first one selected.

@@ -371,7 +371,8 @@ Public Class ImportStudentForm
                                     objCmd.Parameters.Append(TextParameter(objCmd, strStudNRIC.Trim))
                                     objCmd.Parameters.Append(TextParameter(objCmd, strStudName.Trim))
                                     objCmd.Parameters.Append(TextParameter(objCmd, strNRIC.Trim))
-                                    objCmd.Parameters.Append(TextParameter(objCmd, strYear.Trim))
+                                    ' AcademicYr takes the academic year read for the row.
+                                    objCmd.Parameters.Append(TextParameter(objCmd, strAcademicYr.Trim))
                                     objCmd.Parameters.Append(TextParameter(objCmd, strSchool.Trim))
                                     objCmd.Parameters.Append(TextParameter(objCmd, strClass.Trim))
                                     objCmd.Parameters.Append(TextParameter(objCmd, strStream.Trim))
