@@ -467,6 +467,27 @@ Public Class ClassTests
         Assert.Equal("1,A;2,A", Rows("SELECT QuestionNo, Answer FROM ANSWERKEY WHERE ClassType = 'V'", 2))
     End Sub
 
+    ' Merged under a regional format that writes the day first and the Buddhist year (5/3/2569), the virtual class's key
+    ' and sheets are still dated today.
+    <Fact>
+    Public Sub MergeDatesTheVirtualClassTodayWhateverTheRegionalFormat()
+        TwoScannedClasses()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
+        Try
+            Using w = Answer(Sub(f)
+                                 P(f, "ClassNameBox").Text = "All P5"
+                                 P(f, "MergeButton").PerformClick()
+                             End Sub)
+                ShowFormModal(New MergeClassesForm)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Dim dates = Rows("SELECT DateScanned FROM ANSWERKEY WHERE ClassType = 'V'", 1) & ";" & Rows("SELECT DateScanned FROM SCANFORM WHERE ClassType = 'V'", 1)
+        Assert.Equal({Today, Today, Today, Today}, dates.Split(";"c).Select(Function(d) CDate(d).Date))
+    End Sub
+
     <Fact>
     Public Sub MergeRefusesAVirtualClassNameWithInvalidCharacters()
         TwoScannedClasses()

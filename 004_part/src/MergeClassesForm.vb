@@ -173,8 +173,9 @@ Public Class MergeClassesForm
                     ' The virtual key is written from the key loaded in Questions, one row per
                     ' question from 1 to TotQuestionNo. These rows have ClassType and StudLevel
                     ' 'V' and an empty StudClass. The source classes' ANSWERKEY rows are not
-                    ' copied.
-                    MainDb.Execute("INSERT INTO ANSWERKEY (SECID,SECName,SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,DateScanned) VALUES ('" & SqlText(Questions.Keys(lmCOUNTER)) & "','" & SqlText(Questions.Notes(lmCOUNTER)) & "'," & lmNEWSSID & ",'V'," & ClassInfo.SubjectCode & ",'V',''," & CStr(Questions.Ids(lmCOUNTER)) & ",'" & SqlText(Questions.LabelList(lmCOUNTER)) & "'," & Questions.ScoreA(lmCOUNTER) & "," & Questions.ScoreB(lmCOUNTER) & "," & Questions.ScoreC(lmCOUNTER) & "," & Questions.ScoreD(lmCOUNTER) & ",#" & Now & "#)")
+                    ' copied. DateScanned is written month first whatever the regional format, as
+                    ' Jet reads a #date# literal.
+                    MainDb.Execute("INSERT INTO ANSWERKEY (SECID,SECName,SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,DateScanned) VALUES ('" & SqlText(Questions.Keys(lmCOUNTER)) & "','" & SqlText(Questions.Notes(lmCOUNTER)) & "'," & lmNEWSSID & ",'V'," & ClassInfo.SubjectCode & ",'V',''," & CStr(Questions.Ids(lmCOUNTER)) & ",'" & SqlText(Questions.LabelList(lmCOUNTER)) & "'," & Questions.ScoreA(lmCOUNTER) & "," & Questions.ScoreB(lmCOUNTER) & "," & Questions.ScoreC(lmCOUNTER) & "," & Questions.ScoreD(lmCOUNTER) & ",#" & Now.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#)")
                 Next lmCOUNTER
 
                 Dim lmSECNO As String = ""
@@ -247,8 +248,9 @@ Public Class MergeClassesForm
                     End If
 
                     'COPY RECORDS FROM SCANFORM TO VIRTUAL CLASS BAND
+                    ' DateScanned is written month first, as for the virtual answer key.
                     Call MainDb.Execute("INSERT INTO SCANFORM (Yr,StudLevel,StudClass,StudBand,SSID,StudentNo,StudentNoType,Responses,ClassType,FormPg1,FormPg2,FormNo,RecSourceRef,DateScanned) " & _
-                                       "VALUES (" & .Fields("Yr").Value & ",'V','" & SqlText(.Fields("StudClass").Value) & "','" & SqlText(.Fields("StudBand").Value) & "'," & pNEWSSID & ",'" & SqlText(.Fields("StudentNo").Value) & "','" & SqlText(.Fields("StudentNoType").Value) & "','" & SqlText(.Fields("Responses").Value) & "','V','" & lmFORMPG1 & "','" & lmFORMPG2 & "'," & .Fields("FormNo").Value & ",'" & SqlText(pHEADER) & "',#" & Now & "#)")
+                                       "VALUES (" & .Fields("Yr").Value & ",'V','" & SqlText(.Fields("StudClass").Value) & "','" & SqlText(.Fields("StudBand").Value) & "'," & pNEWSSID & ",'" & SqlText(.Fields("StudentNo").Value) & "','" & SqlText(.Fields("StudentNoType").Value) & "','" & SqlText(.Fields("Responses").Value) & "','V','" & lmFORMPG1 & "','" & lmFORMPG2 & "'," & .Fields("FormNo").Value & ",'" & SqlText(pHEADER) & "',#" & Now.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#)")
                     .MoveNext()
                 Loop
                 .Close()
