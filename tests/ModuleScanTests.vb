@@ -131,15 +131,18 @@ Public Class ModuleScanTests
         Assert.Equal(1, Main.lvwMAIN.Items.Count)
     End Sub
 
-    ' Module 12: paper no. at 41, employee no. 42-49, foreign no. 50-61, form no. 62-71, answers from 72.
-    <Fact>
-    Public Sub TheModule12ScanSavesTheEmployeesFormsIntoScanData()
+    ' Module 12: paper no. at 41, employee no. 42-49, foreign no. 50-61, form no. 62-71, answers from 72;
+    ' the page images and scan time follow as many question columns as a form holds.
+    <Theory>
+    <InlineData("200")>
+    <InlineData("100")>
+    Public Sub TheModule12ScanSavesTheEmployeesFormsIntoScanData(questions As String)
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,CourseType,CourseTitle,CourseDate,Examiner,PaperNo) VALUES (932,2093,'B','Safety','01/01/2093','Lee',1)")
         Key(932, "ABC")
         Sheet("0001", Space(40) & "1" & "00001234" & Space(12) & "101".PadLeft(10, "0"c) & "ABD")
         Sheet("0002", Space(40) & "1" & "00001234" & Space(12) & "102".PadLeft(10, "0"c) & "ABC")
         Sheet("0003", Space(40) & "2" & "00005678" & Space(12) & "103".PadLeft(10, "0"c) & "ABC")
-        Start("12", "Basic/932", "200")
+        Start("12", "Basic/932", questions)
         FormScan(Of ScanForm6)(Sub(f)
                                    f.ScanButton.PerformClick()
                                    f.CloseButton.PerformClick()

@@ -767,7 +767,8 @@ Public Class OmrFormProcessor
 
     ''' <summary>
     ''' Sub-items: Text is the employee number, 1 the foreign number, 3 the form number, 4 onward
-    ''' the answers, 204 and 205 the page images, and 206 the scan date.
+    ''' the answers, the two after them (MaxQuestionsPerForm + 4 and + 5) the page images, and the
+    ''' next the scan date.
     ''' </summary>
     Public Sub SaveRecordSTA(ByVal pForm As ScanForm6)
         Dim sSQL As String : Dim strResponses As String : Dim strFormImgs(2) As String
@@ -789,7 +790,7 @@ Public Class OmrFormProcessor
                         strResponses = Left(strResponses, Len(strResponses) - 1)
 
                         For iFileCnt As Int16 = 1 To 2
-                            strFormImgs(iFileCnt) = lvwData(iRowIdx).SubItems(iFileCnt + 203).Text & ""
+                            strFormImgs(iFileCnt) = lvwData(iRowIdx).SubItems(iFileCnt + Settings.MaxQuestionsPerForm + 3).Text & ""
                             Call MoveImageFileToStoreFolder(strFormImgs(iFileCnt))
                         Next iFileCnt
                         sSQL = "INSERT INTO SCANDATA " & _
@@ -801,7 +802,7 @@ Public Class OmrFormProcessor
                             SqlText(strResponses) & "','" & _
                             SqlText(strFormImgs(1)) & "','" & _
                             SqlText(strFormImgs(2)) & "',#" & _
-                            SqlDate(lvwData(iRowIdx).SubItems(206).Text) & "#)"
+                            SqlDate(lvwData(iRowIdx).SubItems(Settings.MaxQuestionsPerForm + 6).Text) & "#)"
                         ' Each row is a separate Execute with no transaction around the loop. The
                         ' images for a row are already moved to the store folder before its INSERT
                         ' runs.

@@ -150,15 +150,14 @@ Public Class ScanForm6
                         For lvItemLoop = 0 To lvItemCtr
                             If .Item(lvItemLoop).Selected = True Then
                                 For fLoop = 1 To 2
-                                    ' The offsets 204 and 205 land on the Form Page 1 and 2
-                                    ' columns only when MaxQuestionsPerForm is 200: columns 0 to 3
-                                    ' are fixed, 200 question columns follow at 4 to 203, and the
-                                    ' two page columns come next.
-                                    If .Item(lvItemLoop).SubItems(fLoop + 203).Text.Trim.Length > 0 Then
+                                    ' Columns 0 to 3 are fixed, the question columns follow, and
+                                    ' the Form Page 1 and 2 columns come next, at
+                                    ' MaxQuestionsPerForm + 4 and + 5.
+                                    If .Item(lvItemLoop).SubItems(fLoop + MainModule.Settings.MaxQuestionsPerForm + 3).Text.Trim.Length > 0 Then
                                         ' Images are looked up in TempFolder because
                                         ' SessionComplete moves them there.
-                                        If File.Exists(MainModule.Settings.TempFolder & .Item(lvItemLoop).SubItems(fLoop + 203).Text.Trim & ".jpg") = True Then
-                                            File.Delete(MainModule.Settings.TempFolder & .Item(lvItemLoop).SubItems(fLoop + 203).Text.Trim & ".jpg")
+                                        If File.Exists(MainModule.Settings.TempFolder & .Item(lvItemLoop).SubItems(fLoop + MainModule.Settings.MaxQuestionsPerForm + 3).Text.Trim & ".jpg") = True Then
+                                            File.Delete(MainModule.Settings.TempFolder & .Item(lvItemLoop).SubItems(fLoop + MainModule.Settings.MaxQuestionsPerForm + 3).Text.Trim & ".jpg")
                                         End If
                                     End If
                                 Next fLoop
@@ -364,20 +363,19 @@ Public Class ScanForm6
                     For fNum = 1 To 2
                         fName = ""
 
-                        ' Same fixed offsets as in DeleteRecord; they reach the image columns only
-                        ' when MaxQuestionsPerForm is 200.
-                        If .Item(r).SubItems(fNum + 203).Text.Trim <> "" Then
+                        ' The same image columns as in DeleteRecord.
+                        If .Item(r).SubItems(fNum + MainModule.Settings.MaxQuestionsPerForm + 3).Text.Trim <> "" Then
 
                             ' Only names of 10 characters or fewer are renamed, using the Form No.
                             ' column.
-                            If .Item(r).SubItems(fNum + 203).Text.Trim.Length <= 10 Then
-                                fName = clsDOC.RenameImageFNameSTA(.Item(r).SubItems(fNum + 203).Text, .Item(r).SubItems(3).Text).Trim()
+                            If .Item(r).SubItems(fNum + MainModule.Settings.MaxQuestionsPerForm + 3).Text.Trim.Length <= 10 Then
+                                fName = clsDOC.RenameImageFNameSTA(.Item(r).SubItems(fNum + MainModule.Settings.MaxQuestionsPerForm + 3).Text, .Item(r).SubItems(3).Text).Trim()
                                 If File.Exists(MainModule.Settings.ImagePath & fName & ".jpg") = True Then
                                     ' Copy with overwrite then delete acts as a move; the grid
                                     ' keeps the old name when the source file is missing.
                                     File.Copy(MainModule.Settings.ImagePath & fName & ".jpg", MainModule.Settings.TempFolder & fName & ".jpg", True)
                                     File.Delete(MainModule.Settings.ImagePath & fName & ".jpg")
-                                    .Item(r).SubItems(fNum + 203).Text = fName
+                                    .Item(r).SubItems(fNum + MainModule.Settings.MaxQuestionsPerForm + 3).Text = fName
                                 End If
                             End If
                         End If
