@@ -246,8 +246,9 @@ Public Class MainWindowTests
                                  End Sub
         showRows()
 
-        ' Module 1's list holds the page names of its forms too.
+        ' Module 1's list holds the page names of its forms too; a blank image extension setting means .jpg.
         StartModule1()
+        Settings.DefaultImage = ""
         showRows()
     End Sub
 

@@ -1079,6 +1079,7 @@ Public Class OmrFormProcessor
         Dim strImgYrSec As String = ""
         Dim strImgAcadYrSec As String = ""
         Dim blnYrSec As Boolean = True
+        Dim iSaved As Integer = 0
         Try
             ' The year key can be numeric (Yr) or text (AcademicYr), depending on YearKeyField.
             ' The delete queries below quote the value only in the text case.
@@ -1200,11 +1201,12 @@ Public Class OmrFormProcessor
                             Val(strSNo) & ")"
 
                     MainDb.Execute(sSQL)
+                    iSaved += 1
 
                 Next iRowIdx
                 ' The list is cleared only after every row is inserted. If an exception happens
-                ' partway, the rows already inserted stay in the table and all rows stay in the
-                ' list.
+                ' partway, the rows already inserted leave the list and the rest stay for another
+                ' save.
                 lvwData.Clear()
                 IsFirstRun = True
                 ' The key choice is re-enabled only after a save that had rows.
@@ -1215,6 +1217,10 @@ Public Class OmrFormProcessor
         Catch ex As Exception
             Call LogMessage("clsOMRForm: SaveRecord(frmScan): ExERROR: ")
             Call LogMessage("", ex, True)
+            MsgBox("Data Store Error")
+            For iRowIdx As Integer = 1 To iSaved
+                pFORM.ScanListView.Items.RemoveAt(0)
+            Next
         End Try
 
     End Sub
@@ -1236,6 +1242,7 @@ Public Class OmrFormProcessor
         Dim strImgYrSec As String = ""
         Dim strImgAcadYrSec As String = ""
         Dim blnYrSec As Boolean = True
+        Dim iSaved As Integer = 0
         Try
             If Settings.YearKeyField.Trim = "txtAcademicYr" Then
                 strImgYrSec = "AcademicYr"
@@ -1341,6 +1348,7 @@ Public Class OmrFormProcessor
                             Val(strSNo) & ")"
 
                     MainDb.Execute(sSQL)
+                    iSaved += 1
 
                 Next iRowIdx
                 lvwData.Rows.Clear()
@@ -1350,10 +1358,14 @@ Public Class OmrFormProcessor
             lvwData = Nothing
 
         Catch ex As Exception
-            ' The user sees only a generic message. The details go to the log.
+            ' The user sees only a generic message. The details go to the log. Rows already
+            ' saved leave the grid; the rest stay for another save.
             MsgBox("Data Store Error")
             Call LogMessage("clsOMRForm: SaveRecord1(frmScanPro): Data Store Error: Ex Error: ")
             Call LogMessage("", ex, True)
+            For iRowIdx As Integer = 1 To iSaved
+                pFORM.ScanGrid.Rows.RemoveAt(0)
+            Next
         End Try
 
     End Sub
@@ -1961,9 +1973,8 @@ Public Class OmrFormProcessor
 
     ''' <summary>
     ''' Always rotates by 270 degrees; pRotateDegree only appears in the log lines. convert.exe is
-    ''' looked up in the application's startup folder. A non-zero exit code from the tool raises no
-    ''' exception here, so the unrotated copy below is made only when the process can't be started
-    ''' or waited on.
+    ''' looked up in the application's startup folder. When the tool can't be started or ends with
+    ''' a non-zero exit code, the unrotated copy below is made.
     ''' </summary>
     Private Sub RotateImage(ByVal pSourceImageName As String, ByVal pRotatedImageName As String, ByVal pRotateDegree As String)
         Dim oProcess As New Process
@@ -1975,6 +1986,7 @@ Public Class OmrFormProcessor
             oProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             oProcess.Start()
             oProcess.WaitForExit()
+            If oProcess.ExitCode <> 0 Then Throw New Exception("convert.exe exit code " & oProcess.ExitCode)
             oProcess.Close()
         Catch ex As Exception
             Call LogMessage("OMRF:RotateImage failed", ex, True)
@@ -2042,6 +2054,7 @@ Public Class OmrFormProcessor
             oProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             oProcess.Start()
             oProcess.WaitForExit()
+            If oProcess.ExitCode <> 0 Then Throw New Exception("convert.exe exit code " & oProcess.ExitCode)
             oProcess.Close()
         Catch ex As Exception
             Call LogMessage("OMRF:RotateImage:2:", ex, True)

@@ -116,7 +116,7 @@ Public Class PageViewerForm
                         If .ExtraKeys(Index - 1).IndexOf(".") > 0 Then
                             ext = ""
                         Else
-                            ext = "." & MainModule.Settings.DefaultImage.Trim
+                            ext = If(MainModule.Settings.DefaultImage.Trim = "", ".jpg", "." & MainModule.Settings.DefaultImage.Trim)
                         End If
 
                         ' ImageFolder is joined by plain concatenation, so it must already end
@@ -135,7 +135,7 @@ Public Class PageViewerForm
                             Dim imageStream As New FileStream(MainModule.Settings.ImageFolder & .ExtraKeys(Index - 1) & ext, FileMode.Open, FileAccess.Read)
                             ' A zero-length file is reported and logged instead of being decoded.
                             If imageStream.Length > 0 Then
-                                ImageViewer.Image = Image.FromStream(imageStream)
+                                ImageViewer.Image = New Bitmap(Image.FromStream(imageStream))
                                 ' This replaces the designer value of 4000 once an image has
                                 ' loaded.
                                 ImageViewer.MouseWheelDivisor = 300

@@ -346,9 +346,11 @@ Public Class ScanForm
         formProcessor.SaveRecord(Me) 'Save Result
     End Sub
     Private Sub btnCLOSE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CloseButton.Click
-        ' Closing with rows present saves them automatically. Closing an empty list saves nothing.
+        ' Closing with rows present saves them automatically, and a failed save keeps the form
+        ' open with the unsaved rows. Closing an empty list saves nothing.
         If ScanListView.Items.Count > 0 Then
             formProcessor.SaveRecord(Me) 'Save Result
+            If ScanListView.Items.Count > 0 Then Exit Sub
             MainModule.IsFirstRun = True
             MainModule.LogMessage("btnCLOSE~. Changes Yes")
         Else

@@ -1415,9 +1415,9 @@ Public Class ScanForm3
 
     End Sub
     ''' <summary>
-    ''' Checks every row before saving. It returns False at the first blocking row and True
-    ''' otherwise. The batch is saved only when the grid has rows and all of them pass; an empty
-    ''' grid returns True without saving.
+    ''' Checks every row before saving. It returns False at the first blocking row, on an error
+    ''' and when the save leaves rows unsaved, and True otherwise. The batch is saved only when the
+    ''' grid has rows and all of them pass; an empty grid returns True without saving.
     ''' </summary>
     Private Function btnCLOSE_CHECKING() As Boolean
         Dim lv = ScanGrid
@@ -1512,6 +1512,8 @@ Public Class ScanForm3
                 ErrorTextBox.Refresh()
 
                 callScan1.SaveRecord1(Me)
+                ' Rows left in the grid were not saved, so the form stays open with them.
+                If ScanGrid.Rows.Count > 0 Then Return False
                 ' Load sets IsFirstRun to False; it goes back to True once the batch is saved.
                 IsFirstRun = True
 
@@ -1522,6 +1524,7 @@ Public Class ScanForm3
         Catch ex As Exception
             LogMessage("-@- frmScanPro:btnClose_Checking: ExERROR: ")
             LogMessage("", ex, True)
+            b_valid = False
         End Try
 
         Return b_valid
@@ -1549,7 +1552,7 @@ Public Class ScanForm3
             End If
 
             ' ExtraKeys must hold at least Index keys. A key with a dot past its first character is
-            ' used as the full file name; otherwise "." and Settings.DefaultImage are added.
+            ' used as the full file name; otherwise "." and Settings.DefaultImage (or "jpg") are added.
             If Index > 0 And ClassInfo.ExtraKeys.Length >= Index Then
                 With ClassInfo
                     If .ExtraKeys(Index - 1).ToString.Trim <> "" Then
@@ -1557,7 +1560,7 @@ Public Class ScanForm3
                         If .ExtraKeys(Index - 1).IndexOf(".") > 0 Then
                             strPath = ""
                         Else
-                            strPath = "." & Settings.DefaultImage.Trim
+                            strPath = If(Settings.DefaultImage.Trim = "", ".jpg", "." & Settings.DefaultImage.Trim)
                         End If
                         If System.IO.File.Exists(Settings.ImageFolder & .ExtraKeys(Index - 1) & strPath) Then
                             MessageLabel.Visible = False
@@ -1565,7 +1568,7 @@ Public Class ScanForm3
                             ' A zero-length file is reported rather than loaded.
                             If fs.Length > 0 Then
 
-                                ZoomPicture.Image = System.Drawing.Image.FromStream(fs)
+                                ZoomPicture.Image = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fs))
                                 Dim Imagefileinfo As System.IO.FileInfo = New System.IO.FileInfo(Settings.ImageFolder & .ExtraKeys(Index - 1) & strPath)
                                 Me.Text = "Page Viewer - S/No. : " & ClassInfo.Year & "   ( " & "Image Timestamp : " & Format(Imagefileinfo.LastWriteTime, "dd/MM/yyyy HH:mm:ss") & " )"
                                 Imagefileinfo = Nothing

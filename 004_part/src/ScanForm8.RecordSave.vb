@@ -424,6 +424,7 @@ Partial Public Class ScanForm8
             End With
 
         Catch ex As Exception
+            MsgBox("Data Store Error")
             LogMessage("-@- frmSScanPro: SaveRecord: ExERROR")
             LogMessage("", ex, True)
         End Try

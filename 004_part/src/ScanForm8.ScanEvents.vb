@@ -274,8 +274,8 @@ Partial Public Class ScanForm8
 
     ''' <summary>
     ''' Shows each row's page and validates it. Returns False at the first row the user must still
-    ''' fix. Otherwise it saves the batch and returns True. With no rows it returns True without
-    ''' saving.
+    ''' fix, on an error, or when the save leaves rows unsaved. Otherwise it saves the batch and
+    ''' returns True. With no rows it returns True without saving.
     ''' </summary>
     Private Function btnCLOSE_CHECKING() As Boolean
         Dim btnRepeatFlg As String
@@ -427,6 +427,8 @@ Partial Public Class ScanForm8
                 PageTextBox.Refresh()
                 ''**** Save data here ''''''
                 SaveRecord()
+                ' Rows left in the grid were not saved, so the form stays open with them.
+                If ScanGrid.Rows.Count > 0 Then ReturnPage = False
 
                 ' IsFirstRun is set back only after a save.
                 IsFirstRun = True
@@ -438,6 +440,7 @@ Partial Public Class ScanForm8
 
             LogMessage("-@- frmSScanPro:btnClose_Checking: ExERROR: ")
             LogMessage("", ex, True)
+            ReturnPage = False
 
         End Try
 
@@ -474,9 +477,9 @@ Partial Public Class ScanForm8
                         ' A key with a dot after its first character is used as it is. For any
                         ' other key, "." and DefaultImage are added. For example, "A12.jpg"
                         ' stays the same, and "A12" becomes "A12.png" when DefaultImage is
-                        ' "png".
+                        ' "png" (".jpg" when it is blank).
                         If (.ExtraKeys(Index - 1).IndexOf(".") > 0) Then tComma = ""
-                        If (.ExtraKeys(Index - 1).IndexOf(".") < 1) Then tComma = "." & Settings.DefaultImage.Trim
+                        If (.ExtraKeys(Index - 1).IndexOf(".") < 1) Then tComma = If(Settings.DefaultImage.Trim = "", ".jpg", "." & Settings.DefaultImage.Trim)
                         If System.IO.File.Exists(Settings.ImageFolder & .ExtraKeys(Index - 1) & tComma) Then
 
                             fileStream = New IO.FileStream(Settings.ImageFolder & .ExtraKeys(Index - 1) & tComma, _
@@ -484,7 +487,7 @@ Partial Public Class ScanForm8
 
                             ' A zero-length file shows a message and leaves PreviewBox empty.
                             If fileStream.Length > 0 Then
-                                PreviewBox.Image = System.Drawing.Image.FromStream(fileStream)
+                                PreviewBox.Image = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fileStream))
                                 Dim fi As New System.IO.FileInfo(Settings.ImageFolder & .ExtraKeys(Index - 1) & tComma)
 
                                 Me.Text = "Page Viewer - S/No. : " & ClassInfo.Year & "   " & _
