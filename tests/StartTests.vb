@@ -14,11 +14,13 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub AMissingImpStartIdxStopsTheStart()
+    Public Sub AMissingImpStartIdxTakesItsDefault()
         Dim saved = ReadIni("MAIN", "ImpStartIdx")
         WriteIni("MAIN", "ImpStartIdx", "")
         Try
-            Assert.Throws(Of FormatException)(Function() ProgramFixture.Initialise())
+            ProgramFixture.Start(Settings.ModuleCode)
+            Assert.Equal("7", ReadIni("MAIN", "ImpStartIdx"))
+            Assert.Equal(7, Settings.ImpStartIdx)
         Finally
             WriteIni("main", "IMPSTARTIDX", saved)
         End Try

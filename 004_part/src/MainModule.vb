@@ -568,8 +568,11 @@ Module MainModule
                         End Try
                     End If
                 End If
-                ' ImpStartIdx has no default. An empty or non-numeric value, or one outside the
-                ' Short range, throws here, and nothing catches it.
+                ' The default of 7 is written only when the key is missing. A non-numeric value, or
+                ' one outside the Short range, throws here, and nothing catches it.
+                If ReadIni("MAIN", "ImpStartIdx").Trim() = "" Then
+                    WriteIni("MAIN", "ImpStartIdx", "7")
+                End If
                 Settings.ImpStartIdx = Convert.ToInt16(ReadIni("MAIN", "ImpStartIdx").Trim())
                 Settings.RegNoIdx = ReadIni("MAIN", "RegNoIdx").Trim()
                 Settings.StudNameIdx = ReadIni("MAIN", "StudNameIdx").Trim()
