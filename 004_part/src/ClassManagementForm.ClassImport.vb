@@ -230,8 +230,8 @@ Partial Public Class ClassManagementForm
     End Function
 
     ''' <summary>
-    ''' Rows are inserted one statement at a time. Rows added before an exception stay in place, and
-    ''' ImportSucceeded ends up False.
+    ''' Rows are deleted and inserted one statement at a time, in one transaction: it is committed
+    ''' only when ImportSucceeded stays True, so a mismatch or an exception keeps the old rows.
     ''' </summary>
     Private Sub ImportClassList(ByVal pYEAR As String, ByVal pLEVEL As String, ByVal pCLASS As String)
         Dim TableName() As String = {"STUDLIST", "STUDCLASS"}
@@ -251,10 +251,11 @@ Partial Public Class ClassManagementForm
         Cursor.Current = Cursors.WaitCursor
         Try
             Dim cb As ExcelHelper
+            MainDb.BeginTrans()
             For i As Int16 = 0 To TableName.GetUpperBound(0)
                 ' Old STUDLIST and STUDCLASS rows for this year, level, class and type "C" are
-                ' deleted before the file is read. The class row is recreated even if no student
-                ' matches.
+                ' deleted before the file is read, and come back if the import is rolled back.
+                ' The class row is recreated even if no student matches.
                 MainDb.Execute("DELETE FROM " & TableName(i) & " WHERE Yr = " & Val(pYEAR) & " AND StudLevel = '" & Replace(pLEVEL, "'", "''") & "' AND StudClass = '" & Replace(pCLASS, "'", "''") & "' AND ClassType = '" & pClassType & "'")
             Next
             MainDb.Execute("INSERT INTO STUDCLASS (Yr,StudLevel,StudClass,ClassType) VALUES (" & Val(pYEAR) & ",'" & Replace(pLEVEL, "'", "''") & "','" & Replace(pCLASS, "'", "''") & "','" & pClassType & "')")
@@ -299,8 +300,8 @@ Partial Public Class ClassManagementForm
                     ' ValidateDuplicate stops only on an empty register number.
                     If Not (dataregNo.Trim <> "" And datastudentName.Trim <> "" And datacla.Trim <> "") Then Exit For
                     ' Year and level come from A1 and A5 for the whole workbook, so a mismatch
-                    ' fails on the first data row. It stops the import and clears ImportSucceeded;
-                    ' a class mismatch only skips the row.
+                    ' fails on the first data row. It stops the import and clears ImportSucceeded,
+                    ' so the import is rolled back; a class mismatch only skips the row.
                     If datayear = pYEAR And String.Compare(datastudiv, pLEVEL, True) = 0 Then
                         If String.Compare(datacla, pCLASS, True) = 0 Then
 
@@ -379,11 +380,14 @@ Partial Public Class ClassManagementForm
                 DataFromFile.Close()
                 DataFromFile = Nothing
             End If
+            If ImportSucceeded Then MainDb.CommitTrans() Else MainDb.RollbackTrans()
 
         Catch ex As Exception
+            MainDb.RollbackTrans()
             WriteSupportLog("Import class list exception:" & ex.Message)
             LogMessage("-@- MB:CM:", ex, True)
-            ' The message is shown and ImportSucceeded is cleared; the exception goes no further.
+            ' The import is rolled back, the message is shown and ImportSucceeded is cleared; the
+            ' exception goes no further.
             MessageBox.Show(ex.Message)
             ImportSucceeded = False
             If ExcelApp IsNot Nothing Then

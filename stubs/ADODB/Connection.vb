@@ -35,6 +35,20 @@ Public Class Connection
         Db = Nothing
     End Sub
 
+    ' A transaction on the connection, one level deep: BeginTrans returns the level, 1, as ADO returns its nesting level.
+    Public Function BeginTrans() As Integer
+        Execute("BEGIN")
+        Return 1
+    End Function
+
+    Public Sub CommitTrans()
+        Execute("COMMIT")
+    End Sub
+
+    Public Sub RollbackTrans()
+        Execute("ROLLBACK")
+    End Sub
+
     Public Sub Execute(CommandText As String, Optional ByRef RecordsAffected As Integer = 0)
         Using cmd = Prepare(CommandText, Nothing)
             RecordsAffected = cmd.ExecuteNonQuery()
