@@ -403,6 +403,30 @@ Public Class ClassTests
         Assert.Equal("IDX01,Anne,5C", Rows("SELECT StudIndexNo, StudName, StudClass FROM STUDLIST", 3))
     End Sub
 
+    ' Edited and added under a regional format that writes the day first and the Buddhist year, students are recorded today.
+    <Fact>
+    Public Sub AStudentEditedOrAddedIsRecordedTodayWhateverTheRegionalFormat()
+        ClassInfo.ClassType = "C"
+        MainDb.Execute("INSERT INTO STUDLIST (Yr, StudLevel, LanguageCD, StudIndexNo, StudName, StudClass, ClassType) VALUES (" & yr & ",'P5','EN','IDX01','Ann','5A','C')")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
+        Try
+            Using f As New ImportStudentForm, w = Answer(Sub(d)
+                                                             If d.Tag = "Add" Then P(d, "IndexNoTextBox").Text = "IDX02" : P(d, "YearTextBox").Text = yr : P(d, "LevelTextBox").Text = "P5" : P(d, "LanguageTextBox").Text = "EN" : P(d, "ClassTextBox").Text = "5A"
+                                                             P(d, "SaveButton").PerformClick()
+                                                             d.Close()
+                                                         End Sub)
+                f.Show()
+                P(f, "EditButton").PerformClick()
+                P(f, "AddButton").PerformClick()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal({"The record is updated successfully.", "The record is added successfully."}, shown)
+        Assert.Equal({Today, Today}, Rows("SELECT DateRecorded FROM STUDLIST", 1).Split(";"c).Select(Function(d) CDate(d).Date))
+    End Sub
+
     ' A sheet in the fixed columns (A the academic year, then index no., school, NRIC, name, year, level, language and
     ' class) imports into the grid student list; with StudImpCellSeq's three entries placing index no. and name, into
     ' both student lists.

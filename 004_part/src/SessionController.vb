@@ -1591,7 +1591,7 @@ Public Class SessionController
                                 & intWrong & "," _
                                 & intMulti & "," _
                                 & intBlank & ",#" _
-                                & dtmDateScanned & "#" & ")"
+                                & dtmDateScanned.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#" & ")"
                         MainDb.Execute(strSQL)
                     End If
                 Next
@@ -1845,7 +1845,7 @@ Public Class SessionController
                         & SqlText(ExamDetails.BatchText) & "','" _
                         & SqlText(strResponse) & "','" _
                         & SqlText(strGrpNo) & "',#" _
-                        & dtmDateTimeScanned & "#" & ")"
+                        & dtmDateTimeScanned.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#" & ")"
                 Else
                     ' The update changes only student number, group, responses and scan time.
                     ' Level, class, type and round keep the values first inserted.
@@ -1853,7 +1853,7 @@ Public Class SessionController
                            & " StudentNo = '" & SqlText(strStudentNo) & "'," _
                            & "GroupNo = '" & SqlText(strGrpNo) & "'," _
                            & "Responses = '" & SqlText(strResponse) & "'," _
-                           & "DateScanned = #" & dtmDateTimeScanned & "#" _
+                           & "DateScanned = #" & dtmDateTimeScanned.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#" _
                            & " WHERE StudentNo = '" & SqlText(strStudentNo) & "'" _
                            & " AND SSID = " & Val(ClassInfo.SSID) _
                            & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "
@@ -2575,7 +2575,7 @@ Public Class SessionController
                                 & intWrong & "," _
                                 & intMulti & "," _
                                 & intBlank & ",#" _
-                                & dtmDateScanned & "#,'" _
+                                & dtmDateScanned.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                                 & intSECID & "')"
                         MainDb.Execute(strSQL)
                     End If
@@ -2682,7 +2682,7 @@ Public Class SessionController
                         & SqlText(strGroup) & "','" _
                         & SqlText(ExamDetails.BatchText) & "','" _
                         & SqlText(strResponse) & "',#" _
-                        & dtmDateTimeScanned & "#" & ")"
+                        & dtmDateTimeScanned.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#" & ")"
 
                 Else
                     ' Besides responses and time, the update also refreshes StudClass from the
@@ -2691,7 +2691,7 @@ Public Class SessionController
                            & " StudentNo = '" & SqlText(strStudentNo) & "'," _
                            & "StudClass = '" & SqlText(strGroup) & "'," _
                            & "Responses = '" & SqlText(strResponse) & "'," _
-                           & "DateScanned = #" & dtmDateTimeScanned & "#" _
+                           & "DateScanned = #" & dtmDateTimeScanned.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#" _
                            & " WHERE StudentNo = '" & SqlText(strStudentNo) & "'" _
                            & " AND SSID = " & Val(ClassInfo.SSID) _
                            & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' "

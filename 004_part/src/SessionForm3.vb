@@ -164,9 +164,9 @@ Partial Public Class SessionForm3
                 If ExportEngineInstance.SessionExist(Val(SessionNoValueLabel.Text), Val(YearValueLabel.Text)) Then
                     ' The update changes only Description, Location and DateStarted. MaxQNs,
                     ' ResponseType, STPAppsNum and FormOrder keep the values written at insert.
-                    MainDb.Execute("UPDATE TSESSION SET Description = '" & Replace(NameAppsNum, "'", "''") & "',Location = '" & Replace(NameLoc, "'", "''") & "',DateStarted = #" & StartDatePicker.Value & "# WHERE Yr = " & Val(YearValueLabel.Text) & " AND SSID = " & Val(SessionNoValueLabel.Text))
+                    MainDb.Execute("UPDATE TSESSION SET Description = '" & Replace(NameAppsNum, "'", "''") & "',Location = '" & Replace(NameLoc, "'", "''") & "',DateStarted = #" & StartDatePicker.Value.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# WHERE Yr = " & Val(YearValueLabel.Text) & " AND SSID = " & Val(SessionNoValueLabel.Text))
                 Else
-                    MainDb.Execute("INSERT INTO TSESSION(SSID,Yr,Description,MaxQNs,ResponseType,STPAppsNum,FormOrder,UserID,Location,DateStarted) VALUES (" & Val(SessionNoValueLabel.Text) & "," & Val(YearValueLabel.Text) & ",'" & Replace(NameAppsNum, "'", "''") & "'," & Val(MaxQnTextBox.Text) & "," & ResponceType & "," & FormNum & "," & FormOrder & ",'" & Replace(Settings.LoginUser, "'", "''") & "','" & Replace(NameLoc, "'", "''") & "',#" & StartDatePicker.Value & "#)")
+                    MainDb.Execute("INSERT INTO TSESSION(SSID,Yr,Description,MaxQNs,ResponseType,STPAppsNum,FormOrder,UserID,Location,DateStarted) VALUES (" & Val(SessionNoValueLabel.Text) & "," & Val(YearValueLabel.Text) & ",'" & Replace(NameAppsNum, "'", "''") & "'," & Val(MaxQnTextBox.Text) & "," & ResponceType & "," & FormNum & "," & FormOrder & ",'" & Replace(Settings.LoginUser, "'", "''") & "','" & Replace(NameLoc, "'", "''") & "',#" & StartDatePicker.Value.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#)")
                 End If
             End If
             YearValueLabel.Text = ""

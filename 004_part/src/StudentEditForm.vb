@@ -262,7 +262,7 @@ Public Class StudentEditForm
                                         ",'" & myStream & "'" & _
                                         ",'" & myOrg & "'" & _
                                         ",'" & myCentre & "'" & _
-                                        ",#" & Now() & "#" & _
+                                        ",#" & Now.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#" & _
                                         ",'" & MainModule.ClassInfo.ClassType & "'" & _
                                         ",'" & myYear & "'" & _
                                         ")"
@@ -318,7 +318,7 @@ Public Class StudentEditForm
                     ",Stream = '" & myStream & "'" & _
                     ",Org = '" & myOrg & "'" & _
                     ",Centre = '" & myCentre & "'" & _
-                    ",DateRecorded = #" & myDate & "#" & _
+                    ",DateRecorded = #" & myDate.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#" & _
                     " WHERE RecNo = " & Val(SelectedRecNo()) & _
                     " AND ClassType = '" & MainModule.ClassInfo.ClassType & "' "
 
