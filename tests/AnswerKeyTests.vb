@@ -146,6 +146,26 @@ Public Class AnswerKeyTests
         Assert.Equal("3 - 2 - AKT Sheet", shown)
     End Sub
 
+    ' A new session saved under a regional format that writes the day first and the Buddhist year starts today.
+    <Fact>
+    Public Sub ANewSessionStartsTodayWhateverTheRegionalFormat()
+        Start("11")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
+        Try
+            Click("Session", Sub(f)
+                                 Dim s = CType(f, SessionForm3)
+                                 s.NewButton.PerformClick()
+                                 s.ProjectNoTextBox.Text = "1234" : s.LocationTextBox.Text = "Hall A"
+                                 s.SaveButton.PerformClick()
+                                 s.CloseButton.PerformClick()
+                             End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal(Today, CDate(Rows("SELECT DateStarted FROM TSESSION WHERE Description = 'B1234'")).Date)
+    End Sub
+
     <Fact>
     Public Sub ScannedSessionKeyAndItsWeightageAreSavedAndReadBack()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (921,2092,'N','921-Physics')")

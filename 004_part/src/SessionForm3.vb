@@ -96,7 +96,7 @@ Partial Public Class SessionForm3
         ' A missing or non-numeric ini value becomes 0 through Val.
         MaxQnTextBox.Text = Val(ReadIni("MAIN", "MaxQnOnForm").Trim())
         FormName = GetDefaultForm()
-        StartDatePicker.Value = "#01/11/2022 12:00:00 AM#"
+        StartDatePicker.Value = Now
         FormTypeComboBox.Text = FormName
         ProjectComboBox.Text = "B"
         ProjectNoTextBox.Focus()
