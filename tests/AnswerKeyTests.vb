@@ -166,6 +166,27 @@ Public Class AnswerKeyTests
         Assert.Equal(Today, CDate(Rows("SELECT DateStarted FROM TSESSION WHERE Description = 'B1234'")).Date)
     End Sub
 
+    ' Picking a year in the year list (filled once a session is saved) lists only that year's sessions.
+    <Fact>
+    Public Sub PickingAYearListsOnlyItsSessions()
+        For Each s In {"921,2092,'HALL A'", "922,2091,'HALL B'"}
+            MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,Location,Description,UserID,DateStarted,MaxQNs,ResponseType,STPAppsNum,FormOrder) VALUES (" & s & ",'B1234','admin',#1/2/2092#,20,2,3,2)")
+        Next
+        Dim listed = ""
+        Start("11")
+        Click("Session", Sub(f)
+                             Dim s = CType(f, SessionForm3)
+                             s.SessionList.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "921").Focused = True
+                             GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s.SessionList, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                             s.SaveButton.PerformClick()
+                             s.YearListBox.SelectedIndex = s.YearListBox.Items.Cast(Of Object).ToList().FindIndex(Function(y) CStr(y) = "2092")
+                             GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s.YearListBox, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                             listed = String.Join(",", s.SessionList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                             s.CloseButton.PerformClick()
+                         End Sub)
+        Assert.Equal("921", listed)
+    End Sub
+
     <Fact>
     Public Sub ScannedSessionKeyAndItsWeightageAreSavedAndReadBack()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName) VALUES (921,2092,'N','921-Physics')")

@@ -190,7 +190,7 @@ Partial Public Class SessionForm3
             lvwSession_Sorter = New ListViewColumnSorter
             SessionList.ListViewItemSorter = lvwSession_Sorter
             ' Access rights "A" and "S" list every session. Any other right lists only sessions
-            ' whose UserID matches the signed-in user.
+            ' whose UserID matches the signed-in user. Once a year is chosen, only its sessions are listed.
             If Settings.UserCategory <> "A" And Settings.UserCategory <> "S" Then
                 SQL = "SELECT * FROM TSESSION WHERE UserID = '" & Replace(Settings.LoginUser, "'", "''") & "' ORDER BY SSID"
             Else
@@ -198,6 +198,7 @@ Partial Public Class SessionForm3
             End If
             If RunQuery(objRSLocal, SQL) Then
                 Do While Not objRSLocal.EOF                   'Add data to each row of the corresponding columns
+                    If sesyear <> "" AndAlso objRSLocal.Fields("Yr").Value & "" <> sesyear Then objRSLocal.MoveNext() : Continue Do
                     .Add(Format(objRSLocal.Fields("SSID").Value, "000"))
                     ' The subitem order here fixes the indexes read in lvwSESSION_MouseUp. They
                     ' are 1 Description, 2 DateStarted, 3 Location, 4 UserID, 5 Yr, 6 MaxQNs, 7
