@@ -128,8 +128,8 @@ Public Class ReportTests
         ' Per question: A-E (keyed in brackets), blank, *, wrong, correct, share correct, discrimination
         ' index; the upper group (rank share from 0.73) is Ann and Ben, the lower (to 0.27) Dee.
         Dim analysis = Cells(Settings.DataFolder & "931-P5-Analysis Report.xlsx")
-        Assert.Equal({"1 (3) 1 0 0 0 0 0 1 3 0.75 1.33", "2 0 (2) 1 0 0 1 0 2 2 0.5 1.33", "4 2 0 0 (2) 0 0 0 2 2 0.5 0"},
-                     analysis.Where(Function(r) r.StartsWith("1 ") Or r.StartsWith("2 ") Or r.StartsWith("4 ")).Take(3))
+        Assert.Equal({"1 (3) 1 0 0 0 0 0 1 3 0.75 1.33", "2 0 (2) 1 0 0 1 0 2 2 0.5 1.33", "4 2 0 0 (2) 0 0 0 2 2 0.5 0", "5 (1) (1) 0 0 2 0 0 2 2 0.5 1.33"},
+                     analysis.Where(Function(r) r.StartsWith("1 ") Or r.StartsWith("2 ") Or r.StartsWith("4 ") Or r.StartsWith("5 ")).Take(4))
         Assert.Equal("1" & vbTab & "S1" & vbTab & "Ann" & vbTab & "A" & vbTab & "B" & vbTab & "C" & vbTab & "D" & vbTab & "A" & vbTab,
                      IO.File.ReadAllText(Settings.DataFolder & "931-P5-Rawdata.dif").Split(vbCr(0))(0))
     End Sub
