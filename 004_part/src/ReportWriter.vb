@@ -1918,7 +1918,7 @@ NextSheet:
         Dim strGrpNo As String = ""
         Dim lALLCnt As Long = 0
         Dim strModCode As String = ""
-        Dim blnAbsentee As Boolean = False
+        Dim blnAbsentee As Boolean = incAbsentee
 
         Try
             If Left(ClassInfo.ClassSuffix, 3) <> Format(Val(ClassInfo.SSID), "000") Then
