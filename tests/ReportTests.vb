@@ -191,6 +191,10 @@ Public Class ReportTests
         Assert.Equal({"S1;10;G1", "S3;4;G1"}, lines.Skip(1).Take(2).OrderBy(Function(l) l))
         Assert.Equal({"S2;8;G2", "S4;2;G2"}, lines.Skip(3).Take(2).OrderBy(Function(l) l))
         Assert.Equal("S5;ABS;G1", lines(5))
+        ' An absentee without a group gets an empty group.
+        MainDb.Execute("UPDATE STUDLIST SET SubGroupCode = NULL WHERE Yr = 2093 AND StudIndexNo = 'S5'")
+        Print("ExportStudScore")
+        Assert.Equal("S5;ABS;", IO.File.ReadAllLines(Settings.DataFolder & "2093-931-Maths-Score.txt")(5))
     End Sub
 
     <Fact>

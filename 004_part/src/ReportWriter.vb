@@ -2611,7 +2611,7 @@ NextSheet:
                             If Settings.SubGroupCellColumn.Trim <> "" Then
                                 strData = rsExpo.Fields("StudIndexNo").Value.Trim & strDel & _
                                 "ABS" & strDel & _
-                                rsExpo.Fields("SubGroupCode").Value.Trim
+                                (rsExpo.Fields("SubGroupCode").Value & "").Trim
                             Else
                                 strData = rsExpo.Fields("StudIndexNo").Value.Trim & strDel & _
                                 "ABS"
