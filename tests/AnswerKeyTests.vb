@@ -12,6 +12,7 @@ Public Class AnswerKeyTests
 
     Private Shared ReadOnly Hopper As String = ProgramFixture.Hopper
     Private ReadOnly Ini As String = File.ReadAllText(Settings.IniPath)
+    Private ReadOnly Model As String = Settings.ScannerModel
     Private ReadOnly Said As New List(Of String)
     Private Reply As String = "OK"
     Private Failure As Exception
@@ -31,6 +32,7 @@ Public Class AnswerKeyTests
         If Main IsNot Nothing Then Main.Close()
         Global.My.MyProject.Forms.MainForm = Nothing
         File.WriteAllText(Settings.IniPath, Ini)
+        Settings.ScannerModel = Model
         MainDb.Execute("DELETE FROM FORMTYPE WHERE Description = 'AKT Sheet'")
         If Settings.ModuleCode <> "2" Then Start("2").Close()
     End Sub
@@ -345,6 +347,24 @@ Public Class AnswerKeyTests
         Assert.Equal("924-Lab", label)
         Assert.Equal("1 A 2;2 B 2;3 C 2", Rows("SELECT QuestionNo, Answer, CorrectScore FROM ANSWERKEY WHERE SSID = 924 ORDER BY QuestionNo"))
         Assert.Equal("4", Rows("SELECT PassMark FROM TSESSION WHERE SSID = 924"))
+    End Sub
+
+    ' An imported key sheet of another form (its barcode is not FormFilename) is rejected, not saved.
+    <Fact>
+    Public Sub Module10KeyOfAnotherFormIsRejected()
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName,Description,RunNo,ExamDate,PassMark) VALUES (917,2092,'N','917-Lab','Lab','1','1/1/2092',4)")
+        Start("10")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "SESSION/917-Lab")
+        Settings.ScannerModel = "Document - Import"
+        Directory.CreateDirectory(Settings.ImportPath & "/marks")
+        Using b As New Drawing.Bitmap(20, 20) : b.Save(Settings.ImportPath.Replace("\", "/") & "/key.jpg", Drawing.Imaging.ImageFormat.Jpeg) : End Using
+        File.WriteAllText(Settings.ImportPath & "/marks/key.txt", "1234567;A;A;B;C;Form2")
+        Click("AnswerKey", Sub(f)
+                               CType(f, AnswerKeyForm2).ScanButton.PerformClick()
+                               CType(f, AnswerKeyForm2).CloseButton.PerformClick()
+                           End Sub)
+        Assert.Contains(Said, Function(m) m.Contains("is not the correct form scanned."))
+        Assert.Equal("", Rows("SELECT QuestionNo FROM ANSWERKEY WHERE SSID = 917"))
     End Sub
 
     ' A stored key shows its Multiple and Blank marks in their own boxes and keeps them when saved again.

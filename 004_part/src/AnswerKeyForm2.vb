@@ -735,15 +735,17 @@ Public Class AnswerKeyForm2
 
     ''' <summary>
     ''' Shared end step for every capture mode: the import and document-scan paths call it directly
-    ''' with Nothing, and oDOC is not read here. A key with validation errors is shown in
-    ''' ScanErrorForm2 and nothing is saved. Otherwise an existing key for the session is
-    ''' overwritten only if the user agrees. The new key is saved at once and then reloaded.
+    ''' with Nothing, and oDOC is not read here. The key is validated here only when no error is
+    ''' recorded in Questions.Subject yet (the import paths record the CSV data errors first; each
+    ''' hardware sheet clears it). A key with errors is shown in ScanErrorForm2 and nothing is
+    ''' saved. Otherwise an existing key for the session is overwritten only if the user agrees.
+    ''' The new key is saved at once and then reloaded.
     ''' </summary>
     Private Sub mySCMgr_onDocComplete(ByVal oDOC As ScanToolsPlusLink.DocOutput) Handles mySCMGR.OnDocComplete
         Dim i As Short
         Dim blnAssign As Boolean
 
-        Questions.Subject = mySEI.ValidateAnsKeyTORRILIX()
+        If Questions.Subject = "" Then Questions.Subject = mySEI.ValidateAnsKeyTORRILIX()
 
         If Questions.Subject <> "" Then
             Dim frmAnsKeyError As New ScanErrorForm2
