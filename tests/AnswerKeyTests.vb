@@ -483,4 +483,31 @@ Public Class AnswerKeyTests
         Assert.Equal("1|2| Part A|Part B|", Rows("SELECT SECID, SECName FROM TSESSION WHERE SSID = 927"))
         Assert.Equal("1 1 2 2", String.Join(" ", Questions.Keys.Skip(1).Take(4)))
     End Sub
+
+    ' Deleting the last section of a class key clears its own session's sections, not those of
+    ' another class's session with the same number.
+    <Fact>
+    Public Sub DeletingTheLastSectionKeepsAnotherClassesSections()
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (2092,'8','A','C')")
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,StudClass,Subject,Test,SECID,SECName) VALUES (927,2092,'C','8','A','1','1','',''), (927,2092,'C','8','B','1','1','1|','Part B|')")
+        MainDb.Execute("INSERT INTO ANSWERKEY (SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore) VALUES (927,'C',2092,'8','A',1,'A',1,0,0,0)")
+        Start("2")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level 8/Class-A/927-Subject 1-Test 1")
+        Reply = "Yes"
+        Click("AnswerKey", Sub(f)
+                               If TypeOf f Is AnswerKeySectionForm Then
+                                   Dim s = CType(f, AnswerKeySectionForm)
+                                   s.NewButton.PerformClick() : s.SectionNameTextBox.Text = "Part A" : s.SaveButton.PerformClick()
+                                   s.DeleteButton.PerformClick()
+                                   s.OkButton.PerformClick()
+                               Else
+                                   Dim k = CType(f, AnswerKeyForm)
+                                   k.SectionScoreCheck.Checked = True
+                                   k.SectionScoreButton.PerformClick()
+                                   k.CloseButton.PerformClick()
+                               End If
+                           End Sub)
+        Assert.Equal("Sections Deleted.", Said(1))
+        Assert.Equal("1| Part B|", Rows("SELECT SECID, SECName FROM TSESSION WHERE SSID = 927 AND StudClass = 'B'"))
+    End Sub
 End Class

@@ -326,10 +326,12 @@ Public Class AnswerKeySectionForm
                             ' label starting "045" gives 45 and one starting "1234" gives 123.
                             Dim iSSID As Integer = Val(Strings.Left(SessionLabel.Text, 3))
 
-                            ' With no year or class in the filter, this clears SECID and SECName
-                            ' on every TSESSION row with this class type and session id.
+                            ' Clears SECID and SECName on the session's own TSESSION row, filtered
+                            ' as SaveAnsKeySetting writes it: year, type and session id, and for
+                            ' class type "C" also level and class.
                             MainDb.Execute("UPDATE TSESSION Set SECID = '" & STR_SSNO & "', SECName = '" & STR_SSNAME & "' " & _
-                            "WHERE ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & iSSID)
+                            "WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = '" & SqlText(ClassInfo.ClassType) & "' AND SSID = " & iSSID & _
+                            If(ClassInfo.ClassType = "C", " AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "'", ""))
                             Dim SQuestion As String
                             For counter As Int16 = 0 To SectionGrid.Rows.Count - 1
                                 SQuestion = SectionGrid.Item(0, counter).Value
