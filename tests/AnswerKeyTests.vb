@@ -329,6 +329,7 @@ Public Class AnswerKeyTests
         Assert.Equal("1 1 CLASS A CLASS B BAND 1", Rows("SELECT Subject, Test, C1, C2, B1 FROM TSESSION WHERE SSID = 923"))
     End Sub
 
+    ' Question 3, set to " b " after the scan, is stored as B.
     <Fact>
     Public Sub Module10KeyIsSavedAsScannedWithItsPassMark()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,SessionName,Description,RunNo,ExamDate,PassMark) VALUES (924,2092,'N','924-Lab','Lab','1','1/1/2092',0)")
@@ -340,12 +341,14 @@ Public Class AnswerKeyTests
                                Dim k = CType(f, AnswerKeyForm2)
                                label = k.SessionLabel.Text
                                k.ScanButton.PerformClick()
+                               k.FromQuestionComboBox.Text = "3" : k.ToQuestionComboBox.Text = "3" : k.AnswerTextBox.Text = " b "
+                               k.SetAnswerButton.PerformClick()
                                k.PassMarkTextBox.Text = "4"
                                k.SaveButton.PerformClick()
                                k.CloseButton.PerformClick()
                            End Sub)
         Assert.Equal("924-Lab", label)
-        Assert.Equal("1 A 2;2 B 2;3 C 2", Rows("SELECT QuestionNo, Answer, CorrectScore FROM ANSWERKEY WHERE SSID = 924 ORDER BY QuestionNo"))
+        Assert.Equal("1 A 2;2 B 2;3 B 2", Rows("SELECT QuestionNo, Answer, CorrectScore FROM ANSWERKEY WHERE SSID = 924 ORDER BY QuestionNo"))
         Assert.Equal("4", Rows("SELECT PassMark FROM TSESSION WHERE SSID = 924"))
     End Sub
 

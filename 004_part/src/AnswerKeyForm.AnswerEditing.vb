@@ -145,7 +145,7 @@ Partial Public Class AnswerKeyForm
                             LogMessage("Mod kn : " & l & " PA: " & lsi(3).Text & " CA: " & NameTextBox.Text)
                             ' A non-blank answer resets weights to correct 1.00 and the other
                             ' three to 0.00. A blank answer zeroes all four weights.
-                            lsi(3).Text = UCase(NameTextBox.Text)  'Only single Answer per kn
+                            lsi(3).Text = UCase(Trim(NameTextBox.Text))  'Only single Answer per kn
                             If lsi(3).Text.Trim <> "" Then
                                 lsi(4).Text = "1.00"
                                 lsi(5).Text = "0.00"

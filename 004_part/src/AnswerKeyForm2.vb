@@ -178,7 +178,7 @@ Public Class AnswerKeyForm2
                 sgQNTO = Val(Me.ToQuestionComboBox.Text)
                 For i = sgQNFROM To sgQNTO
                     ' Stored in upper case, so "b" and "B" give the same key.
-                    lvASH(i - 1).SubItems(1).Text = UCase(Me.AnswerTextBox.Text)
+                    lvASH(i - 1).SubItems(1).Text = UCase(Trim(Me.AnswerTextBox.Text))
                 Next i
 
                 mvarMODIFIED = True

@@ -95,7 +95,7 @@ Public Class AnswerKeyForm3
                     ' question n is row n - 1. If From is greater than To, the loop runs zero
                     ' times.
                     For iLoop As Short = Val(FromQuestionCombo.Text) To Val(ToQuestionCombo.Text)
-                        .Item(iLoop - 1).SubItems(1).Text = UCase(AnswerBox.Text)
+                        .Item(iLoop - 1).SubItems(1).Text = UCase(Trim(AnswerBox.Text))
                     Next iLoop
                     IsChanged = TRUE_Renamed
                     MainModule.IsFirstRun = True

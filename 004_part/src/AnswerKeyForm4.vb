@@ -508,7 +508,7 @@ Public Class AnswerKeyForm4
                     For i As Short = CShort(Val(FromQuestionComboBox.Text)) To CShort(Val(ToQuestionComboBox.Text))
                         With .Item(i - 1).SubItems
                             LogMessage("Mod kn : " & CStr(i) & " PA: " & .Item(3).Text & " CA: " & AnswerTextBox.Text)
-                            .Item(3).Text = UCase(AnswerTextBox.Text)
+                            .Item(3).Text = UCase(Trim(AnswerTextBox.Text))
                             If .Item(3).Text.Trim <> "" Then
                                 .Item(4).Text = "1.00"
                                 .Item(5).Text = "0.00"

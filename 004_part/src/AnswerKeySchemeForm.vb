@@ -339,7 +339,7 @@ Public Class AnswerKeySchemeForm
                 j = CShort(Val(ToQuestionComboBox.Text))
                 Do While i <= j AndAlso i >= 1 AndAlso i <= lvi.Count
                     ' Answers are stored in upper case whatever the operator typed.
-                    lvi.Item(i - 1).SubItems(QuesAns).Text = AnswerTextBox.Text.ToUpper
+                    lvi.Item(i - 1).SubItems(QuesAns).Text = AnswerTextBox.Text.Trim.ToUpper
                     i = CShort(i + 1)
                 Loop
                 AnsKeyChanged = True

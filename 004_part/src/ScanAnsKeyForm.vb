@@ -258,7 +258,7 @@ Public Class ScanAnsKeyForm
                 ' inclusive. When From is greater than To, nothing changes.
                 For kn As Int16 = Math.Max(SOQ, 1S) To Math.Min(EOQ, CShort(LVW.Count))
                     ' Answers are stored in upper case.
-                    LVW.Item(kn - 1).SubItems(1).Text = CStr(Me.AnswerBox.Text.ToUpper)
+                    LVW.Item(kn - 1).SubItems(1).Text = CStr(Me.AnswerBox.Text.Trim.ToUpper)
                 Next kn
                 isChange = True
                 IsFirstRun = True
