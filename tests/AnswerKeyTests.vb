@@ -312,6 +312,26 @@ Public Class AnswerKeyTests
         Assert.Equal("1 A;2 B;3 ;4 D", Rows($"SELECT QuestionNo, Answer FROM ANSWERKEY WHERE SSID = {ssid} AND StudClass = 'A' ORDER BY QuestionNo"))
     End Sub
 
+    ' A key scanned again for a class's session replaces the old key and removes the old key's image.
+    <Fact>
+    Public Sub RescannedClassKeyRemovesTheOldKeysImage()
+        Dim image = Path.Combine(Path.GetTempPath(), "akt-old-key.jpg")
+        File.WriteAllText(image, "")
+        MainDb.Execute("INSERT INTO STUDCLASS VALUES (2092,'8','A','C')")
+        MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,StudClass,Subject,Test) VALUES (927,2092,'C','8','A','1','1')")
+        MainDb.Execute($"INSERT INTO ANSWERKEY (SSID,ClassType,Yr,StudLevel,StudClass,QuestionNo,Answer,CorrectScore,WrongScore,MultipleScore,BlankScore,FormPg1) VALUES (927,'C',2092,'8','A',1,'A',1,0,0,0,'{image}')")
+        Start("2")
+        Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level 8/Class-A/927-Subject 1-Test 1")
+        Sheet("key", 70, "ABCD")
+        Reply = "Yes"
+        Click("AnswerKey", Sub(f)
+                               CType(f, AnswerKeyForm).ScanButton.PerformClick()
+                               CType(f, AnswerKeyForm).CloseButton.PerformClick()
+                           End Sub)
+        Assert.Equal("1 A;2 B;3 C;4 D", Rows("SELECT QuestionNo, Answer FROM ANSWERKEY WHERE SSID = 927 ORDER BY QuestionNo"))
+        Assert.False(File.Exists(image))
+    End Sub
+
     <Fact>
     Public Sub EnhancedVirtualKeyIsSavedWithItsClassAndBandMapping()
         MainDb.Execute("INSERT INTO TSESSION (SSID,Yr,ClassType,StudLevel,VirtualClassName) VALUES (923,2092,'S','8','EV')")

@@ -82,15 +82,15 @@ Partial Public Class AnswerKeyForm
                         ' SSID, year and type 'V'.
                         vSSID = Val(ClassInfo.SSID)
                         If vSSID > 0 Then
-                            c = 0
-                            MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & vSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'V'", c)
-                            If Questions.Subject IsNot Nothing And c > 0 Then
+                            If Questions.Subject IsNot Nothing Then
                                 If Questions.Subject.Trim = "" Then
                                     'delete crop image file for the Answer Key and Answer Sheet
                                     Dim vImageProcessClass As New OmrFormProcessor
                                     Call vImageProcessClass.DeleteAnsKeyImage(vSSID, "V", ClassInfo.LevelCode, vSecClass)
                                 End If
                             End If
+                            c = 0
+                            MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & vSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'V'", c)
                             Call answerKeyWriter.SaveAnsKey(AnswerListView, vSSID, False)
                             MainDb.Execute("UPDATE TSESSION Set SECID = '" & Replace(vSEC_ID, "'", "''") & "', SECName = '" & Replace(vSECNAME, "'", "''") & "' WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'V' AND SSID = " & vSSID)
                         End If

@@ -903,6 +903,13 @@ Public Class OmrFormProcessor
             Dim lvwData As System.Windows.Forms.ListView.ListViewItemCollection = pLVW.Items
             Dim iRecCnt As Int32
             If lvwData.Count > 0 Then
+                ' Attached key images are deleted when the new key has a blank Subject. They are
+                ' looked up in the old rows, so this runs before those rows are deleted.
+                If Questions.Subject IsNot Nothing Then
+                    If Questions.Subject.Trim = "" Then
+                        Call DeleteAnsKeyImage(pSSID, ClassInfo.ClassType, ClassInfo.LevelCode, ClassInfo.StdSuffix) 'Delete AnsKey Attachment
+                    End If
+                End If
                 Dim strSQL As String
                 ' For class types "C" and "S" the delete is limited to the current level and
                 ' class. Other types replace the key for the whole year and session.
@@ -914,14 +921,6 @@ Public Class OmrFormProcessor
                 End If
                 iRecCnt = 0
                 MainDb.Execute(strSQL, iRecCnt)
-
-                ' Attached key images are deleted only when old rows were actually removed and the
-                ' new key has a blank Subject.
-                If Questions.Subject IsNot Nothing And iRecCnt > 0 Then
-                    If Questions.Subject.Trim = "" Then
-                        Call DeleteAnsKeyImage(pSSID, ClassInfo.ClassType, ClassInfo.LevelCode, ClassInfo.StdSuffix) 'Delete AnsKey Attachment
-                    End If
-                End If
             End If
 
             For iIdx As Short = 0 To lvwData.Count - 1
