@@ -945,7 +945,7 @@ Public Class OmrFormProcessor
                                     SqlText(ClassInfo.StdSuffix) & "'," & _
                                     iQnNo & ",'" & SqlText(strSecName) & "'," & nCorrectScore & "," & nWrongScore & "," & nMultipleScore & "," & _
                                     nBlankScore & ",#" & _
-                                    dtDate & "#,'" & SqlText(strAnskeyPg1Img) & "')")
+                                    dtDate.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(strAnskeyPg1Img) & "')")
             Next
             If pPROMPT Then
                 MessageBox.Show(" Answer Key Saved.", "Answer Key Setup", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -1504,7 +1504,7 @@ Public Class OmrFormProcessor
                            SqlText(strNRIC) & "'," & _
                            Val(strFormNo) & ",'" & _
                            SqlText(strResponses) & "',#" & _
-                           Now & "#,'" & _
+                           Now.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                            SqlText(strFormImgs(1)) & "','" & _
                           SqlText(strFormImgs(2)) & "')"
 
