@@ -89,8 +89,7 @@ Partial Public Class AnswerKeyForm
                                     Call vImageProcessClass.DeleteAnsKeyImage(vSSID, "V", ClassInfo.LevelCode, vSecClass)
                                 End If
                             End If
-                            c = 0
-                            MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & vSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'V'", c)
+                            MainDb.Execute("DELETE FROM ANSWERKEY WHERE SSID = " & vSSID & " AND Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'V'")
                             Call answerKeyWriter.SaveAnsKey(AnswerListView, vSSID, False)
                             MainDb.Execute("UPDATE TSESSION Set SECID = '" & Replace(vSEC_ID, "'", "''") & "', SECName = '" & Replace(vSECNAME, "'", "''") & "' WHERE Yr = " & Val(ClassInfo.SubjectCode) & " AND ClassType = 'V' AND SSID = " & vSSID)
                         End If

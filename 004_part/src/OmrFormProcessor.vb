@@ -901,7 +901,6 @@ Public Class OmrFormProcessor
             If Len(ClassInfo.VersionString) > 0 Then strAnskeyPg1Img = Questions.Remark
 
             Dim lvwData As System.Windows.Forms.ListView.ListViewItemCollection = pLVW.Items
-            Dim iRecCnt As Int32
             If lvwData.Count > 0 Then
                 ' Attached key images are deleted when the new key has a blank Subject. They are
                 ' looked up in the old rows, so this runs before those rows are deleted.
@@ -919,8 +918,7 @@ Public Class OmrFormProcessor
                 If ClassInfo.ClassType = "C" Or ClassInfo.ClassType = "S" Then
                     strSQL &= "AND StudLevel = '" & SqlText(ClassInfo.LevelCode) & "' AND StudClass = '" & SqlText(ClassInfo.StdSuffix) & "'"
                 End If
-                iRecCnt = 0
-                MainDb.Execute(strSQL, iRecCnt)
+                MainDb.Execute(strSQL)
             End If
 
             For iIdx As Short = 0 To lvwData.Count - 1

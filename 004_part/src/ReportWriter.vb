@@ -1791,22 +1791,8 @@ NextSheet:
                                         lngTotalnoresp & vbTab & lngTotalGrp1opt & vbTab & lngTotalOptional & vbTab & itotalstuddistrb & vbTab
                     End With
 
-                    lngCorrectCnt = 0
-                    If Questions.LabelList(intQCnt).Contains("A") Or Questions.LabelList(intQCnt).Contains("1") Then
-                        lngCorrectCnt = lngCorrectCnt + lngTotalGrp1
-                    End If
-                    If Questions.LabelList(intQCnt).Contains("B") Or Questions.LabelList(intQCnt).Contains("2") Then
-                        lngCorrectCnt = lngCorrectCnt + lngTotalGrp2
-                    End If
-                    If Questions.LabelList(intQCnt).Contains("C") Or Questions.LabelList(intQCnt).Contains("3") Then
-                        lngCorrectCnt = lngCorrectCnt + lngTotalGrp3
-                    End If
-                    If Questions.LabelList(intQCnt).Contains("D") Or Questions.LabelList(intQCnt).Contains("4") Then
-                        lngCorrectCnt = lngCorrectCnt + lngTotalGrp4
-                    End If
-                    If Questions.LabelList(intQCnt).Contains("E") Or Questions.LabelList(intQCnt).Contains("5") Then
-                        lngCorrectCnt = lngCorrectCnt + lngTotalGrp5
-                    End If
+                    ' The correct count is itotalstuddistrb above: every keyed option, none for a blank key.
+                    lngCorrectCnt = itotalstuddistrb
                     ' The share correct is divided by the row count; 15 correct out of 30 gives
                     ' 0.50.
                     strRptDetl = strRptDetl & Format(lngCorrectCnt / iStud, "0.00") & vbTab
