@@ -88,13 +88,16 @@ Public Class AnswerKeyTests
         MainDb.Execute("DELETE FROM TSESSION WHERE Yr = " & Today.Year)
         MainDb.Execute("DELETE FROM STUDCLASS WHERE Yr = " & Today.Year)
         Start("1")
-        Click("Session", Sub(f)
-                             Dim s = CType(f, SurveySessionForm)
-                             s.NewButton.PerformClick()
-                             s.DescriptionTextBox.Text = "AKT Survey" : s.MaxQnTextBox.Text = "5"
-                             s.SaveButton.PerformClick()
-                             s.CloseButton.PerformClick()
-                         End Sub)
+        ' Under a regional format with the Buddhist year, the session is still filed under this year.
+        InThaiFormat(Sub()
+                         Click("Session", Sub(f)
+                                              Dim s = CType(f, SurveySessionForm)
+                                              s.NewButton.PerformClick()
+                                              s.DescriptionTextBox.Text = "AKT Survey" : s.MaxQnTextBox.Text = "5"
+                                              s.SaveButton.PerformClick()
+                                              s.CloseButton.PerformClick()
+                                          End Sub)
+                     End Sub)
         Dim ssid = Rows("SELECT SSID FROM TSESSION WHERE Subject = 'AKT Survey'")
         Assert.Equal($"N {Today.Year} 5 {CInt(ssid):000}-AKT Survey", Rows("SELECT ClassType, Yr, MaxQNs, SessionName FROM TSESSION WHERE Subject = 'AKT Survey'"))
         ' The session's new year is offered at once.
@@ -148,24 +151,25 @@ Public Class AnswerKeyTests
         Assert.Equal("3 - 2 - AKT Sheet", shown)
     End Sub
 
-    ' A new session saved under a regional format that writes the day first and the Buddhist year starts today.
+    ' A new session saved, then opened and saved again, under a regional format that writes the day first and the
+    ' Buddhist year starts today, in this year.
     <Fact>
     Public Sub ANewSessionStartsTodayWhateverTheRegionalFormat()
         Start("11")
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
-        Try
-            Click("Session", Sub(f)
-                                 Dim s = CType(f, SessionForm3)
-                                 s.NewButton.PerformClick()
-                                 s.ProjectNoTextBox.Text = "1234" : s.LocationTextBox.Text = "Hall A"
-                                 s.SaveButton.PerformClick()
-                                 s.CloseButton.PerformClick()
-                             End Sub)
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        InThaiFormat(Sub()
+                         Click("Session", Sub(f)
+                                              Dim s = CType(f, SessionForm3)
+                                              s.NewButton.PerformClick()
+                                              s.ProjectNoTextBox.Text = "1234" : s.LocationTextBox.Text = "Hall A"
+                                              s.SaveButton.PerformClick()
+                                              s.SessionList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "B1234").Focused = True
+                                              GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s.SessionList, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                                              s.SaveButton.PerformClick()
+                                              s.CloseButton.PerformClick()
+                                          End Sub)
+                     End Sub)
         Assert.Equal(Today, CDate(Rows("SELECT DateStarted FROM TSESSION WHERE Description = 'B1234'")).Date)
+        Assert.Equal(CStr(Today.Year), Rows("SELECT Yr FROM TSESSION WHERE Description = 'B1234'"))
     End Sub
 
     ' Picking a year in the year list (filled once a session is saved) lists only that year's sessions.

@@ -96,7 +96,8 @@ Public Class ClassTests
     Public Sub ClassManagementCreatesRenamesAndDeletesClassesAndSessions()
         Using f As New ClassManagementForm, w = Answer()
             f.Show()
-            P(f, "NewButton").PerformClick()
+            ' A new class takes this year, also under a regional format with the Buddhist year.
+            InThaiFormat(Sub() P(f, "NewButton").PerformClick())
             P(f, "LevelTextBox").Text = "P5" : P(f, "ClassNameTextBox").Text = "5A"
             P(f, "SaveButton").PerformClick()
             P(f, "ClassManagementTabs").SelectedIndex = 1
@@ -259,13 +260,16 @@ Public Class ClassTests
         picked = Workbook("tg.xlsx", {{"Teaching Groups " & yr, "", "", "", ""}, {"", "", "", "", ""}, {"Level: P5", "", "", "", ""},
                                       {"Reg No", "Name", "NRIC", "Subclass", "Teaching Group"}, {"1", "Ann", "S1", "5A", "MATH1"},
                                       {"2", "Bob", "S2", "5B", "SCI"}, {"3", "Cat", "S3", "5B", "MATH1"}})
+        ' Under a regional format with the Buddhist year, this year's workbook is still current.
         Try
-            Using f As New ClassManagementForm, w = Answer()
-                f.Show()
-                P(f, "ClassManagementTabs").SelectedIndex = 2
-                P(f, "EnhancedImportButton").PerformClick()
-                Assert.Equal("Virtual|Enhanced Virtual|Level P5_TG|001-MATH1|002-SCI", Tree(f))
-            End Using
+            InThaiFormat(Sub()
+                             Using f As New ClassManagementForm, w = Answer()
+                                 f.Show()
+                                 P(f, "ClassManagementTabs").SelectedIndex = 2
+                                 P(f, "EnhancedImportButton").PerformClick()
+                                 Assert.Equal("Virtual|Enhanced Virtual|Level P5_TG|001-MATH1|002-SCI", Tree(f))
+                             End Using
+                         End Sub)
         Finally
             WriteIni("MAIN", "TG", saved)
         End Try

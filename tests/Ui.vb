@@ -34,6 +34,17 @@ Public Module Ui
         Return String.Join(";", result)
     End Function
 
+    ' Runs a step under a regional format that writes the day first and counts years from the Buddhist era (th-TH).
+    Public Sub InThaiFormat(work As Action)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
+        Try
+            work()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     ' The tree node at a path of node texts ("Level 1/Class-A").
     Public Function Node(tree As TreeView, path As String) As TreeNode
         Dim nodes = tree.Nodes, found As TreeNode = Nothing

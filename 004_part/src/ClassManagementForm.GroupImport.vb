@@ -431,7 +431,7 @@ Partial Public Class ClassManagementForm
                                 result = result & "Line " & row & " - Year Is Missing (" & currentUser & " | " & dataPath & " | " & Stud_level & " | " & Stud_name & ")" & vbNewLine
                             ElseIf Not IsValidYear(currentUser) Then
                                 result = result & "Line " & row & " - Invalid Year (" & currentUser & " | " & dataPath & " | " & Stud_level & " | " & Stud_name & ")" & vbNewLine
-                            ElseIf Val(currentUser) <> Year(Now) Then
+                            ElseIf Val(currentUser) <> Now.Year Then
                                 result = result & "Line " & row & " - Year Not Current (" & currentUser & " | " & dataPath & " | " & Stud_level & " | " & Stud_name & ")" & vbNewLine
                             End If
                             If dataPath = "" Then

@@ -413,7 +413,7 @@ Partial Public Class ClassManagementForm
     ''' chosen in the year list, or this year when the list is empty.
     ''' </summary>
     Private Sub btnNEW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewButton.Click
-        Dim sYear As String = If(YearChoiceListBox.Text <> "", YearChoiceListBox.Text, CStr(Year(Now)))
+        Dim sYear As String = If(YearChoiceListBox.Text <> "", YearChoiceListBox.Text, CStr(Now.Year))
         If ClassManagementTabs.SelectedIndex = 0 Then
             DetailTextBox2.Text = sYear : LevelTextBox.Text = "" : ClassNameTextBox.Text = ""
             LevelTextBox.Focus()

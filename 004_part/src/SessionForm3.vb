@@ -85,7 +85,7 @@ Partial Public Class SessionForm3
         SettingGroup.Enabled = True
         ' The number is padded to three digits, e.g. 7 becomes "007".
         SessionNoValueLabel.Text = Format(GetNewSSNo, "000")
-        YearValueLabel.Text = Year(Today)
+        YearValueLabel.Text = Today.Year
         ProjectNoTextBox.Text = ""
         LocationTextBox.Text = ""
         ' The new session is saved under the signed-in user, and ValidEntries checks duplicates

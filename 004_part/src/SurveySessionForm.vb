@@ -98,7 +98,7 @@ Public Class SurveySessionForm
         ' The number comes from the current year's sessions and the year label is set to that
         ' year. For example, a highest SSID of 7 shows "008".
         SessionNoValueLabel.Text = Format(GetNewSSNo, "000")
-        YearValueLabel.Text = CStr(Year(Today))
+        YearValueLabel.Text = CStr(Today.Year)
         DescriptionTextBox.Text = ""
         DescriptionTextBox.BackColor = System.Drawing.Color.WhiteSmoke
         DescriptionTextBox.Enabled = True
