@@ -37,6 +37,18 @@ Public Class AnswerKeyTests
         If Settings.ModuleCode <> "2" Then Start("2").Close()
     End Sub
 
+    ' Answers the answer key form by opening its section setup with section scores on, and the section form with steps.
+    Private Shared Sub Sections(f As Form, steps As Action(Of AnswerKeySectionForm))
+        If TypeOf f Is AnswerKeySectionForm Then
+            steps(CType(f, AnswerKeySectionForm))
+        Else
+            Dim k = CType(f, AnswerKeyForm)
+            k.SectionScoreCheck.Checked = True
+            k.SectionScoreButton.PerformClick()
+            k.CloseButton.PerformClick()
+        End If
+    End Sub
+
     ' The program behind the licence check for a module, as Main sets it up, and its main window.
     Private Function Start(pModule As String, Optional pYear As String = "2092", Optional pMaxQn As String = Nothing) As MainForm
         ProgramFixture.Start(pModule, pMaxQn)
@@ -485,26 +497,18 @@ Public Class AnswerKeyTests
         Next
         Start("2")
         Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level 8/Class-A/927-Subject 1-Test 1")
-        Click("AnswerKey", Sub(f)
-                               If TypeOf f Is AnswerKeySectionForm Then
-                                   Dim s = CType(f, AnswerKeySectionForm)
-                                   For Each name In {"Part A", "Part B"}
-                                       s.NewButton.PerformClick() : s.SectionNameTextBox.Text = name : s.SaveButton.PerformClick()
-                                   Next
-                                   For Each range In {"1 2 1", "3 3 2", "4 4 2"}
-                                       Dim v = range.Split(" "c)
-                                       s.FromQuestionCombo.Text = v(0) : s.ToQuestionCombo.Text = v(1) : s.SectionNoCombo.Text = v(2)
-                                       s.SetAnswerButton.PerformClick()
-                                       If v(0) = "3" Then s.OkButton.PerformClick()
-                                   Next
-                                   s.OkButton.PerformClick()
-                               Else
-                                   Dim k = CType(f, AnswerKeyForm)
-                                   k.SectionScoreCheck.Checked = True
-                                   k.SectionScoreButton.PerformClick()
-                                   k.CloseButton.PerformClick()
-                               End If
-                           End Sub)
+        Click("AnswerKey", Sub(f) Sections(f, Sub(s)
+                                                  For Each name In {"Part A", "Part B"}
+                                                      s.NewButton.PerformClick() : s.SectionNameTextBox.Text = name : s.SaveButton.PerformClick()
+                                                  Next
+                                                  For Each range In {"1 2 1", "3 3 2", "4 4 2"}
+                                                      Dim v = range.Split(" "c)
+                                                      s.FromQuestionCombo.Text = v(0) : s.ToQuestionCombo.Text = v(1) : s.SectionNoCombo.Text = v(2)
+                                                      s.SetAnswerButton.PerformClick()
+                                                      If v(0) = "3" Then s.OkButton.PerformClick()
+                                                  Next
+                                                  s.OkButton.PerformClick()
+                                              End Sub))
         Assert.Equal("No Section Found for Question(s) 4", Said.Single())
         Assert.Equal("1 1 Part A;2 1 Part A;3 2 Part B;4 2 Part B", Rows("SELECT QuestionNo, SECID, SECName FROM ANSWERKEY WHERE SSID = 927 ORDER BY QuestionNo"))
         Assert.Equal("1|2| Part A|Part B|", Rows("SELECT SECID, SECName FROM TSESSION WHERE SSID = 927"))
@@ -521,19 +525,11 @@ Public Class AnswerKeyTests
         Start("2")
         Main.tvwMAIN.SelectedNode = Node(Main.tvwMAIN, "Level 8/Class-A/927-Subject 1-Test 1")
         Reply = "Yes"
-        Click("AnswerKey", Sub(f)
-                               If TypeOf f Is AnswerKeySectionForm Then
-                                   Dim s = CType(f, AnswerKeySectionForm)
-                                   s.NewButton.PerformClick() : s.SectionNameTextBox.Text = "Part A" : s.SaveButton.PerformClick()
-                                   s.DeleteButton.PerformClick()
-                                   s.OkButton.PerformClick()
-                               Else
-                                   Dim k = CType(f, AnswerKeyForm)
-                                   k.SectionScoreCheck.Checked = True
-                                   k.SectionScoreButton.PerformClick()
-                                   k.CloseButton.PerformClick()
-                               End If
-                           End Sub)
+        Click("AnswerKey", Sub(f) Sections(f, Sub(s)
+                                                  s.NewButton.PerformClick() : s.SectionNameTextBox.Text = "Part A" : s.SaveButton.PerformClick()
+                                                  s.DeleteButton.PerformClick()
+                                                  s.OkButton.PerformClick()
+                                              End Sub))
         Assert.Equal("Sections Deleted.", Said(1))
         Assert.Equal("1| Part B|", Rows("SELECT SECID, SECName FROM TSESSION WHERE SSID = 927 AND StudClass = 'B'"))
     End Sub
